@@ -1,0 +1,65 @@
+Partial Class C_Avisos_Facturas
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents GridColegiados As System.Windows.Forms.DataGridView
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents label1 As System.Windows.Forms.Label
+    Friend WithEvents lblColegiado As System.Windows.Forms.Label
+    Friend WithEvents PanelAvisoFactura As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblExpediente As System.Windows.Forms.Label
+    Friend WithEvents pnlConcepto As System.Windows.Forms.Panel
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents lblcodconcepto As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents cmdCancelar As System.Windows.Forms.Button
+    Friend WithEvents cmdAceptarConcepto As System.Windows.Forms.Button
+    Friend WithEvents cmdRefresh As System.Windows.Forms.Button
+    Friend WithEvents lblTotal As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents lblCuentaContable As System.Windows.Forms.Label
+    Friend WithEvents cmbIVA As System.Windows.Forms.ComboBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cmbConcepto As System.Windows.Forms.ComboBox
+    Friend WithEvents txtImporte As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents cmdMasConceptos As System.Windows.Forms.Button
+    Public WithEvents datagrid_busqueda As System.Windows.Forms.DataGridView
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents cmbFormaPago As System.Windows.Forms.ComboBox
+    Friend WithEvents lblTotalFactura As System.Windows.Forms.Label
+    Friend WithEvents cmbIRPF As System.Windows.Forms.ComboBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents lblNumeroFactura As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cmdNuevoAvisoFactura As System.Windows.Forms.Button
+    Friend WithEvents lblMensajes As System.Windows.Forms.Label
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents cmdGuardarFactura As System.Windows.Forms.Button
+    Friend WithEvents ccolegiadoTEMP As System.Windows.Forms.Label
+    Friend WithEvents txtFechaFactura As System.Windows.Forms.TextBox
+    Friend WithEvents chkPagado As System.Windows.Forms.CheckBox
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Public WithEvents gridAvisos As System.Windows.Forms.DataGridView
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Public WithEvents GridFActuras As System.Windows.Forms.DataGridView
+    Friend WithEvents lblAvisos As System.Windows.Forms.Label
+    Friend WithEvents lblFacturas As System.Windows.Forms.Label
+    Friend WithEvents cmdImprimirAviso As System.Windows.Forms.Button
+    Friend WithEvents panelFacturas As System.Windows.Forms.Panel
+    Friend WithEvents cmdImprimirFactura As System.Windows.Forms.Button
+    Friend WithEvents txtPorcentaje As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmdGenerarFactura_carpetaGalvator As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents cmdGenerarAviso_carpetaGalvator As System.Windows.Forms.Button
+    Friend WithEvents cmdNuevaFacturaGastos As System.Windows.Forms.Button
+    Friend WithEvents Borrar As System.Windows.Forms.Button
+    Friend WithEvents cmdNuevoCliente As System.Windows.Forms.Button
+    Friend WithEvents lblcliente As System.Windows.Forms.Label
+
+End Class

@@ -1,0 +1,54 @@
+Partial Class Colg_VentanillaUnica
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents panelSociedad As System.Windows.Forms.Panel
+    Friend WithEvents OvuOtraTitulacion As System.Windows.Forms.TextBox
+    Friend WithEvents lblNombreColegiado As System.Windows.Forms.Label
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Public WithEvents OvuOtro As System.Windows.Forms.CheckBox
+    Friend WithEvents OvuArquitectoTecnico As System.Windows.Forms.CheckBox
+    Friend WithEvents OvuIngenieroEdificacion As System.Windows.Forms.CheckBox
+    Friend WithEvents OvuAparejador As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cfechaFinTitulacion3 As System.Windows.Forms.TextBox
+    Friend WithEvents cfechaFinTitulacion2 As System.Windows.Forms.TextBox
+    Friend WithEvents cfechaFinTitulacion1 As System.Windows.Forms.TextBox
+    Friend WithEvents cfechaFinTitulacion0 As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents vuDomicilio As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents vuApellidos As System.Windows.Forms.TextBox
+    Friend WithEvents vuNombre As System.Windows.Forms.TextBox
+    Friend WithEvents cmdImportar As System.Windows.Forms.Button
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents vuFormaJuridica As System.Windows.Forms.ComboBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents vuNumRegMercantil As System.Windows.Forms.TextBox
+    Friend WithEvents vuSociedadVolcarDatos As System.Windows.Forms.CheckBox
+    Friend WithEvents vuInformacionComercial As System.Windows.Forms.CheckBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents vuWeb As System.Windows.Forms.TextBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents vuEmail As System.Windows.Forms.TextBox
+    Friend WithEvents vuTelefono2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents vuFax As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents vuTelefono1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,51 @@
+Partial Class fbusquedacol
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents txtAnadir As System.Windows.Forms.TextBox
+    Friend WithEvents cbo_busqueda0 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_busquedas0 As System.Windows.Forms.Label
+    Friend WithEvents txt_busqueda0 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_busqueda1 As System.Windows.Forms.TextBox
+    Friend WithEvents cbo_busqueda1 As System.Windows.Forms.ComboBox
+    Friend WithEvents txt_busqueda2 As System.Windows.Forms.TextBox
+    Friend WithEvents cbo_busqueda2 As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_Resultados As System.Windows.Forms.Label
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents CopiarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents datagrid_busqueda As System.Windows.Forms.DataGridView
+    Friend WithEvents CheckedListBusqueda As System.Windows.Forms.CheckedListBox
+    Friend WithEvents txtcifnifcorrecto As System.Windows.Forms.TextBox
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents BuscarSoloColegiados As System.Windows.Forms.CheckBox
+    Friend WithEvents lblOcultarNuevo As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents ListadosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EstadilloColegiadosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PREMAATToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportarSábanaPREMAATToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AyudaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents ActivatieToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AltasDesdeFechaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BajasDesdeFechaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ImportaciónMasivaTodasLasAltasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AyudaOnlineActivatieToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_guardar As System.Windows.Forms.Button
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents cmbBusquedaColegiadosAvanzada As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents CedeDatosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,57 @@
+Partial Class fbusquedacon
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cbo_busqueda2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_busqueda1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_busqueda0 As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_busqueda5 As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_busqueda4 As System.Windows.Forms.ComboBox
+    Friend WithEvents cbo_busqueda3 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmd_buscar As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents chk20 As System.Windows.Forms.CheckBox
+    Friend WithEvents TxtUltimos As System.Windows.Forms.TextBox
+    Friend WithEvents txt_busqueda0 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_busqueda3 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_busqueda4 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_busqueda5 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_busqueda2 As System.Windows.Forms.TextBox
+    Friend WithEvents txt_busqueda1 As System.Windows.Forms.TextBox
+    Public WithEvents fxg_busqueda As System.Windows.Forms.DataGridView
+    Friend WithEvents LblResultados As System.Windows.Forms.Label
+    Friend WithEvents lbl_busquedas0 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents lblMensajes As System.Windows.Forms.Label
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents ListadosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PunteoDeVISADOToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PunteoDeVISADOExcelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AyudaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VolcarAExcelLaBúsquedaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TNumDigital2 As System.Windows.Forms.TextBox
+    Friend WithEvents TNumDigital1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TNumContrato2 As System.Windows.Forms.TextBox
+    Friend WithEvents TNumObra1 As System.Windows.Forms.TextBox
+    Friend WithEvents TNumContrato1 As System.Windows.Forms.TextBox
+    Friend WithEvents TnumVisado1 As System.Windows.Forms.TextBox
+    Friend WithEvents cmdPruebas As System.Windows.Forms.Label
+    Friend WithEvents cmdNuevo As System.Windows.Forms.Label
+    Friend WithEvents TNumObra2 As System.Windows.Forms.TextBox
+    Friend WithEvents cmdBuscar_CoV0 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents TnumVisado2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents lblRefCatastral_origen As System.Windows.Forms.Label
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+End Class

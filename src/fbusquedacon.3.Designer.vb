@@ -1,0 +1,56 @@
+Partial Class fbusquedacon
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblExpediente As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtCodObra_Origen As System.Windows.Forms.Label
+    Friend WithEvents cmdEmplazamiento As System.Windows.Forms.Button
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents txtCodObra_Nuevo As System.Windows.Forms.TextBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents CheckedListBusqueda As System.Windows.Forms.CheckedListBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents BloqueosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EliminarBloqueoDeContratosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EliminarBloqueoDeVisadosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbEstados As System.Windows.Forms.ComboBox
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EstadísticaMemoriaAnualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HistoricoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EstadísticaDiariaConsejoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EstadísticaMensualFomentoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PunteoDeFACTURACIÓNPDFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents InformeMovimientosColegialesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DemoMUSAATGenerarDiscoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DemoDORTENOGenerarDiscoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FinalesDeObraLlevadosAlColegioDeArquitectosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PunteoDeFINALESOBRAExcelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BorrarTiempoEsperaComprobaciónGalvaTorCloudToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LibrosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LibrosDeÓrdenesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LibrosDeIncidenciasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PunteoDeContratosRequeridosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FechaContrato As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CodReg As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CodObra As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CodVisado As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents FechaVisado As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CodiCol As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents FechaFO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Urgente As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Estado As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents VisReg As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents FechaAnexo As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Norma As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Presupuesto As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Colegiados As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Propietarios As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents IntervencionProfesional As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TipoIntervencion As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents TipoObra As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Municipio As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Ayuntamiento As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class

@@ -1,0 +1,49 @@
+Partial Class fcolegiados
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CertificadoDeExpedientesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CertificadoSRCWordToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents chkBonoVisado As System.Windows.Forms.CheckBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents DortenoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DuplicarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lblPerteneceSociedad As System.Windows.Forms.Label
+    Friend WithEvents EditarAdministradorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NoRemesarSRC As System.Windows.Forms.CheckBox
+    Friend WithEvents RegistroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegistroEntradasCOAATToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegistroSalidasCOAATToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegistroEntradasAGENCIAToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegistroSalidasAgenciaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cporreferencia As System.Windows.Forms.CheckBox
+    Friend WithEvents conPREMAAT As System.Windows.Forms.CheckBox
+    Friend WithEvents cconfiscal As System.Windows.Forms.CheckBox
+    Friend WithEvents AyudaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox6 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox7 As System.Windows.Forms.PictureBox
+    Friend WithEvents lblEdad As System.Windows.Forms.Label
+    Friend WithEvents CertificadoSRCDortenoWordToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Incom_Activo As System.Windows.Forms.CheckBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cmd_Inhab_Activo As System.Windows.Forms.Label
+    Friend WithEvents Inhab_Activo As System.Windows.Forms.CheckBox
+    Friend WithEvents Label88 As System.Windows.Forms.Label
+    Friend WithEvents cmd_Incom_Activo As System.Windows.Forms.Label
+    Friend WithEvents pnlSRCDorteno As System.Windows.Forms.Panel
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents CertificadoPREMAATToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegistroEntradasFundaciónToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RegistroSalidasFundaciónToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MarcadoresPersonalizablesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PanelCausaBaja As System.Windows.Forms.Panel
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents AltaDeColegiadoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
