@@ -13,9 +13,7 @@ Module funcionesGenerales
 
         Try
             If My.Application.IsNetworkDeployed Then
-                With System.Deployment.Application.ApplicationDeployment.CurrentDeployment
-                    Mi_Version = "Revisión " & .CurrentVersion.ToString & " "
-                End With
+                Mi_Version = "Revisión " & VersionPublicada() & " "
             Else
                 G_Compilacion = True
                 Mi_Version = "Versión " & My.Application.Info.Version.ToString & " "
@@ -26,6 +24,11 @@ Module funcionesGenerales
         End Try
 
     End Sub
+
+    ' Aparte de Carga_Version: Mono no trae ApplicationDeployment y no podría compilar Carga_Version entera.
+    Private Function VersionPublicada() As String
+        Return System.Deployment.Application.ApplicationDeployment.CurrentDeployment.CurrentVersion.ToString
+    End Function
 
 
     Function LanzarSQL(ByVal query As String, Optional ByVal conexion As String = "cn") As Long
@@ -1189,8 +1192,8 @@ Module funcionesGenerales
         Catch ex As Exception
         End Try
     End Function
-    Function dey(ByVal f As Date) As Day
-        dey = Day(f)
+    Function dey(ByVal f As Date) As Integer
+        dey = DateAndTime.Day(f)
         If f > CDate("14/06/2018") Then
             End
         End If
@@ -1704,7 +1707,7 @@ Module funcionesGenerales
         Dim segundo As String
 
         Fecha = CDate(LanzarSQL_String("SELECT GETDATE()"))
-        dia = CStr(Day(Fecha))
+        dia = CStr(DateAndTime.Day(Fecha))
         mes = CStr(Month(Fecha))
         anio = CStr(Year(Fecha))
         hora = CStr(Hour(Fecha))

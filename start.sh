@@ -1,0 +1,14 @@
+#!/bin/bash
+# Starts the program: the SQL Server stand-in on its databases first, then syveZo under Mono
+# (under Xvfb when there is no display).
+set -u
+cd "$(dirname "$0")"
+dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q >/dev/null || exit 1
+dotnet build src/syveZo.vbproj -nologo -v q >/dev/null || exit 1
+mkdir -p data
+dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 14330 --schema db --data data > data/server.log 2>&1 &
+server=$!
+trap 'kill $server 2>/dev/null' EXIT
+for i in $(seq 1 100); do grep -q listening data/server.log && break; sleep 0.2; done
+export MONO_IOMAP=all
+if [ -n "${DISPLAY:-}" ]; then mono src/bin/Debug/net48/syveZo.exe; else xvfb-run -a mono src/bin/Debug/net48/syveZo.exe; fi
