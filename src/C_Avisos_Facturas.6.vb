@@ -37,7 +37,7 @@ Partial Public Class C_Avisos_Facturas
             cAnoEnCurso = Year(G_FechaServidor_S)
             ' Mid is 1-based. For CodExpediente "AB1234X00567", cCodExp is "1234" and cNumExp is
             ' "00567".
-            cNumExp = Right(FormContrato.CodExpediente.Text, 5)
+            cNumExp = Strings.Right(FormContrato.CodExpediente.Text, 5)
             cCodExp = Mid(FormContrato.CodExpediente.Text, 3, 4)
 
             If L_ncliente <> 0 Then
@@ -424,7 +424,7 @@ Partial Public Class C_Avisos_Facturas
                     Dim cNumExp As String
                     Dim cCodExp As String
                     cAnoEnCurso = Year(G_FechaServidor_S)
-                    cNumExp = Right(FormContrato.CodExpediente.Text, 5)
+                    cNumExp = Strings.Right(FormContrato.CodExpediente.Text, 5)
                     cCodExp = Mid(FormContrato.CodExpediente.Text, 3, 4)
                     NFact.cboLineaFacturacion.Text = LineaF
                     NFact.TnumContrato1.Text = cCodExp

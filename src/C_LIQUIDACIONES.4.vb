@@ -600,4 +600,23 @@ Partial Public Class C_LIQUIDACIONES
         TotalFactura()
     End Sub
 
+    ''' <summary>
+    ''' Sums the lines of datagrid_busqueda into lblTotalFactura: the bases plus their VAT, less the
+    ''' IRPF of cmbIRPF on the bases, as econ_NuevaFactura_v2.TotalFactura does. Example: base 1000,
+    ''' VAT 21 and IRPF 15 give 1.060,00 €.
+    ''' </summary>
+    Public Sub TotalFactura()
+        Dim ImporteTot As Double = 0
+        Dim ImporteIVA As Double = 0
+        Dim ImporteIRPF As Double = 0
+        For Each fila As DataGridViewRow In datagrid_busqueda.Rows
+            If Not fila.IsNewRow Then
+                ImporteIVA = ImporteIVA + Math.Round(fila.Cells("IMPORTE").Value * fila.Cells("iva").Value / 100, 2)
+                ImporteTot = ImporteTot + fila.Cells("IMPORTE").Value
+            End If
+        Next
+        If Val(cmbIRPF.Text) <> 0 Then ImporteIRPF = Math.Round(ImporteTot * Val(cmbIRPF.Text) / 100, 2)
+        lblTotalFactura.Text = Format(ImporteTot + ImporteIVA - ImporteIRPF, "##,##0.00 €")
+    End Sub
+
 End Class

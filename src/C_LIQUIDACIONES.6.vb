@@ -32,7 +32,7 @@ Partial Public Class C_LIQUIDACIONES
 
             Dim G_ANO_ACTUAL As String = Year(G_FechaServidor_S)
             Dim C_expediente, C_numExpediente As String
-            C_expediente = Right(FormContrato.CodExpediente.Text, 5)
+            C_expediente = Strings.Right(FormContrato.CodExpediente.Text, 5)
             C_numExpediente = Mid(FormContrato.CodExpediente.Text, 3, 4)
 
             G_Temp_codColegiado = Val(ccolegiadoTEMP.Text)
@@ -202,7 +202,7 @@ Partial Public Class C_LIQUIDACIONES
 
     End Sub
 
-    Private Sub cmdAvisoPropiedad_Click(sender As System.Object, e As System.EventArgs) Handles cmdAvisoPropiedad.Click
+    Private Sub cmdAvisoPropiedad_Click(sender As System.Object, e As System.EventArgs) Handles cmdAvisoPropiedad.Click, gridFactVisadosPropietarios.CellDoubleClick
         Try
 
             Dim PTR_TablaFactura, PTR_CodigoFactura As String

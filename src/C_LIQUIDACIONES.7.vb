@@ -60,7 +60,7 @@ Partial Public Class C_LIQUIDACIONES
                     End If
 
                     F_Alfabetico = Year(G_FechaServidor_S)
-                    F_Numero = Right(FormContrato.CodExpediente.Text, 5)
+                    F_Numero = Strings.Right(FormContrato.CodExpediente.Text, 5)
                     ' For a file code "AB1234X5678", F_Concepto is "1234" (four characters from
                     ' position 3) and F_Numero is "X5678" (the last five).
                     F_Concepto = Mid(FormContrato.CodExpediente.Text, 3, 4)

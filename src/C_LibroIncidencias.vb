@@ -89,7 +89,7 @@ Partial Public Class C_LibroIncidencias
     ''' creating this form throw. Cp1252 limits the characters the PDF text can show, and EMBEDDED
     ''' puts the font inside each generated PDF.
     ''' </summary>
-    Dim fuente_arial As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", "Cp1252", BaseFont.EMBEDDED)
+    Dim fuente_arial As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", "Cp1252", BaseFont.EMBEDDED)
     Dim ColorNegro As BaseColor = BaseColor.BLACK
     ''' <summary>
     ''' Field initializers run in declaration order, so these fonts must stay below fuente_arial.

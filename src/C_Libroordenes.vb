@@ -25,7 +25,7 @@ Public Class C_LibroOrdenes
     ''' The Arial file is loaded when the form is constructed. If it cannot be read, CreateFont
     ''' throws before the form exists.
     ''' </summary>
-    Dim fuente_arial As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+    Dim fuente_arial As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
     Dim ColorNegro As BaseColor = BaseColor.BLACK
     Dim Arial_10 As Font = New Font(fuente_arial, 10, Me.Font.Italic, ColorNegro)
     Dim Arial_12 As Font = New Font(fuente_arial, 12, Me.Font.Italic, ColorNegro)

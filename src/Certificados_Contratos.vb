@@ -392,7 +392,7 @@ Public Class Certificados_Contratos
     Public Sub imprimir_CertificadoObra_v2()
         ' Arial is loaded from the Windows fonts folder and embedded with CP1252. This happens
         ' before the Try, so a missing font file reaches the caller.
-        Dim fuente_Arial As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+        Dim fuente_Arial As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
         Dim colorTexto As iTextSharp.text.BaseColor = iTextSharp.text.BaseColor.BLACK
         Dim L_fuenteCuerpo As iTextSharp.text.Font = New iTextSharp.text.Font(fuente_Arial, 10, iTextSharp.text.Font.NORMAL, colorTexto)
         Dim L_fuenteCuerpo_N As iTextSharp.text.Font = New iTextSharp.text.Font(fuente_Arial, 10, iTextSharp.text.Font.BOLD, colorTexto)
@@ -655,7 +655,7 @@ Public Class Certificados_Contratos
     ''' pts or €. No handler surrounds the query or the PDF work, so their errors reach the caller.
     ''' </summary>
     Public Sub imprimir_CertificadoObra_v2_Navarra()
-        Dim fuente_Arial As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+        Dim fuente_Arial As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
         Dim colorTexto As iTextSharp.text.BaseColor = iTextSharp.text.BaseColor.BLACK
         Dim L_fuenteCuerpo As iTextSharp.text.Font = New iTextSharp.text.Font(fuente_Arial, 10, iTextSharp.text.Font.NORMAL, colorTexto)
         Dim L_fuenteCuerpo_N As iTextSharp.text.Font = New iTextSharp.text.Font(fuente_Arial, 10, iTextSharp.text.Font.BOLD, colorTexto)
@@ -1323,7 +1323,7 @@ Public Class Certificados_Contratos
     ''' caller.
     ''' </summary>
     Public Sub imprimir_Certificados_Colegiados_PDF()
-        Dim fuente_Arial As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+        Dim fuente_Arial As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
         Dim colorTexto As iTextSharp.text.BaseColor = iTextSharp.text.BaseColor.BLACK
         Dim L_fuenteCuerpo As iTextSharp.text.Font = New iTextSharp.text.Font(fuente_Arial, 10, iTextSharp.text.Font.NORMAL, colorTexto)
         Dim L_Negrita_10 As iTextSharp.text.Font = New iTextSharp.text.Font(fuente_Arial, 10, iTextSharp.text.Font.BOLD, colorTexto)

@@ -68,7 +68,7 @@ Partial Public Class fCONTRATOS
             ''''1º Comprobación de identidad.
 
             'Creamos los fonts
-            Dim bf As BaseFont = BaseFont.CreateFont("c:/windows/fonts/Arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+            Dim bf As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
             Dim cb As BaseColor = BaseColor.BLACK
             Dim f_tamaño As Integer = 12
 
@@ -428,7 +428,7 @@ Partial Public Class fCONTRATOS
 
     End Sub
 
-    Private Sub CodVisado_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CodVisado_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CodVisado.Click
     End Sub
 
 End Class

@@ -90,7 +90,7 @@ Public Class fpropietarios
         Me.NuevoPropietario()
     End Sub
     Public Sub NuevoPropietario()
-        FORM_PRINCIPAL.NuevoPropietario()
+        Abrir_Form_Busquedas_Propietarios()
         Me.Close()
     End Sub
 

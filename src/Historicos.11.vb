@@ -94,7 +94,7 @@ Partial Public Class Historicos
         ProcesarDiscoFomentoIniObra()
     End Sub
 
-    Private Sub cmdImprimir_Click(sender As Object, e As EventArgs)
+    Private Sub cmdImprimir_Click(sender As Object, e As EventArgs) Handles cmdImprimir.Click
         ' 1 is Fomento, 2 is MUSAAT and 3 is Dorteno. Dorteno opens the same help page as Fomento,
         ' and any other value does nothing.
         Select Case estado
@@ -107,7 +107,7 @@ Partial Public Class Historicos
         End Select
     End Sub
 
-    Private Sub CmdSalir_Click(sender As Object, e As EventArgs)
+    Private Sub CmdSalir_Click(sender As Object, e As EventArgs) Handles CmdSalir.Click
         Me.Close()
     End Sub
 
@@ -115,15 +115,15 @@ Partial Public Class Historicos
 
     End Sub
 
-    Private Sub InicioObra_Click(sender As Object, e As EventArgs)
+    Private Sub InicioObra_Click(sender As Object, e As EventArgs) Handles InicioObra.Click
         ProcesarDiscoFomentoIniObra()
     End Sub
 
-    Private Sub finObra_Click(sender As Object, e As EventArgs)
+    Private Sub finObra_Click(sender As Object, e As EventArgs) Handles finObra.Click
         ProcesarDiscoFomentoFinObra()
     End Sub
 
-    Private Sub documentosMusaat_Click(sender As Object, e As EventArgs)
+    Private Sub documentosMusaat_Click(sender As Object, e As EventArgs) Handles documentosMusaat.Click
         ' The output folder opened depends on estado. Dorteno uses the Catalana folder.
         Select Case estado
             Case 1 ' Fomento
@@ -135,7 +135,7 @@ Partial Public Class Historicos
         End Select
     End Sub
 
-    Private Sub Musaat_Click(sender As Object, e As EventArgs)
+    Private Sub Musaat_Click(sender As Object, e As EventArgs) Handles Musaat.Click
         ProcesoMusaat()
     End Sub
 
@@ -305,27 +305,27 @@ Partial Public Class Historicos
         End Try
     End Sub
 
-    Private Sub Button8_Click(sender As Object, e As EventArgs)
+    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
         ' The history is loaded and the panel advanced before the output files are created.
         CargaFinalizacion()
         CrearDiscosMusaat()
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         cambiarPanel("a")
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Me.Close()
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         MostraHistoricoMusaat(True)
     End Sub
 
 #End Region
 
-    Private Sub cmdHistoricoMes_Click(sender As Object, e As EventArgs)
+    Private Sub cmdHistoricoMes_Click(sender As Object, e As EventArgs) Handles cmdHistoricoMes.Click
         ' Only MUSAAT and Dorteno have a monthly history, so any other estado does nothing here.
         Select Case estado
             Case 2 ' MUSAAT
@@ -415,18 +415,18 @@ Partial Public Class Historicos
         End If
     End Sub
 
-    Private Sub Button10_Click(sender As Object, e As EventArgs)
+    Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Musaat\")
         ' almacenado is reset before the panel advances, just as it is at the start of
         ' ProcesoMusaat.
         almacenado = False
         cambiarPanel()
     End Sub
-    Private Sub Button9_Click(sender As Object, e As EventArgs)
+    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
         cambiarPanel("a")
     End Sub
 
-    Private Sub Button6_Click(sender As Object, e As EventArgs)
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Musaat\")
         almacenado = False
         cambiarPanel()
@@ -467,11 +467,11 @@ Partial Public Class Historicos
 
         End Try
     End Sub
-    Private Sub Button11_Click(sender As Object, e As EventArgs)
+    Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
         RellenarExcelMusaat()
     End Sub
 
-    Private Sub Button5_Click(sender As Object, e As EventArgs)
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Select Case estado
             Case 2 ' MUSAAT
                 RellenarExcelMusaat()
@@ -520,15 +520,15 @@ Partial Public Class Historicos
 
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         GeneracionDiscoErrores()
     End Sub
 
-    Private Sub Button12_Click(sender As Object, e As EventArgs)
+    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
         ProcesoDorteno()
     End Sub
 
-    Private Sub Button7_Click(sender As Object, e As EventArgs)
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         Process.Start("http://docs.example/c02-01-04-03-musaat-generar-disco/")
     End Sub
 

@@ -15,6 +15,13 @@ Partial Public Class Historicos
     Friend WithEvents ComboBoxAno As System.Windows.Forms.ComboBox
     Friend WithEvents ComboBoxMes As System.Windows.Forms.ComboBox
 
+    ''' <summary>
+    ''' Any value other than "cnColegio" makes every query use the cn connection.
+    ''' </summary>
+    Public Sub EstablecerConexion(ByVal con As String)
+        conexion = con
+    End Sub
+
 #Region "Copiar y pegar 3 procesar discos Fomento"
     ''' <summary>
     ''' Builds the monthly end-of-works statistics file for the selected month and year. Missing

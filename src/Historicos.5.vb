@@ -138,11 +138,11 @@ Partial Public Class Historicos
                             ' Dates are written as ddmmyyyy. For example, day 5 and month 3 give
                             ' "05" and "03" followed by the four-digit year. Text that cannot
                             ' convert to a date throws and aborts the whole record.
-                            DR.Item("F_RENUNCIA") = PonerrellenocadIzq(Day(registroMusaat(12)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(12)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(12)), 4, "0")
+                            DR.Item("F_RENUNCIA") = PonerrellenocadIzq(DateAndTime.Day(registroMusaat(12)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(12)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(12)), 4, "0")
                         End If
 
                         If registroMusaat(7) <> "" Then
-                            DR.Item("F_EXTORNO") = PonerrellenocadIzq(Day(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(7)), 4, "0")
+                            DR.Item("F_EXTORNO") = PonerrellenocadIzq(DateAndTime.Day(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(7)), 4, "0")
                         End If
                         'Si tiene fecha de renuncia de oficio - > OK
                         If Not IsDBNull(dr_Contrato.Item("CObraCompletada")) Then
@@ -161,7 +161,7 @@ Partial Public Class Historicos
                 If registroMusaat(3) = 3 Then
                     DR.Item("T_VISADO_REG") = 3
                     If registroMusaat(7) <> "" Then
-                        DR.Item("F_FIN_OBRA") = PonerrellenocadIzq(Day(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(7)), 4, "0")
+                        DR.Item("F_FIN_OBRA") = PonerrellenocadIzq(DateAndTime.Day(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(7)), 4, "0")
                     Else
                         ReDim Preserve vAvisos(UBound(vAvisos) + 1)
                         vAvisos(UBound(vAvisos)) = "AVISO: El contrato " & dr_Contrato.Item("CodExpediente") & ", no tiene asignado una Fecha FIN OBRA, NO ES OBLIGATORIO"
@@ -221,7 +221,7 @@ Partial Public Class Historicos
                 '###########################################
 
                 If registroMusaat(6) <> "" Then
-                    DR.Item("F_VISADO_REG") = PonerrellenocadIzq(Day(registroMusaat(6)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(6)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(6)), 4, "0")
+                    DR.Item("F_VISADO_REG") = PonerrellenocadIzq(DateAndTime.Day(registroMusaat(6)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(6)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(6)), 4, "0")
                 Else
                     ' Eight spaces keep the ddmmyyyy field width when the date is missing.
                     DR.Item("F_VISADO_REG") = Space(8)
@@ -232,9 +232,9 @@ Partial Public Class Historicos
                 If accion = "MUSAATFACT" Then
                     ' Invoicing records take the calculation date from field 7. All other actions
                     ' use the visado date in field 6.
-                    DR.Item("F_CALCUL") = PonerrellenocadIzq(Day(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(7)), 4, "0")
+                    DR.Item("F_CALCUL") = PonerrellenocadIzq(DateAndTime.Day(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(7)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(7)), 4, "0")
                 Else
-                    DR.Item("F_CALCUL") = PonerrellenocadIzq(Day(registroMusaat(6)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(6)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(6)), 4, "0")
+                    DR.Item("F_CALCUL") = PonerrellenocadIzq(DateAndTime.Day(registroMusaat(6)), 2, "0") & PonerrellenocadIzq(Month(registroMusaat(6)), 2, "0") & PonerrellenocadIzq(Year(registroMusaat(6)), 4, "0")
                 End If
 
 

@@ -142,7 +142,7 @@ Partial Public Class Historicos
                                 ' Gives DDMMYYYY, so 5 March 2024 becomes "05032024". A missing
                                 ' date leaves "00000000".
                                 If IsDate(dr.Item("FechaVisado")) Then
-                                    Dia = Day(dr.Item("FechaVisado"))
+                                    Dia = DateAndTime.Day(dr.Item("FechaVisado"))
                                     If Dia.Length = "1" Then Dia = "0" + Dia
                                     mes = Month(dr.Item("FechaVisado"))
                                     If mes.Length = "1" Then mes = "0" + mes

@@ -6,7 +6,7 @@ Partial Public Class Marcadores
     Friend WithEvents txtdescripcion As System.Windows.Forms.TextBox
     Friend WithEvents txtArchivo As System.Windows.Forms.TextBox
 
-    Private Sub cmdNotasHistorico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdNotasHistorico_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNotasHistorico.Click
 
         Dim archivo As String = Trim(txtArchivo.Text)
         Dim descripcion As String = Trim(txtdescripcion.Text)
@@ -30,7 +30,7 @@ Partial Public Class Marcadores
     End Sub
 
 
-    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
         Dim Path As String = "http://portal.example/imprimir/"
         Process.Start(Path)
     End Sub

@@ -1,6 +1,7 @@
 Partial Public Class Marcadores
     Inherits Form
 
+    Public L_ccolegiado As Long
 
     ''' <summary>
     ''' Fills a copy of the named template with the current member's record and hands it to the user

@@ -545,7 +545,7 @@ Partial Module cont_funciones
 
             ' Arial is loaded from the Windows fonts folder and embedded with CP1252, which covers
             ' Spanish accents and the € sign. If the file is missing, it throws.
-            bfa = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, True)
+            bfa = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, True)
             color = BaseColor.BLACK
             textoele = New Font(bfa, 10, Font.NORMAL, color)
             texto = New Font(bfa, 10, Font.BOLD, color)

@@ -12,7 +12,7 @@ Partial Module cont_funciones
         Dim colorletra As BaseColor
         ' The font is embedded with the Cp1252 encoding so accented letters and the euro sign
         ' print without depending on the reader's fonts.
-        Dim fuente As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", "Cp1252", True)
+        Dim fuente As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", "Cp1252", True)
         colorletra = BaseColor.BLACK
         miletra = New Font(fuente, 10, Font.NORMAL, colorletra)
         tresletra = New Font(fuente, 10, Font.BOLD, colorletra)

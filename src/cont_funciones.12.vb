@@ -19,7 +19,7 @@ Partial Module cont_funciones
 
         ' CP1252 with an embedded font covers Spanish accents, ñ and the € sign. The font is read
         ' from a fixed Windows path, so a machine without it fails here.
-        Dim arialbase As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+        Dim arialbase As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
         Dim coloraux As BaseColor = BaseColor.BLACK
         Dim ArialNegro10 As Font = New Font(arialbase, 10, Font.NORMAL, coloraux)
         Dim ArialNegroSuBra10 As Font = New Font(arialbase, 10, Font.BOLD, coloraux)
@@ -212,14 +212,14 @@ Partial Module cont_funciones
 
                     ' "\d" and "\e" are escaped so "de" prints literally. With es-ES the month is
                     ' spelled in Spanish and the day has two digits, e.g. "05 de marzo de …".
-                    Fecha = vFechaAnterior.ToString("dd \de MMMM \de yyyy", Globalization.CultureInfo.CreateSpecificCulture("es-ES"))
+                    Fecha = vFechaAnterior.ToString("dd \de MMMM \de yyyy", System.Globalization.CultureInfo.CreateSpecificCulture("es-ES"))
 
                 End If
 
                 If Not IsDBNull(dr.Item("ACFechaEmision")) Then
                     Dim vFechaEmision As Date
                     vFechaEmision = dr.Item("ACFechaEmision")
-                    FechaCargo = vFechaEmision.ToString("dd \de MMMM \de yyyy", Globalization.CultureInfo.CreateSpecificCulture("es-ES"))
+                    FechaCargo = vFechaEmision.ToString("dd \de MMMM \de yyyy", System.Globalization.CultureInfo.CreateSpecificCulture("es-ES"))
                 End If
 
                 If Not IsDBNull(dr.Item("ACIVA")) Then

@@ -66,7 +66,7 @@ Partial Module cont_funciones
 
         ' Arial is loaded from the Windows fonts folder with Cp1252 and embedding on, so accents,
         ' "º" and "€" in the texts render and travel with the file.
-        Dim BF As iTextSharp.text.pdf.BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont("c:/windows/fonts/arial.ttf", "Cp1252", True)
+        Dim BF As iTextSharp.text.pdf.BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", "Cp1252", True)
         Dim Color As iTextSharp.text.BaseColor
         Color = iTextSharp.text.BaseColor.BLACK
         Dim FontNormal As iTextSharp.text.Font

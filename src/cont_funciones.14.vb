@@ -18,7 +18,7 @@ Partial Module cont_funciones
         Dim colorNegro As BaseColor
         ' Arial is loaded from a fixed Windows path with Cp1252 encoding, which covers Spanish
         ' accented letters and the euro sign. The third argument embeds the font in the PDF.
-        Dim bfArial As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", "Cp1252", True)
+        Dim bfArial As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", "Cp1252", True)
         colorNegro = BaseColor.BLACK
         f8 = New iTextSharp.text.Font(bfArial, 8.0F, iTextSharp.text.Font.NORMAL, colorNegro)
         f10 = New iTextSharp.text.Font(bfArial, 10.0F, iTextSharp.text.Font.NORMAL, colorNegro)

@@ -16,7 +16,7 @@ Partial Module cont_funciones
         ' Arial is loaded from the Windows fonts folder and embedded (third argument True) with
         ' Cp1252 encoding, which covers the accented Spanish letters and the euro sign printed
         ' below. This runs before the Try, so a failure here is not caught by it.
-        Dim bf_arial As iTextSharp.text.pdf.BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont("c:/windows/fonts/arial.ttf", "Cp1252", True)
+        Dim bf_arial As iTextSharp.text.pdf.BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", "Cp1252", True)
         color_negro = iTextSharp.text.BaseColor.BLACK
         col_2 = New iTextSharp.text.Font(bf_arial, 10, iTextSharp.text.Font.NORMAL, color_negro)
         col_2_b = New iTextSharp.text.Font(bf_arial, 10, iTextSharp.text.Font.BOLD, color_negro)

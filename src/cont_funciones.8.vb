@@ -13,7 +13,7 @@ Partial Module cont_funciones
         Dim colorNegro As BaseColor
         ' CP1252 covers the € sign and Spanish accented letters; embedding the font keeps the
         ' letter readable on machines without Arial.
-        Dim fuenteArial As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+        Dim fuenteArial As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
         colorNegro = BaseColor.BLACK
         titulo2font = New iTextSharp.text.Font(fuenteArial, 10, iTextSharp.text.Font.NORMAL, colorNegro)
         titulo2fontBold = New iTextSharp.text.Font(fuenteArial, 10, iTextSharp.text.Font.BOLD, colorNegro)

@@ -41,7 +41,7 @@ Partial Module cont_funciones
         Dim LIB_Base As iTextSharp.text.pdf.BaseFont
         ' The Arial file is read from the fixed Windows fonts folder and embedded. CP1252 covers
         ' Spanish accents and the euro sign used in the amounts.
-        LIB_Base = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+        LIB_Base = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
         LIB_Color = BaseColor.BLACK
         LIB_Arial_REG = New iTextSharp.text.Font(LIB_Base, 10, iTextSharp.text.Font.NORMAL, LIB_Color)
         LIB_Arial_NEG = New iTextSharp.text.Font(LIB_Base, 10, iTextSharp.text.Font.BOLD, LIB_Color)

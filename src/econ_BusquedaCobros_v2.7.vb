@@ -140,7 +140,7 @@ Partial Public Class econ_BusquedaCobros_v2
         End Try
     End Sub
 
-    Private Sub FacturasCOAATIESerieFToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FacturasCOAATIESerieFToolStripMenuItem.Click
+    Private Sub FacturasCOAATIESerieFToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FacturasNORRAVIASerieFToolStripMenuItem.Click
         Dim Respuesta As String
         Dim Respuesta2 As String
 
@@ -156,7 +156,7 @@ Partial Public Class econ_BusquedaCobros_v2
     End Sub
 
 
-    Private Sub FacturasCOAATIESerieSSinIvaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FacturasCOAATIESerieSSinIvaToolStripMenuItem.Click
+    Private Sub FacturasCOAATIESerieSSinIvaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FacturasNORRAVIASerieSSinIvaToolStripMenuItem.Click
         Dim Respuesta As String
         Dim Respuesta2 As String
         If G_ProvinciaColegio_Prefijo = "TE" Then
@@ -170,7 +170,7 @@ Partial Public Class econ_BusquedaCobros_v2
 
     End Sub
 
-    Private Sub FacturasCOAATIESerieCCuotasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FacturasCOAATIESerieCCuotasToolStripMenuItem.Click
+    Private Sub FacturasCOAATIESerieCCuotasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FacturasNORRAVIASerieCCuotasToolStripMenuItem.Click
         Dim Respuesta As String
         Dim Respuesta2 As String
 

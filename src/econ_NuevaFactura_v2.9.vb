@@ -265,7 +265,7 @@ Partial Public Class econ_NuevaFactura_v2
 
         Cursor = Cursors.WaitCursor
         ' Passes this form so the life-insurance invoices can be generated from it.
-        funcionesAgentes.Facturas_Seguro_Vida_Asturias(Me)
+        funcionesAgentes.Facturas_Seguro_Vida_Brarovan(Me)
         Cursor = Cursors.Default
 
     End Sub

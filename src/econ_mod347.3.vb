@@ -132,7 +132,7 @@ Partial Public Class econ_mod347
     ''' </summary>
     Private Function ImprimirPDF_347(ByVal agente As class_Agente_347) As Boolean
         ' The font is embedded with CP1252 so that ñ, accented vowels and € are rendered.
-        Dim ffont As BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+        Dim ffont As BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
         Dim colorLetra As BaseColor
         colorLetra = BaseColor.BLACK
         Dim fuentePeque As New iTextSharp.text.Font(ffont, 10, iTextSharp.text.Font.NORMAL, colorLetra)

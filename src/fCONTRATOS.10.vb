@@ -5,7 +5,7 @@ Partial Public Class fCONTRATOS
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub cmdEmplazamiento_Click(sender As Object, e As EventArgs)
+    Private Sub cmdEmplazamiento_Click(sender As Object, e As EventArgs) Handles cmdEmplazamiento.Click
         Dim strSQLwhere As String
         Dim strSQL_objeto As String = ""
         Dim strOR As String = ""
@@ -80,7 +80,7 @@ Partial Public Class fCONTRATOS
         End Try
 
     End Sub
-    Private Sub cmdSociedad_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmdSociedad_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSociedad.Click
         Dim cc_clave As Long = 0
         Dim StrSql As String
 
@@ -98,11 +98,11 @@ Partial Public Class fCONTRATOS
     End Sub
 
 
-    Private Sub cmdObservaciones_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdObservaciones_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObservaciones.Click
         Abrir_Movimientos()
     End Sub
 
-    Private Sub cmdDorteno_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdDorteno_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDorteno.Click
         Try
             If funcionesContratos.Pertenece_a_DORTENO(L_ncontrato) Then
                 Dim fz As New Dorteno
@@ -122,7 +122,7 @@ Partial Public Class fCONTRATOS
         End Try
     End Sub
 
-    Private Sub cmbcEstadoDigital_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmbcEstadoDigital_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbcEstadoDigital.SelectedIndexChanged
 
     End Sub
     Private Sub Abrir_Movimientos()
@@ -411,7 +411,7 @@ Partial Public Class fCONTRATOS
 
 
     End Sub
-    Private Sub OficioAyuntamientoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub OficioAyuntamientoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OficioAyuntamientoToolStripMenuItem.Click
 
 
         Try

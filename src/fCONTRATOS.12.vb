@@ -13,7 +13,7 @@ Partial Public Class fCONTRATOS
     ''' when the matching relative path is non-empty. With an empty path the letter goes to the
     ''' temporary file.
     ''' </summary>
-    Private Sub DesignaciónCoordinadorPDFToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DesignaciónCoordinadorPDFToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DesignaciónCoordinadorPDFToolStripMenuItem.Click
         Try
             Dim L_rutaF As String
             L_rutaF = NuevoFicheroTemporal("pdf")
@@ -255,7 +255,7 @@ Partial Public Class fCONTRATOS
     ''' Unlike the PDF handler, this one has no desktop branch. When not digital, or when the cloud
     ''' path is empty, the copy goes to a temporary .doc file.
     ''' </summary>
-    Private Sub DesignaciónCoordinadorToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DesignaciónCoordinadorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DesignaciónCoordinadorToolStripMenuItem.Click
         Dim L_rutaF As String
 
         Try
@@ -288,7 +288,7 @@ Partial Public Class fCONTRATOS
     ''' Same path rules as the Word designation letter: the cloud case folder when set, otherwise a
     ''' temporary .doc file.
     ''' </summary>
-    Private Sub AcreditaciónCFOToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub AcreditaciónCFOToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AcreditaciónCFOToolStripMenuItem.Click
         Try
             Dim L_rutaF As String
             L_rutaF = NuevoFicheroTemporal("doc")
@@ -319,7 +319,7 @@ Partial Public Class fCONTRATOS
     ''' Same path rules as the PDF designation letter, writing AcreditacionCFO.pdf in the "otros"
     ''' subfolder.
     ''' </summary>
-    Private Sub AcreditaciónCFOPDFToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub AcreditaciónCFOPDFToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AcreditaciónCFOPDFToolStripMenuItem.Click
         Try
             Dim L_rutaF As String
             L_rutaF = NuevoFicheroTemporal("pdf")

@@ -104,7 +104,7 @@ Partial Public Class fCONTRATOS
 
             ' The font is loaded from the Windows fonts folder and embedded. CP1252 covers the
             ' Spanish accented letters in the texts.
-            fuenteBase = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+            fuenteBase = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
             colorTexto = BaseColor.BLACK
 
             f = New Font(fuenteBase, 11, 0 + (1 * CInt(Font.Italic)), colorTexto)
@@ -515,7 +515,7 @@ Partial Public Class fCONTRATOS
         Return KMusaat
     End Function
 
-    Private Sub MUSAATFechaRenunciaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub MUSAATFechaRenunciaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MUSAATFechaRenunciaToolStripMenuItem.Click
         ' Opens a modal dialog with the file code and contract number. It gets a reference back to
         ' this form.
         Dim frm As New C_MUSAAT(CodExpediente.Text, L_ncontrato)
@@ -528,19 +528,19 @@ Partial Public Class fCONTRATOS
     End Sub
 
 
-    Private Sub Provincia_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub Provincia_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Provincia.SelectedIndexChanged
 
     End Sub
 
-    Private Sub RefAutor_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub RefAutor_SelectedIndexChanged(sender As Object, e As EventArgs) Handles RefAutor.SelectedIndexChanged
 
     End Sub
 
-    Private Sub Observaciones_TextChanged(sender As Object, e As EventArgs)
+    Private Sub Observaciones_TextChanged(sender As Object, e As EventArgs) Handles Observaciones.TextChanged
 
     End Sub
 
-    Private Sub CnewNumero_TextChanged(sender As Object, e As EventArgs)
+    Private Sub CnewNumero_TextChanged(sender As Object, e As EventArgs) Handles CnewNumero.TextChanged
 
     End Sub
 #End Region

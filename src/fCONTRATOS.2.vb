@@ -65,4 +65,39 @@ Partial Public Class fCONTRATOS
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Marks the contract as changed so that closing the form asks to save it (the search form
+    ''' calls it after changing the work code).
+    ''' </summary>
+    Public Sub Activar_GuardarContrato()
+        L_Modificacion = True
+    End Sub
+
+    ''' <summary>
+    ''' Clears the visa, dates and code of the contract shown, fills the province of the college
+    ''' when it is empty and saves it as a new contract, as fCONTRATOSInterno.NuevoContrato does.
+    ''' </summary>
+    Public Sub NuevoContrato()
+        CodVisado.Text = ""
+        FechaVisado.Text = ""
+        FechaCertificado.Text = ""
+        FechaFin.Text = ""
+        CodExpediente.Text = ""
+        FechaContrato.Text = ""
+        cncontratoexportacion.Text = ""
+        If Provincia.Text = "" Then
+            Select Case UCase(variables.G_ProvinciaColegio)
+                Case "CORDOBA"
+                    Provincia.Text = "CORDOBA"
+                Case Else
+                    Provincia.Text = variables.G_Provincia_s
+            End Select
+        End If
+        cmbcEstadoDigital.Text = "ALTA"
+        Documentacion.Checked = False
+        cokdescarga.Checked = False
+        EsDigital = False
+        Almacenar()
+    End Sub
+
 End Class

@@ -91,36 +91,36 @@ Partial Public Class fCONTRATOS
     ''' <summary>
     ''' Each of these handlers opens the help page for one block of the form in the default browser.
     ''' </summary>
-    Private Sub PictureBox2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub PictureBox2_Click(sender As System.Object, e As System.EventArgs) Handles PictureBox2.Click
         System.Diagnostics.Process.Start("http://ayuda.example/c02-02-01-bloque-1/")
     End Sub
 
-    Private Sub AyudaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub AyudaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AyudaToolStripMenuItem.Click
         System.Diagnostics.Process.Start("http://ayuda.example/c02-02-00-contrato/")
 
     End Sub
 
-    Private Sub PictureBox3_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub PictureBox3_Click(sender As System.Object, e As System.EventArgs) Handles PictureBox3.Click
         System.Diagnostics.Process.Start("http://ayuda.example/c02-02-02-bloque-2/")
     End Sub
 
-    Private Sub PictureBox4_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub PictureBox4_Click(sender As System.Object, e As System.EventArgs) Handles PictureBox4.Click
         System.Diagnostics.Process.Start("http://ayuda.example/c02-02-03-bloque-3/")
     End Sub
 
-    Private Sub PictureBox5_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub PictureBox5_Click(sender As System.Object, e As System.EventArgs) Handles PictureBox5.Click
         System.Diagnostics.Process.Start("http://ayuda.example/c02-02-04-bloque-4/")
     End Sub
 
-    Private Sub PictureBox6_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub PictureBox6_Click(sender As System.Object, e As System.EventArgs) Handles PictureBox6.Click
         System.Diagnostics.Process.Start("http://ayuda.example/c02-02-05-bloque-5/")
     End Sub
 
-    Private Sub PictureBox1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub PictureBox1_Click(sender As System.Object, e As System.EventArgs) Handles PictureBox1.Click
         System.Diagnostics.Process.Start("http://ayuda.example/c02-02-06-bloque-6/")
     End Sub
 
-    Private Sub PictureBox7_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub PictureBox7_Click(sender As System.Object, e As System.EventArgs) Handles PictureBox7.Click
         System.Diagnostics.Process.Start("http://ayuda.example/c02-02-07-bloque-7/")
     End Sub
 
@@ -235,9 +235,9 @@ Partial Public Class fCONTRATOS
 
             ' CP1252 covers the Spanish accented letters and Ñ used in the text. EMBEDDED puts the
             ' font in the PDF, so it renders without Arial on the reader's machine.
-            bf = iTextSharp.text.pdf.BaseFont.CreateFont("c:/windows/fonts/arial.ttf", iTextSharp.text.pdf.BaseFont.CP1252, iTextSharp.text.pdf.BaseFont.EMBEDDED)
+            bf = iTextSharp.text.pdf.BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", iTextSharp.text.pdf.BaseFont.CP1252, iTextSharp.text.pdf.BaseFont.EMBEDDED)
             'Establecemos la fuente que vamos a utilizar 
-            bf_regular = iTextSharp.text.pdf.BaseFont.CreateFont("c:/windows/fonts/Arial.ttf", iTextSharp.text.pdf.BaseFont.CP1252, iTextSharp.text.pdf.BaseFont.EMBEDDED)
+            bf_regular = iTextSharp.text.pdf.BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", iTextSharp.text.pdf.BaseFont.CP1252, iTextSharp.text.pdf.BaseFont.EMBEDDED)
 
             'Establecemos el color
             color = iTextSharp.text.BaseColor.BLACK

@@ -252,7 +252,7 @@ Partial Public Class fCONTRATOS
     End Sub
 
 
-    Private Sub CATCertificadoDeControlDeTrabajoProfesionalToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CATCertificadoDeControlDeTrabajoProfesionalToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CATCertificadoDeControlDeTrabajoProfesionalToolStripMenuItem.Click
 
         Try
             Dim rutadir As String
@@ -288,7 +288,7 @@ Partial Public Class fCONTRATOS
     End Sub
 
 
-    Private Sub CDCarátulaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CDCarátulaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CDCarátulaToolStripMenuItem.Click
         CD_CARATULA(Me)
 
     End Sub

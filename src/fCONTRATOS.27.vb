@@ -152,8 +152,8 @@ Partial Public Class fCONTRATOS
 
             ' CP1252 covers the Spanish accents in the labels and body. The font is embedded so
             ' the PDF renders the same without Arial installed.
-            bf = iTextSharp.text.pdf.BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
-            bfB = iTextSharp.text.pdf.BaseFont.CreateFont("c:/windows/fonts/Arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+            bf = iTextSharp.text.pdf.BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+            bfB = iTextSharp.text.pdf.BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
 
             Dim colorTexto As BaseColor = BaseColor.BLACK
 
@@ -392,7 +392,7 @@ Partial Public Class fCONTRATOS
 
     End Function
 
-    Private Sub CertificadoDeDepósitoDeDocumentaciónDeControlToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CertificadoDeDepósitoDeDocumentaciónDeControlToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CertificadoDeDepósitoDeDocumentaciónDeControlToolStripMenuItem.Click
 
         Try
 

@@ -124,17 +124,17 @@ Partial Public Class fCONTRATOS
             ' create a font factory
             Dim bfArial As BaseFont
             Dim bf As BaseFont
-            bfArial = iTextSharp.text.pdf.BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+            bfArial = iTextSharp.text.pdf.BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
             ' CP1252 covers Spanish characters such as á, ñ and º. Embedding makes the output
             ' independent of the reader's fonts. The font path points at the Windows fonts folder.
-            bf = iTextSharp.text.pdf.BaseFont.CreateFont("c:/windows/fonts/Arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+            bf = iTextSharp.text.pdf.BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
             '
             Dim colorBase = BaseColor.BLACK
-            Dim fontSubject As Font = New Font(bf, 9, Font.NORMAL, colorBase)
-            Dim f1_TextoNormal As Font = New Font(bf, 10, Font.NORMAL, colorBase)
-            Dim f2_TextoNegrita As Font = New Font(bf, 10, Font.BOLD, colorBase)
-            Dim f1_8_TextoNormal As Font = New Font(bf, 11, Font.NORMAL, colorBase)
-            Dim f2_8_TextoNegrita As Font = New Font(bf, 11, Font.BOLD, colorBase)
+            Dim fontSubject As Font = New Font(bf, 9, iTextSharp.text.Font.NORMAL, colorBase)
+            Dim f1_TextoNormal As Font = New Font(bf, 10, iTextSharp.text.Font.NORMAL, colorBase)
+            Dim f2_TextoNegrita As Font = New Font(bf, 10, iTextSharp.text.Font.BOLD, colorBase)
+            Dim f1_8_TextoNormal As Font = New Font(bf, 11, iTextSharp.text.Font.NORMAL, colorBase)
+            Dim f2_8_TextoNegrita As Font = New Font(bf, 11, iTextSharp.text.Font.BOLD, colorBase)
 
             ' Body paragraphs use 13 pt leading and table rows use 17 pt.
             Dim interlineadoC As Integer = 13
@@ -396,7 +396,7 @@ Partial Public Class fCONTRATOS
 
 
 
-    Private Sub EtiquetasVisadoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub EtiquetasVisadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EtiquetasVisadoToolStripMenuItem.Click
         '
         Dim cantidad As String
         Dim otraPosicion As String

@@ -40,7 +40,7 @@ Partial Public Class fCONTRATOS
 
             ' The font is embedded with CP1252 so that accented text such as "TÉCNICOS" prints.
             ' The Arial file is read from a fixed Windows path.
-            Dim bf As iTextSharp.text.pdf.BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+            Dim bf As iTextSharp.text.pdf.BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
             Dim color As BaseColor = BaseColor.BLACK
             Dim fontEtiquetas As New Font(bf, 6.5, 0, color)
 
@@ -48,7 +48,7 @@ Partial Public Class fCONTRATOS
             ' used on the sheet. Saltar = 1 adds none.
             For i = 1 To Saltar - 1
                 Dim text As String = " " & vbCrLf & " " & vbCrLf & " " & vbCrLf & " " & vbCrLf & " " & vbCrLf
-                Dim paraTmp As New Paragraph(text, New Font(iTextSharp.text.Font.FontFamily.HELVETICA, 8))
+                Dim paraTmp As New Paragraph(text, New Font(iTextSharp.text.Font.HELVETICA, 8))
                 paraTmp.SpacingAfter = 45
                 paraTmp.Alignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
                 ct.AddElement(paraTmp)
@@ -107,7 +107,7 @@ Partial Public Class fCONTRATOS
         Process.Start(ficheroPDF)
     End Sub
 
-    Private Sub SustituaciónDelColegiadoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SustituaciónDelColegiadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SustituaciónDelColegiadoToolStripMenuItem.Click
         Try
             ' A previous-contract code of "C-<current year>/00000" means there is no earlier
             ' contract, so no letter is made.

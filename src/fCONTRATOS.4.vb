@@ -28,9 +28,9 @@ Partial Public Class fCONTRATOS
         End Try
 
     End Sub
-    Private Sub dtgrid_estados_AllowUserToResizeRowsChanged(sender As Object, e As EventArgs)
+    Private Sub dtgrid_estados_AllowUserToResizeRowsChanged(sender As Object, e As EventArgs) Handles dtgrid_estados.AllowUserToResizeRowsChanged
     End Sub
-    Private Sub dtgrid_estados_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dtgrid_estados_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dtgrid_estados.CellDoubleClick
         Abrir_Movimientos()
     End Sub
     ''' <summary>

@@ -355,7 +355,7 @@ Partial Public Class fCONTRATOS
 
             ' Arial is loaded from a fixed Windows path with Cp1252 so accented letters such as Ó
             ' and Ñ render. It is embedded so the PDF looks the same on machines without the font.
-            Dim bf As iTextSharp.text.pdf.BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont("c:/windows/fonts/arial.ttf", "Cp1252", iTextSharp.text.pdf.BaseFont.EMBEDDED)
+            Dim bf As iTextSharp.text.pdf.BaseFont = iTextSharp.text.pdf.BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", "Cp1252", iTextSharp.text.pdf.BaseFont.EMBEDDED)
 
             Dim cNegro As BaseColor = BaseColor.BLACK
             Dim cAzul As BaseColor = BaseColor.BLUE
@@ -458,7 +458,7 @@ Partial Public Class fCONTRATOS
 
     End Function
 
-    Private Sub ReanudaciónDeObrasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ReanudaciónDeObrasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReanudaciónDeObrasToolStripMenuItem.Click
 
         Reanudacion_Obras_Badajoz()
 

@@ -172,7 +172,7 @@ Partial Public Class fCONTRATOS
         Return rc
     End Function
 
-    Private Sub cchkvo_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub cchkvo_CheckedChanged(sender As Object, e As EventArgs) Handles cchkvo.CheckedChanged
     End Sub
 
     ''' <summary>
@@ -180,7 +180,7 @@ Partial Public Class fCONTRATOS
     ''' control stops its case from matching. Only unticking records a "NO PROCEDE EMISIÓN" history
     ''' entry.
     ''' </summary>
-    Private Sub deschequeo_LIE_LOE(sender As Object, e As EventArgs)
+    Private Sub deschequeo_LIE_LOE(sender As Object, e As EventArgs) Handles chkLIE.Click, chkLOE.Click
         Dim chk = DirectCast(sender, CheckBox)
         Select Case chk.Name
             Case "chkLIE"

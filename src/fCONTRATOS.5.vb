@@ -672,7 +672,7 @@ Partial Public Class fCONTRATOS
         End Try
 
     End Sub
-    Private Sub VISAR_CONTRATO(sender As Object, e As EventArgs)
+    Private Sub VISAR_CONTRATO(sender As Object, e As EventArgs) Handles cmdVisado.Click
         ' SUB_ComprobarDorteno runs only when FVISAR_CONTRATO returns True.
         If FVISAR_CONTRATO() = True Then
             SUB_ComprobarDorteno()

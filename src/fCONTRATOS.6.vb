@@ -128,7 +128,7 @@ SALIR:
         End Try
     End Sub
 
-    Private Sub cmdExportar_Click(sender As Object, e As EventArgs)
+    Private Sub cmdExportar_Click(sender As Object, e As EventArgs) Handles cmdExportar.Click
 
         ExportarDados_galvaTorCloud()
 

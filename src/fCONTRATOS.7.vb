@@ -119,7 +119,7 @@ Partial Public Class fCONTRATOS
     End Function
 
      
-        Private Sub PulsarTecla_CajasTexto(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        Private Sub PulsarTecla_CajasTexto(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles HonorariosPropiedad.KeyPress
         Dim InputText As TextBox = sender
         Dim NombreCaja As String
 
@@ -138,7 +138,7 @@ Partial Public Class fCONTRATOS
         End Select
     End Sub
 
-    Private Sub cmdAnadirColegiado_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdAnadirColegiado_Click(sender As System.Object, e As System.EventArgs) Handles cmdAnadirColegiado.Click
         Try
 
             Dim adb As New fbusquedacol
@@ -239,7 +239,7 @@ Partial Public Class fCONTRATOS
         End If
     End Sub
 
-    Private Sub cmdQuitarColegiado_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdQuitarColegiado_Click(sender As System.Object, e As System.EventArgs) Handles cmdQuitarColegiado.Click
 
         Dim sqlBorrar, Nombre, NºColegiado As String
         Dim ClaveRegistro As Long
@@ -264,7 +264,7 @@ Partial Public Class fCONTRATOS
         End If
     End Sub
 
-    Private Sub cmdAgregarCliente_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdAgregarCliente_Click(sender As System.Object, e As System.EventArgs) Handles cmdAgregarCliente.Click
         Try
             Dim adb As New fbusquedapro
             adb.QuienMeLlamo = "fcontratos-clientes"
@@ -275,7 +275,7 @@ Partial Public Class fCONTRATOS
         End Try
     End Sub
 
-    Private Sub cmdAnadirPropietario_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdAnadirPropietario_Click(sender As System.Object, e As System.EventArgs) Handles cmdAnadirPropietario.Click
         Try
             Dim adb As New fbusquedapro
             adb.QuienMeLlamo = "fcontratos"
@@ -329,7 +329,7 @@ Partial Public Class fCONTRATOS
         End If
     End Sub
 
-    Private Sub cmdEliminarCliente_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdEliminarCliente_Click(sender As System.Object, e As System.EventArgs) Handles cmdEliminarCliente.Click
 
         Dim sqlBorrar, Nombre, CifPropietario, CodPropietario As String
 
@@ -353,7 +353,7 @@ Partial Public Class fCONTRATOS
 
         End If
     End Sub
-    Private Sub cmdQuitarPropiedad_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdQuitarPropiedad_Click(sender As System.Object, e As System.EventArgs) Handles cmdQuitarPropiedad.Click
 
         Dim sqlBorrar, Nombre, CifPropietario, CodPropietario As String
 
@@ -377,7 +377,7 @@ Partial Public Class fCONTRATOS
 
         End If
     End Sub
-    Private Sub sub_cmdTarifa(sender As System.Object, e As System.EventArgs)
+    Private Sub sub_cmdTarifa(sender As System.Object, e As System.EventArgs) Handles cmdTarifa.Click
         CALCULARTARIFA()
     End Sub
 End Class

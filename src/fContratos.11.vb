@@ -2,7 +2,7 @@ Imports System.IO
 Partial Public Class fCONTRATOS
     Inherits System.Windows.Forms.Form
 
-    Private Sub OficioAyuntamientoPDFToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub OficioAyuntamientoPDFToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OficioAyuntamientoPDFToolStripMenuItem.Click
         Dim R_rutafichero As String
         Dim R_rutaficherocarpeta As String
         Dim R_Propietario As String = ""
@@ -112,7 +112,7 @@ Partial Public Class fCONTRATOS
             AlmacenarERROR("Incidencia-315", ex.Message, "fContratos", False)
         End Try
     End Sub
-    Private Sub LibroDeÓrdenesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub LibroDeÓrdenesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LibroDeÓrdenesToolStripMenuItem.Click
         Dim R_rutafichero As String
         Dim form As C_LibroOrdenes
 
@@ -207,7 +207,7 @@ Partial Public Class fCONTRATOS
         End Try
 
     End Sub
-    Private Sub LibroDeÓrdenesPDFToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub LibroDeÓrdenesPDFToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LibroDeÓrdenesPDFToolStripMenuItem.Click
         Dim R_rutafichero As String
         Dim L_prov As String
 
@@ -241,7 +241,7 @@ Partial Public Class fCONTRATOS
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos", False)
         End Try
     End Sub
-    Private Sub DesignaciónAyuntamientoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DesignaciónAyuntamientoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DesignaciónAyuntamientoToolStripMenuItem.Click
         Dim R_rutafichero As String
         Dim L_prov As String
 
@@ -273,7 +273,7 @@ Partial Public Class fCONTRATOS
         End Try
     End Sub
 
-    Private Sub DesignaciónAyuntamientoPDFToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DesignaciónAyuntamientoPDFToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DesignaciónAyuntamientoPDFToolStripMenuItem.Click
         Dim R_rutafichero As String
         Dim L_prov As String
 

@@ -1,7 +1,7 @@
 Partial Public Class fCONTRATOS
     Inherits System.Windows.Forms.Form
 
-    Private Sub RenunciasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub RenunciasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RenunciasToolStripMenuItem.Click
         Dim vRutaFichero As String, vEscrito As String, vContinuar As Boolean, VImpresionAsturias As Boolean, VImpresionAsturiasAyto As Boolean, VImpresionAsturiasTrabajo As Boolean, VImpresionAsturiasColegioArquitectos As Boolean
         ' This temporary name is kept only when the case has no folder path. Otherwise it is
         ' replaced by the case's "otros" folder.
@@ -108,7 +108,7 @@ Partial Public Class fCONTRATOS
         End If
     End Sub
 
-    Private Sub RegistroEntradasCOAATToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub RegistroEntradasCOAATToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegistroEntradasCOAATToolStripMenuItem.Click
         ' Single quotes are doubled so the case code stays inside the SQL string literal. For
         ' example, O'B becomes O''B.
         Dim ObjRegistros As New frm_registros_generales("Entrada", " WHERE RECodExpediente='" & Replace(L_codExpediente, "'", "''") & "'")
@@ -124,7 +124,7 @@ Partial Public Class fCONTRATOS
         ObjRegistros.TB_Otros.Text = L_codExpediente
     End Sub
 
-    Private Sub RegistroSalidasCOAATToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub RegistroSalidasCOAATToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegistroSalidasCOAATToolStripMenuItem.Click
         Dim ObjRegistros As New frm_registros_generales("Salida", " WHERE RSCodExpediente='" & Replace(L_codExpediente, "'", "''") & "'")
         ObjRegistros.TB_NContrato2.Text = Mid(L_codExpediente, 8, 5)
         ObjRegistros.TB_NContrato1.Text = Mid(L_codExpediente, 3, 4)
@@ -136,7 +136,7 @@ Partial Public Class fCONTRATOS
         ObjRegistros.TB_Otros.Text = L_codExpediente
     End Sub
 
-    Private Sub LibroDeIncidenciasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub LibroDeIncidenciasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LibroDeIncidenciasToolStripMenuItem.Click
         Dim vCOAATLibroIncidenciasVar As New C_LibroIncidencias
         vCOAATLibroIncidenciasVar.L_cncontratoexportacion = L_cncontratoexportacion
         vCOAATLibroIncidenciasVar.L_ncontrato = L_ncontrato
@@ -146,7 +146,7 @@ Partial Public Class fCONTRATOS
         vCOAATLibroIncidenciasVar.ShowDialog()
     End Sub
 
-    Private Sub DESVisarExpedienteToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DESVisarExpedienteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DESVisarExpedienteToolStripMenuItem.Click
         Dim vHon As Long : vHon = 0
         ' Only cases with no stamp code, once trimmed, may be deleted. A stamped case only gets
         ' the warning.
@@ -178,7 +178,7 @@ Partial Public Class fCONTRATOS
         End If
 
     End Sub
-    Private Sub Sub_cmdLiquidaciones(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Sub_cmdLiquidaciones(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLiquidaciones.Click
         Dim vLiquidaciones As C_LIQUIDACIONES
         If C_GestionCobro.Checked Then
             ' The settlements form opens only if collection management is ticked and Almacenar
@@ -207,11 +207,11 @@ Partial Public Class fCONTRATOS
 
 #Region " - MDI PROPIETARIO - @20150427 "
 
-    Private Sub gridClientes_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub gridClientes_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridClientes.CellContentClick
 
     End Sub
 
-    Private Sub gridClientes_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub gridClientes_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridClientes.CellDoubleClick
 
         Dim vPropietariosFrm As New fpropietarios
 
@@ -227,17 +227,17 @@ Partial Public Class fCONTRATOS
 
 #End Region
 
-    Private Sub MenuStrip1_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs)
+    Private Sub MenuStrip1_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs) Handles MenuStrip1.ItemClicked
 
     End Sub
 
-    Private Sub AlmacenToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub AlmacenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AlmacenToolStripMenuItem.Click
         Almacen.ShowDialog()
     End Sub
 
 #Region " _ccodigoCSV_Click _ccodigoCSV_dobleClick"
 
-    Private Sub ccodigoCSV_Click(sender As Object, e As EventArgs)
+    Private Sub ccodigoCSV_Click(sender As Object, e As EventArgs) Handles ccodigoCSV.Click
         Dim vccodigoCSV As String
         vccodigoCSV = ccodigoCSV.Text
         ' Both click and double-click copy the last 16 characters of the code. A shorter text is
@@ -247,7 +247,7 @@ Partial Public Class fCONTRATOS
 
     End Sub
 
-    Private Sub ccodigoCSV_dobleClick(sender As Object, e As EventArgs)
+    Private Sub ccodigoCSV_dobleClick(sender As Object, e As EventArgs) Handles ccodigoCSV.DoubleClick
         Dim vccodigoCSV As String
         vccodigoCSV = ccodigoCSV.Text
         vccodigoCSV = Microsoft.VisualBasic.Right(vccodigoCSV, 16)
@@ -256,7 +256,7 @@ Partial Public Class fCONTRATOS
 #End Region
 
 
-    Private Sub SolicitudHabilitaciónToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SolicitudHabilitaciónToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SolicitudHabilitaciónToolStripMenuItem.Click
         Dim vRutaFichero As String, vContinuar As Boolean
         Try
 
@@ -375,7 +375,7 @@ Partial Public Class fCONTRATOS
 
 #Region " - Inicio de obras - "
 
-    Private Sub EscritoInicioDeObrasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub EscritoInicioDeObrasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EscritoInicioDeObrasToolStripMenuItem.Click
 
         Dim vContinuar As Boolean
         Dim vRutaFichero As String

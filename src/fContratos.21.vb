@@ -69,7 +69,7 @@ Partial Public Class fCONTRATOS
 
             ' CP1252 with an embedded font is what lets accented letters and "º" render. This
             ' depends on Arial being at this Windows path.
-            Dim bfArial As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+            Dim bfArial As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
             Dim Color_16 As BaseColor = BaseColor.BLACK
 
             ' The variable names do not match the sizes. font8 is 10 pt, font10 is 12 pt, and
@@ -249,7 +249,7 @@ Partial Public Class fCONTRATOS
     ''' the current mode is empty, vRuta keeps the temporary file path and vRutaDocumentoCC stays
     ''' "".
     ''' </summary>
-    Private Sub ComunicaciónAyuntamientoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ComunicaciónAyuntamientoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ComunicaciónAyuntamientoToolStripMenuItem.Click
 
 
         Dim vRuta As String = funcionesGenerales.NuevoFicheroTemporal("pdf")
@@ -328,7 +328,7 @@ Partial Public Class fCONTRATOS
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim bfArial As BaseFont = BaseFont.CreateFont("c:/windows/fonts/Arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+        Dim bfArial As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
         Dim Color_16 As BaseColor = BaseColor.BLACK
 
         Dim v_Tcorta As Integer = 14

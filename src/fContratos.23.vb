@@ -92,12 +92,12 @@ Partial Public Class fCONTRATOS
         ComunicacionRecepcionSolicitudVisado = IsCorrecto
     End Function
 
-    Private Sub HabilitaciónSolicitudToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub HabilitaciónSolicitudToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles HabilitaciónSolicitudToolStripMenuItem.Click
         HABILITACION_SOLICITUD_CC()
     End Sub
 
 
-    Private Sub HabilitacionToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub HabilitacionToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles HabilitacionToolStripMenuItem.Click
         ' If the user cancels or leaves the box empty, InputBox returns "". IsDate then fails, so
         ' nothing is generated.
         Dim Fecha_Actual_Solicitud = Microsoft.VisualBasic.InputBox("Fecha de solicitud:", "Confirmación de habilitación", G_FechaServidor_S)
@@ -195,7 +195,7 @@ Partial Public Class fCONTRATOS
 
             ' Cp1252 covers the Spanish accented letters used in the texts. EMBEDDED stores the
             ' font in the PDF, so it renders the same on machines without Arial.
-            bf = iTextSharp.text.pdf.BaseFont.CreateFont("c:/windows/fonts/Arial.ttf", "Cp1252", iTextSharp.text.pdf.BaseFont.EMBEDDED)
+            bf = iTextSharp.text.pdf.BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", "Cp1252", iTextSharp.text.pdf.BaseFont.EMBEDDED)
             color = iTextSharp.text.BaseColor.BLACK
             ' The third argument is the style: 1 is bold and 0 is normal. Only the 14‑point title
             ' and the 9‑point footer differ in size.

@@ -15,7 +15,7 @@ Partial Public Class fCONTRATOS
     Inherits System.Windows.Forms.Form
 
 #Region "RESPALDO"
-    Private Sub EscritoDeComunicaciónAyuntamientoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EscritoDeComunicaciónAyuntamientoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EscritoDeComunicaciónAyuntamientoToolStripMenuItem.Click
 
         Try
             Dim nuevoFichero As String
@@ -105,7 +105,7 @@ Partial Public Class fCONTRATOS
     End Sub
 #End Region
 
-    Private Sub CambiarFechaEntradaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CambiarFechaEntradaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CambiarFechaEntradaToolStripMenuItem.Click
 
         Dim FE_Anterior As String
         Dim FE_Nueva As String
@@ -138,7 +138,7 @@ Partial Public Class fCONTRATOS
 
 
     End Sub
-    Private Sub CambiarNºContratoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CambiarNºContratoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CambiarNºContratoToolStripMenuItem.Click
         Dim CE_Anterior As String
         Dim CE_Nuevo As String
 
@@ -173,7 +173,7 @@ Partial Public Class fCONTRATOS
     ''' Any click marks the form as modified and enables saving, whatever the province prefix, so
     ''' even an unchecked box counts as a pending change.
     ''' </summary>
-    Private Sub CLIC_TIPOVISADO_1(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CLIC_TIPOVISADO_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles CIT.Click
 
         L_Modificacion = True
         cmdGuardar.Enabled = True
@@ -193,7 +193,7 @@ Partial Public Class fCONTRATOS
         End Select
 
     End Sub
-    Private Sub CLIC_TIPOVISADO_2(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CLIC_TIPOVISADO_2(ByVal sender As Object, ByVal e As System.EventArgs) Handles CVCTP.Click
         L_Modificacion = True
         cmdGuardar.Enabled = True
 
@@ -211,7 +211,7 @@ Partial Public Class fCONTRATOS
         End Select
 
     End Sub
-    Private Sub CLIC_TIPOVISADO_3(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CLIC_TIPOVISADO_3(ByVal sender As Object, ByVal e As System.EventArgs) Handles cchkvo.Click
 
         L_Modificacion = True
         cmdGuardar.Enabled = True

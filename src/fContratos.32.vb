@@ -8,10 +8,10 @@ Imports iTextSharp.text
 Partial Public Class fCONTRATOS
     Inherits System.Windows.Forms.Form
 
-    Private Sub lblUsuario_Click(sender As Object, e As EventArgs)
+    Private Sub lblUsuario_Click(sender As Object, e As EventArgs) Handles lblUsuario.Click
 
     End Sub
-    Private Sub ParalizaciónDeObrasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ParalizaciónDeObrasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ParalizaciónDeObrasToolStripMenuItem.Click
         Paralizacion_Obras_Badajoz()
     End Sub
     Private Sub Paralizacion_Obras_Badajoz()

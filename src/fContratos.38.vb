@@ -233,11 +233,11 @@ Partial Public Class fCONTRATOS
 
 
 
-    Private Sub Button1_Click_2(sender As Object, e As EventArgs)
+    Private Sub Button1_Click_2(sender As Object, e As EventArgs) Handles Button1.Click
         subPanelMusaat()
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs)
+    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
         Dim CCOLEGIADO As String
 
         ' Requires a selected row, because CurrentRow is read directly.
@@ -292,30 +292,30 @@ Partial Public Class fCONTRATOS
         End Try
     End Sub
 
-    Private Sub cmbAyuntamiento_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmbAyuntamiento_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbAyuntamiento.SelectedIndexChanged
 
     End Sub
 
-    Private Sub LegalizaciónToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub LegalizaciónToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LegalizaciónToolStripMenuItem.Click
 
     End Sub
 
     ''' <summary>
     ''' Each menu entry passes a letter-type key to OFICIOS_ASTURIAS.
     ''' </summary>
-    Private Sub OficioNormalToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub OficioNormalToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OficioNormalToolStripMenuItem.Click
         OFICIOS_ASTURIAS("oficio_normal")
     End Sub
 
-    Private Sub OficioEjecuciónToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub OficioEjecuciónToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OficioEjecuciónToolStripMenuItem.Click
         OFICIOS_ASTURIAS("oficio_ejecucion")
     End Sub
 
-    Private Sub LegalizaciónToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub LegalizaciónToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles LegalizaciónToolStripMenuItem1.Click
         OFICIOS_ASTURIAS("legalizacion")
     End Sub
 
-    Private Sub LegalizaciónYAdecuaciónTécnicaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub LegalizaciónYAdecuaciónTécnicaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LegalizaciónYAdecuaciónTécnicaToolStripMenuItem.Click
         OFICIOS_ASTURIAS("adecuacion")
     End Sub
 

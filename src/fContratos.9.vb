@@ -1,6 +1,5 @@
 Imports System.Data
 Imports System.Data.DataTable
-Imports System.Data.DataTableReader
 Imports System.Data.SqlClient
 
 Imports itextsharp.text
@@ -81,7 +80,7 @@ Partial Public Class fCONTRATOS
         End Try
     End Sub
 
-    Private Sub GridColegiados_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs)
+    Private Sub GridColegiados_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles GridColegiados.CellFormatting
 
     End Sub
 
@@ -89,11 +88,11 @@ Partial Public Class fCONTRATOS
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdImprimir.Click
         Process.Start("http://soporte.example/c02-02-00-contrato/")
     End Sub
 
-    Private Sub CmdSalir_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CmdSalir_Click(sender As System.Object, e As System.EventArgs) Handles CmdSalir.Click
         Salir()
     End Sub
 
@@ -123,11 +122,11 @@ Partial Public Class fCONTRATOS
 
     End Sub
 
-    Private Sub SalirToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+    Private Sub SalirToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles SalirToolStripMenuItem2.Click
         Me.Close()
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles cmdEstadistica.Click
         Abrir_Form_Estadistica()
     End Sub
 
@@ -170,7 +169,7 @@ Partial Public Class fCONTRATOS
     ''' <summary>
     ''' The contract is saved first, so the signing dialog never runs on unsaved data.
     ''' </summary>
-    Private Sub cmdFirmaDigital_click(sender As Object, e As EventArgs)
+    Private Sub cmdFirmaDigital_click(sender As Object, e As EventArgs) Handles cmdFirmaDigital.Click
         Dim Ruta As String
         Dim L_expediente As String
 
@@ -212,7 +211,7 @@ Partial Public Class fCONTRATOS
 
     End Sub
 
-    Private Sub HojaDeEncargoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub HojaDeEncargoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HojaDeEncargoToolStripMenuItem.Click
         ImprimirHojadeEncargo()
     End Sub
 
@@ -311,7 +310,7 @@ Partial Public Class fCONTRATOS
     ''' Opens the case folder, creating it first if it doesn't exist; a bad path shows a message
     ''' instead of raising.
     ''' </summary>
-    Private Sub Button21_Click(sender As Object, e As EventArgs)
+    Private Sub Button21_Click(sender As Object, e As EventArgs) Handles Button21.Click
 
         Dim Ruta As String
         Try
@@ -433,7 +432,7 @@ Partial Public Class fCONTRATOS
     End Function
 
 #Region "CALCULAR AVISOS FACTURAS"
-    Private Sub cmdCalcular_Click(sender As Object, e As EventArgs)
+    Private Sub cmdCalcular_Click(sender As Object, e As EventArgs) Handles cmdCalcular.Click
         ' The contract is saved first; the billing dialog opens only if the save succeeds.
         If Almacenar() Then
             Dim f As New C_Avisos_Facturas
@@ -456,7 +455,7 @@ Partial Public Class fCONTRATOS
     End Sub
 
 
-    Private Sub Abrir_Incidencias(sender As Object, e As EventArgs)
+    Private Sub Abrir_Incidencias(sender As Object, e As EventArgs) Handles cmdIncidencias.Click
         Incidencias()
     End Sub
 
@@ -481,42 +480,42 @@ Partial Public Class fCONTRATOS
 
     End Sub
 
-    Private Sub Cctp_BackColorChanged(sender As Object, e As EventArgs)
+    Private Sub Cctp_BackColorChanged(sender As Object, e As EventArgs) Handles Cctp.BackColorChanged
 
     End Sub
 
-    Private Sub Cctp_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub Cctp_CheckedChanged(sender As Object, e As EventArgs) Handles Cctp.CheckedChanged
     End Sub
 
-    Private Sub Cctp_MouseClick(sender As Object, e As MouseEventArgs)
+    Private Sub Cctp_MouseClick(sender As Object, e As MouseEventArgs) Handles Cctp.MouseClick
     End Sub
 
-    Private Sub CnewVia_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub CnewVia_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CnewVia.SelectedIndexChanged
     End Sub
 
-    Private Sub GuardarToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub GuardarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GuardarToolStripMenuItem.Click
         Almacenar()
     End Sub
 
 
-    Private Sub SalirToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SalirToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SalirToolStripMenuItem.Click
         Salir()
     End Sub
 
-    Private Sub DuplicarToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub DuplicarToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles DuplicarToolStripMenuItem1.Click
         DuplicarContrato()
     End Sub
 
-    Private Sub IncidenciasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub IncidenciasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles IncidenciasToolStripMenuItem.Click
         Incidencias()
     End Sub
 
-    Private Sub GridColegiados_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub GridColegiados_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridColegiados.CellContentClick
 
     End Sub
 
 
-    Private Sub GridColegiados_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub GridColegiados_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridColegiados.CellDoubleClick
         Try
 
             Dim f As New fcolegiados
@@ -533,12 +532,12 @@ Partial Public Class fCONTRATOS
         End Try
     End Sub
 
-    Private Sub GridPropietarios_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub GridPropietarios_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridPropietarios.CellContentClick
 
     End Sub
 
 
-    Private Sub GridPropietarios_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub GridPropietarios_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles GridPropietarios.CellDoubleClick
         Try
             Dim f As New fpropietarios
             f.MdiParent = FORM_PRINCIPAL
@@ -550,7 +549,7 @@ Partial Public Class fCONTRATOS
         End Try
     End Sub
 
-    Private Sub cmdActualizar_Click(sender As Object, e As EventArgs)
+    Private Sub cmdActualizar_Click(sender As Object, e As EventArgs) Handles cmdActualizar.Click
         Actualizar()
     End Sub
 
@@ -565,7 +564,7 @@ Partial Public Class fCONTRATOS
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub Button20_Click(sender As Object, e As EventArgs)
+    Private Sub Button20_Click(sender As Object, e As EventArgs) Handles Button20.Click
         Almacenar()
         DuplicarContrato()
     End Sub
@@ -574,17 +573,17 @@ Partial Public Class fCONTRATOS
     End Sub
 
 
-    Private Sub CodPos_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub CodPos_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CodPos.SelectedIndexChanged
     End Sub
 
 
-    Private Sub Municipio_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub Municipio_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Municipio.SelectedIndexChanged
     End Sub
 
-    Private Sub CnewDireccion_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub CnewDireccion_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CnewDireccion.SelectedIndexChanged
     End Sub
 
-    Private Sub CmdFinObra_Click(sender As Object, e As EventArgs)
+    Private Sub CmdFinObra_Click(sender As Object, e As EventArgs) Handles CmdFinObra.Click
         ' Any failure while loading the end-of-work data is ignored, and the dialog doesn't open.
         Try
             Dim f As New C_CFO

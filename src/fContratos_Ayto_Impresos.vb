@@ -175,7 +175,7 @@ Partial Public Class fCONTRATOS
     ''' new temporary file. Otherwise it goes to the "otros" folder of the cloud or desktop path,
     ''' chosen by EsDigital, and replaces any earlier notice there.
     ''' </summary>
-    Private Sub OficioAyuntamientoDirecciónEjecuciónToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub OficioAyuntamientoDirecciónEjecuciónToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OficioAyuntamientoDirecciónEjecuciónToolStripMenuItem.Click
 
         Try
             Dim vNombreArchivo As String
@@ -215,7 +215,7 @@ Partial Public Class fCONTRATOS
     ''' <summary>
     ''' Same as the execution notice, but for the director of works and aytoDireccionObra.pdf.
     ''' </summary>
-    Private Sub OficioAyuntamientoToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub OficioAyuntamientoToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles OficioAyuntamientoToolStripMenuItem1.Click
 
         Try
             Dim vNombreArchivo As String
@@ -445,7 +445,7 @@ Partial Public Class fCONTRATOS
     ''' exactly as typed. The change is logged under Incidencia-312 with the old and new values, and
     ''' only if Almacenar reports success.
     ''' </summary>
-    Private Sub CambiarFechaVisadoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CambiarFechaVisadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CambiarFechaVisadoToolStripMenuItem.Click
         Dim ef As String
         Dim ResultadoAccion As Boolean
 
@@ -470,7 +470,7 @@ Partial Public Class fCONTRATOS
 
     End Sub
 
-    Private Sub CambiarCódigoDeVisadoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CambiarCódigoDeVisadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CambiarCódigoDeVisadoToolStripMenuItem.Click
         Dim ef As String
         Dim ResultadoAccion As Boolean
 
@@ -500,7 +500,7 @@ Partial Public Class fCONTRATOS
     ''' This only shows the approval button again and hides the label. Nothing is stored until the
     ''' button is used.
     ''' </summary>
-    Private Sub ActivarVisarDeNuevoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ActivarVisarDeNuevoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ActivarVisarDeNuevoToolStripMenuItem.Click
         cmdVisado.Visible = True
         lblVisado.Visible = False
     End Sub
@@ -509,7 +509,7 @@ Partial Public Class fCONTRATOS
     ''' ImprimirResolucionOtorgamientoVisado receives the folder and the file name separately, so
     ''' vNombreArchivo must end in a separator once a path is known.
     ''' </summary>
-    Private Sub ResoluciónOtorgamientoVisadoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ResoluciónOtorgamientoVisadoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResoluciónOtorgamientoVisadoToolStripMenuItem.Click
 
         Dim resultado As Boolean
         Dim vNombreArchivo As String

@@ -85,7 +85,7 @@ Public Class fDevoluciones
         Me.Close()
     End Sub
 
-    Private Sub SalirToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalirToolStripMenuItem.Click
+    Private Sub SalirToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalirToolStripMenuItem.Click, ToolStripMenuItem2.Click
         Me.Close()
     End Sub
 

@@ -58,11 +58,13 @@ Partial Public Class fFirmaDigital
             reader = New PdfReader(FicheroOrigen)
             fin = New FileStream(FicheroFirmado, FileMode.Create)
             ' Append mode (True) adds the signature as a new revision, so signatures already in
-            ' the file stay valid. The temp file lets iText build the signed copy on disk instead
-            ' of in memory.
-            Stamper = PdfStamper.CreateSignature(reader, fin, "\"c, path, True)
+            ' the file stay valid. The signed copy is built in memory: with a temp file the PDF
+            ' library opens that file a second time while it still holds it, and the signing fails.
+            Stamper = PdfStamper.CreateSignature(reader, fin, "\"c, Nothing, True)
 
             appearance = Stamper.SignatureAppearance
+            ' Without Acro6 layers the PDF library also draws the old "?" and "Signature Not Verified" layers.
+            appearance.Acro6Layers = True
 
             'Bloquear Documento 
             If chkBloquear.Checked = True Then
@@ -83,9 +85,10 @@ Partial Public Class fFirmaDigital
                 appearance.SignDate = FechaActual
                 ' An unrecognised TIPO_SELLO falls back to logo plus text.
                 Select Case TIPO_SELLO
-                    Case "SOLO_LOGO" : appearance.SignatureRenderingMode = PdfSignatureAppearance.RenderingMode.GRAPHIC
-                    Case "LOGO_Y_TEXTO" : appearance.SignatureRenderingMode = PdfSignatureAppearance.RenderingMode.GRAPHIC_AND_DESCRIPTION
-                    Case Else : appearance.SignatureRenderingMode = PdfSignatureAppearance.RenderingMode.GRAPHIC_AND_DESCRIPTION
+                    ' The PDF library draws no logo-only stamp: the logo fills the box as its background and the text is left blank.
+                    Case "SOLO_LOGO" : appearance.Render = PdfSignatureAppearance.SignatureRender.Description : appearance.Image = img : appearance.Layer2Text = " "
+                    Case "LOGO_Y_TEXTO" : appearance.Render = PdfSignatureAppearance.SignatureRender.GraphicAndDescription
+                    Case Else : appearance.Render = PdfSignatureAppearance.SignatureRender.GraphicAndDescription
                 End Select
 
             Else
@@ -94,7 +97,7 @@ Partial Public Class fFirmaDigital
                 appearance.SignDate = FechaActual
                 ' With an invisible signature no rectangle is set, so nothing is drawn on the page
                 ' and the description only appears in the signature properties.
-                appearance.SignatureRenderingMode = PdfSignatureAppearance.RenderingMode.DESCRIPTION
+                appearance.Render = PdfSignatureAppearance.SignatureRender.Description
             End If
             ' SignDetached closes the stamper and its output stream, so every appearance setting
             ' must be made before this call. With no CRL, OCSP or timestamp client, SignDate is

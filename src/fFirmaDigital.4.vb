@@ -365,14 +365,14 @@ Partial Public Class fFirmaDigital
 
 #Region "BOTONES DE FIRMAR SEGUN PROVINCIA"
 
-    Private Sub cmdFirmaAlicante_Click(sender As System.Object, e As System.EventArgs) Handles cmdFirmaAlicante.Click
+    Private Sub cmdFirmaAlicante_Click(sender As System.Object, e As System.EventArgs) Handles cmdFirmaAlicante.Click, Button5.Click
         Select Case UCase(G_ProvinciaColegio)
             Case "TENERIFE"
                 TENERIFE_CERTIFICADOS("")
             Case "ALICANTE"
-                Firma_de_ALICANTE()
+                Firma_de_ELMEVIO()
             Case "LEON"
-                Firma_de_BADAJOZ_LEON()
+                Firma_de_ZENBENOR_BRATADOR()
             Case "HUESCA"
                 ' Both checks are independent: with both ticked, Huesca signs twice, and with
                 ' neither ticked it does nothing.
@@ -567,7 +567,7 @@ Partial Public Class fFirmaDigital
 
 
                     If TipoFirma = "VIS/REG" Then
-                        LG_firmadoCertificado = CACERES_agregarMarcaAguaEsquinaSuperior(RutaDigital, ArchivoSalidaMarca_de_agua_Nombre, TipoMetodoFirma)
+                        LG_firmadoCertificado = Ixlezo_agregarMarcaAguaEsquinaSuperior(RutaDigital, ArchivoSalidaMarca_de_agua_Nombre, TipoMetodoFirma)
                     Else
                         LG_firmadoCertificado = CACERES_agregarMarcaAguaCFO(RutaDigital, ArchivoSalidaMarca_de_agua_Nombre)
                     End If

@@ -529,7 +529,7 @@ Partial Public Class fFirmaDigital
                         TipoRegistroVisado = "VISADO"
 
                         'Agrego la marca de Agua al documento de trabajo
-                        bResultado = Elmevio_agregarMarcaAgua(RUTA_Y_NOMBRE, RUTA_DESTINO, TipoRegistroVisado)
+                        bResultado = Alicante_agregarMarcaAgua(RUTA_Y_NOMBRE, RUTA_DESTINO, TipoRegistroVisado)
                         ' Signing reads the stamped intermediate file, so it runs only when
                         ' stamping succeeded.
                         If bResultado = True Then
@@ -556,7 +556,7 @@ Partial Public Class fFirmaDigital
                         TipoRegistroVisado = "REGISTRADO"
 
                         'Agrego la marca de Agua al documento de trabajo
-                        bResultado = Elmevio_agregarMarcaAgua(RUTA_Y_NOMBRE, RUTA_DESTINO, TipoRegistroVisado)
+                        bResultado = Alicante_agregarMarcaAgua(RUTA_Y_NOMBRE, RUTA_DESTINO, TipoRegistroVisado)
                         If bResultado = True Then
                             bResultado = FirmarDocumento(RUTA_DESTINO, RUTA_Y_NOMBRE_FINAL, "Expediente: " & L_codExpediente, "Fecha Visado: " & L_FechaVisado, False, 1, 390, 130, 570, 240, "", "LOGO_Y_TEXTO")
                         End If
@@ -691,7 +691,7 @@ Partial Public Class fFirmaDigital
     ''' Reg_o_Vis selects the stamp type for every selected row. Only "VISADO" and "REGISTRO" are
     ''' processed. Any other non-empty value leaves every row untouched, with no message.
     ''' </summary>
-    Private Sub Firma_de_ZENBENOR_V2(ByVal Reg_o_Vis As String)
+    Private Sub Firma_de_BADAJOZ_V2(ByVal Reg_o_Vis As String)
         Dim DocumentoVisado As String
         Dim firmadoOK As Boolean = False
         Dim Nom_Visado As String

@@ -598,7 +598,7 @@ Partial Public Class fFirmaDigital
     ''' stamped file is always deleted. The signed file is kept only when both steps succeed. Errors
     ''' are logged as Incidencia-173 without a message box.
     ''' </summary>
-    Private Sub EVLATIA_CERTIFICADOS(ByVal RegistroVisado As String)
+    Private Sub TENERIFE_CERTIFICADOS(ByVal RegistroVisado As String)
         Dim ws As String = ""
         Dim existeruta, isFirmado As Boolean
         existeruta = False
@@ -610,7 +610,7 @@ Partial Public Class fFirmaDigital
 
         Dim row, j, i_ult As Integer
 
-        Dim cFR As fFICHEROSREGISTRO
+        Dim cFR As fFicheros
         Dim DgFR As DataGridView 'datagridview pasado
         Dim planos As Boolean
         Dim copiaocultar As String

@@ -383,7 +383,7 @@ Partial Public Class fFirmaDigital
 
         Dim cb As PdfContentByte = Nothing
         Dim pdfPagSize As Rectangle = Nothing
-        bfont = BaseFont.CreateFont(BaseFont.HELVETICABOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
+        bfont = BaseFont.CreateFont(BaseFont.HELVETICA_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
         font = New Font(bfont, 6, Me.Font.Bold, BaseColor.YELLOW)
 
         paginas = 0

@@ -244,7 +244,7 @@ Partial Public Class fFirmaDigital
             sFirmados = False
             ' Files are signed only after stamping succeeded.
             If L_Paso_a_facturacion Then
-                sFirmados = Firma_de_ALICANTE()
+                sFirmados = Firma_de_ELMEVIO()
                 If Not sFirmados Then sMensajeIncidenciasFirmaDigital = "P41) Ocurrió una incidencia en la firma de los documentos, revíse si pueden ser firmados"
             End If
 

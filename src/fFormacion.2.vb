@@ -34,7 +34,7 @@ Partial Public Class fFormacion
         ' Save stays disabled until a change is made; adding a speaker turns it back on.
         CmdGuardar.Enabled = False
     End Sub
-    Public Function fFormacion_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Public Function fFormacion_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' The course is deleted on close unless the last save started from an existing course
         ' number. A course that was only ever saved as new is therefore removed.
         If Not Guardar Then BorrarCurso()

@@ -6,14 +6,11 @@ Imports iTextSharp.text.pdf
 Partial Public Class fListadosEntreFechas
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' No Handles clause, so this runs only if the handler is attached elsewhere.
-    ''' </summary>
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ProcesarDiscoConsejo()
     End Sub
 
-    Private Sub cmdImprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdImprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImprimir.Click
         ' Opens the council statistics export help page in the default browser.
         Process.Start("http://docs.example/c02-01-04-01-disco-estadistica-del-consejo/")
     End Sub

@@ -10,19 +10,19 @@ Partial Public Class fListadosEntreFechas
 ''' <summary>
 ''' Every button and Enter run the same selected report.
 ''' </summary>
-Private Sub Button1_Click(sender As Object, e As EventArgs)
+Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         FuncionAEjecutar()
     End Sub
 
-Private Sub PGcmdAceptar_Click(sender As Object, e As EventArgs)
+Private Sub PGcmdAceptar_Click(sender As Object, e As EventArgs) Handles PGcmdAceptar.Click
     FuncionAEjecutar()
 End Sub
 
-Private Sub PIMCcmdAceptar_Click(sender As Object, e As EventArgs)
+Private Sub PIMCcmdAceptar_Click(sender As Object, e As EventArgs) Handles PIMCcmdAceptar.Click
     FuncionAEjecutar()
 End Sub
 
-    Private Sub PGtxtParametro1_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub PGtxtParametro1_KeyDown(sender As Object, e As KeyEventArgs) Handles PGtxtParametro1.KeyDown
         If e.KeyCode = Keys.Enter Then FuncionAEjecutar()
     End Sub
 
@@ -31,7 +31,7 @@ End Sub
         FuncionAEjecutar()
     End Sub
 
-    Private Sub CmdMovimientos_Click(sender As Object, e As EventArgs)
+    Private Sub CmdMovimientos_Click(sender As Object, e As EventArgs) Handles CmdMovimientos.Click
         ' CInt throws if the year text is not numeric.
         Dim AnioAPagar As Integer = CInt(CmbAnio.Text)
         Dim FechaDesde As String

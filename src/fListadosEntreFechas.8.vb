@@ -6,7 +6,7 @@ Imports iTextSharp.text.pdf
 Partial Public Class fListadosEntreFechas
     Inherits System.Windows.Forms.Form
 
-    Private Sub CmdMovimientosAnuales_Click(sender As Object, e As EventArgs)
+    Private Sub CmdMovimientosAnuales_Click(sender As Object, e As EventArgs) Handles CmdMovimientosAnuales.Click
         Try
             Dim strRespuesta As String
 
@@ -91,7 +91,7 @@ Partial Public Class fListadosEntreFechas
         End Try
     End Sub
 
-    Private Sub CmdListadoSituacion_Click(sender As Object, e As EventArgs)
+    Private Sub CmdListadoSituacion_Click(sender As Object, e As EventArgs) Handles CmdListadoSituacion.Click
         ' Both dates are passed as dd/MM/yyyy strings. SQL Server converts them when it compares
         ' them with fechacambio.
         imprimir_ListadoSituacion(Format(DtpFini.Value, "dd/MM/yyyy"), Format(DtpFfin.Value, "dd/MM/yyyy"))

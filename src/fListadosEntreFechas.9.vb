@@ -16,7 +16,7 @@ Partial Public Class fListadosEntreFechas
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim Mes As Integer
         Dim Anyo As Integer
 

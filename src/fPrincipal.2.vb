@@ -11,6 +11,7 @@ Partial Public Class fPrincipal
         Me.MenuStrip = New System.Windows.Forms.MenuStrip()
         Me.FileMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.AgendaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CursosToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem23 = New System.Windows.Forms.ToolStripSeparator()
         Me.RegistroToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.EntradasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -193,7 +194,7 @@ Partial Public Class fPrincipal
         '
         'FileMenu
         '
-        Me.FileMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AgendaToolStripMenuItem, Me.ToolStripMenuItem23, Me.RegistroToolStripMenuItem1, Me.ContratosToolStripMenuItem, Me.GalvaTorCloudToolStripMenuItem, Me.ToolStripMenuItem7, Me.FacturaciónToolStripMenuItem, Me.EconómicoToolStripMenuItem, Me.ToolStripMenuItem12, Me.SellarYFirmarToolStripMenuItem, Me.AlmacenToolStripMenuItem, Me.GestorDeContenidoToolStripMenuItem})
+        Me.FileMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AgendaToolStripMenuItem, Me.CursosToolStripMenuItem, Me.ToolStripMenuItem23, Me.RegistroToolStripMenuItem1, Me.ContratosToolStripMenuItem, Me.GalvaTorCloudToolStripMenuItem, Me.ToolStripMenuItem7, Me.FacturaciónToolStripMenuItem, Me.EconómicoToolStripMenuItem, Me.ToolStripMenuItem12, Me.SellarYFirmarToolStripMenuItem, Me.AlmacenToolStripMenuItem, Me.GestorDeContenidoToolStripMenuItem})
         Me.FileMenu.ImageTransparentColor = System.Drawing.SystemColors.ActiveBorder
         Me.FileMenu.Name = "FileMenu"
         Me.FileMenu.Size = New System.Drawing.Size(60, 20)
@@ -204,6 +205,12 @@ Partial Public Class fPrincipal
         Me.AgendaToolStripMenuItem.Name = "AgendaToolStripMenuItem"
         Me.AgendaToolStripMenuItem.Size = New System.Drawing.Size(183, 22)
         Me.AgendaToolStripMenuItem.Text = "Agenda"
+        '
+        'CursosToolStripMenuItem
+        '
+        Me.CursosToolStripMenuItem.Name = "CursosToolStripMenuItem"
+        Me.CursosToolStripMenuItem.Size = New System.Drawing.Size(183, 22)
+        Me.CursosToolStripMenuItem.Text = "Cursos de Formación"
         '
         'ToolStripMenuItem23
         '

@@ -1,34 +1,34 @@
 Partial Public Class fPrincipal
     Inherits Form
 
-    Private Sub AyuntamientoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub AyuntamientoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AyuntamientoToolStripMenuItem.Click
         generar_ListadoBolsaBU("cee", Me)
     End Sub
-    Private Sub JuntaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub JuntaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles JuntaToolStripMenuItem.Click
         generar_ListadoBolsaBU("particulares", Me)
     End Sub
-    Private Sub ConsumoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ConsumoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ConsumoToolStripMenuItem.Click
         generar_ListadoBolsaBU("peritosO", Me)
     End Sub
-    Private Sub NotarialesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub NotarialesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NotarialesToolStripMenuItem.Click
         generar_ListadoBolsaBU("peritosN", Me)
     End Sub
-    Private Sub ImportarSábanaMUSAATPrimaFijaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ImportarSábanaMUSAATPrimaFijaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImportarSábanaMUSAATPrimaFijaToolStripMenuItem.Click
         Dim f As New fSabanaMusaat
         f.ShowDialog()
     End Sub
 
-    Private Sub FacturaciónToolStripMenuItem2_Click(sender As Object, e As EventArgs)
+    Private Sub FacturaciónToolStripMenuItem2_Click(sender As Object, e As EventArgs) Handles FacturaciónToolStripMenuItem2.Click
     End Sub
 
-    Private Sub EconómicoToolStripMenuItem3_Click(sender As Object, e As EventArgs)
+    Private Sub EconómicoToolStripMenuItem3_Click(sender As Object, e As EventArgs) Handles EconómicoToolStripMenuItem3.Click
     End Sub
 
-    Private Sub DeclaraciónIRPFMOD190ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DeclaraciónIRPFMOD190ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeclaraciónIRPFMOD190ToolStripMenuItem.Click
         econ_mod190.ShowDialog()
     End Sub
 
-    Private Sub ConvertirNombreEnNombreApellidosParaVUToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ConvertirNombreEnNombreApellidosParaVUToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ConvertirNombreEnNombreApellidosParaVUToolStripMenuItem.Click
         Dim a As String, PosicionComa As Integer, errores As String
         Dim conta As Long
 
@@ -80,49 +80,51 @@ Partial Public Class fPrincipal
         End If
     End Sub
 
-    Private Sub CambiarColegioToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CambiarColegioToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CambiarColegioToolStripMenuItem.Click
         ' InputBox returns an empty string on Cancel, so cancelling clears the current value.
         G_ProvinciaColegio = InputBox("Provincia nuevo colegio", , G_ProvinciaColegio)
         G_ProvinciaColegio_Prefijo = InputBox("Prefijo nuevo colegio", , G_ProvinciaColegio_Prefijo)
     End Sub
 
-    Private Sub GestorDeContenidoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub GestorDeContenidoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GestorDeContenidoToolStripMenuItem.Click
         Process.Start("http://www.gestorcontenidos.example")
     End Sub
 
-    Private Sub AvisosDeGastosToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        C_Avisos.ShowDialog()
+    Private Sub AvisosDeGastosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AvisosDeGastosToolStripMenuItem.Click
+        C_Avisos_Facturas.ShowDialog()
     End Sub
 
-    Private Sub ListasFormaciónToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        util_Listas_ColegiadoClientes.ShowDialog()
+    Private Sub ListasFormaciónToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ListasFormaciónToolStripMenuItem.Click
+        Dim fLista As New ListaSMS
+        fLista.NombreLista(InputBox("Nombre de la lista de colegiados y clientes:", "Listas"))
+        fLista.ShowDialog()
     End Sub
 
-    Private Sub AgendaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub AgendaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AgendaToolStripMenuItem.Click
         fAgenda_grid.Show()
     End Sub
 
-    Private Sub VerLogToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub VerLogToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VerLogToolStripMenuItem.Click
         fSQL.Show()
         fSQL.INICIAR(True, "")
         fSQL.CargarGrid()
     End Sub
 
-    Private Sub ErroresYAccesosToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ErroresYAccesosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ErroresYAccesosToolStripMenuItem.Click
         fSQL.Show()
         fSQL.INICIAR(False, "")
         fSQL.CargarGrid()
     End Sub
 
-    Private Sub SMSToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SMSToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SMSToolStripMenuItem.Click
         HistoricoSMS.Show()
     End Sub
 
-    Private Sub InformeCuotaBimestralToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub InformeCuotaBimestralToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformeCuotaBimestralToolStripMenuItem.Click
         econ_informe_cuotas_TE.Show()
     End Sub
 
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs)
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
         Dim fechaSistema As Date = funcionesGenerales.LanzarSQL_String("SELECT GETDATE()", "cn")
         ' DateDiff by day counts calendar boundaries, so 23:59 and 00:01 of the next day already
         ' differ by 1.
@@ -136,21 +138,21 @@ Partial Public Class fPrincipal
 
     End Sub
 
-    Private Sub PeritosJudicialesToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub PeritosJudicialesToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles PeritosJudicialesToolStripMenuItem1.Click
         generar_ListadoBolsaCO("peritosJ", Me)
 
     End Sub
 
-    Private Sub PeritosTercerosToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub PeritosTercerosToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles PeritosTercerosToolStripMenuItem1.Click
         generar_ListadoBolsaCO("peritosC", Me)
     End Sub
 
-    Private Sub CEEToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CEEToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CEEToolStripMenuItem.Click
         generar_ListadoBolsaCO("CEE", Me)
 
     End Sub
 
-    Private Sub ParticularesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ParticularesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ParticularesToolStripMenuItem.Click
         generar_ListadoBolsaCO("particulares", Me)
     End Sub
     Sub generar_ListadoBolsaCO(ByVal tabla As String, ByVal FormularioOrigen As Object)
@@ -250,11 +252,11 @@ Partial Public Class fPrincipal
         End Try
 
     End Sub
-    Private Sub PeritosJudicialesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PeritosJudicialesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PeritosJudicialesToolStripMenuItem.Click
         generar_ListadoBolsaTE("peritosJ", Me)
     End Sub
 
-    Private Sub PeritosTercerosToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PeritosTercerosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PeritosTercerosToolStripMenuItem.Click
         generar_ListadoBolsaTE("peritosC", Me)
     End Sub
 

@@ -112,78 +112,78 @@ Partial Public Class fPrincipal
         End Try
     End Sub
 
-    Private Sub EficienciaEnergéticaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub EficienciaEnergéticaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EficienciaEnergéticaToolStripMenuItem.Click
         ' Each area menu item passes its own code, from "1" to "16".
         Call generar_ListadoBolsaTE_areas("1", Me)
     End Sub
 
-    Private Sub ModeladoYPresentación3DToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ModeladoYPresentación3DToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ModeladoYPresentación3DToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("2", Me)
     End Sub
 
-    Private Sub IEEToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub IEEToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles IEEToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("3", Me)
     End Sub
 
-    Private Sub ActividadesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ActividadesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ActividadesToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("4", Me)
     End Sub
 
-    Private Sub DirecciónFacultativaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DirecciónFacultativaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DirecciónFacultativaToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("5", Me)
     End Sub
 
-    Private Sub CertificadosToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CertificadosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CertificadosToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("6", Me)
     End Sub
 
-    Private Sub ProyectoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ProyectoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProyectoToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("7", Me)
     End Sub
 
-    Private Sub TasacionesYValoracionesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub TasacionesYValoracionesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TasacionesYValoracionesToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("8", Me)
     End Sub
 
-    Private Sub SeguridadYSaludToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SeguridadYSaludToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SeguridadYSaludToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("9", Me)
     End Sub
 
-    Private Sub PlanesDeAutoprotecciónYSeguridadToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub PlanesDeAutoprotecciónYSeguridadToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PlanesDeAutoprotecciónYSeguridadToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("10", Me)
     End Sub
 
-    Private Sub MedicionesDeTerrenosYEdificacionesToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub MedicionesDeTerrenosYEdificacionesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MedicionesDeTerrenosYEdificacionesToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("11", Me)
     End Sub
 
-    Private Sub DirectorProyectoToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DirectorProyectoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DirectorProyectoToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("12", Me)
     End Sub
 
-    Private Sub CálculoEstructuralToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CálculoEstructuralToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CálculoEstructuralToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("13", Me)
     End Sub
 
-    Private Sub ColaboraciónConElColegioToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ColaboraciónConElColegioToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ColaboraciónConElColegioToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("14", Me)
     End Sub
 
-    Private Sub ControlDeCalidadToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ControlDeCalidadToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ControlDeCalidadToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("15", Me)
     End Sub
 
-    Private Sub ColaboraciónConLaSociedadCivilToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ColaboraciónConLaSociedadCivilToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ColaboraciónConLaSociedadCivilToolStripMenuItem.Click
         Call generar_ListadoBolsaTE_areas("16", Me)
     End Sub
 
-    Private Sub BolsaEmpleoCordoba_Click(sender As Object, e As EventArgs)
+    Private Sub BolsaEmpleoCordoba_Click(sender As Object, e As EventArgs) Handles BolsaEmpleoCordoba.Click
     End Sub
 
-    Private Sub BolsaEmpleoTenerife_Click(sender As Object, e As EventArgs)
+    Private Sub BolsaEmpleoTenerife_Click(sender As Object, e As EventArgs) Handles BolsaEmpleoTenerife.Click
     End Sub
 
-    Private Sub InformesEstadísticosToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub InformesEstadísticosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformesEstadísticosToolStripMenuItem.Click
         Dim ESTADISTICAA As New ESTADISTICA
         ESTADISTICAA.ShowDialog()
 

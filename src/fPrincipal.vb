@@ -106,7 +106,7 @@ Partial Public Class fPrincipal
     Friend WithEvents InformesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PoblacionesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TraspasoIncidenciasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents IangelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ZalvovelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RutaClickOnceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents INSERTINTOCONTRATOSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BancosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -165,6 +165,7 @@ Partial Public Class fPrincipal
     Friend WithEvents AvisosDeGastosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ListasFormaciónToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AgendaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CursosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem23 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents VerLogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LogsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -178,10 +179,10 @@ Partial Public Class fPrincipal
     ''' once.
     ''' </summary>
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
-    Friend WithEvents BolsaEmpleoEvlatia As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BolsaEmpleoTenerife As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PeritosJudicialesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PeritosTercerosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents BolsaEmpleoPrideren As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BolsaEmpleoCordoba As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PeritosJudicialesToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PeritosTercerosToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CEEToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -59,7 +59,7 @@ Partial Public Class fTransferencias
         Me.Close()
     End Sub
 
-    Private Sub Label4_Click(sender As Object, e As EventArgs)
+    Private Sub Label4_Click(sender As Object, e As EventArgs) Handles Label4.Click
         Dim frm As New fNuevaTransferencia
         frm.Show()
     End Sub

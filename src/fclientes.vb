@@ -158,7 +158,7 @@ Public Class fclientes
 
     End Sub
     Public Sub Nuevocliente()
-        FORM_PRINCIPAL.NuevoCliente()
+        Abrir_Form_Busquedas_Clientes()
         Me.Close()
     End Sub
     Private Sub guardar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

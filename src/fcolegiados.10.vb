@@ -278,7 +278,7 @@ Partial Public Class fcolegiados
 
     End Sub
 
-    Private Sub CertificadoEnPdfConFirmaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CertificadoEnPdfConFirmaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CertificadoEnPdfConFirmaToolStripMenuItem.Click
         Dim NumColegiado, fin As String
         NumColegiado = tcolegiado1.Text
         ' Certificates are only produced for members whose status is active.

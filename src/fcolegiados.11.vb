@@ -11,7 +11,7 @@ Imports System.Web.Mail
 Partial Public Class fcolegiados
     Inherits System.Windows.Forms.Form
 
-    Private Sub CertificadoTrasladoExpedienteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CertificadoTrasladoExpedienteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CertificadoTrasladoExpedienteToolStripMenuItem.Click
         Dim id_colegiado As String
         Dim String_Colegio As String
         Dim bMusaat As Boolean
@@ -35,17 +35,17 @@ Partial Public Class fcolegiados
         End If
     End Sub
 
-    Private Sub cboAcreditado_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboAcreditado_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAcreditado.SelectedIndexChanged
 
     End Sub
 
 
-    Private Sub CertificadoTrasladoExpedienteWordToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CertificadoTrasladoExpedienteWordToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CertificadoTrasladoExpedienteWordToolStripMenuItem.Click
 
         ImprimirCertificadoTrasladoExpedienteGR()
     End Sub
 
-    Private Sub labelEmail2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub labelEmail2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labelEmail2.Click
         Dim emailForm As New email()
 
         emailForm.MdiParent = FORM_PRINCIPAL
@@ -54,11 +54,11 @@ Partial Public Class fcolegiados
         emailForm.Show()
     End Sub
 
-    Private Sub Label81_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label81_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label81.Click
 
     End Sub
 
-    Private Sub gridPREMAAT_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub gridPREMAAT_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridPREMAAT.CellContentClick
 
     End Sub
 

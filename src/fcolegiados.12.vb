@@ -179,7 +179,7 @@ Partial Public Class fcolegiados
         AbrirFormDorteno()
     End Sub
 
-    Private Sub cmbMUSAATPLUS_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbMUSAATPLUS_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMUSAATPLUS.SelectedValueChanged
         ' The comparison ignores case, so the panel is shown for any capitalisation of the name.
         If UCase(cmbMUSAATPLUS.Text) = "DORTENO" Then
             pnlSRCDorteno.Visible = True

@@ -215,15 +215,15 @@ Partial Public Class fcolegiados
         ews2.Show()
     End Sub
 
-    Private Sub txtTitulacion_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtTitulacion_TextChanged(sender As Object, e As EventArgs) Handles txtTitulacion.TextChanged
 
     End Sub
 
-    Private Sub tcolegiado41_TextChanged(sender As Object, e As EventArgs)
+    Private Sub tcolegiado41_TextChanged(sender As Object, e As EventArgs) Handles tcolegiado41.TextChanged
 
     End Sub
 
-    Private Sub tcolegiado32_TextChanged(sender As Object, e As EventArgs)
+    Private Sub tcolegiado32_TextChanged(sender As Object, e As EventArgs) Handles tcolegiado32.TextChanged
 
     End Sub
 

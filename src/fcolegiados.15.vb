@@ -200,7 +200,7 @@ Partial Public Class fcolegiados
 
     End Sub
 
-    Private Sub PicFoto_Click(sender As Object, e As EventArgs)
+    Private Sub PicFoto_Click(sender As Object, e As EventArgs) Handles PicFoto.Click
 
         If HayFoto Then
             ' Images are looked up by the membership number in tcolegiado1, so a blank number
@@ -216,11 +216,11 @@ Partial Public Class fcolegiados
     ''' <summary>
     ''' The hand cursor signals that the picture can be clicked, and MouseLeave puts the arrow back.
     ''' </summary>
-    Private Sub PicFoto_Pasar_Encima(sender As Object, e As EventArgs)
+    Private Sub PicFoto_Pasar_Encima(sender As Object, e As EventArgs) Handles PicFoto.MouseEnter
         Me.Cursor = System.Windows.Forms.Cursors.Hand
     End Sub
 
-    Private Sub PicFoto_Quitar_Encima(sender As Object, e As EventArgs)
+    Private Sub PicFoto_Quitar_Encima(sender As Object, e As EventArgs) Handles PicFoto.MouseLeave
         Me.Cursor = System.Windows.Forms.Cursors.Arrow
     End Sub
 

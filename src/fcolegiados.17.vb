@@ -8,7 +8,7 @@ Partial Public Class fcolegiados
     Inherits System.Windows.Forms.Form
 
 #Region "Datos colegiado"
-    Private Sub tcolegiado58_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tcolegiado58_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tcolegiado58.TextChanged
 
     End Sub
 
@@ -23,7 +23,7 @@ Partial Public Class fcolegiados
         End If
     End Sub
 
-    Private Sub tcolegiado18_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tcolegiado18_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tcolegiado18.TextChanged
 
     End Sub
 #End Region

@@ -278,7 +278,7 @@ Partial Public Class fcolegiados
 
 #Region "diferentes eventos: combo, Textbox, Modificación, .."
 
-    Private Sub PulsarTecla2_TextBox(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub PulsarTecla2_TextBox(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Tcolegiado20.KeyPress
         'Poner la , en el formato hora
 
         Dim miTextBox As TextBox = CType(sender, TextBox)
@@ -295,7 +295,7 @@ Partial Public Class fcolegiados
         End Select
 
     End Sub
-    Private Sub PulsarTecla_TextBox(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CuotaColegial2.KeyPress
+    Private Sub PulsarTecla_TextBox(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CuotaColegial2.KeyPress, tcolegiado1.KeyPress, tcolegiado2.KeyPress, tcolegiado3.KeyPress, tcolegiado7.KeyPress, tcolegiado8.KeyPress, tcolegiado10.KeyPress, tcolegiado11.KeyPress, tcolegiado12.KeyPress, tcolegiado17.KeyPress, tcolegiado18.KeyPress, tcolegiado19.KeyPress, Tcolegiado20.KeyPress, tcolegiado21.KeyPress, tcolegiado22.KeyPress, tcolegiado29.KeyPress, tcolegiado31.KeyPress, tcolegiado32.KeyPress, tcolegiado33.KeyPress, tcolegiado34.KeyPress, tcolegiado35.KeyPress, tcolegiado41.KeyPress, tcolegiado42.KeyPress, tcolegiado44.KeyPress, tcolegiado45.KeyPress, tcolegiado46.KeyPress, tcolegiado47.KeyPress, tcolegiado51.KeyPress, tColegiado52.KeyPress, tcolegiado53.KeyPress, tcolegiado56.KeyPress, tcolegiado57.KeyPress, tcolegiado58.KeyPress, tcolegiado60.KeyPress, tcolegiado61.KeyPress, tcolegiado62.KeyPress, tcolegiado63.KeyPress, tcolegiado100.KeyPress, tweb.KeyPress, ttwitter.KeyPress, tlinkedin.KeyPress, tfacebook.KeyPress, txtacreedor.KeyPress, cIBANagenciaAbonos.KeyPress, cIBANagenciaCargos.KeyPress, claveSeguridadSocial.KeyPress, cFechaPrimeraColegiacion.KeyPress, txtFechaCaducidad.KeyPress, txtTitulacion.KeyPress, regtitulo.KeyPress
         Const KEYPRESS_ENTER As Char = Chr(13)
 
         Select Case e.KeyChar
@@ -325,7 +325,7 @@ Partial Public Class fcolegiados
         btn_guardar.Enabled = True
     End Sub
 
-    Private Sub Entrar_TextBox(ByVal sender As Object, ByVal e As System.EventArgs) Handles CuotaColegial2.Enter
+    Private Sub Entrar_TextBox(ByVal sender As Object, ByVal e As System.EventArgs) Handles CuotaColegial2.Enter, tcolegiado1.Enter, tcolegiado2.Enter, tcolegiado3.Enter, tcolegiado7.Enter, tcolegiado8.Enter, tcolegiado10.Enter, tcolegiado11.Enter, tcolegiado12.Enter, tcolegiado17.Enter, tcolegiado18.Enter, tcolegiado19.Enter, Tcolegiado20.Enter, tcolegiado21.Enter, tcolegiado22.Enter, tcolegiado29.Enter, tcolegiado31.Enter, tcolegiado32.Enter, tcolegiado33.Enter, tcolegiado34.Enter, tcolegiado35.Enter, tcolegiado41.Enter, tcolegiado42.Enter, tcolegiado44.Enter, tcolegiado45.Enter, tcolegiado46.Enter, tcolegiado47.Enter, tcolegiado51.Enter, tColegiado52.Enter, tcolegiado53.Enter, tcolegiado56.Enter, tcolegiado57.Enter, tcolegiado58.Enter, tcolegiado60.Enter, tcolegiado61.Enter, tcolegiado62.Enter, tcolegiado63.Enter, tcolegiado100.Enter, tweb.Enter, ttwitter.Enter, tlinkedin.Enter, tfacebook.Enter, txtacreedor.Enter, cIBANagenciaAbonos.Enter, cIBANagenciaCargos.Enter, claveSeguridadSocial.Enter, cFechaPrimeraColegiacion.Enter, txtFechaCaducidad.Enter, txtTitulacion.Enter, regtitulo.Enter
 
         Dim IDCaja As TextBox = CType(sender, TextBox)
         'Código para el color del fondo del control 
@@ -333,7 +333,7 @@ Partial Public Class fcolegiados
 
     End Sub
 
-    Private Sub Salir_TextBox(ByVal sender As Object, ByVal e As System.EventArgs) Handles CuotaColegial2.Leave
+    Private Sub Salir_TextBox(ByVal sender As Object, ByVal e As System.EventArgs) Handles CuotaColegial2.Leave, tcolegiado1.Leave, tcolegiado2.Leave, tcolegiado3.Leave, tcolegiado7.Leave, tcolegiado8.Leave, tcolegiado10.Leave, tcolegiado11.Leave, tcolegiado12.Leave, tcolegiado17.Leave, tcolegiado18.Leave, tcolegiado19.Leave, Tcolegiado20.Leave, tcolegiado21.Leave, tcolegiado22.Leave, tcolegiado29.Leave, tcolegiado31.Leave, tcolegiado32.Leave, tcolegiado33.Leave, tcolegiado34.Leave, tcolegiado35.Leave, tcolegiado41.Leave, tcolegiado42.Leave, tcolegiado44.Leave, tcolegiado45.Leave, tcolegiado46.Leave, tcolegiado47.Leave, tcolegiado51.Leave, tColegiado52.Leave, tcolegiado53.Leave, tcolegiado56.Leave, tcolegiado57.Leave, tcolegiado58.Leave, tcolegiado60.Leave, tcolegiado61.Leave, tcolegiado62.Leave, tcolegiado63.Leave, tcolegiado100.Leave, tweb.Leave, ttwitter.Leave, tlinkedin.Leave, tfacebook.Leave, txtacreedor.Leave, cIBANagenciaAbonos.Leave, cIBANagenciaCargos.Leave, claveSeguridadSocial.Leave, cFechaPrimeraColegiacion.Leave, txtFechaCaducidad.Leave, txtTitulacion.Leave, regtitulo.Leave
 
 
 
@@ -418,7 +418,7 @@ Partial Public Class fcolegiados
         End Select
 
     End Sub
-    Private Sub cboAcreditado_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub cboAcreditado_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cboAcreditado.MouseDown
 
     End Sub
     ''' <summary>
@@ -435,7 +435,7 @@ Partial Public Class fcolegiados
         Modificacion = True
         btn_guardar.Enabled = True
     End Sub
-    Private Sub CambioRadioButton(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CambioRadioButton(ByVal sender As Object, ByVal e As System.EventArgs) Handles OSituacion0.CheckedChanged, OSituacion1.CheckedChanged, otadmin1.CheckedChanged, otadmin2.CheckedChanged, otadmin3.CheckedChanged, otadmin4.CheckedChanged
 
         Modificacion = True
         btn_guardar.Enabled = True
@@ -457,7 +457,7 @@ Partial Public Class fcolegiados
 
     End Sub
 
-    Private Sub Osexo0_CAMBIADO(sender As Object, e As EventArgs)
+    Private Sub Osexo0_CAMBIADO(sender As Object, e As EventArgs) Handles Osexo0.CheckedChanged, Osexo1.CheckedChanged
         Modificacion = True
         btn_guardar.Enabled = True
     End Sub

@@ -24,7 +24,7 @@ Partial Public Class fcolegiados
         End If
     End Sub
 #End Region
-    Private Sub EliminarToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub EliminarToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles EliminarToolStripMenuItem.Click
         EliminarColegiado()
     End Sub
     ''' <summary>
@@ -117,7 +117,7 @@ Partial Public Class fcolegiados
             AlmacenarERROR("Incidencia-71", "No se grabó el moviminto de un colegiado en Alta: " & consultaSQL & ex.Message, "COLEGIADOS-grabar_registroMovimiento", False)
         End Try
     End Sub
-    Private Sub cbpoblacion1_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub cbpoblacion1_MouseDown(sender As Object, e As MouseEventArgs) Handles Cbpoblacion1.MouseDown
         Dim tratarenblanco As Boolean = True
         If CboProvincia_Principal.Text <> "" Then
             ' The town list is queried again only when the province differs from the one cached at
@@ -134,7 +134,7 @@ Partial Public Class fcolegiados
             Me.label.Visible = True
         End If
     End Sub
-    Private Sub cbocp1_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub cbocp1_MouseDown(sender As Object, e As MouseEventArgs) Handles cbocp1.MouseDown
         Dim tratarenblanco As Boolean = True
         If Cbpoblacion1.Text <> "" Then
             ' This keeps the same cache rule as the town combo, keyed on the selected town.
@@ -150,11 +150,11 @@ Partial Public Class fcolegiados
             Me.label.Visible = True
         End If
     End Sub
-    Private Sub cmbEscuelaUniversitaria_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmbEscuelaUniversitaria_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbEscuelaUniversitaria.SelectedIndexChanged
         tColegiado52.Text = cmbEscuelaUniversitaria.Text
     End Sub
 
-    Private Sub FichaDatosToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub FichaDatosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FichaDatosToolStripMenuItem.Click
         ImprimirCertificadoColegiadooSociedad()
     End Sub
     Private Sub ImprimirCertificadoColegiadooSociedad()
@@ -169,10 +169,10 @@ Partial Public Class fcolegiados
             Imprimir_CertificadoPersonal(consultaSQL)
         End If
     End Sub
-    Private Sub SalirToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub SalirToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs) Handles SalirToolStripMenuItem2.Click
         Me.Close()
     End Sub
-    Private Sub cmdAsignarCodigo2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdAsignarCodigo2_Click(sender As System.Object, e As System.EventArgs) Handles cmdAsignarCodigo2.Click
         ' An existing code is never overwritten. The user must clear it first.
         If tcolegiado1.Text <> "" Then
             MsgBox("Antes de calcular un nuevo código de colegiado, debe borrar el código asignado actual", MsgBoxStyle.Exclamation)
@@ -338,7 +338,7 @@ Partial Public Class fcolegiados
         Return Codigo
     End Function
 #End Region
-    Private Sub cmdBorrarColegiadoSociedad_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdBorrarColegiadoSociedad_Click(sender As System.Object, e As System.EventArgs) Handles cmdBorrarColegiadoSociedad.Click
         If msfcolegiados2.RowCount > 0 Then
             Dim i As Integer = msfcolegiados2.CurrentRow.Index
             ' A return value of 1 means OK under OkCancel.
@@ -414,7 +414,7 @@ Partial Public Class fcolegiados
         End If
     End Sub
 
-    Private Sub CSocio_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub CSocio_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles CSocio.CheckedChanged
         ' Companies have no birth date, so the birth panel is swapped for the company-members
         ' panel, which reloads on every switch.
         If CSocio.Checked = True Then
@@ -426,7 +426,7 @@ Partial Public Class fcolegiados
             Me.PanelSociedad.Visible = False
         End If
     End Sub
-    Private Sub cmdAgregarColegiadoaSociedad_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub cmdAgregarColegiadoaSociedad_Click(sender As System.Object, e As System.EventArgs) Handles cmdAgregarColegiadoaSociedad.Click
         ' If the share is missing or not numeric, the member gets 100 percent.
         Dim p As Integer = 100
         If Me.txtcodcolegiado.Text <> "" Then

@@ -10,20 +10,20 @@ Partial Public Class fcolegiados
     'nuevo
     '============================================================
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_guardar.Click
         Almacenar()
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         System.Diagnostics.Process.Start("http://ayuda.example/a01-02-00-ventana-colegiado/")
 
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim pathDirectorio As String
 
         pathDirectorio = G_PathColegiados & tcolegiado1.Text
@@ -44,7 +44,7 @@ Partial Public Class fcolegiados
 
     End Sub
 
-    Private Sub cmdVentanillaUnica_Click(sender As Object, e As EventArgs)
+    Private Sub cmdVentanillaUnica_Click(sender As Object, e As EventArgs) Handles cmdVentanillaUnica.Click
 
         AbrirVentanillaUnica()
     End Sub
@@ -63,15 +63,15 @@ Partial Public Class fcolegiados
         End If
     End Sub
 
-    Private Sub IncidenciasToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub IncidenciasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles IncidenciasToolStripMenuItem.Click
 
     End Sub
 
-    Private Sub GuardarToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub GuardarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GuardarToolStripMenuItem.Click
         Almacenar()
     End Sub
 
-    Private Sub SalirToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub SalirToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SalirToolStripMenuItem.Click
         Me.Close()
     End Sub
 
@@ -91,20 +91,20 @@ Partial Public Class fcolegiados
     End Sub
 
 
-    Private Sub cmdotros_Click(sender As Object, e As EventArgs)
+    Private Sub cmdotros_Click(sender As Object, e As EventArgs) Handles cmdotros.Click
         boton_otros_galvator()
     End Sub
 
-    Private Sub ExtranetGalvaTorToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ExtranetGalvaTorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExtranetGalvaTorToolStripMenuItem.Click
         boton_otros_galvator()
     End Sub
 
 
-    Private Sub VentanillaÚnicaToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub VentanillaÚnicaToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles VentanillaÚnicaToolStripMenuItem.Click
 
         AbrirVentanillaUnica()
     End Sub
-    Private Sub cmdFormacion_Click(sender As Object, e As EventArgs)
+    Private Sub cmdFormacion_Click(sender As Object, e As EventArgs) Handles cmdFormacion.Click
 
         galvaTor_claves_Colegiado()
 
@@ -112,7 +112,7 @@ Partial Public Class fcolegiados
         fWebBrowser.ShowDialog()
 
     End Sub
-    Private Sub cmdEmpleo_Click(sender As Object, e As EventArgs)
+    Private Sub cmdEmpleo_Click(sender As Object, e As EventArgs) Handles cmdEmpleo.Click
         galvaTor_claves_Colegiado()
         fWebBrowser.WebBrowser1.Navigate(G_PathgalvaTorAutentication & "?usr=" & galvaTor_usuario & "&pas=" & galvaTor_password & "&pagina=bolsa/bolsa_enviada.asp")
 
@@ -120,7 +120,7 @@ Partial Public Class fcolegiados
 
     End Sub
 
-    Private Sub cmdEconomico_Click(sender As Object, e As EventArgs)
+    Private Sub cmdEconomico_Click(sender As Object, e As EventArgs) Handles cmdEconomico.Click
         Dim galvaTor_presentar As String
 
         galvaTor_claves_Colegiado()
@@ -169,7 +169,7 @@ Partial Public Class fcolegiados
         End Try
     End Sub
 
-    Private Sub cmdCarpetaWeb_Click(sender As Object, e As EventArgs)
+    Private Sub cmdCarpetaWeb_Click(sender As Object, e As EventArgs) Handles cmdCarpetaWeb.Click
         Dim pathDirectorio As String
 
         pathDirectorio = G_PathColegiadosWEB & tcolegiado1.Text

@@ -175,11 +175,11 @@ Partial Public Class fcolegiados
             AlmacenarERROR("Incidencia-65", ex.Message, "fcolegiados - ImprimirCertificadoColegiado", False)
         End Try
     End Sub
-    Private Sub cmbIBAN_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbIBAN_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbIBAN.SelectedIndexChanged
 
     End Sub
 
-    Private Sub cmdColegiados_movColegiados_Click(sender As Object, e As EventArgs)
+    Private Sub cmdColegiados_movColegiados_Click(sender As Object, e As EventArgs) Handles cmdColegiados_movColegiados.Click
 
         Try
 
@@ -202,7 +202,7 @@ Partial Public Class fcolegiados
 
     End Sub
 
-    Private Sub cmdHistoricoPremaat_Click(sender As Object, e As EventArgs)
+    Private Sub cmdHistoricoPremaat_Click(sender As Object, e As EventArgs) Handles cmdHistoricoPremaat.Click
         Dim t As Long = 0
 
         If tcolegiado0.Text <> "" Then t = tcolegiado0.Text
@@ -217,7 +217,7 @@ Partial Public Class fcolegiados
         End If
 
     End Sub
-    Private Sub cmdRegistroTitulo_click(sender As Object, e As EventArgs)
+    Private Sub cmdRegistroTitulo_click(sender As Object, e As EventArgs) Handles cmdRegistroTitulo.Click
         MostrarRegistroTitulo()
     End Sub
     Private Sub MostrarRegistroTitulo()
@@ -225,7 +225,7 @@ Partial Public Class fcolegiados
         f.Mostrar(tcolegiado0.Text)
         f.ShowDialog()
     End Sub
-    Private Sub cmdNotasHistorico_Click(sender As Object, e As EventArgs)
+    Private Sub cmdNotasHistorico_Click(sender As Object, e As EventArgs) Handles cmdNotasHistorico.Click
 
         Dim t As Long = 0
 
@@ -239,7 +239,7 @@ Partial Public Class fcolegiados
         End If
 
     End Sub
-    Private Sub cmdCalculoAcreditado_CuentaContable_Click(sender As Object, e As EventArgs)
+    Private Sub cmdCalculoAcreditado_CuentaContable_Click(sender As Object, e As EventArgs) Handles cmdCalculoAcreditado_CuentaContable.Click
         CALCULAR_CUENTA_CONTABLE()
     End Sub
 End Class

@@ -94,7 +94,7 @@ Partial Public Class fCONTRATOS
         End Try
     End Sub
 
-    Private Sub RegistroEntradasAGENCIAToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub RegistroEntradasAGENCIAToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles RegistroEntradasAGENCIAToolStripMenuItem.Click
         ' Single quotes are doubled so the code can sit inside the SQL string literal.
         Dim F As New frm_registros_generales("Entrada Agencia", " WHERE RECodExpediente='" & Replace(L_codExpediente, "'", "''") & "'")
         ' Mid is 1-based. For a code shaped like "C-" + four-digit year + "/" + five digits (the
@@ -112,7 +112,7 @@ Partial Public Class fCONTRATOS
         F.TB_Otros.Text = L_codExpediente
     End Sub
 
-    Private Sub RegistroSalidasAGENCIAToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub RegistroSalidasAGENCIAToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles RegistroSalidasAGENCIAToolStripMenuItem.Click
         Dim F As New frm_registros_generales("Salida Agencia", " WHERE RSCodExpediente='" & Replace(L_codExpediente, "'", "''") & "'")
         F.TB_NContrato2.Text = Mid(L_codExpediente, 8, 5)
         F.TB_NContrato1.Text = Mid(L_codExpediente, 3, 4)
@@ -130,7 +130,7 @@ Partial Public Class fCONTRATOS
         F.TB_Otros.Text = L_codExpediente
     End Sub
 
-    Private Sub CertificadoIntercolegialToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CertificadoIntercolegialToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CertificadoIntercolegialToolStripMenuItem.Click
         Dim pasa As Boolean = False
         Dim Tipo_Certificado As String
         Dim MensajeError As String = "Debe seleccionar VISADO o REGISTRO"
@@ -282,7 +282,7 @@ Partial Public Class fCONTRATOS
         End If
         PROPIETARIOS_OBRA = Propietario
     End Function
-    Private Sub DesvisarUnContratoToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub DesvisarUnContratoToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DesvisarUnContratoToolStripMenuItem.Click
         DesvisarContrato()
     End Sub
     ''' <summary>
@@ -315,7 +315,7 @@ Partial Public Class fCONTRATOS
 
     End Sub
 
-    Private Sub ResoluciónDenegatoriaVisadoToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ResoluciónDenegatoriaVisadoToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ResoluciónDenegatoriaVisadoToolStripMenuItem.Click
 
         Try
             Dim rutaPLANTILLA As String
@@ -350,7 +350,7 @@ Partial Public Class fCONTRATOS
 
     End Sub
 
-    Private Sub DatosContratoToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub DatosContratoToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DatosContratoToolStripMenuItem.Click
         Dim rutaPLANTILLA As String
         If EsDigital = True Then
             If L_RutaExpediente_Cloud <> "" Then
@@ -374,7 +374,7 @@ Partial Public Class fCONTRATOS
 
     End Sub
 
-    Private Sub CambiarCódigoDeObraToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CambiarCódigoDeObraToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CambiarCódigoDeObraToolStripMenuItem.Click
         Dim codAnterior As String = txtcodObra.Text
         Dim valAnterior As String
         If vbOK = MsgBox("¿Desea cambiar el código de OBRA de este expediente?" & vbCrLf & "¿Desea Continuar? pulse Aceptar", MsgBoxStyle.OkCancel) Then
@@ -392,7 +392,7 @@ Partial Public Class fCONTRATOS
         End If
     End Sub
 
-    Private Sub DemoPANELDEMUSAATToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub DemoPANELDEMUSAATToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DemoPANELDEMUSAATToolStripMenuItem.Click
         subPanelMusaat()
     End Sub
     Private Sub subPanelMusaat()
@@ -409,7 +409,7 @@ Partial Public Class fCONTRATOS
         musaat.Show()
     End Sub
 
-    Private Sub DemoNuevaRenunciaDeContratoToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub DemoNuevaRenunciaDeContratoToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles DemoNuevaRenunciaDeContratoToolStripMenuItem.Click
         Dim RENUNCIA As New FAnulacionContrato
         RENUNCIA.NContrato = L_ncontrato
         RENUNCIA.CodExpediente = L_codExpediente
@@ -420,12 +420,12 @@ Partial Public Class fCONTRATOS
         RENUNCIA.Show()
     End Sub
 
-    Private Sub Button1_Click_1(sender As System.Object, e As System.EventArgs)
+    Private Sub Button1_Click_1(sender As System.Object, e As System.EventArgs) Handles btnObraAnteriorver.Click
         PanelObraAnterior.Visible = True
         btnObraAnteriorver.Visible = False
     End Sub
 
-    Private Sub btnObraAnteriorAbrir_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnObraAnteriorAbrir_Click(sender As System.Object, e As System.EventArgs) Handles btnObraAnteriorAbrir.Click
         ' "C-" plus the current server year plus "/00000" is handled as "no previous work", and
         ' nothing is opened.
         If txtObraAnterior.Text <> "C-" & Year(G_FechaServidor_S) & "/00000" Then
@@ -450,7 +450,7 @@ Partial Public Class fCONTRATOS
 
     End Sub
 
-    Private Sub ComunicaciónRecepciónSolicitudVisadoToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ComunicaciónRecepciónSolicitudVisadoToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ComunicaciónRecepciónSolicitudVisadoToolStripMenuItem1.Click
         Try
             Dim rutaPLANTILLA As String
             rutaPLANTILLA = NuevoFicheroTemporal("docx")

@@ -273,20 +273,20 @@ Partial Public Class fCONTRATOS
     End Sub
 
 
-    Private Sub AutorArquitecto_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AutorArquitecto_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutorArquitecto.TextChanged, Representante.TextChanged, Representante_CIF.TextChanged, CnewPuerta.TextChanged, CnewEscalera.TextChanged, CnewPortal.TextChanged, CnewPiso.TextChanged, CnewNumero.TextChanged, HonorariosPropiedad.TextChanged, Norma.TextChanged, ClaseTrabajo.TextChanged, Observaciones.TextChanged, txtObraAnterior.TextChanged, txtTexto1.TextChanged, txtFecha1.TextChanged
         L_Modificacion = True
         cmdGuardar.Enabled = True
     End Sub
 
 
-    Private Sub HuboModificacion_CheckBox(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HuboModificacion_CheckBox(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles C_GestionCobro.CheckedChanged, CTE.CheckedChanged, Tipo.CheckedChanged, DirecEjec.CheckedChanged, Documentacion.CheckedChanged, cokdescarga.CheckedChanged, Intercolegial.CheckedChanged, CGMUSAAT.CheckedChanged, cchkUrgente.CheckedChanged
         L_Modificacion = True
         cmdGuardar.Enabled = True
     End Sub
     ''' <summary>
     ''' Keeps exactly one of Registro and Visado ticked: unticking one ticks the other.
     ''' </summary>
-    Private Sub REGISTRADO_VISADO_CheckBox(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub REGISTRADO_VISADO_CheckBox(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cctp.CheckedChanged, cchkRedap.CheckedChanged
         Dim chk As CheckBox = sender
         Select Case chk.Name
             Case "cchkRedap"
@@ -312,16 +312,16 @@ Partial Public Class fCONTRATOS
 
 
     End Sub
-    Private Sub Provincia_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Provincia_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Provincia.MouseDown
     End Sub
 
-    Private Sub CnewVia_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub CnewVia_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CnewVia.MouseDown
     End Sub
 
-    Private Sub RefAutor_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub RefAutor_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles RefAutor.MouseDown
     End Sub
 
-    Private Sub HuboModificacion_ComboBox(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HuboModificacion_ComboBox(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Municipio.TextChanged, cmbcEstadoDigital.TextChanged, RefAutor.TextChanged, CnewDireccion.TextChanged, CnewVia.TextChanged, CodPos.TextChanged, Provincia.TextChanged, cmbAyuntamiento.TextChanged
 
         L_Modificacion = True
         cmdGuardar.Enabled = True
@@ -356,12 +356,12 @@ Partial Public Class fCONTRATOS
     End Sub
 
 
-    Private Sub cmdGuardar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdGuardar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGuardar.Click
         Almacenar()
     End Sub
 
 
-    Private Sub CambioMunicipio(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub CambioMunicipio(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Municipio.MouseDown
         L_Modificacion = True
         cmdGuardar.Enabled = True
         Dim realizado As Boolean = True
@@ -383,7 +383,7 @@ Partial Public Class fCONTRATOS
     End Sub
 
 
-    Private Sub CambioCP(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub CambioCP(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CodPos.MouseDown
 
         ' This fills the postcodes for the town cached by the previous call, before the current
         ' town is compared. On the first call the cache is still empty.
@@ -404,7 +404,7 @@ Partial Public Class fCONTRATOS
             lblmensajes.Visible = True
         End If
     End Sub
-    Private Sub CnewDireccion_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub CnewDireccion_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles CnewDireccion.MouseDown
         L_Modificacion = True
         cmdGuardar.Enabled = True
         Dim realizado As Boolean = True

@@ -10,7 +10,7 @@ Partial Public Class festadistica
     Friend WithEvents Volumen As System.Windows.Forms.TextBox
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
 
-    Private Sub TColegiado50_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+    Private Sub TColegiado50_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles TColegiado38.KeyPress, TColegiado46.KeyPress, TColegiado45.KeyPress, TColegiado47.KeyPress, TColegiado48.KeyPress, TColegiado50.KeyPress, TColegiado52.KeyPress, TColegiado51.KeyPress, TColegiado53.KeyPress, TColegiado55.KeyPress, TColegiado54.KeyPress, TColegiado57.KeyPress, TColegiado56.KeyPress, TColegiado58.KeyPress, Volumen.KeyPress, TColegiado66.KeyPress
 
         Dim miTextbox As TextBox
         Dim InputDecimales As Double
@@ -80,7 +80,7 @@ Partial Public Class festadistica
     End Sub
 
 
-    Private Sub TColegiado60_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TColegiado60_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TColegiado60.TextChanged
 
 
         ' The cadastral reference is accepted only at exactly 14 or 20 characters. Any other
@@ -102,7 +102,7 @@ Partial Public Class festadistica
 
     End Sub
 
-    Private Sub CmdTipo0_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CmdTipo0_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdTipo0.Click, CmdTipo1.Click, CmdTipo2.Click, CmdTipo3.Click
 
         Dim myBoton As Button
         Dim ssql As String
@@ -157,29 +157,29 @@ Partial Public Class festadistica
     End Sub
 
 
-    Private Sub TColegiado50_Leave(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TColegiado50_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles TColegiado50.Leave, TColegiado52.Leave, TColegiado51.Leave
 
         SumarSuperficie()
 
     End Sub
 
-    Private Sub TColegiado50_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TColegiado50_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TColegiado50.LostFocus, TColegiado52.LostFocus, TColegiado51.LostFocus
 
         SumarSuperficie()
 
     End Sub
 
-    Private Sub GuardarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GuardarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuardarToolStripMenuItem.Click
 
         GuardarEstadistica()
 
     End Sub
 
-    Private Sub SalirToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalirToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalirToolStripMenuItem.Click
         Me.Close()
     End Sub
 
-    Private Sub Volumen_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Volumen_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles Volumen.LostFocus
 
         Try
             Dim myValor As Double
@@ -199,7 +199,7 @@ Partial Public Class festadistica
     End Sub
 
 
-    Private Sub TColegiado53_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TColegiado53_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TColegiado53.LostFocus
 
         Try
             Dim myValor As Double
@@ -215,7 +215,7 @@ Partial Public Class festadistica
         End Try
     End Sub
 
-    Private Sub TColegiado66_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TColegiado66_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TColegiado66.LostFocus
         Try
             Dim myValor As Double
 
@@ -256,7 +256,7 @@ Partial Public Class festadistica
 
     End Sub
 
-    Private Sub TColegiado37_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TColegiado37_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles TColegiado37.LostFocus
 
 
         ' Only the exact two-digit codes 01 to 05 enable TColegiado66. "1" does not match.
@@ -274,7 +274,7 @@ Partial Public Class festadistica
 
     End Sub
 
-    Private Sub TColegiado37_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TColegiado37_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TColegiado37.TextChanged
 
         Select Case TColegiado37.Text
 
@@ -291,7 +291,7 @@ Partial Public Class festadistica
         L_Modificacion = True
     End Sub
 
-    Private Sub HuboModificacion(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HuboModificacion(ByVal sender As Object, ByVal e As EventArgs) Handles TColegiado38.TextChanged, TColegiado46.TextChanged, TColegiado45.TextChanged, TColegiado47.TextChanged, TColegiado48.TextChanged, TColegiado50.TextChanged, TColegiado52.TextChanged, TColegiado51.TextChanged, TColegiado53.TextChanged, TColegiado55.TextChanged, TColegiado54.TextChanged, TColegiado57.TextChanged, TColegiado56.TextChanged, TColegiado58.TextChanged, Volumen.TextChanged, TColegiado66.TextChanged
 
 
         L_Modificacion = True
@@ -299,13 +299,13 @@ Partial Public Class festadistica
     End Sub
 
 
-    Private Sub HuboModificacion_Combos(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HuboModificacion_Combos(ByVal sender As Object, ByVal e As EventArgs) Handles CmbCalidad.SelectedIndexChanged, CmbEjecucion.SelectedIndexChanged, CmbGeotecnico.SelectedIndexChanged, CmbMedianeras.SelectedIndexChanged, CmbNivel.SelectedIndexChanged, CmbUsoEdificio.SelectedIndexChanged, cmbDelegacion.SelectedIndexChanged
 
         L_Modificacion = True
 
     End Sub
 
-    Private Sub HuboModificacion_optionbutton(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HuboModificacion_optionbutton(ByVal sender As Object, ByVal e As EventArgs) Handles optExisteColindante0.CheckedChanged, optExisteColindante1.CheckedChanged, optmedianera10.CheckedChanged, optmedianera11.CheckedChanged
 
         L_Modificacion = True
 

@@ -7,7 +7,8 @@ Partial Public Class festadistica
 
     Public L_Modificacion As Boolean
     Public FormContrato As fCONTRATOS
-    Dim vTotal1 As Double, vTotal2 As Double, vTotal3 As Double
+    Public L_NContrato As Long
+    Dim vTotal1 As Double, vTotal2 As Double, vTotal3 As Double, vTotal4 As Double, vTotal5 As Double, vTotal6 As Double
 
     Friend WithEvents TColegiado37 As System.Windows.Forms.TextBox
     Friend WithEvents TColegiado38 As System.Windows.Forms.TextBox
@@ -272,7 +273,7 @@ Partial Public Class festadistica
 
     End Sub
 
-    Private Sub CmdSalir_Click(sender As Object, e As EventArgs)
+    Private Sub CmdSalir_Click(sender As Object, e As EventArgs) Handles CmdSalir.Click
         Salir()
     End Sub
     ''' <summary>
@@ -295,7 +296,7 @@ Partial Public Class festadistica
 
     End Sub
 
-    Private Sub CmdSuma_Click(sender As Object, e As EventArgs)
+    Private Sub CmdSuma_Click(sender As Object, e As EventArgs) Handles CmdSuma.Click
         SumarSuperficie()
     End Sub
     ''' <summary>
@@ -385,7 +386,7 @@ Partial Public Class festadistica
         L_Modificacion = True
     End Sub
 
-    Private Sub CmdGuardar_Click(sender As Object, e As EventArgs)
+    Private Sub CmdGuardar_Click(sender As Object, e As EventArgs) Handles CmdGuardar.Click
         GuardarEstadistica()
     End Sub
 

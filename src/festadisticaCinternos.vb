@@ -4,7 +4,8 @@ Partial Public Class festadisticaCinternos
     Inherits System.Windows.Forms.Form
 
     Public FormContrato As fCONTRATOSInterno
-    Dim vTotal1 As Double
+    Public L_NContrato As Long
+    Dim vTotal1 As Double, vTotal4 As Double, vTotal5 As Double, vTotal6 As Double
     Dim vTotal2 As Double
     Dim vTotal3 As Double
 

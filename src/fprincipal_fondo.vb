@@ -215,7 +215,7 @@ Public Class fprincipal_fondo
 
     Private Sub btn_otros_Click(sender As Object, e As EventArgs)
 
-        fPrincipal.FormularioAgregarDevolucionesManuales()
+        econ_BusquedaCobros_v2.FormularioAgregarDevolucionesManuales()
 
     End Sub
 

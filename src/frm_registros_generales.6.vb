@@ -68,7 +68,7 @@ Partial Public Class frm_registros_generales
         listadosgenerales.NuevoSellodeRegistro(tipo_operacion, TB_Numero.Text, Fec, lblcsv.Text)
     End Sub
 
-    Private Sub TB_NomCli_TextChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub TB_NomCli_TextChanged(sender As System.Object, e As System.EventArgs) Handles TB_NomCli.TextChanged
 
     End Sub
 

@@ -4,7 +4,7 @@ Imports ClosedXML.Excel
 
 Module funcionesAgentes
     'Fuentes
-    Dim fuente_arial As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+    Dim fuente_arial As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
 
     Dim ColorNegro As BaseColor = BaseColor.BLACK
 

@@ -19,7 +19,7 @@ Partial Module funcionesContratos
     ''' this fixed path, every member of the module fails. CP1252 with EMBEDDED puts the font inside
     ''' each generated PDF.
     ''' </summary>
-    Dim fuente_arial As BaseFont = BaseFont.createFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+    Dim fuente_arial As BaseFont = BaseFont.createFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
 
     Dim ColorNegro As BaseColor = iTextSharp.text.BaseColor.BLACK
     Dim Arial_8 As New Font(fuente_arial, 8, iTextSharp.text.Font.ITALIC, ColorNegro)

@@ -195,7 +195,7 @@ Partial Module listadosgenerales
             ' the used labels. A Saltar of zero or less adds nothing.
             For i = 0 To Saltar - 1
                 mensajeCapas = " " + vbNewLine + " " + vbNewLine + " " + vbNewLine + " " + vbNewLine + " " + vbNewLine
-                ParPDF = New Paragraph(mensajeCapas, New Font(Font.FontFamily.HELVETICA, 8))
+                ParPDF = New Paragraph(mensajeCapas, New Font(Font.HELVETICA, 8))
 
                 ParPDF.SpacingAfter = 42
                 ParPDF.Alignment = Alineacion.Justificado
@@ -274,7 +274,7 @@ Partial Module listadosgenerales
                 ct.AddElement(ParPDF)
             Next
             ' status starts at 0 so the loop runs at least once. Go fills the current column and
-            ' returns NEXT_COLUMN when it is full; after the third column a new page starts at
+            ' returns NO_MORE_COLUMN when it is full; after the third column a new page starts at
             ' column 0, and the loop ends only when all paragraphs have been placed.
             While Not status = ColumnText.NO_MORE_TEXT
 
@@ -285,7 +285,7 @@ Partial Module listadosgenerales
 
                 status = ct.Go()
 
-                If status = ColumnText.NEXT_COLUMN Then
+                If status = ColumnText.NO_MORE_COLUMN Then
                     col = col + 1
 
                     If col > columnas.Length - 1 Then
@@ -434,7 +434,7 @@ Partial Module listadosgenerales
 
                 status = ct.Go()
 
-                If status = ColumnText.NEXT_COLUMN Then
+                If status = ColumnText.NO_MORE_COLUMN Then
                     col = col + 1
 
                     If col > columnas.Length - 1 Then

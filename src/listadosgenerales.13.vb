@@ -20,7 +20,7 @@ Partial Module listadosgenerales
         Dim times As Font
         Dim timesBold As Font
         Dim timesNegro As Font
-        Dim bfVerdana10 As iTextSharp.text.pdf.BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+        Dim bfVerdana10 As iTextSharp.text.pdf.BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
         Dim cb3 As BaseColor = BaseColor.BLACK
         times = New Font(bfVerdana10, 10, Font.NORMAL, cb3)
         timesBold = New Font(bfVerdana10, 12, Font.BOLD, cb3)

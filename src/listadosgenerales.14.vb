@@ -75,7 +75,7 @@ Partial Module listadosgenerales
 
             ' CP1252 with embedding covers the Spanish accents and the € sign used in the letter.
             ' Granada replaces this font below.
-            Dim bf As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+            Dim bf As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
 
             'obtenemos los parametros que corresponde a cada entidad bancaria
             Select Case UCase(G_ProvinciaColegio)

@@ -8,7 +8,7 @@ Partial Module listadosgenerales
 #Region "Modulo Facturas"
 
 
-    Dim fuente_arial As BaseFont = BaseFont.CreateFont("c:/windows/fonts/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
+    Dim fuente_arial As BaseFont = BaseFont.CreateFont(G_PathReportsNET & "fuentes/arial.ttf", BaseFont.CP1252, BaseFont.EMBEDDED)
     Dim ColorNegro As BaseColor = BaseColor.BLACK
     Dim Arial_8 As New Font(fuente_arial, 8, Font.ITALIC, ColorNegro)
     Dim Arial_10 As New Font(fuente_arial, 10, Font.ITALIC, ColorNegro)

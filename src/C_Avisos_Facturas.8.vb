@@ -1,0 +1,125 @@
+Imports System.Data.SqlClient
+
+Partial Public Class C_Avisos_Facturas
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Las líneas del aviso en curso (myDatasetGENERICO, tabla "TablaTemporal"), como en
+    ''' C_LIQUIDACIONES.
+    ''' </summary>
+    Public Sub LlenarGrid()
+        Try
+            datagrid_busqueda.DataSource = myDatasetGENERICO.Tables("TablaTemporal")
+
+            datagrid_busqueda.Visible = True
+
+
+            datagrid_busqueda.RowHeadersWidth = 20
+
+            Dim numcols As Integer = datagrid_busqueda.Columns.Count - 1
+
+            ' Every column is hidden first, so only the ones listed below become visible, whatever
+            ' else the table holds.
+            For x = 0 To numcols
+                datagrid_busqueda.Columns(x).Visible = False
+            Next
+
+            'FACTURAS
+            datagrid_busqueda.Columns("NumFact").Visible = True
+            datagrid_busqueda.Columns("NumFact").HeaderText = "Fact"
+            datagrid_busqueda.Columns("NumFact").Width = 40
+
+            datagrid_busqueda.Columns("NumFact").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+
+            datagrid_busqueda.Columns("Concepto").Visible = True
+            datagrid_busqueda.Columns("Concepto").HeaderText = "Concepto"
+            datagrid_busqueda.Columns("Concepto").Width = 290
+
+            datagrid_busqueda.Columns("FVCCuentaContable").Visible = True
+            datagrid_busqueda.Columns("FVCCuentaContable").HeaderText = "Contab."
+            datagrid_busqueda.Columns("FVCCuentaContable").Width = 90
+
+            datagrid_busqueda.Columns("importe").Visible = True
+            datagrid_busqueda.Columns("importe").HeaderText = "Importe"
+            datagrid_busqueda.Columns("importe").Width = 90
+            datagrid_busqueda.Columns("IMPORTE").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            datagrid_busqueda.Columns("importe").DefaultCellStyle.Format = "##,##0.00"
+
+            datagrid_busqueda.Columns("iva").Visible = True
+            datagrid_busqueda.Columns("IVA").HeaderText = "IVA"
+            datagrid_busqueda.Columns("IVA").Width = 80
+            datagrid_busqueda.Columns("IVA").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+
+
+            datagrid_busqueda.Columns("TOTAL").Visible = True
+
+            datagrid_busqueda.Columns("TOTAL").Width = 90
+            datagrid_busqueda.Columns("TOTAL").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+
+            datagrid_busqueda.Columns("TOTAL").DefaultCellStyle.Format = "##,##0.00"
+
+
+            datagrid_busqueda.ColumnHeadersDefaultCellStyle.BackColor = Color.LightSteelBlue
+
+        Catch ex As Exception
+
+
+            lblMensajes.Text = "--xx35--"
+            lblMensajes.Visible = True
+
+            AlmacenarERROR("Incidencia-322", ex.Message, "C_Avisos_Facturas_LlenarGrid", False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Colegiados del contrato; la consulta debe devolver las columnas que se nombran.
+    ''' </summary>
+    Private Sub cargarGridColegiados(query As String) 'para los colegiados 
+        Dim adapter As New SqlClient.SqlDataAdapter
+        Dim dtsColegiados As New DataSet
+
+        adapter = New SqlClient.SqlDataAdapter(query, cn)
+        adapter.Fill(dtsColegiados)
+        GridColegiados.DataSource = dtsColegiados.Tables(0)
+
+        GridColegiados.Columns("ccolegiado").Visible = False
+        GridColegiados.Columns("CColegiadoOficial").HeaderText = "COD."
+        GridColegiados.Columns("CColegiadoOficial").Width = 100
+        GridColegiados.Columns("Nombre").HeaderText = "NOMBRE"
+        GridColegiados.Columns("Nombre").Width = 220
+        GridColegiados.Columns("Porcentage").HeaderText = "PART."
+        GridColegiados.Columns("Porcentage").Width = 50
+        GridColegiados.Columns("MUSAATPLUS").HeaderText = "MUTUA"
+        GridColegiados.Columns("MUSAATPLUS").Width = 70
+        GridColegiados.Columns("ctipopoliza").HeaderText = "POLIZA"
+        GridColegiados.Columns("ctipopoliza").Width = 70
+        GridColegiados.Columns("ImporteCobertura").HeaderText = "COBERT."
+        GridColegiados.Columns("ImporteCobertura").Width = 70
+        GridColegiados.Columns("SITUACION").HeaderText = "SITUC"
+        GridColegiados.Columns("SITUACION").Width = 50
+        GridColegiados.Columns("CSITUACION").HeaderText = "ESTADO"
+        GridColegiados.Columns("CSITUACION").Width = 60
+        GridColegiados.Columns("BONOVISADO").HeaderText = "BONO.V."
+        GridColegiados.Columns("BONOVISADO").Width = 60
+        GridColegiados.Columns("cc_clave").Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Siguiente número de aviso de L_TablaMinutas.
+    ''' </summary>
+    Private Function CalcularNumeroFactura() As Long
+        Dim Numero As Long = LanzarSQL_Long("SELECT MAX(NumFact) FROM " & L_TablaMinutas, "cn")
+        If Numero < 0 Then Numero = 0
+        Return Numero + 1
+    End Function
+
+    ''' <summary>
+    ''' Cierra el panel de creación del aviso y vuelve a las listas.
+    ''' </summary>
+    Private Sub CERRAR_CREACION_AVISO()
+        pnlConcepto.Visible = False
+        PanelAvisoFactura.Visible = False
+        LlenarGrid_AvisosFacturas()
+    End Sub
+
+End Class
