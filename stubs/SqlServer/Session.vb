@@ -122,7 +122,10 @@ Public Class Session
             For Each kv In values.Skip(2)
                 params(kv.Key) = ForSqlite(kv.Value)
             Next
+            ' As in SQL Server, SET options made inside sp_executesql end with it.
+            Dim browse = BrowseMode, fmt = FmtOnly
             Run(CStr(values(0).Value), params, True)
+            BrowseMode = browse : FmtOnly = fmt
         Else
             RpcError(2812, "Could not find stored procedure '" & proc & "'.")
         End If
@@ -227,6 +230,7 @@ Public Class Session
             Return {&H10, &HC1, crows.Count}
         End If
         If first.IsW("IF", "EXEC", "EXECUTE", "WHILE", "GOTO") Then Throw New NotSupportedException("The stand-in does not run '" & first.Text & "' statements.")
+        Translator.ColumnType = Function(c) DeclaredType(st, c)
         Dim tr = Translator.Translate(st)
         If first.IsW("CREATE", "ALTER", "DROP") Then Tables.Clear()
         Dim isSelect = first.IsW("SELECT") AndAlso Not tr(0).IsW("CREATE")
@@ -369,6 +373,17 @@ Public Class Session
                 Return -1
             End Using
         End Using
+    End Function
+
+    ''' <summary>The declared type of a column in the tables named after FROM or JOIN in a statement.</summary>
+    Private Function DeclaredType(st As List(Of Tok), column As String) As String
+        For k = 1 To st.Count - 1
+            Dim table = st(k).Name
+            If table Is Nothing OrElse Not st(k - 1).IsW("FROM", "JOIN") Then Continue For
+            Dim d As ColDecl = Nothing
+            If Decls(table).TryGetValue(column, d) Then Return d.Type
+        Next
+        Return Nothing
     End Function
 
     ''' <summary>The declared columns of a table: SQLite keeps the T-SQL type names the schema gave.</summary>
