@@ -754,6 +754,15 @@ CREATE TABLE colegiado_movcolegiado (
 )
 GO
 
+CREATE TABLE colegiados_notas (
+    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    ccolegiado int NULL,
+    fecha datetime NULL,
+    nota nvarchar(max) NULL,
+    usuario nvarchar(255) NULL
+)
+GO
+
 CREATE TABLE colegiados (
     ccolegiado int NOT NULL PRIMARY KEY,
     acreditado nvarchar(50) NULL,
@@ -805,7 +814,7 @@ CREATE TABLE colegiados (
     cuota_colegial decimal(18,2) NULL,
     cuota_colegial2 bit NULL,
     cuotabanco decimal(18,2) NULL,
-    cuotacolegial bit NULL,
+    cuotacolegial decimal(18,2) NULL,
     cuotacolegial2 decimal(18,2) NULL,
     delegacion nvarchar(50) NULL,
     direccion nvarchar(255) NULL,
@@ -884,8 +893,8 @@ CREATE TABLE colegiados (
     sexo nvarchar(10) NULL,
     situacion nvarchar(50) NULL,
     sociedad bit NULL,
-    src1 bit NULL,
-    src2 bit NULL,
+    src1 decimal(18,2) NULL,
+    src2 decimal(18,2) NULL,
     trabajoadministracion nvarchar(255) NULL,
     vuactividad nvarchar(255) NULL,
     vuadministrador1 nvarchar(255) NULL,
@@ -940,7 +949,22 @@ CREATE TABLE colegiados (
     vutitulacion8 bit NULL,
     vutitulacion9 bit NULL,
     vuweb nvarchar(255) NULL,
-    wsactualizar bit NULL
+    wsactualizar bit NULL,
+    casalariado bit NULL,
+    cescuelauniversitaria nvarchar(255) NULL,
+    cfuncionario bit NULL,
+    claveseguridadsocial nvarchar(255) NULL,
+    cliberal bit NULL,
+    cotros bit NULL,
+    cporreferencia bit NULL,
+    facebook nvarchar(255) NULL,
+    fechaaltamutua1 datetime NULL,
+    fechaaltamutua2 datetime NULL,
+    fechamutualpas1 datetime NULL,
+    fechamutualpas2 datetime NULL,
+    fechaterminocarrera datetime NULL,
+    linkedin nvarchar(255) NULL,
+    twitter nvarchar(255) NULL
 )
 GO
 
@@ -5533,6 +5557,7 @@ CREATE TABLE RECIBOS_COLEGIO2026 (
 GO
 
 CREATE TABLE registro_entradas (
+    renumeroentrada nvarchar(255) NULL,
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     ccodigocsv nvarchar(50) NULL,
     entrada nvarchar(255) NULL,
@@ -5545,13 +5570,13 @@ CREATE TABLE registro_entradas (
     redocumento nvarchar(255) NULL,
     refechaentrada datetime NULL,
     rencontrato int NULL,
-    renumeroentrada nvarchar(255) NULL,
     reorigen nvarchar(255) NULL,
     reruta nvarchar(255) NULL
 )
 GO
 
 CREATE TABLE registro_entradas_agencia (
+    renumeroentrada nvarchar(255) NULL,
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     agencia nvarchar(255) NULL,
     ccodigocsv nvarchar(50) NULL,
@@ -5564,13 +5589,13 @@ CREATE TABLE registro_entradas_agencia (
     redepartamento nvarchar(255) NULL,
     redocumento nvarchar(255) NULL,
     refechaentrada datetime NULL,
-    renumeroentrada nvarchar(255) NULL,
     reorigen nvarchar(255) NULL,
     reruta nvarchar(255) NULL
 )
 GO
 
 CREATE TABLE registro_entradas_fundacion (
+    rnumero nvarchar(255) NULL,
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     ccodigocsv nvarchar(50) NULL,
     entrada nvarchar(255) NULL,
@@ -5582,13 +5607,13 @@ CREATE TABLE registro_entradas_fundacion (
     rdepartamento nvarchar(255) NULL,
     rdocumento nvarchar(255) NULL,
     rfecha datetime NULL,
-    rnumero nvarchar(255) NULL,
     rorigendestinatario nvarchar(255) NULL,
     rruta nvarchar(255) NULL
 )
 GO
 
 CREATE TABLE registro_salidas (
+    rsnumerosalida nvarchar(255) NULL,
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     ccodigocsv nvarchar(50) NULL,
     rsccliente int NULL,
@@ -5600,13 +5625,13 @@ CREATE TABLE registro_salidas (
     rsdocumento nvarchar(255) NULL,
     rsfechasalida datetime NULL,
     rsncontrato int NULL,
-    rsnumerosalida nvarchar(255) NULL,
     rsruta nvarchar(255) NULL,
     salida nvarchar(255) NULL
 )
 GO
 
 CREATE TABLE registro_salidas_agencia (
+    rsnumerosalida nvarchar(255) NULL,
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     agencia nvarchar(255) NULL,
     ccodigocsv nvarchar(50) NULL,
@@ -5618,13 +5643,13 @@ CREATE TABLE registro_salidas_agencia (
     rsdestinatario nvarchar(255) NULL,
     rsdocumento nvarchar(255) NULL,
     rsfechasalida datetime NULL,
-    rsnumerosalida nvarchar(255) NULL,
     rsruta nvarchar(255) NULL,
     salida nvarchar(255) NULL
 )
 GO
 
 CREATE TABLE registro_salidas_fundacion (
+    rnumero nvarchar(255) NULL,
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     ccodigocsv nvarchar(50) NULL,
     fundacion nvarchar(255) NULL,
@@ -5635,7 +5660,6 @@ CREATE TABLE registro_salidas_fundacion (
     rdepartamento nvarchar(255) NULL,
     rdocumento nvarchar(255) NULL,
     rfecha datetime NULL,
-    rnumero nvarchar(255) NULL,
     rorigendestinatario nvarchar(255) NULL,
     rruta nvarchar(255) NULL,
     salida nvarchar(255) NULL
@@ -5767,7 +5791,7 @@ CREATE TABLE transferencias (
     tnumremesa int NULL,
     tpoblacion nvarchar(255) NULL,
     tprovincia nvarchar(255) NULL,
-    tremesado nvarchar(255) NULL
+    tremesado bit NULL DEFAULT 0
 )
 GO
 
@@ -5864,6 +5888,9 @@ GO
 INSERT INTO contratospropietarios (cncontrato, ccodpropietario, porcentaje, cantidad, primerplazo, irpf, cp_colegiado, cp_iva, cp_irpf, cp_cantirpf) VALUES (1, 1, 100, 3000, 0, 0, 1, 21, 0, 0)
 GO
 INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional, destinoprincipal, clasepromotor, nedificios, nviviendas, supertotal, superdestvivienda, superdestgaraje, superdestotrosusos) VALUES (1, 1, 1, 1, 'A', 1, 4, 300, 250, 50, 0)
+GO
+
+INSERT INTO listaincidencias (liincidencia) VALUES ('FALTA LA HOJA DE ENCARGO')
 GO
 
 INSERT INTO tiposobras (idtiposobras, descripcion, clase) VALUES (1, 'Edificación de nueva planta', 'OBRA')
