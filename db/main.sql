@@ -3,6 +3,7 @@
 -- Invoice tables are named by the rows of _adm_facturaciontablas (company, year): every line exists for 2026;
 -- FACTVARIOSCUOTA, FACTVARIOSCUOTAABONOS, FACTMUSAAT, FACTMUSAATABONOS, FACTLIQUIDACION and FACTVISADOSPROPIETARIOS
 -- also for 2015-2025, because the code reads them year by year from 2015 (this college's first year) to the current one.
+-- COAATICC and COAATICR also for 2025: the donations return (model 182) declares the year before the current one.
 
 
 CREATE TABLE _adm_correoelectronico (
@@ -343,6 +344,28 @@ CREATE TABLE aux_busqueda_remesas (
 )
 GO
 
+CREATE TABLE AVISOS2015 (
+    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    numfact int NULL,
+    numcontrato int NULL,
+    codcolegiado int NULL,
+    fvccliente int NULL,
+    codpropietario int NULL,
+    fecha datetime NULL,
+    fvccuentacontable nvarchar(50) NULL,
+    concepto nvarchar(255) NULL,
+    importe decimal(18,2) NULL,
+    iva decimal(18,2) NULL,
+    irpf decimal(18,2) NULL,
+    fvcformapago nvarchar(100) NULL,
+    pagado bit NULL,
+    pagado_tpv bit NULL,
+    incluir347 bit NULL,
+    departamento nvarchar(50) NULL,
+    proyecto nvarchar(255) NULL
+)
+GO
+
 CREATE TABLE avisoscartas (
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     accantidadhonorarios1 decimal(18,2) NULL,
@@ -442,7 +465,7 @@ CREATE TABLE clientes (
 GO
 
 CREATE TABLE COAATIBB2017 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -468,7 +491,6 @@ CREATE TABLE COAATIBB2017 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -476,14 +498,13 @@ CREATE TABLE COAATIBB2017 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE COAATIBB2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -509,7 +530,6 @@ CREATE TABLE COAATIBB2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -517,14 +537,13 @@ CREATE TABLE COAATIBB2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE COAATICC2017 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -550,7 +569,6 @@ CREATE TABLE COAATICC2017 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -558,14 +576,91 @@ CREATE TABLE COAATICC2017 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
+    liq_num int NULL,
+    liq_tabla nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE COAATICC2025 (
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    numfact int NULL,
+    codcolegiado int NULL,
+    concepto nvarchar(255) NULL,
+    importe decimal(18,2) NULL,
+    fecha datetime NULL,
+    remesaelectronica bit NULL,
+    iva decimal(18,2) NULL,
+    pagado bit NULL,
+    numcontrato int NULL,
+    irpf decimal(18,2) NULL,
+    irpf_vi decimal(18,2) NULL,
+    fvcformapago nvarchar(100) NULL,
+    fvccliente int NULL,
+    fvcabono bit NULL,
+    fvccuentacontable nvarchar(50) NULL,
+    fvcnorma nvarchar(50) NULL,
+    fvcrectificada int NULL,
+    fvcsubcuenta nvarchar(50) NULL,
+    fvccontabilizada bit NULL,
+    fvcdirectaconmusaat bit NULL,
+    fvcpcclave int NULL,
+    departamento nvarchar(50) NULL,
+    proyecto nvarchar(255) NULL,
+    incluir347 bit NULL,
+    refcontabilidad nvarchar(255) NULL,
+    numfactcompleto nvarchar(255) NULL,
+    noremesar bit NULL,
+    total decimal(18,2) NULL,
+    codpropietario int NULL,
+    fvpclave int NULL,
+    fvpcontabilizada bit NULL,
+    fvpformapago nvarchar(255) NULL,
+    liq_num int NULL,
+    liq_tabla nvarchar(100) NULL
+)
+GO
+
+CREATE TABLE COAATICR2025 (
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    numfact int NULL,
+    codcolegiado int NULL,
+    concepto nvarchar(255) NULL,
+    importe decimal(18,2) NULL,
+    fecha datetime NULL,
+    remesaelectronica bit NULL,
+    iva decimal(18,2) NULL,
+    pagado bit NULL,
+    numcontrato int NULL,
+    irpf decimal(18,2) NULL,
+    irpf_vi decimal(18,2) NULL,
+    fvcformapago nvarchar(100) NULL,
+    fvccliente int NULL,
+    fvcabono bit NULL,
+    fvccuentacontable nvarchar(50) NULL,
+    fvcnorma nvarchar(50) NULL,
+    fvcrectificada int NULL,
+    fvcsubcuenta nvarchar(50) NULL,
+    fvccontabilizada bit NULL,
+    fvcdirectaconmusaat bit NULL,
+    fvcpcclave int NULL,
+    departamento nvarchar(50) NULL,
+    proyecto nvarchar(255) NULL,
+    incluir347 bit NULL,
+    refcontabilidad nvarchar(255) NULL,
+    numfactcompleto nvarchar(255) NULL,
+    noremesar bit NULL,
+    total decimal(18,2) NULL,
+    codpropietario int NULL,
+    fvpclave int NULL,
+    fvpcontabilizada bit NULL,
+    fvpformapago nvarchar(255) NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE COAATICC2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -591,7 +686,6 @@ CREATE TABLE COAATICC2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -599,14 +693,13 @@ CREATE TABLE COAATICC2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE COAATICR2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -632,7 +725,6 @@ CREATE TABLE COAATICR2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -640,14 +732,13 @@ CREATE TABLE COAATICR2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE COAATISR2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -673,7 +764,6 @@ CREATE TABLE COAATISR2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -681,14 +771,13 @@ CREATE TABLE COAATISR2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE COAATISS2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -714,7 +803,6 @@ CREATE TABLE COAATISS2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -722,7 +810,6 @@ CREATE TABLE COAATISS2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
@@ -893,8 +980,8 @@ CREATE TABLE colegiados (
     sexo nvarchar(10) NULL,
     situacion nvarchar(50) NULL,
     sociedad bit NULL,
-    src1 decimal(18,2) NULL,
-    src2 decimal(18,2) NULL,
+    src1 decimal(18,2) NULL DEFAULT 0,
+    src2 decimal(18,2) NULL DEFAULT 0,
     trabajoadministracion nvarchar(255) NULL,
     vuactividad nvarchar(255) NULL,
     vuadministrador1 nvarchar(255) NULL,
@@ -1047,12 +1134,12 @@ CREATE TABLE contratos (
     cchkincidencias bit NULL,
     cchkordenes bit NULL,
     cchkotros bit NULL,
-    cchkredap bit NULL,
+    cchkredap bit NULL DEFAULT 0,
     cchkurgente bit NULL,
     cchkvo bit NULL,
     ccodigocsv nvarchar(50) NULL,
     ccodigoobra nvarchar(255) NULL,
-    cctp bit NULL,
+    cctp bit NULL DEFAULT 0,
     cestadodigital int NULL,
     cestadoexportacion int NULL,
     cfechaextorno datetime NULL,
@@ -1143,7 +1230,7 @@ CREATE TABLE contratos (
     tramitacionexpurgen nvarchar(255) NULL,
     usuario nvarchar(50) NULL,
     visado decimal(18,2) NULL,
-    visar bit NULL,
+    visar bit NULL DEFAULT 0,
     viviendas int NULL,
     volumen decimal(18,2) NULL
 )
@@ -1159,11 +1246,14 @@ GO
 
 CREATE TABLE contratos_cfo (
     cfoid int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    cfoncontrato int NULL,
     cfodenominacion nvarchar(255) NULL,
     cfofechaparcial datetime NULL,
     cfofechavisado datetime NULL,
-    cfoncontrato int NULL,
-    cfonviviendas int NULL
+    cforcr bit NULL,
+    cfoporcentaje decimal(18,2) NULL,
+    cfonviviendas int NULL,
+    cfootros nvarchar(255) NULL
 )
 GO
 
@@ -2036,7 +2126,7 @@ CREATE TABLE FACTLIQUIDACION2026 (
 GO
 
 CREATE TABLE FACTMUSAAT2015 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2062,7 +2152,6 @@ CREATE TABLE FACTMUSAAT2015 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2070,14 +2159,13 @@ CREATE TABLE FACTMUSAAT2015 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAAT2016 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2103,7 +2191,6 @@ CREATE TABLE FACTMUSAAT2016 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2111,14 +2198,13 @@ CREATE TABLE FACTMUSAAT2016 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAAT2017 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2144,7 +2230,6 @@ CREATE TABLE FACTMUSAAT2017 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2152,14 +2237,13 @@ CREATE TABLE FACTMUSAAT2017 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAAT2018 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2185,7 +2269,6 @@ CREATE TABLE FACTMUSAAT2018 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2193,14 +2276,13 @@ CREATE TABLE FACTMUSAAT2018 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAAT2019 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2226,7 +2308,6 @@ CREATE TABLE FACTMUSAAT2019 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2234,14 +2315,13 @@ CREATE TABLE FACTMUSAAT2019 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAAT2020 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2267,7 +2347,6 @@ CREATE TABLE FACTMUSAAT2020 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2275,14 +2354,13 @@ CREATE TABLE FACTMUSAAT2020 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAAT2021 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2308,7 +2386,6 @@ CREATE TABLE FACTMUSAAT2021 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2316,14 +2393,13 @@ CREATE TABLE FACTMUSAAT2021 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAAT2022 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2349,7 +2425,6 @@ CREATE TABLE FACTMUSAAT2022 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2357,14 +2432,13 @@ CREATE TABLE FACTMUSAAT2022 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAAT2023 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2390,7 +2464,6 @@ CREATE TABLE FACTMUSAAT2023 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2398,14 +2471,13 @@ CREATE TABLE FACTMUSAAT2023 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAAT2024 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2431,7 +2503,6 @@ CREATE TABLE FACTMUSAAT2024 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2439,14 +2510,13 @@ CREATE TABLE FACTMUSAAT2024 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAAT2025 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2472,7 +2542,6 @@ CREATE TABLE FACTMUSAAT2025 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2480,14 +2549,13 @@ CREATE TABLE FACTMUSAAT2025 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAAT2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2513,7 +2581,6 @@ CREATE TABLE FACTMUSAAT2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2521,14 +2588,13 @@ CREATE TABLE FACTMUSAAT2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2015 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2554,7 +2620,6 @@ CREATE TABLE FACTMUSAATABONOS2015 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2562,14 +2627,13 @@ CREATE TABLE FACTMUSAATABONOS2015 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2016 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2595,7 +2659,6 @@ CREATE TABLE FACTMUSAATABONOS2016 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2603,14 +2666,13 @@ CREATE TABLE FACTMUSAATABONOS2016 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2017 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2636,7 +2698,6 @@ CREATE TABLE FACTMUSAATABONOS2017 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2644,14 +2705,13 @@ CREATE TABLE FACTMUSAATABONOS2017 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2018 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2677,7 +2737,6 @@ CREATE TABLE FACTMUSAATABONOS2018 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2685,14 +2744,13 @@ CREATE TABLE FACTMUSAATABONOS2018 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2019 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2718,7 +2776,6 @@ CREATE TABLE FACTMUSAATABONOS2019 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2726,14 +2783,13 @@ CREATE TABLE FACTMUSAATABONOS2019 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2020 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2759,7 +2815,6 @@ CREATE TABLE FACTMUSAATABONOS2020 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2767,14 +2822,13 @@ CREATE TABLE FACTMUSAATABONOS2020 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2021 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2800,7 +2854,6 @@ CREATE TABLE FACTMUSAATABONOS2021 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2808,14 +2861,13 @@ CREATE TABLE FACTMUSAATABONOS2021 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2022 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2841,7 +2893,6 @@ CREATE TABLE FACTMUSAATABONOS2022 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2849,14 +2900,13 @@ CREATE TABLE FACTMUSAATABONOS2022 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2023 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2882,7 +2932,6 @@ CREATE TABLE FACTMUSAATABONOS2023 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2890,14 +2939,13 @@ CREATE TABLE FACTMUSAATABONOS2023 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2024 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2923,7 +2971,6 @@ CREATE TABLE FACTMUSAATABONOS2024 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2931,14 +2978,13 @@ CREATE TABLE FACTMUSAATABONOS2024 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2025 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -2964,7 +3010,6 @@ CREATE TABLE FACTMUSAATABONOS2025 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -2972,14 +3017,13 @@ CREATE TABLE FACTMUSAATABONOS2025 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTMUSAATABONOS2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3005,7 +3049,6 @@ CREATE TABLE FACTMUSAATABONOS2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3013,14 +3056,13 @@ CREATE TABLE FACTMUSAATABONOS2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2015 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3046,7 +3088,6 @@ CREATE TABLE FACTVARIOSCUOTA2015 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3054,14 +3095,13 @@ CREATE TABLE FACTVARIOSCUOTA2015 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2016 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3087,7 +3127,6 @@ CREATE TABLE FACTVARIOSCUOTA2016 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3095,14 +3134,13 @@ CREATE TABLE FACTVARIOSCUOTA2016 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2017 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3128,7 +3166,6 @@ CREATE TABLE FACTVARIOSCUOTA2017 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3136,14 +3173,13 @@ CREATE TABLE FACTVARIOSCUOTA2017 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2018 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3169,7 +3205,6 @@ CREATE TABLE FACTVARIOSCUOTA2018 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3177,14 +3212,13 @@ CREATE TABLE FACTVARIOSCUOTA2018 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2019 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3210,7 +3244,6 @@ CREATE TABLE FACTVARIOSCUOTA2019 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3218,14 +3251,13 @@ CREATE TABLE FACTVARIOSCUOTA2019 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2020 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3251,7 +3283,6 @@ CREATE TABLE FACTVARIOSCUOTA2020 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3259,14 +3290,13 @@ CREATE TABLE FACTVARIOSCUOTA2020 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2021 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3292,7 +3322,6 @@ CREATE TABLE FACTVARIOSCUOTA2021 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3300,14 +3329,13 @@ CREATE TABLE FACTVARIOSCUOTA2021 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2022 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3333,7 +3361,6 @@ CREATE TABLE FACTVARIOSCUOTA2022 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3341,14 +3368,13 @@ CREATE TABLE FACTVARIOSCUOTA2022 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2023 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3374,7 +3400,6 @@ CREATE TABLE FACTVARIOSCUOTA2023 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3382,14 +3407,13 @@ CREATE TABLE FACTVARIOSCUOTA2023 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2024 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3415,7 +3439,6 @@ CREATE TABLE FACTVARIOSCUOTA2024 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3423,14 +3446,13 @@ CREATE TABLE FACTVARIOSCUOTA2024 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2025 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3456,7 +3478,6 @@ CREATE TABLE FACTVARIOSCUOTA2025 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3464,14 +3485,13 @@ CREATE TABLE FACTVARIOSCUOTA2025 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTA2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3497,7 +3517,6 @@ CREATE TABLE FACTVARIOSCUOTA2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3505,14 +3524,13 @@ CREATE TABLE FACTVARIOSCUOTA2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2015 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3538,7 +3556,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2015 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3546,14 +3563,13 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2015 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2016 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3579,7 +3595,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2016 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3587,14 +3602,13 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2016 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2017 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3620,7 +3634,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2017 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3628,14 +3641,13 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2017 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2018 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3661,7 +3673,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2018 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3669,14 +3680,13 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2018 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2019 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3702,7 +3712,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2019 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3710,14 +3719,13 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2019 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2020 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3743,7 +3751,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2020 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3751,14 +3758,13 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2020 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2021 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3784,7 +3790,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2021 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3792,14 +3797,13 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2021 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2022 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3825,7 +3829,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2022 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3833,14 +3836,13 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2022 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2023 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3866,7 +3868,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2023 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3874,14 +3875,13 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2023 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2024 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3907,7 +3907,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2024 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3915,14 +3914,13 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2024 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2025 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3948,7 +3946,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2025 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3956,14 +3953,13 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2025 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FACTVARIOSCUOTAABONOS2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -3989,7 +3985,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -3997,7 +3992,6 @@ CREATE TABLE FACTVARIOSCUOTAABONOS2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
@@ -4030,7 +4024,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2015 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4070,7 +4063,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2016 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4110,7 +4102,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2017 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4150,7 +4141,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2018 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4190,7 +4180,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2019 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4230,7 +4219,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2020 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4270,7 +4258,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2021 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4310,7 +4297,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2022 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4350,7 +4336,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2023 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4390,7 +4375,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2024 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4430,7 +4414,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2025 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4470,7 +4453,6 @@ CREATE TABLE FACTVISADOSPROPIETARIOS2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4499,7 +4481,20 @@ GO
 
 CREATE TABLE form_cursos (
     cod_curso int NOT NULL PRIMARY KEY,
+    [DESCRIPCIÓN] nvarchar(max) NULL,
+    [INDICE PROGRAMA] nvarchar(max) NULL,
+    [FECHA INICIO] datetime NULL,
+    [FECHA LIMITE INSCRIPCIÓN] datetime NULL,
+    [NUMERO DE ALUMNOS] int NULL,
+    [Nº ALUMNOS FINALES] int NULL,
     areatematica nvarchar(255) NULL,
+    asistenciamin nvarchar(255) NULL,
+    colegioorganizador nvarchar(255) NULL,
+    estado nvarchar(50) NULL,
+    fechacreacion datetime NULL,
+    fechafinal datetime NULL,
+    nummaxalumnos int NULL,
+    numminalumnos int NULL,
     calendario nvarchar(255) NULL,
     codcsv nvarchar(50) NULL,
     completo bit NULL,
@@ -4561,7 +4556,7 @@ CREATE TABLE form_ponentes (
 GO
 
 CREATE TABLE FUNDACIOND2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -4587,7 +4582,6 @@ CREATE TABLE FUNDACIOND2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4595,14 +4589,13 @@ CREATE TABLE FUNDACIOND2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE FUNDACIONDR2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -4628,7 +4621,6 @@ CREATE TABLE FUNDACIONDR2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4636,7 +4628,6 @@ CREATE TABLE FUNDACIONDR2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
@@ -4650,7 +4641,21 @@ GO
 
 CREATE TABLE generica (
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
-    fecha1 datetime NULL
+    fecha1 datetime NULL,
+    texto1 nvarchar(255) NULL,
+    texto2 nvarchar(255) NULL,
+    texto3 nvarchar(255) NULL,
+    texto4 nvarchar(255) NULL,
+    texto5 nvarchar(255) NULL,
+    texto6 nvarchar(255) NULL,
+    texto7 nvarchar(255) NULL,
+    texto8 nvarchar(255) NULL,
+    texto9 nvarchar(255) NULL,
+    texto10 nvarchar(255) NULL,
+    numerico1 float NULL,
+    numerico2 float NULL,
+    numerico3 float NULL,
+    numintger1 int NULL
 )
 GO
 
@@ -4878,7 +4883,7 @@ CREATE TABLE musaat_historico_mensual (
 GO
 
 CREATE TABLE MUSAATAS2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -4904,7 +4909,6 @@ CREATE TABLE MUSAATAS2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4912,14 +4916,13 @@ CREATE TABLE MUSAATAS2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE MUSAATASR2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -4945,7 +4948,6 @@ CREATE TABLE MUSAATASR2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4953,14 +4955,13 @@ CREATE TABLE MUSAATASR2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE MUSAATEE2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -4986,7 +4987,6 @@ CREATE TABLE MUSAATEE2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -4994,14 +4994,13 @@ CREATE TABLE MUSAATEE2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE MUSAATER2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -5027,7 +5026,6 @@ CREATE TABLE MUSAATER2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -5035,14 +5033,13 @@ CREATE TABLE MUSAATER2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE MUSAATGG2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -5068,7 +5065,6 @@ CREATE TABLE MUSAATGG2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -5076,14 +5072,13 @@ CREATE TABLE MUSAATGG2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE MUSAATGR2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -5109,7 +5104,6 @@ CREATE TABLE MUSAATGR2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -5117,14 +5111,13 @@ CREATE TABLE MUSAATGR2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE MUSAATPP2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -5150,7 +5143,6 @@ CREATE TABLE MUSAATPP2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -5158,14 +5150,13 @@ CREATE TABLE MUSAATPP2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE MUSAATPR2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -5191,7 +5182,6 @@ CREATE TABLE MUSAATPR2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -5199,14 +5189,13 @@ CREATE TABLE MUSAATPR2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE MUSAATSS2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -5232,7 +5221,6 @@ CREATE TABLE MUSAATSS2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -5240,14 +5228,13 @@ CREATE TABLE MUSAATSS2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE MUSAATZR2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -5273,7 +5260,6 @@ CREATE TABLE MUSAATZR2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -5281,14 +5267,13 @@ CREATE TABLE MUSAATZR2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
 GO
 
 CREATE TABLE MUSAATZZ2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -5314,7 +5299,6 @@ CREATE TABLE MUSAATZZ2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -5322,7 +5306,6 @@ CREATE TABLE MUSAATZZ2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
@@ -5447,7 +5430,7 @@ CREATE TABLE premaatapuntes (
 GO
 
 CREATE TABLE PROFORMA2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -5473,7 +5456,6 @@ CREATE TABLE PROFORMA2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -5481,7 +5463,6 @@ CREATE TABLE PROFORMA2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
@@ -5516,7 +5497,7 @@ CREATE TABLE pueblos (
 GO
 
 CREATE TABLE RECIBOS_COLEGIO2026 (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
     codcolegiado int NULL,
     concepto nvarchar(255) NULL,
@@ -5542,7 +5523,6 @@ CREATE TABLE RECIBOS_COLEGIO2026 (
     proyecto nvarchar(255) NULL,
     incluir347 bit NULL,
     refcontabilidad nvarchar(255) NULL,
-    cconfiscal bit NULL,
     numfactcompleto nvarchar(255) NULL,
     noremesar bit NULL,
     total decimal(18,2) NULL,
@@ -5550,7 +5530,6 @@ CREATE TABLE RECIBOS_COLEGIO2026 (
     fvpclave int NULL,
     fvpcontabilizada bit NULL,
     fvpformapago nvarchar(255) NULL,
-    fvcclave int NULL,
     liq_num int NULL,
     liq_tabla nvarchar(100) NULL
 )
@@ -5709,6 +5688,9 @@ GO
 
 CREATE TABLE sabana_musaat (
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    ccolegiado int NULL,
+    ccolegiadooficial nvarchar(20) NULL,
+    fechacreado datetime NULL,
     fechaplazo datetime NULL,
     nmusaat nvarchar(50) NULL,
     nombre nvarchar(255) NULL,
@@ -5889,6 +5871,13 @@ INSERT INTO contratospropietarios (cncontrato, ccodpropietario, porcentaje, cant
 GO
 INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional, destinoprincipal, clasepromotor, nedificios, nviviendas, supertotal, superdestvivienda, superdestgaraje, superdestotrosusos) VALUES (1, 1, 1, 1, 'A', 1, 4, 300, 250, 50, 0)
 GO
+-- A 2025 work of PRUEBA DOS, approved (visar) with an intervention type of the MUSAAT cessation report (11-17).
+INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechacontrato, fechavisado, visar, clasetrabajo, norma, tipo, emplazamiento, municipio, provincia, codpos, presupuesto, superficie, volumen, pemseguridad, anulado, cestadodigital, cestadoexportacion, intercolegial, delegacion, observaciones) VALUES (2, '2025/0901', '2025/0901', '2025-06-02', '2025-06-10', 1, 'DIRECCION DE OBRA', 'N1', 'VISADO', 'AVENIDA CENTRAL 20', 'ALCALA DE HENARES', 'MADRID', '28801', 120000, 150, 450, 2000, 0, 0, 0, 0, '1', '')
+GO
+INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage, cantidad, total, primerplazo, irpf, iva, src, coberturamusaat) VALUES (2, 2, 100, 1500, 1815, 0, 15, 21, 0, 0)
+GO
+INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional, destinoprincipal, clasepromotor, nedificios, nviviendas, supertotal, superdestvivienda, superdestgaraje, superdestotrosusos) VALUES (2, 2, 12, 1, 'A', 1, 1, 150, 150, 0, 0)
+GO
 
 INSERT INTO listaincidencias (liincidencia) VALUES ('FALTA LA HOJA DE ENCARGO')
 GO
@@ -5992,11 +5981,11 @@ INSERT INTO Normas (norma, descripcion, grupo, tarifa, tarifaregistro, tarifavis
 GO
 INSERT INTO Normas2026 (norma, descripcion, grupo, tarifa, tarifaregistro, tarifavisado) VALUES ('N3', 'Certificados e informes', 'OTROS', 0, 15, 30)
 GO
-INSERT INTO conceptos (codconcepto, concepto, descripcion, precio, importe, iva, cuentacontable, fvccuentacontable, departamento, proyecto, incluir347) VALUES ('C01', 'Cuota colegial trimestral', 'Cuota colegial trimestral', 90, 90, 0, '70500000', '70500000', '01', 'GENERAL', 1)
+INSERT INTO conceptos (codconcepto, concepto, descripcion, precio, importe, iva, cuentacontable, fvccuentacontable, departamento, proyecto, incluir347) VALUES ('1', 'Cuota colegial trimestral', 'Cuota colegial trimestral', 90, 90, 0, '70500000', '70500000', '01', 'GENERAL', 1)
 GO
-INSERT INTO conceptos (codconcepto, concepto, descripcion, precio, importe, iva, cuentacontable, fvccuentacontable, departamento, proyecto, incluir347) VALUES ('C02', 'Certificado colegial', 'Certificado colegial', 15, 15, 21, '70520000', '70520000', '01', 'GENERAL', 1)
+INSERT INTO conceptos (codconcepto, concepto, descripcion, precio, importe, iva, cuentacontable, fvccuentacontable, departamento, proyecto, incluir347) VALUES ('2', 'Certificado colegial', 'Certificado colegial', 15, 15, 21, '70520000', '70520000', '01', 'GENERAL', 1)
 GO
-INSERT INTO conceptos (codconcepto, concepto, descripcion, precio, importe, iva, cuentacontable, fvccuentacontable, departamento, proyecto, incluir347) VALUES ('C03', 'Curso de formación', 'Curso de formación', 120, 120, 21, '70530000', '70530000', '02', 'GENERAL', 1)
+INSERT INTO conceptos (codconcepto, concepto, descripcion, precio, importe, iva, cuentacontable, fvccuentacontable, departamento, proyecto, incluir347) VALUES ('3', 'Curso de formación', 'Curso de formación', 120, 120, 21, '70530000', '70530000', '02', 'GENERAL', 1)
 GO
 INSERT INTO _adm_formaspago (formapago) VALUES ('Cargo Cuenta Bancaria')
 GO
@@ -6291,4 +6280,10 @@ GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Usuario', '')
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Pass', '')
+GO
+-- Incidences of contract 9102 in the old one-row-per-contract table (Administrador > Traspaso Incidencias copies them to CONTRATOSINCIDENCIAS2)
+INSERT INTO contratosincidencias (iclave, ifechaincidencia, iincidencia1, iincidencia2) VALUES (9102, '2026-03-15', 'FALTA LA HOJA DE ENCARGO', 'FALTA EL ESTUDIO DE SEGURIDAD')
+GO
+-- An SMS sent to member 1001 (Administrador > logs > Histórico SMS lists it)
+INSERT INTO historicosms (cod, agente, nombre, movil, mensaje, fecha, estado) VALUES ('1001', 'COLEGIADO', 'PRUEBA UNO, ANA', '600000001', 'Su visado está listo', '2026-10-01', 'ENVIADO')
 GO

@@ -72,36 +72,41 @@ Partial Public Class C_Avisos_Facturas
     End Sub
 
     ''' <summary>
-    ''' Colegiados del contrato; la consulta debe devolver las columnas que se nombran.
+    ''' Colegiados del contrato; la consulta debe devolver las columnas que se nombran. Sin
+    ''' contrato (abierto desde el menú) la rejilla queda vacía.
     ''' </summary>
     Private Sub cargarGridColegiados(query As String) 'para los colegiados 
-        Dim adapter As New SqlClient.SqlDataAdapter
-        Dim dtsColegiados As New DataSet
+        Try
+            Dim adapter As New SqlClient.SqlDataAdapter
+            Dim dtsColegiados As New DataSet
 
-        adapter = New SqlClient.SqlDataAdapter(query, cn)
-        adapter.Fill(dtsColegiados)
-        GridColegiados.DataSource = dtsColegiados.Tables(0)
+            adapter = New SqlClient.SqlDataAdapter(query, cn)
+            adapter.Fill(dtsColegiados)
+            GridColegiados.DataSource = dtsColegiados.Tables(0)
 
-        GridColegiados.Columns("ccolegiado").Visible = False
-        GridColegiados.Columns("CColegiadoOficial").HeaderText = "COD."
-        GridColegiados.Columns("CColegiadoOficial").Width = 100
-        GridColegiados.Columns("Nombre").HeaderText = "NOMBRE"
-        GridColegiados.Columns("Nombre").Width = 220
-        GridColegiados.Columns("Porcentage").HeaderText = "PART."
-        GridColegiados.Columns("Porcentage").Width = 50
-        GridColegiados.Columns("MUSAATPLUS").HeaderText = "MUTUA"
-        GridColegiados.Columns("MUSAATPLUS").Width = 70
-        GridColegiados.Columns("ctipopoliza").HeaderText = "POLIZA"
-        GridColegiados.Columns("ctipopoliza").Width = 70
-        GridColegiados.Columns("ImporteCobertura").HeaderText = "COBERT."
-        GridColegiados.Columns("ImporteCobertura").Width = 70
-        GridColegiados.Columns("SITUACION").HeaderText = "SITUC"
-        GridColegiados.Columns("SITUACION").Width = 50
-        GridColegiados.Columns("CSITUACION").HeaderText = "ESTADO"
-        GridColegiados.Columns("CSITUACION").Width = 60
-        GridColegiados.Columns("BONOVISADO").HeaderText = "BONO.V."
-        GridColegiados.Columns("BONOVISADO").Width = 60
-        GridColegiados.Columns("cc_clave").Visible = False
+            GridColegiados.Columns("ccolegiado").Visible = False
+            GridColegiados.Columns("CColegiadoOficial").HeaderText = "COD."
+            GridColegiados.Columns("CColegiadoOficial").Width = 100
+            GridColegiados.Columns("Nombre").HeaderText = "NOMBRE"
+            GridColegiados.Columns("Nombre").Width = 220
+            GridColegiados.Columns("Porcentage").HeaderText = "PART."
+            GridColegiados.Columns("Porcentage").Width = 50
+            GridColegiados.Columns("MUSAATPLUS").HeaderText = "MUTUA"
+            GridColegiados.Columns("MUSAATPLUS").Width = 70
+            GridColegiados.Columns("ctipopoliza").HeaderText = "POLIZA"
+            GridColegiados.Columns("ctipopoliza").Width = 70
+            GridColegiados.Columns("ImporteCobertura").HeaderText = "COBERT."
+            GridColegiados.Columns("ImporteCobertura").Width = 70
+            GridColegiados.Columns("SITUACION").HeaderText = "SITUC"
+            GridColegiados.Columns("SITUACION").Width = 50
+            GridColegiados.Columns("CSITUACION").HeaderText = "ESTADO"
+            GridColegiados.Columns("CSITUACION").Width = 60
+            GridColegiados.Columns("BONOVISADO").HeaderText = "BONO.V."
+            GridColegiados.Columns("BONOVISADO").Width = 60
+            GridColegiados.Columns("cc_clave").Visible = False
+        Catch ex As Exception
+            AlmacenarERROR("Incidencia-322", ex.Message, "C_Avisos_Facturas - cargarGridColegiados", False)
+        End Try
     End Sub
 
     ''' <summary>

@@ -114,7 +114,8 @@ Public Class TransferenciasSepa
             Dim VLugar As String = G_HistoricosDiscos & "Transferencias\"
             If Not Directory.Exists(VLugar) Then Directory.CreateDirectory(VLugar)
             Dim Fichero As String = VLugar & "Trf_" & ComboBoxEmpresa.Text & "_" & NumRemesa & ".xml"
-            Call funcionesAgentes.F_VolcadoValores(Fichero, Lineas.ToArray(), OpenMode.Output, 0)
+            ' Escrito en la codificación que declara su cabecera, sea cual sea la del sistema.
+            File.WriteAllLines(Fichero, Lineas, New System.Text.UTF8Encoding(False))
 
             ' Las transferencias del fichero quedan remesadas con su número de remesa.
             For Each row As DataRow In L_Datos.Tables("Generica").Rows

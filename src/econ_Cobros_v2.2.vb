@@ -66,7 +66,7 @@ Partial Public Class econ_Cobros_v2
                 End With
             End If
 
-            gridcobros.Columns("Importe").DefaultCellStyle.Format = "###,##0.00"
+            gridcobros.Columns("importe").DefaultCellStyle.Format = "###,##0.00"
 
             gridcobros.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
 

@@ -4,8 +4,6 @@ Imports System.Data.Sql
 Partial Public Class econ_NuevaFactura_v2
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents panelAlicante As System.Windows.Forms.Panel
-    Friend WithEvents txtClausulaAlicante As System.Windows.Forms.TextBox
     Friend WithEvents objasturias3 As System.Windows.Forms.Button
     Friend WithEvents objasturias2 As System.Windows.Forms.Button
     Friend WithEvents objasturias1 As System.Windows.Forms.Label
@@ -222,7 +220,7 @@ Partial Public Class econ_NuevaFactura_v2
 
       ' The panel stays hidden except for the AL prefix. The Clausula tab is removed for every
       ' prefix except AL.
-      panelAlicante.Visible = False
+      panelElmevio.Visible = False
 
       ' The prefix is upper-cased here. The other Load handler compares it to AS exactly as
       ' stored.
@@ -232,7 +230,7 @@ Partial Public Class econ_NuevaFactura_v2
         cmdGuardarFactura.Text = "Guardar"
         TabControl1.TabPages.Remove(Clausula)
       Case "AL"
-        panelAlicante.Visible = True
+        panelElmevio.Visible = True
       Case Else
         TabControl1.TabPages.Remove(Clausula)
 

@@ -204,7 +204,7 @@ Partial Public Class econ_NuevaFactura_v2
                 'hay que preguntar si ya tenía añadida la línea como vencimiento
                 Dim conteo As Integer = Formapago.Items.Count
                 If conteo <= 0 Then
-                    gridvencimientos.Columns.Item("fecha").DefaultCellStyle.Format = "d"
+                    gridvencimientos.Columns.Item("Fecha").DefaultCellStyle.Format = "d"
 
                     gridvencimientos.Visible = True
 

@@ -231,7 +231,7 @@ Partial Public Class econ_NuevaFactura_v2
             rFila("NumFact") = priv_NumFactura
             rFila("FVCCuentaContable") = "0"
             rFila("Fecha") = G_FechaServidor_S
-            rFila("Concepto") = "Nota: " & txtClausulaAlicante.Text
+            rFila("Concepto") = "Nota: " & txtClausulaElmevio.Text
             rFila("Importe") = 0
             rFila("iva") = 0
             rFila("TOTAL") = 0

@@ -454,7 +454,7 @@ Public Class econ_CobroSinFactura_v2
                 ' The combo lists are filled only the first time. Later count changes would
                 ' otherwise append duplicate payment methods and banks.
                 If Formapago.Items.Count <= 0 Then
-                    gridvencimientos.Columns("fecha").DefaultCellStyle.Format = "d"
+                    gridvencimientos.Columns("Fecha").DefaultCellStyle.Format = "d"
                     gridvencimientos.Visible = True
 
                     Formapago.Items.Add("Transferencia")

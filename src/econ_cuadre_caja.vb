@@ -58,7 +58,7 @@ Partial Public Class econ_cuadre_caja
         Me.cmbEmpresa.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbEmpresa.Font = New System.Drawing.Font("Century Gothic", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmbEmpresa.FormattingEnabled = True
-        Me.cmbEmpresa.Items.AddRange(New Object() {"BELLAREX", "AGENCIA", "FUNDACIÓN"})
+        Me.cmbEmpresa.Items.AddRange(New Object() {"COAAT", "AGENCIA", "FUNDACIÓN"})
         Me.cmbEmpresa.Location = New System.Drawing.Point(28, 44)
         Me.cmbEmpresa.Name = "cmbEmpresa"
         Me.cmbEmpresa.Size = New System.Drawing.Size(98, 24)
@@ -217,7 +217,7 @@ Partial Public Class econ_cuadre_caja
     Private Sub econ_Contabilidad_Activate(sender As Object, e As EventArgs) Handles MyBase.Activated
         ' On a DropDownList this text selects the matching item, so it must equal one of the
         ' listed entries.
-        cmbEmpresa.Text = "BELLAREX"
+        cmbEmpresa.Text = "COAAT"
         finicio.Text = G_FechaServidor_S
         ffin.Text = G_FechaServidor_S
 

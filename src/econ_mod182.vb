@@ -47,7 +47,7 @@ Public Class econ_mod182
             Dim contador As Integer = 0
             Dim importe As Double = 0
             Dim sumatotal As Double = 0
-            Dim importe1 As Integer = 0
+            Dim importe1 As Double = 0
             '--- abrimos el documento y la libreria de excel
             Dim oExcel As Object
             Dim oBooks As Object
@@ -233,7 +233,7 @@ Public Class econ_mod182
             Dim contador As Integer = 0
             Dim importe As Double = 0
             Dim sumatotal As Double = 0
-            Dim importe1 As Integer = 0
+            Dim importe1 As Double = 0
             Dim contadorcolegiados As Integer
             Dim contadorclientes As Integer
             Dim numeroregistros As Integer

@@ -178,12 +178,13 @@ Partial Public Class fCONTRATOSInterno
 
         GridPropietarios.Columns("CODPROPIETARIO").Visible = False
 
-        GridPropietarios.Columns("CIF").HeaderText = "CIF"
-        GridPropietarios.Columns("NOMBRE").HeaderText = "NOMBRE"
-        GridPropietarios.Columns("MUNICIPIO").HeaderText = "MUNICIPIO"
-        GridPropietarios.Columns("DIRECCION").HeaderText = "DIRECCIÓN"
-        GridPropietarios.Columns("CP").HeaderText = "CP"
-        GridPropietarios.Columns("PROVINCIA").HeaderText = "PROVINCIA"
+        ' Names as the query spells them: Mono's DataGridView looks columns up case-sensitively.
+        GridPropietarios.Columns("cif").HeaderText = "CIF"
+        GridPropietarios.Columns("nombre").HeaderText = "NOMBRE"
+        GridPropietarios.Columns("municipio").HeaderText = "MUNICIPIO"
+        GridPropietarios.Columns("Direccion").HeaderText = "DIRECCIÓN"
+        GridPropietarios.Columns("cp").HeaderText = "CP"
+        GridPropietarios.Columns("provincia").HeaderText = "PROVINCIA"
         GridPropietarios.Columns("PORCENTAJE").Visible = False
 
     End Sub

@@ -312,8 +312,8 @@ Partial Public Class fPrincipal
         Dim f As New fGeneral_Grid
         f.Text = Titulo
         f.MdiParent = Me
-        f.CargarGrid(vsql)
         f.Show()
+        f.CargarGrid(vsql)
         Return f
     End Function
 #End Region

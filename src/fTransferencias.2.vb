@@ -17,13 +17,13 @@ Partial Public Class fTransferencias
 
 
             'detalle transferneica
-            DataGridView2.Columns.Add("TClave", "TClave")
-            DataGridView2.Columns.Add("tCodigo", "tCodigo")
+            DataGridView2.Columns.Add("Tclave", "TClave")
+            DataGridView2.Columns.Add("Tcodigo", "tCodigo")
             DataGridView2.Columns.Add("tNombre", "tNombre")
             DataGridView2.Columns.Add("TConcepto", "TConcepto")
-            DataGridView2.Columns.Add("TImporte", "TImporte")
+            DataGridView2.Columns.Add("Timporte", "TImporte")
             DataGridView2.Columns.Add("tfecha", "tfecha")
-            DataGridView2.Columns.Add("TEmpresa", "TEmpresa")
+            DataGridView2.Columns.Add("Tempresa", "TEmpresa")
             DataGridView2.Columns.Add("TnumREmesa", "TnumREmesa")
 
             DataGridView2.Columns("Tcodigo").Width = 40
@@ -167,16 +167,15 @@ Partial Public Class fTransferencias
             da.Fill(ds)
             dataGrid.DataSource = ds.Tables(0)
 
-            ' Every column name used here must be in the query's select list. Name lookup ignores
-            ' case, so Tcodigo finds tCodigo.
-            dataGrid.Columns("Tcodigo").Width = 65
-            dataGrid.Columns("Timporte").DefaultCellStyle.Format = "#,##0.00"
-            dataGrid.Columns("Timporte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            ' Every column name used here must be in the query's select list, spelt as there.
+            dataGrid.Columns("tCodigo").Width = 65
+            dataGrid.Columns("TImporte").DefaultCellStyle.Format = "#,##0.00"
+            dataGrid.Columns("TImporte").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             dataGrid.Columns("tfecha").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-            dataGrid.Columns("Tempresa").Width = 65
-            dataGrid.Columns("Timporte").Width = 70
+            dataGrid.Columns("tempresa").Width = 65
+            dataGrid.Columns("TImporte").Width = 70
             dataGrid.Columns("TnumREmesa").Width = 50
-            dataGrid.Columns("Tclave").Visible = False
+            dataGrid.Columns("TClave").Visible = False
 
         Catch ex As Exception
             AlmacenarERROR("Incidencia-soporte", ex.Message, "fTransferencias - LlenarGrid", False)

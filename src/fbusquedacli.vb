@@ -96,12 +96,12 @@ Public Class fbusquedacli
                         G_Temp_codCliente = codCliente
                         If form_econ_NuevaFactura_v2 IsNot Nothing Then form_econ_NuevaFactura_v2.Cargar_Colegiado_cliente()
                         QuienMeLlamo = ""
-                        Me.Dispose()
+                        Me.Close()
                     Case "econ_CobroSinFactura", "C_Avisos_Facturas"
                         ' El formulario que llamó recoge el cliente al activarse.
                         G_Temp_codCliente = codCliente
                         QuienMeLlamo = ""
-                        Me.Dispose()
+                        Me.Close()
                     Case "fnuevaTransferencia"
                         FNuevaTransferencia.AgregarCliente(codCliente)
                         Me.Close()

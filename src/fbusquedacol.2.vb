@@ -95,11 +95,11 @@ Partial Public Class fbusquedacol
                         G_Temp_codColegiado = datagrid_busqueda.Rows(e.RowIndex).Cells(0).Value
                         form_econ_NuevaFactura_v2.Cargar_Colegiado_cliente()
                         QuienMeLlamo = ""
-                        Me.Dispose()
+                        Me.Close()
                     Case "econ_CobroSinFactura"
                         G_Temp_codColegiado = datagrid_busqueda.Rows(e.RowIndex).Cells(0).Value
                         QuienMeLlamo = ""
-                        Me.Dispose()
+                        Me.Close()
                     Case "fcontratos"
                         FormContratos.AgregarColegiado(datagrid_busqueda.Rows(e.RowIndex).Cells(0).Value)
                         Me.Close()

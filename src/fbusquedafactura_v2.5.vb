@@ -38,7 +38,7 @@ Partial Public Class fbusquedafactura_v2
                 "SELECT '" & sTabla_Mostrar & "' as " & _
                 "   TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                 " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-                "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+                "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                 " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
                 sTabla_Real = "COAATICR" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
@@ -46,7 +46,7 @@ Partial Public Class fbusquedafactura_v2
                 "SELECT '" & sTabla_Mostrar & "' as " & _
                 "  TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                 " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-                "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+                "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                 " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
                 sTabla_Real = "COAATISS" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
@@ -54,7 +54,7 @@ Partial Public Class fbusquedafactura_v2
                "SELECT '" & sTabla_Mostrar & "' as " & _
                "  TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-               "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+               "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
                 sTabla_Real = "COAATISR" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
@@ -62,7 +62,7 @@ Partial Public Class fbusquedafactura_v2
                "SELECT '" & sTabla_Mostrar & "' as " & _
                "  TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-               "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+               "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
                 sTabla_Real = "FACTMUSAAT" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
@@ -70,7 +70,7 @@ Partial Public Class fbusquedafactura_v2
                "SELECT '" & sTabla_Mostrar & "' as " & _
                "        TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-               "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+               "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
                 sTabla_Real = "FACTMUSAATABONOS" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
@@ -78,7 +78,7 @@ Partial Public Class fbusquedafactura_v2
                "SELECT '" & sTabla_Mostrar & "' as " & _
                "        TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-               "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+               "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
                 sTabla_Real = "FACTVARIOSCUOTA" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
@@ -86,7 +86,7 @@ Partial Public Class fbusquedafactura_v2
                "SELECT '" & sTabla_Mostrar & "' as " & _
                "          TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-               "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+               "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
                 sTabla_Real = "FACTVARIOSCUOTAABONOS" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
@@ -94,7 +94,7 @@ Partial Public Class fbusquedafactura_v2
               "SELECT '" & sTabla_Mostrar & "' as " & _
               "          TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
               " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-              "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+              "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
                 sTabla_Real = "MUSAATGG" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
@@ -102,7 +102,7 @@ Partial Public Class fbusquedafactura_v2
                "SELECT '" & sTabla_Mostrar & "' as " & _
                " TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-               "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+               "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
                 sTabla_Real = "MUSAATGR" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
@@ -110,7 +110,7 @@ Partial Public Class fbusquedafactura_v2
                "SELECT '" & sTabla_Mostrar & "' as " & _
                "TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-               "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+               "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
                 sTabla_Real = "MUSAATPP" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
@@ -118,7 +118,7 @@ Partial Public Class fbusquedafactura_v2
                "SELECT '" & sTabla_Mostrar & "' as " & _
                "  TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-               "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+               "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
                 sTabla_Real = "MUSAATPR" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
@@ -126,7 +126,7 @@ Partial Public Class fbusquedafactura_v2
                "SELECT '" & sTabla_Mostrar & "' as " & _
                " TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
-               "FVCcontabilizada        , CodExpediente 	 ,codVisado   " & _
+               "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & "   "
 
                 Dim sOrderBy As String = " ORDER BY TABLA, NumFact desc "
@@ -181,10 +181,10 @@ Partial Public Class fbusquedafactura_v2
                     LlenarGrid()
                 Case Else
                     Iniciosql = "SELECT '" & cbo_busqueda0.Text & "' AS TABLA, NumFact, 'Colegiado' as tipo 	  ,CCOLEGIADOOFICIAL               AS CODIGO,nombre       ,[Concepto]," & _
-                                "    [Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL       ,[Fecha]            ,FVCFormaPago,[FVCcontabilizada]         , CodExpediente 	 ,codVisado  " & _
+                                "    [Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL       ,[Fecha]            ,FVCFormaPago,[FVCcontabilizada]         , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                                 "FROM	COLEGIADOS, " & tablareal & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " " & _
                                 "UNION SELECT '" & cbo_busqueda0.Text & "' AS TABLA, NumFact, 'Cliente'   as tipo	  ,CAST (CCliente AS NVARCHAR(15)) AS CODIGO, nombre       ,[Concepto]," & _
-                                "   [Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL       ,[Fecha]            ,FVCFormaPago,[FVCcontabilizada]         , CodExpediente 	 ,codVisado  " & _
+                                "   [Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL       ,[Fecha]            ,FVCFormaPago,[FVCcontabilizada]         , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                                 "FROM	CLIENTES, " & tablareal & " as f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE    FVCCliente=CCliente  and FVCCliente<>0 " & _
                                 strSelect & " ORDER BY NUMFACT desc, " & OrderBYImportes
                     LLenarDataSet(Iniciosql, False)

@@ -451,13 +451,14 @@ Partial Public Class fCONTRATOS
         adaptador.Fill(s)
         GridPropietarios.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
         GridPropietarios.DataSource = s.Tables(0)
+        ' Names as the query spells them: Mono's DataGridView looks columns up case-sensitively.
         GridPropietarios.Columns("CODPROPIETARIO").Visible = False
-        GridPropietarios.Columns("CIF").HeaderText = "CIF"
-        GridPropietarios.Columns("NOMBRE").HeaderText = "NOMBRE"
-        GridPropietarios.Columns("MUNICIPIO").HeaderText = "MUNICIPIO"
-        GridPropietarios.Columns("DIRECCION").HeaderText = "DIRECCIÓN"
-        GridPropietarios.Columns("CP").HeaderText = "CP"
-        GridPropietarios.Columns("PROVINCIA").HeaderText = "PROVINCIA"
+        GridPropietarios.Columns("cif").HeaderText = "CIF"
+        GridPropietarios.Columns("nombre").HeaderText = "NOMBRE"
+        GridPropietarios.Columns("municipio").HeaderText = "MUNICIPIO"
+        GridPropietarios.Columns("Direccion").HeaderText = "DIRECCIÓN"
+        GridPropietarios.Columns("cp").HeaderText = "CP"
+        GridPropietarios.Columns("provincia").HeaderText = "PROVINCIA"
         GridPropietarios.Columns("PORCENTAJE").Visible = False
     End Sub
     Private Sub cargarGridColegiados(ByVal query As String)
@@ -494,9 +495,9 @@ Partial Public Class fCONTRATOS
 
             GridColegiados.Columns("conmusat").HeaderText = "SRC"
             GridColegiados.Columns("conmusat").Width = 30
-            ' Grid column lookup by name ignores case, so "MUSAATPLUS" finds musaatplus.
-            GridColegiados.Columns("MUSAATPLUS").HeaderText = "MUTUA"
-            GridColegiados.Columns("MUSAATPLUS").Width = 70
+            ' Names as the query spells them: Mono's DataGridView looks columns up case-sensitively.
+            GridColegiados.Columns("musaatplus").HeaderText = "MUTUA"
+            GridColegiados.Columns("musaatplus").Width = 70
 
             GridColegiados.Columns("ctipopoliza").HeaderText = "POLIZA"
             GridColegiados.Columns("ctipopoliza").Width = 70
@@ -508,12 +509,12 @@ Partial Public Class fCONTRATOS
             GridColegiados.Columns("SITUACION").HeaderText = "ESTADO"
             GridColegiados.Columns("SITUACION").Width = 50
             GridColegiados.Columns("SITUACION").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-            GridColegiados.Columns("CSITUACION").HeaderText = "SITUACION"
-            GridColegiados.Columns("CSITUACION").Width = 70
-            GridColegiados.Columns("CSITUACION").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+            GridColegiados.Columns("cSITUACION").HeaderText = "SITUACION"
+            GridColegiados.Columns("cSITUACION").Width = 70
+            GridColegiados.Columns("cSITUACION").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
-            GridColegiados.Columns("BONOVISADO").HeaderText = "BONO.V."
-            GridColegiados.Columns("BONOVISADO").Width = 60
+            GridColegiados.Columns("BonoVisado").HeaderText = "BONO.V."
+            GridColegiados.Columns("BonoVisado").Width = 60
             GridColegiados.Columns("cc_clave").Visible = False
 
             GridColegiados.Columns("Inhab_Activo").HeaderText = "INHABI."
@@ -523,7 +524,7 @@ Partial Public Class fCONTRATOS
             ' Cáceres and Tenerife hide the bono column.
             Select Case UCase(G_ProvinciaColegio)
                 Case "CACERES", "TENERIFE"
-                    GridColegiados.Columns("BONOVISADO").Visible = False
+                    GridColegiados.Columns("BonoVisado").Visible = False
 
 
             End Select

@@ -2197,6 +2197,7 @@ SALIR:
                 pdfReading.Close()
             Next
             doc.Close()
+            stream.Close() ' the PDF package leaves it open
 
             Process.Start(FicheroResultado)
 

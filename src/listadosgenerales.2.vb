@@ -130,7 +130,8 @@ Partial Module listadosgenerales
             doc = New Document(PageSize.LETTER, 36 * 2, 36 * 2, 36 * 2, 36 * 2)
 
             ' Any existing file at p_fa is overwritten.
-            pdfWrt = PdfWriter.GetInstance(doc, New FileStream(p_fa, FileMode.Create, FileAccess.Write, FileShare.None))
+            Dim fsPdf As New FileStream(p_fa, FileMode.Create, FileAccess.Write, FileShare.None)
+            pdfWrt = PdfWriter.GetInstance(doc, fsPdf)
             doc.Open()
 
             Dim Fondo As iTextSharp.text.Image
@@ -801,6 +802,8 @@ Partial Module listadosgenerales
             doc.Close()
 
             pdfWrt.Close()
+            ' The PDF package's writer leaves the file stream open; it is closed here.
+            fsPdf.Close()
             pdfWrt = Nothing
             doc = Nothing
             pdfCB = Nothing

@@ -21,7 +21,9 @@ server=$!
 trap 'kill $server 2>/dev/null' EXIT
 for i in $(seq 1 100); do grep -q listening "$data/server.log" && break; sleep 0.2; done
 export MONO_IOMAP=all
-xvfb-run -a mono "$(dotnet nuget locals global-packages -l | sed "s/^global-packages: //")"xunit.runner.console/2.9.3/tools/net48/xunit.console.exe \
+# The console runs from the tests' output folder (the build copies it there): the program joins its
+# folders (reports\, datos\) to Application.StartupPath, the folder of the running .exe.
+xvfb-run -a mono tests/bin/Debug/net48/xunit.console.exe \
   tests/bin/Debug/net48/syveZo.Tests.dll -noshadow -parallel none | tee "$data/tests.log"
 line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$data/tests.log" | tail -1)
 total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); errs=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')

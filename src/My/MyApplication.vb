@@ -91,7 +91,8 @@ Namespace My
             G_PathReportsNET = Ruta("PathReportsNET")
             G_PathReportsNET_temporales = Ruta("PathReportsNET_temporales")
             G_HistoricosDiscos = Ruta("HistoricosDiscos")
-            G_FotosColegiados = Ruta("FotosColegiados")
+            ' Las fotos las abre Image.FromFile (GDI+ nativo), que no traduce las "\" de la ruta fuera de Windows.
+            G_FotosColegiados = Ruta("FotosColegiados").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
             G_Carpeta_EMAIL_Masivo = Ruta("Carpeta_EMAIL_Masivo")
             G_CarpetaFacturacionMasiva = Ruta("CarpetaFacturacionMasiva")
             G_PathContabilidad_ruta = Ruta("PathContabilidad_ruta")

@@ -125,7 +125,7 @@ Public Module Db
         Exec(c, "CREATE TEMP VIEW tsql_columns AS SELECT 'db' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, m.name COLLATE CI AS TABLE_NAME, " &
                 "p.name COLLATE CI AS COLUMN_NAME, p.cid + 1 AS ORDINAL_POSITION, p.dflt_value AS COLUMN_DEFAULT, " &
                 "CASE WHEN p.""notnull"" THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, " &
-                "lower(replace(CASE WHEN instr(p.type, '(') > 0 THEN substr(p.type, 1, instr(p.type, '(') - 1) ELSE p.type END, '_max', '')) AS DATA_TYPE, " &
+                "lower(replace(replace(CASE WHEN instr(p.type, '(') > 0 THEN substr(p.type, 1, instr(p.type, '(') - 1) ELSE p.type END, '_max', ''), '_real', '')) AS DATA_TYPE, " &
                 "CASE WHEN lower(p.type) GLOB '*char_max*' THEN -1 WHEN lower(p.type) GLOB '*char*(*' THEN CAST(substr(p.type, instr(p.type, '(') + 1) AS INTEGER) END AS CHARACTER_MAXIMUM_LENGTH " &
                 "FROM main.sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type IN ('table','view') AND m.name <> 'sqlite_sequence'")
         Return c

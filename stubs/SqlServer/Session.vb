@@ -347,6 +347,7 @@ Public Class Session
                             c.Identity = d.Pk AndAlso d.Type = "INTEGER"
                         End If
                     End If
+                    If c.BaseCol IsNot Nothing AndAlso String.Equals(c.Name, c.BaseCol, StringComparison.OrdinalIgnoreCase) Then c.Name = SpeltAsSelected(tr, c.Name)
                     If c.BaseTable Is Nothing AndAlso Not Regex.IsMatch(c.Name, "^[\p{L}_#][\p{L}\p{N}_#@$]*$") AndAlso
                        Not tr.Exists(Function(t) t.Kind = "Q"c AndAlso t.Text = c.Name) Then c.Name = "" ' SQL Server leaves an expression without alias unnamed
                     cols.Add(c)
@@ -373,6 +374,21 @@ Public Class Session
                 Return -1
             End Using
         End Using
+    End Function
+
+    ''' <summary>
+    ''' SQL Server names a column selected without alias as the select list spells it (SELECT TClave
+    ''' gives "TClave"); SQLite gives the declared name. The spelling of the first SELECT's list, if there.
+    ''' </summary>
+    Private Function SpeltAsSelected(tr As List(Of Tok), name As String) As String
+        Dim s = tr.FindIndex(Function(t) t.IsW("SELECT"))
+        If s < 0 Then Return name
+        For k = s + 1 To tr.Count - 1
+            If tr(k).IsW("FROM") Then Exit For
+            If tr(k).Name IsNot Nothing AndAlso String.Equals(tr(k).Text, name, StringComparison.OrdinalIgnoreCase) AndAlso
+               Not tr(k - 1).IsW("AS") AndAlso (k + 1 = tr.Count OrElse tr(k + 1).IsO(",") OrElse tr(k + 1).IsW("FROM")) Then Return tr(k).Text
+        Next
+        Return name
     End Function
 
     ''' <summary>The declared type of a column in the tables named after FROM or JOIN in a statement.</summary>

@@ -205,6 +205,9 @@ Public Module Translator
     End Function
 
     ' ---------- translation ----------
+    ''' <summary>The declared type of a column of the statement's tables (set by the session before Translate).</summary>
+    <ThreadStatic> Public ColumnType As Func(Of String, String)
+
     ''' <summary>Turns one T-SQL statement into SQLite's dialect (in place) and returns it.</summary>
     Public Function Translate(st As List(Of Tok)) As List(Of Tok)
         If st.Count = 0 Then Return st
@@ -288,7 +291,18 @@ Public Module Translator
     Private Sub FunctionCall(l As List(Of Tok), i As Integer)
         Dim args = l(i + 1).Kids
         Select Case l(i).Text.ToUpperInvariant()
-            Case "ISNULL" : l(i) = New Tok("W"c, "IFNULL")
+            Case "ISNULL"
+                l(i) = New Tok("W"c, "IFNULL")
+                ' ISNULL(column, '') has the column's type: SQL Server turns '' into 0 or 1900-01-01.
+                If ColumnType IsNot Nothing AndAlso (args.Count = 3 OrElse (args.Count = 5 AndAlso args(1).IsO("."))) AndAlso
+                   args(args.Count - 2).IsO(",") AndAlso args(args.Count - 1).Kind = "S"c AndAlso args(args.Count - 1).Text = "" AndAlso args(args.Count - 3).Name IsNot Nothing Then
+                    Dim typ = ColType.FromDecl(ColumnType(args(args.Count - 3).Name))
+                    If typ IsNot Nothing AndAlso typ.Tds = &H6F Then
+                        args(args.Count - 1) = New Tok("S"c, "1900-01-01 00:00:00")
+                    ElseIf typ IsNot Nothing AndAlso typ.Tds <> &HE7 AndAlso typ.Tds <> &HA5 Then
+                        args(args.Count - 1) = New Tok("N"c, "0")
+                    End If
+                End If
             Case "LEFT", "RIGHT", "LEN", "STR", "CONVERT"
                 If l(i).Text.ToUpperInvariant() = "CONVERT" AndAlso args.Count > 0 Then
                     Dim c = args.FindIndex(Function(x) x.IsO(","))
@@ -422,6 +436,8 @@ Public Module Translator
                 Dim typArgs As Tok = Nothing
                 If j < d.Count AndAlso d(j).Kind = "G"c Then typArgs = d(j) : j += 1
                 If typArgs IsNot Nothing AndAlso typArgs.Kids.Count = 1 AndAlso typArgs.Kids(0).IsW("max") Then typ &= "_max" : typArgs = Nothing
+                ' decimal and money get REAL affinity (a name holding "real"), so that 15.00 * 21 / 100 is 3.15 as in T-SQL, not 3.
+                If {"decimal", "numeric", "money", "smallmoney"}.Contains(typ.ToLowerInvariant()) Then typ &= "_real"
                 If identity Then
                     o.Add(New Tok("W"c, "INTEGER PRIMARY KEY AUTOINCREMENT"))
                 Else

@@ -163,6 +163,7 @@ Public Class ColType
         Dim m = Regex.Match(d, "^([a-z0-9_]+)(?:\((max|\d+)(?:,(\d+))?\))?")
         Dim name = m.Groups(1).Value, arg = m.Groups(2).Value
         If name.EndsWith("_max") Then name = name.Substring(0, name.Length - 4) : arg = "max"
+        If name.EndsWith("_real") Then name = name.Substring(0, name.Length - 5)
         Select Case name
             Case "int", "integer", "smallint", "tinyint", "bigint"
                 Return New ColType(&H26, If(name = "bigint", 8, 4))

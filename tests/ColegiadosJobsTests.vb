@@ -1,0 +1,369 @@
+''' <summary>Members (colegiados): the jobs reached from a member's record and from the search screen's menus (J05–J15, J17–J21).</summary>
+<Collection("Programa")>
+Public Class ColegiadosJobsTests
+    Private ReadOnly p As Programa
+
+    Public Sub New(programa As Programa)
+        p = programa
+    End Sub
+
+    ' fondo "colegiados" opens (or brings back) the search window.
+    Private Function Busqueda() As Global.syveZo.fbusquedacol
+        Return p.Ui(Function()
+                        p.Principal.MdiChildren.OfType(Of Global.syveZo.fprincipal_fondo)().First().cmdColegiados.PerformClick()
+                        Dim b = Global.syveZo.variables.Public_form_fBusquedasColegiados
+                        b.txtAnadir.Text = "" : b.txt_busqueda0.Text = "" : b.txt_busqueda1.Text = "" : b.txt_busqueda2.Text = ""
+                        Return b
+                    End Function)
+    End Function
+
+    ' Searches a member by name and opens the record with a double-click on the grid.
+    Private Function Ficha(nombre As String) As Global.syveZo.fcolegiados
+        Dim b = Busqueda()
+        p.Ui(Sub()
+                 b.BuscarSoloColegiados.Checked = False
+                 b.cbo_busqueda0.Text = "Nombre"
+                 b.txt_busqueda0.Text = nombre
+                 b.Button1.PerformClick()
+             End Sub)
+        Return p.Abiertos(Of Global.syveZo.fcolegiados)(Sub() Programa.DobleClic(b.datagrid_busqueda, 0)).Single()
+    End Function
+
+    Private Shared Function Filas(ruta As String) As List(Of String())
+        Using libro As New ClosedXML.Excel.XLWorkbook(ruta)
+            Return libro.Worksheets.First().RangeUsed().RowsUsed().Select(Function(r) r.Cells(1, r.LastCellUsed().Address.ColumnNumber).Select(Function(c) c.GetString()).ToArray()).ToList()
+        End Using
+    End Function
+
+    ' A click on a control that has no PerformClick (picture, label), raised the way the control raises it.
+    Private Shared Sub Clic(c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function TextoWord(ruta As String) As String
+        Using doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(ruta, False)
+            Return doc.MainDocumentPart.Document.Body.InnerText
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub J05_Certificado_de_expedientes_en_Excel()
+        Dim f = Ficha("PRUEBA UNO")
+        Dim carpeta = Global.Microsoft.Office.Interop.Excel.Application.CarpetaSalida
+        Dim antes = p.Ficheros(carpeta, "*")
+        p.Responder(Sub(v)
+                        Dim c = DirectCast(v, Global.syveZo.Certificados_Contratos)
+                        c.cmbcEstadoDigital.Text = "TODOS"
+                        c.Button3.PerformClick()
+                        c.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Ui(Sub() f.CertificadoDeExpedientesToolStripMenuItem.PerformClick())
+        Dim hoja = Filas(p.Nuevo(carpeta, "*.xlsx", antes))
+        Assert.Contains(hoja, Function(r) r.Length > 0 AndAlso r(0).Contains("1001 - PRUEBA UNO, ANA"))
+        Dim obra = hoja.Single(Function(r) r.Length > 4 AndAlso r(3) = "2026/0001")
+        Assert.Equal("2026/0001", obra(5))
+        Assert.Contains("PROMOTORA DE PRUEBA SA", obra(9))
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J06_Informe_MUSAAT_para_el_seguro_de_cese()
+        Dim f = Ficha("PRUEBA DOS")
+        Dim carpeta = Global.Microsoft.Office.Interop.Excel.Application.CarpetaSalida
+        Dim antes = p.Ficheros(carpeta, "*")
+        p.Ui(Sub() f.MochilaToolStripMenuItem.PerformClick())
+        Dim hoja = Filas(p.Nuevo(carpeta, "*.xlsx", antes))
+        Assert.Equal({"ID", "Num_Aseg", "Dni_Aseg", "Gestor", "Visado"}, hoja(0).Take(5).ToArray())
+        Assert.Equal(2, hoja.Count)
+        Assert.Equal("00000002W", hoja(1)(2))
+        Assert.Equal("2025/0901", hoja(1)(4))
+        Assert.Equal("12", hoja(1)(6))
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J07_Carta_con_marcadores_personalizables()
+        Dim f = Ficha("PRUEBA UNO")
+        ' The letter is the template's copy among the temporary files, filled and saved there.
+        Dim carpeta = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim antes = p.Ficheros(carpeta, "*")
+        p.Responder(Sub(v)
+                        Dim m = DirectCast(v, Global.syveZo.Marcadores)
+                        m.txtArchivo.Text = "carta.docx"
+                        m.txtdescripcion.Text = "Carta de prueba J07"
+                        m.cmdNotasHistorico.PerformClick()
+                        Dim fila = m.GridMarcadores.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("descripcion").Value) = "Carta de prueba J07").Index
+                        Programa.DobleClic(m.GridMarcadores, fila)
+                        m.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Ui(Sub() f.MarcadoresPersonalizablesToolStripMenuItem.PerformClick())
+        Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM Aux_Busqueda_Colegiados_Marcadores WHERE descripcion=@p0", "Carta de prueba J07")))
+        Dim texto = TextoWord(p.Nuevo(carpeta, "*.docx", antes))
+        Assert.Contains("PRUEBA UNO, ANA", texto)
+        Assert.Contains("00000001R", texto)
+        Assert.Contains("CALLE MAYOR 1", texto)
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J08_Registrar_un_periodo_de_incompatibilidad()
+        Dim f = Ficha("PRUEBA DOS")
+        Dim mensaje As String = Nothing
+        p.Responder(DialogResult.OK)
+        p.Responder(Sub(v)
+                        Dim d = DirectCast(v, Global.syveZo.Inhab_Incom)
+                        d.txtInc_fecha_inicio.Text = "01/03/2026"
+                        d.txtInc_fecha_fin.Text = "31/12/2026"
+                        d.txtInc_organismo.Text = "AYUNTAMIENTO DE PRUEBA"
+                        d.btn_guardar.PerformClick()
+                        mensaje = d.lblMensajes.Text
+                        d.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Ui(Sub()
+                 f.Incom_Activo.Checked = True
+                 Clic(f.cmd_Incom_Activo)
+             End Sub)
+        Assert.Equal("Guardado", mensaje)
+        Dim fila = p.Tabla("SELECT incom_activo, incom_f_inicio, incom_f_fin, incom_organismo FROM colegiados WHERE ccolegiado=2").Rows(0)
+        Assert.True(CBool(fila("incom_activo")))
+        Assert.Equal(New Date(2026, 3, 1), CDate(fila("incom_f_inicio")))
+        Assert.Equal(New Date(2026, 12, 31), CDate(fila("incom_f_fin")))
+        Assert.Equal("AYUNTAMIENTO DE PRUEBA", CStr(fila("incom_organismo")))
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J09_Ver_la_firma_del_colegiado()
+        ' The signature is a scan the college drops into the photo folder (S + member number).
+        Dim firma = Global.syveZo.variables.G_FotosColegiados & "S1002.jpg"
+        IO.File.Copy(Global.syveZo.variables.G_FotosColegiados & "0000.jpg", firma, True)
+        Dim f = Ficha("PRUEBA DOS")
+        Dim ventana = p.Ui(Function()
+                               Assert.NotNull(f.PicFotoFirma.Image)
+                               Clic(f.PicFotoFirma)
+                               Return Application.OpenForms.OfType(Of Global.syveZo.Fotos)().Single()
+                           End Function)
+        p.Ui(Sub()
+                 Assert.Equal("FotoFirma", ventana.Text)
+                 Assert.NotNull(ventana.PictureBox1.Image)
+                 ventana.Close()
+                 f.Close()
+             End Sub)
+    End Sub
+    <Fact>
+    Public Sub J10_Historico_de_altas_y_bajas_y_notas_del_colegiado()
+        Dim f = Ficha("PRUEBA TRES")
+        Dim mensaje As String = Nothing
+        p.Responder(Sub(v)
+                        Dim h = DirectCast(v, Global.syveZo.Colg_Historico)
+                        h.fecha.Text = "01/04/2026"
+                        h.cmb2.Text = "Jubilado"
+                        h.txtObservaciones.Text = "CAMBIO DE SITUACION J10"
+                        h.btn_guardar.PerformClick()
+                        mensaje = h.lblMensajes.Text
+                        h.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Ui(Sub() f.cmdColegiados_movColegiados.PerformClick())
+        Assert.Equal("Se guardó correctamente", mensaje)
+        Assert.Equal("Jubilado", CStr(p.Valor("SELECT csituacion FROM colegiados WHERE ccolegiado=3")))
+        Dim mov = p.Tabla("SELECT situacion, fechacambio FROM colegiado_movcolegiado WHERE ccolegiado=3 AND observaciones=@p0", "CAMBIO DE SITUACION J10").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("Jubilado", CStr(mov("situacion")))
+        Assert.Equal(New Date(2026, 4, 1), CDate(mov("fechacambio")))
+
+        ' Notes: the other "Histórico" button lists them and adds one.
+        Dim total As String = Nothing
+        p.Responder(Sub(v)
+                        Dim o = DirectCast(v, Global.syveZo.Colg_Observaciones)
+                        o.txtNota.Text = "Nota de prueba J10"
+                        o.cmdAgregar.PerformClick()
+                        total = o.lblResultados.Text
+                        o.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Ui(Sub() f.cmdNotasHistorico.PerformClick())
+        Assert.Equal("Total: 1", total)
+        Assert.Equal("Nota de prueba J10", CStr(p.Valor("SELECT nota FROM colegiados_notas WHERE ccolegiado=3")))
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J11_Ventanilla_Unica_importa_los_datos_de_la_ficha_y_los_guarda()
+        Dim f = Ficha("PRUEBA UNO")
+        Dim mensaje As String = Nothing
+        p.Responder(Sub(v)
+                        Dim vu = DirectCast(v, Global.syveZo.Colg_VentanillaUnica)
+                        vu.cmdImportar.PerformClick()
+                        vu.OvuArquitectoTecnico.Checked = True
+                        vu.cmdGuardar.PerformClick()
+                        mensaje = vu.label.Text
+                        vu.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub() f.cmdVentanillaUnica.PerformClick())
+        Assert.Equal("Guardado Correctamente", mensaje)
+        Dim fila = p.Tabla("SELECT vunombre, vuapellidos, vudomicilio, vucp, vuarquitectotecnico FROM colegiados WHERE ccolegiado=1").Rows(0)
+        Assert.Equal("ANA", CStr(fila("vunombre")))
+        Assert.Equal("PRUEBA UNO", CStr(fila("vuapellidos")))
+        Assert.Equal("CALLE MAYOR 1", CStr(fila("vudomicilio")))
+        Assert.Equal("28001", CStr(fila("vucp")))
+        Assert.True(CBool(fila("vuarquitectotecnico")))
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    ' The extranet database, read on a connection of the test's own.
+    Private Function Extranet(sql As String, ParamArray valores() As Object) As DataTable
+        Using conexion As New SqlClient.SqlConnection(Global.syveZo.variables.netccsyveZo.Replace("Initial Catalog=main", "Initial Catalog=extranet"))
+            conexion.Open()
+            Dim cmd As New SqlClient.SqlCommand(sql, conexion)
+            For i = 0 To valores.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, valores(i))
+            Next
+            Dim t As New DataTable
+            t.Load(cmd.ExecuteReader())
+            Return t
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub J12_Crear_el_usuario_de_extranet_del_colegiado()
+        Dim f = Ficha("PRUEBA DOS")
+        Dim mensaje As String = Nothing
+        p.Responder(Sub(v)
+                        Dim g = DirectCast(v, Global.syveZo.Colg_OtrosGalvator)
+                        g.usuario.Text = "luis1002"
+                        g.clave.Text = "clave1002"
+                        g.Button1.PerformClick()
+                        mensaje = g.LABEL.Text
+                        g.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Ui(Sub() f.cmdotros.PerformClick())
+        Assert.Equal("Exportación Completada", mensaje)
+        Dim fila = Extranet("SELECT nombre, dni, usuario, clave FROM colegiados WHERE ccolegiadooficial=@p0", "1002").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("00000002W", CStr(fila("dni")))
+        Assert.Equal("luis1002", CStr(fila("usuario")))
+        Assert.Equal("clave1002", CStr(fila("clave")))
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J13_Carpetas_de_documentos_privados_y_publicos()
+        Dim f = Ficha("PRUEBA UNO")
+        p.Ui(Sub()
+                 f.Button3.PerformClick()
+                 f.cmdCarpetaWeb.PerformClick()
+             End Sub)
+        ' Each button creates the member's folder (named by the member number) before showing it.
+        Assert.True(IO.Directory.Exists(Global.syveZo.variables.G_PathColegiados & "1001"))
+        Assert.True(IO.Directory.Exists(Global.syveZo.variables.G_PathColegiadosWEB & "1001"))
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J14_SMS_sin_proveedor_y_correo_al_colegiado()
+        Dim f = Ficha("PRUEBA UNO")
+        ' No SMS provider is set up: the window opens with the member's mobile and sending off.
+        p.Ui(Sub()
+                 Clic(f.lblSMS1)
+                 Dim sms = Global.syveZo.My.MyProject.Forms.EnvioSMS
+                 Assert.Equal("600000001", sms.txtMovil.Text)
+                 Assert.False(sms.cmdSMS.Enabled)
+                 sms.Close()
+             End Sub)
+        ' "@" writes to the address beside it, through the college's mail server.
+        Using servidor As New ServidorSmtp(25)
+            Dim correo = p.Ui(Function()
+                                  f.tweb.Text = "ana.web@localhost"
+                                  Clic(f.labelEmail2)
+                                  Return p.Principal.MdiChildren.OfType(Of Global.syveZo.email)().Single()
+                              End Function)
+            p.Ui(Sub()
+                     Assert.Equal("ana.web@localhost", correo.txtPara.Text)
+                     correo.txtAsunto.Text = "Asunto J14"
+                     correo.txtContenido.Text = "Texto del correo J14"
+                     correo.cmdEnviar.PerformClick()
+                 End Sub)
+            Dim mensaje = servidor.Recibido()
+            Assert.Contains("RCPT TO:<ana.web@localhost>", mensaje)
+            Assert.Contains("Subject: Asunto J14", mensaje)
+            Assert.Contains("Texto del correo J14", mensaje)
+        End Using
+        p.Ui(Sub()
+                 f.Modificacion = False
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J15_Datos_del_seguro_SRC_de_Catalana_Occidente()
+        Dim f = Ficha("PRUEBA UNO")
+        Dim mensaje As String = Nothing
+        p.Responder(Sub(v)
+                        Dim d = DirectCast(v, Global.syveZo.Colg_Dorteno)
+                        d.cmbZUR_ALTA.Text = "S - Alta"
+                        d.ZUR_DATA_ALTA.Text = "01/02/2026"
+                        d.txtZUR_Num_Sin.Text = "0"
+                        d.btn_guardar.PerformClick()
+                        mensaje = d.label.Text
+                        d.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Ui(Sub() f.Button4.PerformClick())
+        Dim fila = p.Tabla("SELECT ccolegiadooficial, zur_alta, zur_data_alta FROM colegiados_dorteno WHERE ccolegiado=1").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("1001", CStr(fila("ccolegiadooficial")))
+        Assert.Equal("S", CStr(fila("zur_alta")))
+        Assert.Equal(New Date(2026, 2, 1), CDate(fila("zur_data_alta")))
+        ' The record shows the new date of the SRC insurance and asks to be saved.
+        p.Ui(Sub()
+                 Assert.Equal("01/02/2026", f.txtfechabajasrc.Text)
+                 Assert.True(f.Modificacion)
+                 f.Modificacion = False
+                 f.Close()
+             End Sub)
+    End Sub
+End Class
+
+''' <summary>A mail server on this machine for one test: takes one message and keeps what it was told.</summary>
+Friend Class ServidorSmtp
+    Implements IDisposable
+    Private ReadOnly escucha As Net.Sockets.TcpListener
+    Private ReadOnly tarea As Threading.Tasks.Task(Of String)
+
+    Public Sub New(puerto As Integer)
+        escucha = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, puerto)
+        escucha.Start()
+        tarea = Threading.Tasks.Task.Run(Function() Atender())
+    End Sub
+
+    Private Function Atender() As String
+        Dim texto As New Text.StringBuilder
+        Using cliente = escucha.AcceptTcpClient(), flujo = cliente.GetStream()
+            Dim lector As New IO.StreamReader(flujo, Text.Encoding.UTF8), escritor As New IO.StreamWriter(flujo) With {.AutoFlush = True, .NewLine = vbCrLf}
+            escritor.WriteLine("220 localhost")
+            Dim datos = False
+            Do
+                Dim linea = lector.ReadLine()
+                If linea Is Nothing Then Exit Do
+                texto.AppendLine(linea)
+                If datos Then
+                    If linea = "." Then datos = False : escritor.WriteLine("250 OK")
+                ElseIf linea.StartsWith("EHLO", StringComparison.OrdinalIgnoreCase) Then
+                    escritor.WriteLine("250 localhost")
+                ElseIf linea.StartsWith("DATA", StringComparison.OrdinalIgnoreCase) Then
+                    datos = True : escritor.WriteLine("354 go")
+                ElseIf linea.StartsWith("QUIT", StringComparison.OrdinalIgnoreCase) Then
+                    escritor.WriteLine("221 bye") : Exit Do
+                Else
+                    escritor.WriteLine("250 OK")
+                End If
+            Loop
+        End Using
+        Return texto.ToString()
+    End Function
+
+    Public Function Recibido() As String
+        Assert.True(tarea.Wait(TimeSpan.FromSeconds(30)), "ningún correo llegó al servidor")
+        Return tarea.Result
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        escucha.Stop()
+    End Sub
+End Class

@@ -1,0 +1,222 @@
+''' <summary>Members (colegiados): search, new record, save, delete, certificate, Excel list.</summary>
+<Collection("Programa")>
+Public Class ColegiadosTests
+    Private ReadOnly p As Programa
+
+    Public Sub New(programa As Programa)
+        p = programa
+    End Sub
+
+    ' fondo "colegiados" opens (or brings back) the search window.
+    Private Function Busqueda() As Global.syveZo.fbusquedacol
+        Return p.Ui(Function()
+                        p.Principal.MdiChildren.OfType(Of Global.syveZo.fprincipal_fondo)().First().cmdColegiados.PerformClick()
+                        Dim b = Global.syveZo.variables.Public_form_fBusquedasColegiados
+                        b.txtAnadir.Text = "" : b.txt_busqueda0.Text = "" : b.txt_busqueda1.Text = "" : b.txt_busqueda2.Text = ""
+                        Return b
+                    End Function)
+    End Function
+
+    Private Shared Function Filas(b As Global.syveZo.fbusquedacol) As DataTable
+        Return DirectCast(b.datagrid_busqueda.DataSource, DataTable)
+    End Function
+
+    ' Search by name (first criterion, "Nombre") with the "buscar" button.
+    Private Function Buscar(b As Global.syveZo.fbusquedacol, nombre As String, Optional soloColegiados As Boolean = True) As DataTable
+        Return p.Ui(Function()
+                        b.BuscarSoloColegiados.Checked = soloColegiados
+                        b.cbo_busqueda0.Text = "Nombre"
+                        b.txt_busqueda0.Text = nombre
+                        b.Button1.PerformClick()
+                        Return Filas(b)
+                    End Function)
+    End Function
+
+    ' INCLUIR with a tax ID: the blank member record it opens.
+    Private Function Incluir(b As Global.syveZo.fbusquedacol, nif As String) As List(Of Global.syveZo.fcolegiados)
+        Return p.Abiertos(Of Global.syveZo.fcolegiados)(Sub()
+                                                             b.txtAnadir.Text = nif
+                                                             b.Button4.PerformClick()
+                                                         End Sub)
+    End Function
+
+    ' A new member saved through its record's Colegiado > Guardar.
+    Private Function NuevoGuardado(nif As String, numero As String, nombre As String) As Global.syveZo.fcolegiados
+        Dim f = Incluir(Busqueda(), nif).Single()
+        Dim ok = p.Ui(Function()
+                          f.tcolegiado1.Text = numero
+                          f.tcolegiado2.Text = nombre
+                          f.cboAcreditado.Text = "Residente"
+                          f.GuardarToolStripMenuItem.PerformClick()
+                          Return f.label.Text
+                      End Function)
+        Assert.Equal("Guardado Correctamente", ok)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub J01_Buscar_colegiados_y_abrir_la_ficha()
+        Dim b = Busqueda()
+        Dim t = Buscar(b, "PRUEBA UNO")
+        Assert.Equal("PRUEBA UNO, ANA", CStr(t.Rows.Cast(Of DataRow)().Single()("NOMBRE_COL")))
+        Dim fichas = p.Abiertos(Of Global.syveZo.fcolegiados)(Sub() Programa.DobleClic(b.datagrid_busqueda, 0))
+        Dim f = fichas.Single()
+        p.Ui(Sub()
+                 Assert.Equal("1", f.tcolegiado0.Text)
+                 Assert.Equal("1001", f.tcolegiado1.Text)
+                 Assert.Equal("PRUEBA UNO, ANA", f.tcolegiado2.Text)
+                 Assert.Equal("00000001R", f.MDngalvaTordo.Text)
+                 ' The whole record, down to its last fields (date of membership, SRC insurance).
+                 Assert.Equal("10/05/2010", f.tcolegiado53.Text)
+                 Assert.True(f.CMusaat.Checked)
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub La_busqueda_filtra_por_situacion_y_acepta_listas_separadas_por_comas()
+        Dim b = Busqueda()
+        ' "solo colegiados" leaves out members on Baja (PRUEBA TRES).
+        Assert.Equal(2, Buscar(b, "PRUEBA ").Rows.Count)
+        Assert.Equal(3, Buscar(b, "PRUEBA ", False).Rows.Count)
+        ' A text criterion with commas searches each value.
+        Dim t = p.Ui(Function()
+                         b.BuscarSoloColegiados.Checked = False
+                         b.cbo_busqueda0.Text = "NIF"
+                         b.txt_busqueda0.Text = "00000001R,00000003A"
+                         b.Button1.PerformClick()
+                         Return Filas(b)
+                     End Function)
+        Assert.Equal({"00000001R", "00000003A"}, t.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("CIF"))).OrderBy(Function(s) s).ToArray())
+    End Sub
+
+    ' Issue 3: what the record's save writes (SqlDataAdapter + SqlCommandBuilder) the search reads back.
+    <Fact>
+    Public Sub Un_colegiado_guardado_lo_encuentra_la_busqueda()
+        NuevoGuardado("11111111H", "9001", "GUARDADO PRUEBA, MARIA")
+        Dim fila = p.Tabla("SELECT ccolegiadooficial, nombre, situacion FROM colegiados WHERE dni=@p0", "11111111H").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("9001", CStr(fila("ccolegiadooficial")))
+        Assert.Equal("Alta", CStr(fila("situacion")))
+        Dim t = Buscar(Busqueda(), "GUARDADO PRUEBA")
+        Assert.Equal("11111111H", CStr(t.Rows.Cast(Of DataRow)().Single()("CIF")))
+    End Sub
+
+    <Fact>
+    Public Sub J02_Incluir_comprueba_el_NIF_y_abre_una_ficha_en_blanco()
+        Dim b = Busqueda()
+        Dim f = Incluir(b, "22222222j").Single()
+        p.Ui(Sub()
+                 Assert.Equal("22222222J", f.MDngalvaTordo.Text)
+                 Assert.True(f.EsNUEVO)
+                 Assert.Equal(CDate(Global.syveZo.variables.G_FechaServidor_S), CDate(f.tcolegiado53.Text))
+                 Assert.False(b.Visible)
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J02_Un_NIF_erroneo_o_ya_existente_no_abre_ficha()
+        Dim b = Busqueda()
+        Assert.Empty(Incluir(b, "22222222A"))
+        Assert.Contains("NIF INCORRECTO", p.Ui(Function() b.txtcifnifcorrecto.Text))
+        Assert.Empty(Incluir(b, "00000002W"))
+        p.Ui(Sub()
+                 Assert.Equal("YA EXISTE UN COLEGIADO/A CON ESTE MISMO NIF/CIF", b.lbl_Resultados.Text)
+                 Assert.Equal("PRUEBA DOS, LUIS", CStr(Filas(b).Rows.Cast(Of DataRow)().Single()("NOMBRE")))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J03_Guardar_un_cambio_de_situacion_y_eliminar_el_colegiado()
+        Dim f = NuevoGuardado("33333333P", "9003", "CAMBIO PRUEBA, JUAN")
+        Dim codigo = CLng(p.Valor("SELECT ccolegiado FROM colegiados WHERE dni=@p0", "33333333P"))
+        p.Ui(Sub()
+                 f.OSituacion1.Checked = True
+                 f.GuardarToolStripMenuItem.PerformClick()
+                 Assert.Equal("Guardado Correctamente", f.label.Text)
+             End Sub)
+        Assert.Equal("Baja", CStr(p.Valor("SELECT situacion FROM colegiados WHERE ccolegiado=@p0", codigo)))
+        Dim estados = p.Tabla("SELECT estado FROM colegiado_movcolegiado WHERE ccolegiado=@p0 ORDER BY clave", codigo).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("estado"))).ToArray()
+        Assert.Equal({"Alta", "Baja"}, estados)
+
+        p.Responder(DialogResult.Yes)
+        p.Ui(Sub() f.EliminarToolStripMenuItem.PerformClick())
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM colegiados WHERE ccolegiado=@p0", codigo)))
+        Assert.True(p.Ui(Function() f.IsDisposed OrElse Not f.Visible))
+    End Sub
+
+    ' Closing a record with unsaved changes asks whether to save them; OK saves before closing.
+    <Fact>
+    Public Sub J03_Cerrar_la_ficha_con_cambios_pregunta_y_guarda()
+        Dim f = NuevoGuardado("66666666Q", "9006", "CIERRE PRUEBA, ANA")
+        Dim avisos = p.Modales.Count
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub()
+                 f.chkBonoVisado.Checked = True
+                 f.Close()
+             End Sub)
+        Assert.Contains(p.Modales.Skip(avisos), Function(m) m.Contains("¿Desea guardar cambios antes de salir?"))
+        Assert.True(CBool(p.Valor("SELECT bonovisado FROM colegiados WHERE dni=@p0", "66666666Q")))
+        Assert.True(p.Ui(Function() f.IsDisposed))
+    End Sub
+
+    <Fact>
+    Public Sub J03_Guardar_sin_datos_obligatorios_o_con_cuenta_erronea_no_graba()
+        Dim f = Incluir(Busqueda(), "44444444A").Single()
+        Dim avisos = p.Ui(Function()
+                              Dim r As New List(Of String)
+                              f.tcolegiado1.Text = "9004"
+                              f.GuardarToolStripMenuItem.PerformClick()
+                              r.Add(f.label.Text)
+                              f.tcolegiado2.Text = "CUENTA PRUEBA, ROSA"
+                              f.tcolegiado18.Text = "ES0000000000000000000000"
+                              f.GuardarToolStripMenuItem.PerformClick()
+                              r.Add(f.label.Text)
+                              Return r
+                          End Function)
+        Assert.Equal("Falta: Nombre", avisos(0))
+        Assert.StartsWith("¡¡¡CCC!!!", avisos(1))
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM colegiados WHERE dni=@p0", "44444444A")))
+    End Sub
+
+    <Fact>
+    Public Sub J04_Certificado_de_colegiacion_en_Word()
+        Dim b = Busqueda()
+        Buscar(b, "PRUEBA UNO")
+        Dim f = p.Abiertos(Of Global.syveZo.fcolegiados)(Sub() Programa.DobleClic(b.datagrid_busqueda, 0)).Single()
+        Dim carpeta = Global.Microsoft.Office.Interop.Word.Application.CarpetaSalida
+        Dim antes = p.Ficheros(carpeta, "*")
+        p.Ui(Sub() f.CertificadoDeColegiaciónToolStripMenuItem.PerformClick())
+        Dim nuevo = p.Nuevo(carpeta, "*.docx", antes)
+        Dim texto As String
+        Using doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(nuevo, False)
+            texto = doc.MainDocumentPart.Document.Body.InnerText
+        End Using
+        Assert.Contains("ANA PRUEBA UNO", texto)
+        Assert.Contains("con el número 1001", texto)
+        Assert.Contains(Global.syveZo.variables.G_FechaServidor_S_larga, texto)
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J16_Volcar_la_busqueda_a_Excel()
+        Dim b = Busqueda()
+        Buscar(b, "PRUEBA ")
+        Dim carpeta = Global.Microsoft.Office.Interop.Excel.Application.CarpetaSalida
+        Dim antes = p.Ficheros(carpeta, "*")
+        p.Ui(Sub()
+                 For i = 0 To b.CheckedListBusqueda.Items.Count - 1
+                     b.CheckedListBusqueda.SetItemChecked(i, {"Nombre", "NIF"}.Contains(b.CheckedListBusqueda.Items(i).ToString()))
+                 Next
+                 b.Button3.PerformClick()
+             End Sub)
+        Dim nuevo = p.Nuevo(carpeta, "*.xlsx", antes)
+        Using libro As New ClosedXML.Excel.XLWorkbook(nuevo)
+            Dim hoja = libro.Worksheets.First()
+            Dim filas = hoja.RangeUsed().RowsUsed().Select(Function(r) r.Cells().Select(Function(c) c.GetString()).ToArray()).ToList()
+            Assert.Equal({"NIF", "NOMBRE"}, filas(0).OrderBy(Function(s) s).ToArray())
+            Dim nif = Array.IndexOf(filas(0), "NIF")
+            Assert.Equal({"00000001R", "00000002W"}, filas.Skip(1).Select(Function(r) r(nif)).OrderBy(Function(s) s).ToArray())
+        End Using
+    End Sub
+End Class

@@ -1,0 +1,425 @@
+''' <summary>Economic and tax jobs: transfers, SEPA transfer file, accounting export, tax forms, cash desk, fee report, master data.</summary>
+<Collection("Programa")>
+Public Class EconomicoTests
+    Private ReadOnly p As Programa
+    Private Const IBAN As String = "ES9121000418450200051332"
+
+    Public Sub New(programa As Programa)
+        p = programa
+        ' A step run by Ui takes the culture of the thread that calls it (Mono flows it with the
+        ' execution context): the program runs in Spanish (CargarVariables), so the tests do too.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("es-ES")
+    End Sub
+
+    Private Function Fondo() As Global.syveZo.fprincipal_fondo
+        Return p.Principal.MdiChildren.OfType(Of Global.syveZo.fprincipal_fondo)().First()
+    End Function
+
+    Private Function Menu() As Global.syveZo.fPrincipal
+        Return DirectCast(p.Principal, Global.syveZo.fPrincipal)
+    End Function
+
+    Private Shared Function Abierto(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ' The innermost modal window (a message box over a dialog).
+    Private Shared Function Interior() As Form
+        Return Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Modal AndAlso f.Visible)
+    End Function
+
+    ' A dialog's work runs from its own message loop (not inside the harness's timer), so the
+    ' message boxes it opens get the answers queued after it with Contestar.
+    ' Its error is thrown by the next call to Comprobar.
+    Private Sub EnDialogo(accion As Action(Of Form))
+        errorDialogo = Nothing
+        p.Responder(Sub(f)
+                        Dim d = Interior()
+                        d.BeginInvoke(New MethodInvoker(
+                            Sub()
+                                Try
+                                    Activar(d)
+                                    accion(d)
+                                Catch ex As Exception
+                                    errorDialogo = ex
+                                    d.Close()
+                                End Try
+                            End Sub))
+                    End Sub)
+    End Sub
+    Private errorDialogo As Exception
+
+    ' A window manager activates a window when it opens; under Xvfb there is none, so Mono never
+    ' raises Activated, where several of these forms load their data. The tests do what it would.
+    Private Shared Sub Activar(f As Form)
+        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {EventArgs.Empty})
+    End Sub
+
+    Private Sub Comprobar()
+        If errorDialogo IsNot Nothing Then Throw New Exception("Error en el diálogo: " & errorDialogo.Message, errorDialogo)
+    End Sub
+
+    Private Sub Contestar(resultado As DialogResult)
+        p.Responder(Sub(f) Interior().DialogResult = resultado)
+    End Sub
+
+    Private Shared Function TextoWord(ruta As String) As String
+        Using doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(ruta, False)
+            Return doc.MainDocumentPart.Document.Body.InnerText
+        End Using
+    End Function
+
+    ' fondo "transfers" opens the transfers list.
+    Private Function Transferencias() As Global.syveZo.fTransferencias
+        Return p.Ui(Function()
+                        Fondo().btnTransferencias.PerformClick()
+                        Return Abierto(Of Global.syveZo.fTransferencias)()
+                    End Function)
+    End Function
+
+    <Fact>
+    Public Sub J64_Nueva_transferencia_editar_e_imprimir()
+        Dim t = Transferencias()
+        p.Ui(Sub()
+                 t.Button3.PerformClick()
+                 Dim n = Abierto(Of Global.syveZo.fNuevaTransferencia)()
+                 n.TextBox3.Text = "T-J64" : n.TextBox7.Text = "12345678Z" : n.TextBox1.Text = "PROVEEDOR J64 SL"
+                 n.TextBox5.Text = "CALLE PAGO 4" : n.TextBox4.Text = "28002" : n.TextBox6.Text = "MADRID" : n.TextBox2.Text = "MADRID"
+                 n.TextBox9.Text = "125,50" : n.tcolegiado47.Text = "PAGO J64" : n.TextBox10.Text = IBAN
+                 n.btn_guardar.PerformClick()
+             End Sub)
+        Dim fila = p.Tabla("SELECT tclave, timporte, tcc, tempresa, tremesado FROM transferencias WHERE tnombre=@p0", "PROVEEDOR J64 SL").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(125.5, CDbl(fila("timporte")))
+        Assert.Equal(IBAN, CStr(fila("tcc")))
+        Assert.Equal("MANUAL", CStr(fila("tempresa")))
+        Dim clave = CInt(fila("tclave"))
+        ' The list (unbatched transfers only) shows it; a double-click opens it to print and edit.
+        Dim indice = p.Ui(Function() t.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("tclave").Value) = clave).Index)
+        Dim carpeta = Global.Microsoft.Office.Interop.Word.Application.CarpetaSalida
+        Dim antes = p.Ficheros(carpeta, "*")
+        Dim cargado As String = Nothing
+        EnDialogo(Sub(f)
+                      Dim n = DirectCast(f, Global.syveZo.fNuevaTransferencia)
+                      cargado = n.TextBox1.Text & "|" & n.tcolegiado47.Text & "|" & n.CheckBox2.Checked
+                      n.ImprimirCOOATIToolStripMenuItem.PerformClick()
+                      n.EditarToolStripMenuItem.PerformClick()
+                      n.TextBox9.Text = "130"
+                      n.btn_guardar.PerformClick()
+                  End Sub)
+        p.Ui(Sub() Programa.DobleClic(t.DataGridView1, indice))
+        Comprobar()
+        Assert.Equal("PROVEEDOR J64 SL|PAGO J64|True", cargado)
+        Dim texto = TextoWord(p.Nuevo(carpeta, "*.docx", antes))
+        Assert.Contains("PROVEEDOR J64 SL", texto)
+        Assert.Contains("125,50 €", texto)
+        Assert.Contains("Transf. Nº " & clave & " PAGO J64", texto)
+        Assert.Contains(Global.syveZo.variables.G_NombreColegio, texto)
+        Assert.Equal(130.0, CDbl(p.Valor("SELECT timporte FROM transferencias WHERE tclave=@p0", clave)))
+    End Sub
+
+    <Fact>
+    Public Sub J65_Traspaso_de_liquidaciones_y_fichero_SEPA_de_transferencias()
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, direccion, cp, poblacion, provincia, situacion, ccabonos) VALUES (6501, '6501', 'LIQUIDADO J65, PEDRO', '65000001X', 'CALLE J65', '28003', 'MADRID', 'MADRID', 'Alta', @p0)", IBAN)
+        p.Valor("INSERT INTO FACTLIQUIDACION2026 (flnumfact, flcodcolegiado, flfecha, flconcepto, flhonorarios, flcantidad1, fliva, flllevairpf, fltransferenciaelectronica) VALUES (6501, 6501, @p0, 'HONORARIOS OBRA J65', 200, 100, 21, 0, 0)", Date.Today)
+        Dim t = Transferencias()
+        ' Traspasos > de Liquidaciones: confirm, then the closing notice.
+        p.Responder(DialogResult.OK)
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub() t.DeLiquidacionesToolStripMenuItem.PerformClick())
+        Dim fila = p.Tabla("SELECT tclave, timporte, tconcepto, tempresa, tcc FROM transferencias WHERE tccolegiado=6501").Rows.Cast(Of DataRow)().Single()
+        ' Fees 200 + 21% VAT = 242, less the invoice 100 + 21% = 121.
+        Assert.Equal(121.0, CDbl(fila("timporte")))
+        Assert.Equal("L-(2026/6501) HONORARIOS OBRA J65", CStr(fila("tconcepto")))
+        Assert.True(CBool(p.Valor("SELECT fltransferenciaelectronica FROM FACTLIQUIDACION2026 WHERE flnumfact=6501")))
+        Dim clave = CInt(fila("tclave"))
+        ' The transfer goes to the batch grid; "crear disco" opens the SEPA file window.
+        p.Ui(Sub()
+                 t.DataGridView1.ClearSelection()
+                 t.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CInt(r.Cells("tclave").Value) = clave).Selected = True
+                 t.Button4.PerformClick()
+             End Sub)
+        ' Generar Excel Transferencias: the batch on the remittance template.
+        Dim excel = Global.Microsoft.Office.Interop.Excel.Application.CarpetaSalida
+        Dim previos = p.Ficheros(excel, "*")
+        p.Ui(Sub() t.GenerarExcelTransferenciasToolStripMenuItem.PerformClick())
+        Using libro As New ClosedXML.Excel.XLWorkbook(p.Nuevo(excel, "*.xlsx", previos))
+            Dim hoja = libro.Worksheets.First()
+            Assert.Equal("LIQUIDADO J65, PEDRO", hoja.Cell(5, 3).GetString())
+            Assert.Equal(IBAN, hoja.Cell(5, 5).GetString())
+            Assert.Equal(121.0, hoja.Cell(5, 6).GetDouble())
+            Assert.Equal("L-(2026/6501) HONORARIOS OBRA J65", hoja.Cell(6, 1).GetString())
+        End Using
+        Dim carpeta = Global.syveZo.variables.G_HistoricosDiscos & "Transferencias"
+        Dim antes = p.Ficheros(carpeta, "*.xml")
+        Dim empresa As String = Nothing
+        EnDialogo(Sub(f)
+                      Dim s = DirectCast(f, Global.syveZo.TransferenciasSepa)
+                      empresa = s.ComboBoxEmpresa.Text
+                      s.ComboBoxBanco.SelectedItem = "BANCO PRUEBA COLEGIO"
+                      s.cmdGenerar.PerformClick()
+                  End Sub)
+        Contestar(DialogResult.OK)
+        p.Ui(Sub() t.Musaat.PerformClick())
+        Comprobar()
+        Assert.Equal(Global.syveZo.variables.G_nickColegio, empresa)
+        Dim doc = Xml.Linq.XDocument.Load(p.Nuevo(carpeta, "*.xml", antes))
+        Dim ns As Xml.Linq.XNamespace = "urn:iso:std:iso:20022:tech:xsd:pain.001.001.03"
+        Dim pago = doc.Descendants(ns + "PmtInf").Single()
+        Assert.Equal(Global.syveZo.variables.G_NombreColegio, pago.Element(ns + "Dbtr").Element(ns + "Nm").Value)
+        Assert.Equal("ES0000000000000000000001", pago.Element(ns + "DbtrAcct").Descendants(ns + "IBAN").Single().Value)
+        Dim tx = pago.Elements(ns + "CdtTrfTxInf").Single()
+        Assert.Equal("LIQUIDADO J65, PEDRO", tx.Element(ns + "Cdtr").Element(ns + "Nm").Value)
+        Assert.Equal(IBAN, tx.Descendants(ns + "IBAN").Single().Value)
+        Assert.Equal("121.00", tx.Descendants(ns + "InstdAmt").Single().Value)
+        Dim remesada = p.Tabla("SELECT tremesado, tnumremesa FROM transferencias WHERE tclave=@p0", clave).Rows(0)
+        Assert.True(CBool(remesada("tremesado")))
+        Assert.NotEqual(DBNull.Value, remesada("tnumremesa"))
+    End Sub
+
+    ' The lines a step added to a text file (the accounting files are written in append mode).
+    Private Function LineasNuevas(ruta As String, paso As Action) As String()
+        Dim antes = If(IO.File.Exists(ruta), IO.File.ReadAllLines(ruta).Length, 0)
+        paso()
+        Return If(IO.File.Exists(ruta), IO.File.ReadAllLines(ruta).Skip(antes).ToArray(), New String() {})
+    End Function
+
+    <Fact>
+    Public Sub J66_Contabilidad_diario_de_remesas_y_subcuentas()
+        p.Valor("INSERT INTO remesas (rnumremesa, rcontabilizar, rcuentasalida, rfechapago, rimporte, rorigen, rconcepto1, rcuentacontablebanco, rpagado) VALUES (6601, 1, 'COLEGIO1', @p0, 55.5, 1, 'CUOTA J66', '57200001', 1)", Date.Today)
+        Dim diario = Global.syveZo.variables.G_PathContabilidad
+        Dim subcuentas = Global.syveZo.variables.G_PathContabilidad_Subcuentas
+        Dim mensajes As String = Nothing
+        Dim lineas As String() = Nothing
+        EnDialogo(Sub(f)
+                      Dim c = DirectCast(f, Global.syveZo.econ_Contabilidad_v2)
+                      c.cmbEmpresa.SelectedItem = "COAAT"
+                      c.cmbEjercicio.Text = CStr(Date.Today.Year)
+                      c.cboLineaFacturacion.SelectedItem = "Remesas"
+                      lineas = LineasNuevas(diario, Sub() c.cmdDiario.PerformClick())
+                      c.cmdSubcuentasColegiados.PerformClick()
+                      mensajes = c.lblMensajesDiario.Text & "|" & c.lblMensajes.Text
+                      c.Close()
+                  End Sub)
+        p.Ui(Sub() Fondo().cmdFactC.PerformClick())
+        Comprobar()
+        ' Bank to the debit, the member's debtor account to the credit (campo29 debe, campo28 haber).
+        Dim banco = lineas.Single(Function(l) l.Contains(";57200001;;0.00;REMESAS 6601;")).Split(";"c)
+        Dim socio = lineas.Single(Function(l) l.Contains(";430000001;;0.00;CUOTA J66;")).Split(";"c)
+        Assert.Equal({"55.50", "0.00"}, {banco(28), banco(27)})
+        Assert.Equal({"0.00", "55.50"}, {socio(28), socio(27)})
+        Assert.Equal(Format(Date.Today, "yyyyMMdd"), banco(1))
+        Assert.False(CBool(p.Valor("SELECT rcontabilizar FROM remesas WHERE rnumremesa=6601")))
+        ' Sub-accounts: a record per debtor and creditor account of every member and client.
+        Dim cuentas = IO.File.ReadAllLines(subcuentas).Select(Function(l) l.Split(";"c)).ToList()
+        Assert.Equal({"430000001", "PRUEBA UNO, ANA", "00000001R", "CALLE MAYOR 1", "MADRID", "MADRID", "28001"}, cuentas.Single(Function(c) c(0) = "430000001").Take(7).ToArray())
+        Assert.Contains(cuentas, Function(c) c(0) = "410100001" AndAlso c(1) = "CLIENTE DE PRUEBA SL")
+        Assert.Contains("Proceso finalizado", mensajes)
+    End Sub
+
+    <Fact>
+    Public Sub J67_Migrar_un_diario_Excel_a_CSV_de_Contaplus()
+        Dim libro = IO.Path.Combine(p.Salida, "diario_j67.xls")
+        IO.Directory.CreateDirectory(p.Salida)
+        Using xl As New ClosedXML.Excel.XLWorkbook()
+            Dim h = xl.Worksheets.Add("Diario")
+            h.Cell(1, 1).Value = "Cuenta" : h.Cell(1, 3).Value = "Concepto"
+            h.Cell(2, 1).Value = "57200001" : h.Cell(2, 2).Value = New Date(2026, 3, 2) : h.Cell(2, 3).Value = "COBRO;J67" : h.Cell(2, 4).Value = 80.25 : h.Cell(2, 6).Value = 7
+            h.Cell(3, 1).Value = "430000001" : h.Cell(3, 2).Value = New Date(2026, 3, 2) : h.Cell(3, 3).Value = "COBRO J67" : h.Cell(3, 5).Value = 80.25 : h.Cell(3, 6).Value = 7
+            Using flujo = IO.File.Create(libro)
+                xl.SaveAs(flujo)
+            End Using
+        End Using
+        Dim csv = Global.syveZo.variables.G_PathContabilidad_ruta & "diario_sica.csv"
+        Dim provincia = Global.syveZo.variables.G_ProvinciaColegio
+        Dim lineas As String() = Nothing
+        ' Archivo > Migración SICA (shown to the colleges of León, Alicante and Cáceres).
+        EnDialogo(Sub(f)
+                      DirectCast(f, Global.syveZo.econ_Contabilidad_v2).MigraciónSICAToolStripMenuItem.PerformClick()
+                      f.Close()
+                  End Sub)
+        EnDialogo(Sub(f)
+                      Dim m = DirectCast(f, Global.syveZo.econ_migrar_conta)
+                      m.cmdBuscarFichero1.PerformClick()
+                      lineas = LineasNuevas(csv, Sub() m.cmdValidarExcel.PerformClick())
+                      m.Close()
+                  End Sub)
+        p.Responder(Sub(f) ElegirFichero(Interior(), libro))
+        Contestar(DialogResult.OK)
+        Contestar(DialogResult.OK)
+        Try
+            Global.syveZo.variables.G_ProvinciaColegio = "LEON"
+            p.Ui(Sub() Fondo().cmdFactC.PerformClick())
+        Finally
+            Global.syveZo.variables.G_ProvinciaColegio = provincia
+        End Try
+        Comprobar()
+        Assert.Equal(2, lineas.Length)
+        Dim l1 = lineas(0).Split(";"c), l2 = lineas(1).Split(";"c)
+        ' Columns: account; date; debit; credit; concept (25 characters, no ';'); entry.
+        Assert.Equal({"57200001", "80,25", "", "COBRO-J67", "7"}, {l1(0), l1(2), l1(3), l1(4), l1(5)})
+        Assert.Equal({"430000001", "", "80,25", "COBRO J67", "7"}, {l2(0), l2(2), l2(3), l2(4), l2(5)})
+    End Sub
+
+    ' Answers Mono's file dialog: the file name in its box, then its Open button.
+    Private Shared Sub ElegirFichero(dialogo As Form, ruta As String)
+        Dim controles As New List(Of Control)
+        Dim pendientes As New Queue(Of Control)(dialogo.Controls.Cast(Of Control)())
+        While pendientes.Count > 0
+            Dim c = pendientes.Dequeue()
+            controles.Add(c)
+            For Each hijo As Control In c.Controls
+                pendientes.Enqueue(hijo)
+            Next
+        End While
+        controles.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = ruta
+        controles.OfType(Of Button)().First(Function(b) {"OPEN", "ABRIR"}.Contains(b.Text.Replace("&", "").ToUpper())).PerformClick()
+    End Sub
+
+    Private Sub AceptarInterior()
+        p.Responder(Sub(f) Programa.Aceptar(Interior()))
+    End Sub
+
+    ' The one workbook a step showed, as rows of cell texts.
+    Private Function HojaNueva(paso As Action, Optional hoja As String = Nothing) As List(Of String())
+        Dim carpeta = Global.Microsoft.Office.Interop.Excel.Application.CarpetaSalida
+        Dim antes = p.Ficheros(carpeta, "*")
+        paso()
+        Using libro As New ClosedXML.Excel.XLWorkbook(p.Nuevo(carpeta, "*.xlsx", antes))
+            Dim h = If(hoja Is Nothing, libro.Worksheets.First(), libro.Worksheet(hoja))
+            Dim ultima = h.LastCellUsed().Address.ColumnNumber
+            Return h.RowsUsed().Select(Function(r) Enumerable.Range(1, ultima).Select(Function(c) r.Cell(c).GetFormattedString()).ToArray()).ToList()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub J68_Modelo_190_listado_y_fichero_AEAT()
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, cp, situacion) VALUES (6801, '6801', 'RETENIDO J68, LUIS', '68000001X', '28004', 'Alta')")
+        p.Valor("INSERT INTO FACTVISADOSPROPIETARIOS2025 (numfact, codcolegiado, concepto, importe, irpf_vi, fecha) VALUES (6801, 6801, 'VISADO J68', 1000, 15, '2025-06-10')")
+        Dim fichero = Global.syveZo.variables.G_HistoricosDiscos & "modelo190.txt"
+        Dim filas As List(Of String()) = Nothing
+        EnDialogo(Sub(f)
+                      Dim m = DirectCast(f, Global.syveZo.econ_mod190)
+                      filas = HojaNueva(Sub() m.cmdgenerar.PerformClick())
+                      m.CmdListadoTXT.PerformClick()
+                      m.Close()
+                  End Sub)
+        ' F. AEAT asks: support type, contact, complementary?, substitutive?, previous number; then
+        ' the file is handed to a viewer (none here: its error is shown).
+        AceptarInterior() : AceptarInterior() : Contestar(DialogResult.No) : Contestar(DialogResult.No) : AceptarInterior() : Contestar(DialogResult.OK)
+        p.Ui(Sub() Menu().DeclaraciónIRPFMOD190ToolStripMenuItem.PerformClick())
+        Comprobar()
+        Assert.Contains(filas, Function(r) r(1) = "2025")
+        Dim socio = filas.Single(Function(r) r(1) = "RETENIDO J68, LUIS")
+        Assert.Equal({"6801", "68000001X", "1000", "28004", "150"}, {socio(0), socio(2), socio(3), socio(4), socio(5)})
+        Dim lineas = IO.File.ReadAllLines(fichero)
+        Assert.StartsWith("1190" & "2025" & Global.syveZo.variables.G_CIFColegio, lineas(0))
+        Assert.Contains("CPEREZ GOMEZ LUCIA", lineas(0))
+        Dim detalle = lineas.Single(Function(l) l.Contains("068000001X") OrElse l.Contains("68000001X"))
+        Assert.StartsWith("21902025" & Global.syveZo.variables.G_CIFColegio & "68000001X         RETENIDO J68 LUIS", detalle)
+        Assert.Contains("28G01 00000001000000000000015000 ", detalle)
+    End Sub
+
+    <Fact>
+    Public Sub J69_Modelo_182_listado_y_fichero_AEAT()
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, cp, situacion, sociedad) VALUES (6901, '6901', 'DONANTE J69, ROSA', '69000001X', '28005', 'Alta', 0)")
+        p.Valor("INSERT INTO COAATICC2025 (numfact, codcolegiado, concepto, importe, fecha) VALUES (6901, 6901, 'CUOTA J69', 300.5, '2025-04-01')")
+        ' A rectifying invoice of the same year lowers the amount declared, cents included.
+        p.Valor("INSERT INTO COAATICR2025 (numfact, codcolegiado, concepto, importe, fecha) VALUES (6901, 6901, 'ABONO J69', -50.25, '2025-05-01')")
+        Dim fichero = Global.syveZo.variables.G_HistoricosDiscos & "modelo182.txt"
+        Dim filas As List(Of String()) = Nothing
+        EnDialogo(Sub(f)
+                      Dim m = DirectCast(f, Global.syveZo.econ_mod182)
+                      filas = HojaNueva(Sub() m.cmdgenerar.PerformClick())
+                      m.CmdListadoTXT.PerformClick()
+                      m.Close()
+                  End Sub)
+        Contestar(DialogResult.OK) ' no viewer for the text file here
+        p.Ui(Sub() Menu().DeclaraciónInformativa182ToolStripMenuItem.PerformClick())
+        Comprobar()
+        Dim socio = filas.Single(Function(r) r(1) = "DONANTE J69, ROSA")
+        Assert.Equal({"6901", "69000001X", "250.25", "28005"}, {socio(0), socio(2), socio(3), socio(4)})
+        Dim lineas = IO.File.ReadAllLines(fichero)
+        Assert.StartsWith("01822025" & Global.syveZo.variables.G_CIFColegio, lineas(0))
+        Dim detalle = lineas.Single(Function(l) l.Contains("69000001X"))
+        Assert.StartsWith("21822025" & Global.syveZo.variables.G_CIFColegio & "69000001X" & Space(9) & "DONANTE J69, ROSA".PadRight(40) & "28I000000000000025025 0000000F", detalle)
+    End Sub
+
+    ' The served PDF library's writer does not close the stream it is given (its stream wrapper
+    ' does not dispose the inner one), so the program's file stays open until collected.
+    Private Shared Function TextoPdf(ruta As String) As String
+        GC.Collect() : GC.WaitForPendingFinalizers()
+        Dim lector As New iTextSharp.text.pdf.PdfReader(ruta)
+        Try
+            Return Text.Encoding.GetEncoding(1252).GetString(lector.GetPageContent(1))
+        Finally
+            lector.Close()
+        End Try
+    End Function
+
+    <Fact>
+    Public Sub J70_Modelo_347_cartas_PDF_desde_el_listado()
+        ' The 347 listing as the form's Excel export lays it out: entity in B4, one party per row.
+        Dim libro = IO.Path.Combine(p.Salida, "listado_347.xlsx")
+        IO.Directory.CreateDirectory(p.Salida)
+        Using xl As New ClosedXML.Excel.XLWorkbook()
+            Dim h = xl.Worksheets.Add("347_VENTAS")
+            h.Cell("B4").Value = "COAAT"
+            h.Cell("A10").Value = "Nº COL"
+            h.Cell("A11").Value = "1001" : h.Cell("B11").Value = "PRUEBA UNO, ANA" : h.Cell("C11").Value = "00000001R" : h.Cell("D11").Value = "28001"
+            h.Cell("E11").Value = 3500 : h.Cell("F11").Value = 1000 : h.Cell("G11").Value = 2500 : h.Cell("H11").Value = 0 : h.Cell("I11").Value = 0 : h.Cell("J11").Value = "B"
+            Using flujo = IO.File.Create(libro)
+                xl.SaveAs(flujo)
+            End Using
+        End Using
+        Dim carta = Global.syveZo.variables.G_Carpeta_EMAIL_Masivo & "C00001001TCV.pdf"
+        If IO.File.Exists(carta) Then IO.File.Delete(carta)
+        EnDialogo(Sub(f)
+                      Dim m = DirectCast(f, Global.syveZo.econ_mod347)
+                      m.txtRuta.Text = libro
+                      m.Button2.PerformClick()
+                      m.Close()
+                  End Sub)
+        Contestar(DialogResult.OK) ' the warnings file has no viewer here
+        p.Ui(Sub() Menu().Declaración347ToolStripMenuItem.PerformClick())
+        Comprobar()
+        Dim texto = TextoPdf(carta)
+        Assert.Contains("PRUEBA UNO, ANA", texto)
+        Assert.Contains("CALLE MAYOR 1", texto)
+        Assert.Contains("3.005,06", texto)
+        Assert.Contains("3500", texto)
+    End Sub
+
+    <Fact>
+    Public Sub J71_Fichero_fiscal_de_colegiados()
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, cconfiscal) VALUES (7101, '7101', 'FISCAL J71, ANA', '71000001X', 'Alta', 1)")
+        p.Valor("INSERT INTO FACTVARIOSCUOTA2026 (numfact, codcolegiado, concepto, importe, iva, fecha, numfactcompleto) VALUES (7101, 7101, 'CUOTA J71', 100, 21, @p0, 'VC26/')", Date.Today)
+        Dim filas As List(Of String()) = Nothing
+        EnDialogo(Sub(f)
+                      Dim m = DirectCast(f, Global.syveZo.econ_fiscal)
+                      filas = HojaNueva(Sub() m.cmdgenerar.PerformClick())
+                      m.Close()
+                  End Sub)
+        p.Ui(Sub() Menu().FicheroFiscalidadColegiadosToolStripMenuItem.PerformClick())
+        Comprobar()
+        ' Key, invoice number, declarant, base, VAT type (21% is 3), VAT, total and concepts.
+        Dim fila = filas.Single(Function(r) r(1) = "7101")
+        Assert.Equal({"VC26/7101", "Q0375006D", "100", "3", "21", "9", "121", "CUOTA J71 "}, {fila(4), fila(5), fila(7), fila(8), fila(9), fila(11), fila(12), fila(19)})
+    End Sub
+
+    <Fact>
+    Public Sub J72_Libro_de_facturas_emitidas()
+        p.Valor("INSERT INTO COAATISS2026 (numfact, codcolegiado, fvccliente, concepto, importe, iva, irpf, fecha) VALUES (7201, 0, 1, 'SERVICIO J72', 200, 21, 15, @p0)", Date.Today)
+        Dim filas As List(Of String()) = Nothing
+        EnDialogo(Sub(f)
+                      Dim m = DirectCast(f, Global.syveZo.econ_libro_facturas_emitidas)
+                      filas = HojaNueva(Sub() m.cmdgenerar.PerformClick())
+                      m.Close()
+                  End Sub)
+        p.Ui(Sub() Menu().LibroFacturasEmitidasToolStripMenuItem.PerformClick())
+        Comprobar()
+        Dim fila = filas.Single(Function(r) r(0) = "Servicios Colegiales 2026" AndAlso r(1) = "7201")
+        Assert.Equal({"CLIENTE DE PRUEBA SL", "B00000001", "200", "42", "30", "212"}, fila.Skip(3).Take(6).ToArray())
+        Assert.Contains(filas, Function(r) r(4) = "TOTALES")
+    End Sub
+End Class
