@@ -1,8 +1,9 @@
 #!/bin/bash
-# Builds the program, the SQL Server stand-in and the tests, starts the stand-in on a fresh database
-# and runs the tests under Mono and Xvfb. Ends with the line "N passed, N failed".
+# Builds the program, the SQL Server stand-in and the tests, then runs each test class (tests/*Tests.vb)
+# in a program started anew on a fresh database, under Mono and Xvfb. Ends with "N passed, N failed".
 set -u
 cd "$(dirname "$0")/.."
+root=$PWD
 dotnet build src/syveZo.vbproj -nologo -v q -p:MaxErrors=0 > /tmp/syveZo-build.log 2>&1
 errors=$(grep -E ": error" /tmp/syveZo-build.log | sed 's/ \[.*//' | sort -u | wc -l)
 if [ -f ci/build-errors ]; then
@@ -15,19 +16,25 @@ fi
 [ "$errors" -eq 0 ] || { grep -E ": error" /tmp/syveZo-build.log | sort -u | head -50; exit 1; }
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q > /tmp/syveZo-stub.log 2>&1 || { cat /tmp/syveZo-stub.log; exit 1; }
 dotnet build tests/syveZo.Tests.vbproj -nologo -v q > /tmp/syveZo-tests.log 2>&1 || { cat /tmp/syveZo-tests.log; exit 1; }
-data=$(mktemp -d)
-dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 14330 --schema db --data "$data" > "$data/server.log" 2>&1 &
-server=$!
-trap 'kill $server 2>/dev/null' EXIT
-for i in $(seq 1 100); do grep -q listening "$data/server.log" && break; sleep 0.2; done
 export MONO_IOMAP=all
-# The console runs from the tests' output folder (the build copies it there): the program joins its
-# folders (reports\, datos\) to Application.StartupPath, the folder of the running .exe.
-xvfb-run -a mono tests/bin/Debug/net48/xunit.console.exe \
-  tests/bin/Debug/net48/syveZo.Tests.dll -noshadow -parallel none | tee "$data/tests.log"
-line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$data/tests.log" | tail -1)
-total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); errs=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')
-failed=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/'); skipped=$(echo "$line" | sed -E 's/.*Skipped: ([0-9]+).*/\1/')
-[ -n "$line" ] || { total=0; errs=1; failed=0; skipped=0; }
-echo "$((total - failed - skipped)) passed, $((failed + errs)) failed"
-[ $((failed + errs)) -eq 0 ]
+passed=0; failed=0
+for file in tests/*Tests.vb; do
+  class=syveZo.Tests.$(basename "$file" .vb)
+  data=$(mktemp -d)
+  dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 14330 --schema db --data "$data" > "$data/server.log" 2>&1 &
+  server=$!
+  for i in $(seq 1 100); do grep -q listening "$data/server.log" && break; sleep 0.2; done
+  # The console runs from the tests' output folder (the build copies it there): the program joins its
+  # folders (reports\, datos\) to Application.StartupPath, the folder of the running .exe.
+  (cd tests/bin/Debug/net48 && timeout 1200 xvfb-run -a mono xunit.console.exe syveZo.Tests.dll -noshadow -parallel none -class "$class") > "$data/tests.log" 2>&1
+  kill $server 2>/dev/null; wait $server 2>/dev/null
+  grep -E "\[FAIL\]" -A12 "$data/tests.log"
+  line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$data/tests.log" | tail -1)
+  echo "$class: ${line:-no summary (see $data/tests.log)}"
+  if [ -z "$line" ]; then failed=$((failed + 1)); continue; fi
+  total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); errs=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')
+  fail=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/'); skip=$(echo "$line" | sed -E 's/.*Skipped: ([0-9]+).*/\1/')
+  passed=$((passed + total - fail - skip)); failed=$((failed + fail + errs))
+done
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ]
