@@ -1,14 +1,18 @@
 #!/bin/bash
-# Starts the program: the SQL Server stand-in on its databases first, then syveZo under Mono
+# Starts the program: the SQL Server stand-in on its databases and the mail stand-in first, then syveZo under Mono
 # (under Xvfb when there is no display).
 set -u
 cd "$(dirname "$0")"
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q >/dev/null || exit 1
+dotnet build stubs/Smtp/Smtp.vbproj -nologo -v q >/dev/null || exit 1
 dotnet build src/syveZo.vbproj -nologo -v q >/dev/null || exit 1
 mkdir -p data
 dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 14330 --schema db --data data > data/server.log 2>&1 &
 server=$!
-trap 'kill $server 2>/dev/null' EXIT
-for i in $(seq 1 100); do grep -q listening data/server.log && break; sleep 0.2; done
+# The mail stand-in, at the address _adm_correoelectronico names: each mail sent lands in data/mail as an .eml.
+dotnet stubs/Smtp/bin/Debug/net10.0/Smtp.dll --port 2525 --out data/mail > data/smtp.log 2>&1 &
+smtp=$!
+trap 'kill $server $smtp 2>/dev/null' EXIT
+for i in $(seq 1 100); do grep -q listening data/server.log && grep -q listening data/smtp.log && break; sleep 0.2; done
 export MONO_IOMAP=all
 if [ -n "${DISPLAY:-}" ]; then mono src/bin/Debug/net48/syveZo.exe; else xvfb-run -a mono src/bin/Debug/net48/syveZo.exe; fi

@@ -1,5 +1,5 @@
 #!/bin/bash
-# Builds the program, the SQL Server stand-in and the tests, then runs each test class (tests/*Tests.vb)
+# Builds the program, the SQL Server and mail stand-ins and the tests, then runs each test class (tests/*Tests.vb)
 # in a program started anew on a fresh database, under Mono and Xvfb. Ends with "N passed, N failed".
 set -u
 cd "$(dirname "$0")/.."
@@ -15,6 +15,7 @@ if [ -f ci/build-errors ]; then
 fi
 [ "$errors" -eq 0 ] || { grep -E ": error" /tmp/syveZo-build.log | sort -u | head -50; exit 1; }
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q > /tmp/syveZo-stub.log 2>&1 || { cat /tmp/syveZo-stub.log; exit 1; }
+dotnet build stubs/Smtp/Smtp.vbproj -nologo -v q > /tmp/syveZo-smtp.log 2>&1 || { cat /tmp/syveZo-smtp.log; exit 1; }
 dotnet build tests/syveZo.Tests.vbproj -nologo -v q > /tmp/syveZo-tests.log 2>&1 || { cat /tmp/syveZo-tests.log; exit 1; }
 export MONO_IOMAP=all
 passed=0; failed=0
@@ -23,11 +24,15 @@ for file in tests/*Tests.vb; do
   data=$(mktemp -d)
   dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 14330 --schema db --data "$data" > "$data/server.log" 2>&1 &
   server=$!
-  for i in $(seq 1 100); do grep -q listening "$data/server.log" && break; sleep 0.2; done
+  # The mail stand-in, at the address _adm_correoelectronico names; tests read what arrived in $SYVEZO_MAIL_OUT.
+  dotnet stubs/Smtp/bin/Debug/net10.0/Smtp.dll --port 2525 --out "$data/mail" > "$data/smtp.log" 2>&1 &
+  smtp=$!
+  export SYVEZO_MAIL_OUT="$data/mail"
+  for i in $(seq 1 100); do grep -q listening "$data/server.log" && grep -q listening "$data/smtp.log" && break; sleep 0.2; done
   # The console runs from the tests' output folder (the build copies it there): the program joins its
   # folders (reports\, datos\) to Application.StartupPath, the folder of the running .exe.
   (cd tests/bin/Debug/net48 && timeout 1200 xvfb-run -a mono xunit.console.exe syveZo.Tests.dll -noshadow -parallel none -class "$class") > "$data/tests.log" 2>&1
-  kill $server 2>/dev/null; wait $server 2>/dev/null
+  kill $server $smtp 2>/dev/null; wait $server $smtp 2>/dev/null
   grep -E "\[FAIL\]" -A12 "$data/tests.log"
   line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$data/tests.log" | tail -1)
   echo "$class: ${line:-no summary (see $data/tests.log)}"
