@@ -625,6 +625,8 @@ GO
 
 CREATE TABLE musaat_historico (
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    colegiado int NULL,
+    fecha_creado datetime NULL,
     c_post_p nvarchar(255) NULL,
     cod_post nvarchar(255) NULL,
     coef_per nvarchar(255) NULL,
@@ -805,6 +807,12 @@ GO
 INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, direccion, cp, poblacion, provincia, situacion, csituacion, acreditado, conmusat, musaatplus, ctipopoliza, importecobertura, fechacolegiado, inhab_activo, incom_activo) VALUES (1, '2001', 'PRUEBA INTERNO, JUAN', '00000004G', 'CALLE REAL 4', '19001', 'GUADALAJARA', 'GUADALAJARA', 'Alta', 'Ejerciente', 'Residente', 1, '', 'A', 150000, '2012-01-15', 0, 0)
 GO
 INSERT INTO tiposobras (idtiposobras, descripcion, clase) VALUES (1, 'Edificación de nueva planta', 'OBRA')
+GO
+INSERT INTO contratos (ncontrato, codexpediente, fechacontrato, clasetrabajo, cnewdireccion, emplazamiento, codpos, presupuesto, superficie, volumen, pemseguridad, cgmusaat, anulado, cestadodigital) VALUES (1, 'I-2026/0001', '2026-04-01', 'DIRECCION DE OBRA', 'CALLE REAL 40', 'CALLE REAL 40', '19001', 180000, 200, 600, 3000, 1, 0, 0)
+GO
+INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage) VALUES (1, 1, 100)
+GO
+INSERT INTO estadistica (encontrato, tipointervencionprofesional, tipoobra, clasepromotor, nedificios, nviviendas, supertotal) VALUES (1, 1, 1, 'A', 1, 2, 200)
 GO
 INSERT INTO tiposintervenciones (idtiposintervenciones, descripcion, clase, clasetrabajo) VALUES (1, 'Dirección de ejecución de obra', 'DEO', 'DIRECCION DE OBRA')
 GO

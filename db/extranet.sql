@@ -304,6 +304,7 @@ CREATE TABLE contratos (
     cchkvo bit NULL,
     ccodigocsv nvarchar(50) NULL,
     ccodigoobra nvarchar(255) NULL,
+    ccolegiado int NULL,
     cctp bit NULL,
     cestadodigital int NULL,
     cestadoexportacion int NULL,
@@ -796,13 +797,13 @@ GO
 INSERT INTO particulares (apellidos, nombre, direccion, cp, poblacion, provincia, movil, [e-mail], area1) VALUES ('PARTICULAR PRUEBA', 'ROSA', 'CALLE MENOR 9', '28001', 'MADRID', 'MADRID', '600000009', 'rosa@localhost', '1')
 GO
 -- Two contracts registered on the web and not yet imported (estado 1, cestadoexportacion 0), by member 1001
-INSERT INTO contratos (ncontrato, codexpediente, clasetrabajo, provincia, tipo, norma, estado, cestadoexportacion, fechaaltadig, fechacontrato) VALUES (501, 'W-2026/0501', 'VIVIENDA UNIFAMILIAR', 'MADRID', 'DO', 'LOE', '1', 0, '2026-11-02', '2026-11-01')
+INSERT INTO contratos (ncontrato, ccolegiado, c_gestioncobro, codexpediente, clasetrabajo, provincia, tipo, norma, estado, cestadoexportacion, fechaaltadig, fechacontrato) VALUES (501, 1, 0, 'W-2026/0501', 'VIVIENDA UNIFAMILIAR', 'MADRID', 'DO', 'LOE', '1', 0, '2026-11-02', '2026-11-01')
 GO
-INSERT INTO contratos (ncontrato, codexpediente, clasetrabajo, provincia, tipo, norma, estado, cestadoexportacion, fechaaltadig, fechacontrato) VALUES (502, 'W-2026/0502', 'REFORMA DE LOCAL', 'TOLEDO', 'DO', 'LOE', '1', 0, '2026-11-05', '2026-11-04')
+INSERT INTO contratos (ncontrato, ccolegiado, c_gestioncobro, codexpediente, clasetrabajo, provincia, tipo, norma, estado, cestadoexportacion, fechaaltadig, fechacontrato) VALUES (502, 1, 0, 'W-2026/0502', 'REFORMA DE LOCAL', 'TOLEDO', 'DO', 'LOE', '1', 0, '2026-11-05', '2026-11-04')
 GO
-INSERT INTO contratoscolegiados (cncontrato, cccolegiado) VALUES (501, 1)
+INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage) VALUES (501, 1, 100)
 GO
-INSERT INTO contratoscolegiados (cncontrato, cccolegiado) VALUES (502, 1)
+INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage) VALUES (502, 1, 100)
 GO
 -- A member that only the web holds (zalvovel > Eliminar colegiados de la web removes it)
 INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion) VALUES (9107, '9107', 'SOLO EN LA WEB, PEPE', '91070000X', 'Baja')

@@ -37,6 +37,7 @@ GO
 
 CREATE TABLE _adm_formaspago (
     clave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    cuentacontable nvarchar(50) NULL DEFAULT '',
     formapago nvarchar(255) NULL
 )
 GO
@@ -362,7 +363,8 @@ CREATE TABLE AVISOS2015 (
     pagado_tpv bit NULL,
     incluir347 bit NULL,
     departamento nvarchar(50) NULL,
-    proyecto nvarchar(255) NULL
+    proyecto nvarchar(255) NULL,
+    numfactcompleto nvarchar(255) NULL
 )
 GO
 
@@ -403,7 +405,8 @@ CREATE TABLE bancos (
     gbcuenta nvarchar(50) NULL,
     gbempresa nvarchar(255) NULL,
     gbpreferido bit NULL,
-    gbsubcuentacontable nvarchar(255) NULL
+    gbsubcuentacontable nvarchar(255) NULL,
+    remesas_at02 nvarchar(50) NULL
 )
 GO
 
@@ -887,11 +890,11 @@ CREATE TABLE colegiados (
     contratado nvarchar(255) NULL,
     corganismo nvarchar(255) NULL,
     cp nvarchar(10) NULL,
-    cpddireccion nvarchar(255) NULL,
-    cpdemail nvarchar(255) NULL,
-    cpdtm nvarchar(255) NULL,
-    cpdto nvarchar(255) NULL,
-    cpdtp nvarchar(255) NULL,
+    cpddireccion bit NULL DEFAULT 0,
+    cpdemail bit NULL DEFAULT 0,
+    cpdtm bit NULL DEFAULT 0,
+    cpdto bit NULL DEFAULT 0,
+    cpdtp bit NULL DEFAULT 0,
     csituacion nvarchar(50) NULL,
     ctipopoliza nvarchar(50) NULL,
     cuenta_cargos nvarchar(50) NULL,
@@ -1036,7 +1039,7 @@ CREATE TABLE colegiados (
     vutitulacion8 bit NULL,
     vutitulacion9 bit NULL,
     vuweb nvarchar(255) NULL,
-    wsactualizar bit NULL,
+    wsactualizar int NULL,
     casalariado bit NULL,
     cescuelauniversitaria nvarchar(255) NULL,
     cfuncionario bit NULL,
@@ -1212,7 +1215,6 @@ CREATE TABLE contratos (
     obra nvarchar(255) NULL,
     observaciones nvarchar(max) NULL,
     pagacliente bit NULL,
-    pagado_tpv nvarchar(255) NULL,
     pagapromotor bit NULL,
     pemseguridad decimal(18,2) NULL,
     polizam nvarchar(255) NULL,
@@ -3529,6 +3531,46 @@ CREATE TABLE FACTVARIOSCUOTA2026 (
 )
 GO
 
+-- Membership-fee invoices of the bulk run (Facturas_Cuotas_Colegiales): one table a year, RENSARO + year.
+CREATE TABLE RENSARO2026 (
+    fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    numfact int NULL,
+    codcolegiado int NULL,
+    concepto nvarchar(255) NULL,
+    importe decimal(18,2) NULL,
+    fecha datetime NULL,
+    remesaelectronica bit NULL,
+    iva decimal(18,2) NULL,
+    pagado bit NULL,
+    numcontrato int NULL,
+    irpf decimal(18,2) NULL,
+    irpf_vi decimal(18,2) NULL,
+    fvcformapago nvarchar(100) NULL,
+    fvccliente int NULL,
+    fvcabono bit NULL,
+    fvccuentacontable nvarchar(50) NULL,
+    fvcnorma nvarchar(50) NULL,
+    fvcrectificada int NULL,
+    fvcsubcuenta nvarchar(50) NULL,
+    fvccontabilizada bit NULL,
+    fvcdirectaconmusaat bit NULL,
+    fvcpcclave int NULL,
+    departamento nvarchar(50) NULL,
+    proyecto nvarchar(255) NULL,
+    incluir347 bit NULL,
+    refcontabilidad nvarchar(255) NULL,
+    numfactcompleto nvarchar(255) NULL,
+    noremesar bit NULL,
+    total decimal(18,2) NULL,
+    codpropietario int NULL,
+    fvpclave int NULL,
+    fvpcontabilizada bit NULL,
+    fvpformapago nvarchar(255) NULL,
+    liq_num int NULL,
+    liq_tabla nvarchar(100) NULL
+)
+GO
+
 CREATE TABLE FACTVARIOSCUOTAABONOS2015 (
     fvcclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     numfact int NULL,
@@ -4796,8 +4838,16 @@ CREATE TABLE minoraciones (
 )
 GO
 
+CREATE TABLE musaat_codigos_zona (
+    mcp nvarchar(10) NOT NULL PRIMARY KEY,
+    mcodigozona nvarchar(255) NULL
+)
+GO
+
 CREATE TABLE musaat_historico (
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    colegiado int NULL,
+    fecha_creado datetime NULL,
     c_post_p nvarchar(255) NULL,
     cod_post nvarchar(255) NULL,
     coef_per nvarchar(255) NULL,
@@ -5317,7 +5367,11 @@ CREATE TABLE Normas (
     grupo nvarchar(50) NULL,
     tarifa decimal(18,2) NULL,
     tarifaregistro decimal(18,2) NULL,
-    tarifavisado decimal(18,2) NULL
+    tarifavisado decimal(18,2) NULL,
+    hijo0 nvarchar(1) NULL,
+    hijo1 nvarchar(1) NULL,
+    hijo2 nvarchar(1) NULL,
+    dependiente nvarchar(50) NULL
 )
 GO
 
@@ -5660,12 +5714,12 @@ CREATE TABLE remesas (
     rconcepto3 nvarchar(255) NULL,
     rconcepto4 nvarchar(255) NULL,
     rconcepto5 nvarchar(255) NULL,
-    rconceptos nvarchar(255) NULL,
+    rconceptos int NULL DEFAULT 0,
     rcontabilizar bit NULL,
     rcontabilizardevolucion bit NULL,
     rcuentacontablebanco nvarchar(255) NULL,
     rcuentasalida nvarchar(255) NULL,
-    rdevolucion bit NULL,
+    rdevolucion nvarchar(255) NULL,
     rdevolucionpendiente bit NULL,
     rfechacobrocontabilizado datetime NULL,
     rfechacreacion datetime NULL,
@@ -5861,7 +5915,7 @@ GO
 INSERT INTO propietarios (codpropietario, nombre, cif, direccion, cp, municipio, provincia, telefono, email) VALUES (1, 'PROMOTORA DE PRUEBA SA', 'A00000001', 'CALLE OBRA 5', '28001', 'MADRID', 'MADRID', '910000002', 'promotora@localhost')
 GO
 
-INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechacontrato, fechavisado, clasetrabajo, norma, tipo, emplazamiento, municipio, provincia, codpos, presupuesto, superficie, volumen, pemseguridad, anulado, cestadodigital, cestadoexportacion, intercolegial, delegacion, observaciones) VALUES (1, '2026/0001', '2026/0001', '2026-02-02', '2026-02-10', 'DIRECCION DE OBRA', 'N1', 'VISADO', 'CALLE OBRA 5', 'MADRID', 'MADRID', '28001', 250000, 300, 900, 5000, 0, 0, 0, 0, '1', '')
+INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechacontrato, fechavisado, clasetrabajo, norma, tipo, cnewdireccion, emplazamiento, municipio, provincia, codpos, presupuesto, superficie, volumen, pemseguridad, anulado, cestadodigital, cestadoexportacion, intercolegial, delegacion, observaciones) VALUES (1, '2026/0001', '2026/0001', '2026-02-02', '2026-02-10', 'DIRECCION DE OBRA', 'N1', 'VISADO', 'CALLE OBRA 5', 'CALLE OBRA 5', 'MADRID', 'MADRID', '28001', 250000, 300, 900, 5000, 0, 0, 0, 0, '1', '')
 GO
 INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage, cantidad, total, primerplazo, irpf, iva, src, coberturamusaat) VALUES (1, 1, 100, 3000, 3630, 0, 15, 21, 0, 0)
 GO
@@ -5869,17 +5923,23 @@ INSERT INTO contratadopor (cporcontrato, cporpropietario, porcentaje) VALUES (1,
 GO
 INSERT INTO contratospropietarios (cncontrato, ccodpropietario, porcentaje, cantidad, primerplazo, irpf, cp_colegiado, cp_iva, cp_irpf, cp_cantirpf) VALUES (1, 1, 100, 3000, 0, 0, 1, 21, 0, 0)
 GO
-INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional, destinoprincipal, clasepromotor, nedificios, nviviendas, supertotal, superdestvivienda, superdestgaraje, superdestotrosusos) VALUES (1, 1, 1, 1, 'A', 1, 4, 300, 250, 50, 0)
+INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional, destinoprincipal, clasepromotor, nedificios, nviviendas, supertotal, superdestvivienda, superdestgaraje, superdestotrosusos, edifsobresuperficie, edifbajosuperficie) VALUES (1, 1, 1, 1, 'A', 1, 4, 300, 250, 50, 0, 250, 50)
 GO
 -- A 2025 work of PRUEBA DOS, approved (visar) with an intervention type of the MUSAAT cessation report (11-17).
 INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechacontrato, fechavisado, visar, clasetrabajo, norma, tipo, emplazamiento, municipio, provincia, codpos, presupuesto, superficie, volumen, pemseguridad, anulado, cestadodigital, cestadoexportacion, intercolegial, delegacion, observaciones) VALUES (2, '2025/0901', '2025/0901', '2025-06-02', '2025-06-10', 1, 'DIRECCION DE OBRA', 'N1', 'VISADO', 'AVENIDA CENTRAL 20', 'ALCALA DE HENARES', 'MADRID', '28801', 120000, 150, 450, 2000, 0, 0, 0, 0, '1', '')
 GO
 INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage, cantidad, total, primerplazo, irpf, iva, src, coberturamusaat) VALUES (2, 2, 100, 1500, 1815, 0, 15, 21, 0, 0)
 GO
-INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional, destinoprincipal, clasepromotor, nedificios, nviviendas, supertotal, superdestvivienda, superdestgaraje, superdestotrosusos) VALUES (2, 2, 12, 1, 'A', 1, 1, 150, 150, 0, 0)
+INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional, destinoprincipal, clasepromotor, nedificios, nviviendas, supertotal, superdestvivienda, superdestgaraje, superdestotrosusos, edifsobrenplantas, edifsobresuperficie, edifbajonplantas, edifbajosuperficie, edifsobrealtura, usoedificio) VALUES (2, 2, 12, 1, 'A', 1, 1, 150, 150, 0, 0, '2', 150, '0', 0, 7, 'VENTA')
 GO
 
 INSERT INTO listaincidencias (liincidencia) VALUES ('FALTA LA HOJA DE ENCARGO')
+GO
+INSERT INTO libroordenes (locontrato, locodigo, lofecha, numlibro, lo_nombre) VALUES ('1', 'LO-2026/0001', '2026-03-02', '1', 'ANA')
+GO
+INSERT INTO libroincidencias (licontrato, licodigo, lifecha, numlibro, li_nombre) VALUES ('1', 'LI-2026/0001', '2026-03-03', '1', 'ANA')
+GO
+INSERT INTO avisoscartas (acncontrato, accodpropietario, acccolegiado, acfechaemision, acimporte, aciva, acirpf, acmodelo, acimpreso, acnumaviso, acpagado, acconceptoshonorarios1, accantidadhonorarios1) VALUES (1, 1, 1, '2026-03-01', 1210, 21, 0, 'A', 0, 1, 0, 'HONORARIOS DIRECCION DE OBRA', 1000)
 GO
 
 INSERT INTO tiposobras (idtiposobras, descripcion, clase) VALUES (1, 'Edificación de nueva planta', 'OBRA')
@@ -5969,11 +6029,11 @@ INSERT INTO _adm_facturaciontablas (tablafacturasreal, tablafacturasmostrar, lin
 GO
 
 -- Fees and catalogues
-INSERT INTO Normas (norma, descripcion, grupo, tarifa, tarifaregistro, tarifavisado) VALUES ('N1', 'Dirección de ejecución de obra', 'OBRA', 1.2, 30, 60)
+INSERT INTO Normas (norma, descripcion, grupo, tarifa, tarifaregistro, tarifavisado, hijo0) VALUES ('N1', 'Dirección de ejecución de obra', 'OBRA', 1.2, 30, 60, 'S')
 GO
 INSERT INTO Normas2026 (norma, descripcion, grupo, tarifa, tarifaregistro, tarifavisado) VALUES ('N1', 'Dirección de ejecución de obra', 'OBRA', 1.2, 30, 60)
 GO
-INSERT INTO Normas (norma, descripcion, grupo, tarifa, tarifaregistro, tarifavisado) VALUES ('N2', 'Coordinación de seguridad y salud', 'SEGURIDAD', 0.8, 20, 40)
+INSERT INTO Normas (norma, descripcion, grupo, tarifa, tarifaregistro, tarifavisado, hijo0) VALUES ('N2', 'Coordinación de seguridad y salud', 'SEGURIDAD', 0.8, 20, 40, 'S')
 GO
 INSERT INTO Normas2026 (norma, descripcion, grupo, tarifa, tarifaregistro, tarifavisado) VALUES ('N2', 'Coordinación de seguridad y salud', 'SEGURIDAD', 0.8, 20, 40)
 GO
@@ -5987,6 +6047,8 @@ INSERT INTO conceptos (codconcepto, concepto, descripcion, precio, importe, iva,
 GO
 INSERT INTO conceptos (codconcepto, concepto, descripcion, precio, importe, iva, cuentacontable, fvccuentacontable, departamento, proyecto, incluir347) VALUES ('3', 'Curso de formación', 'Curso de formación', 120, 120, 21, '70530000', '70530000', '02', 'GENERAL', 1)
 GO
+INSERT INTO conceptos (codconcepto, concepto, descripcion, precio, importe, iva, cuentacontable, fvccuentacontable, departamento, proyecto, incluir347) VALUES ('4', 'Seguro RC profesional', 'Seguro RC profesional', 60, 60, 0, '70510000', '70510000', '03', 'GENERAL', 0)
+GO
 INSERT INTO _adm_formaspago (formapago) VALUES ('Cargo Cuenta Bancaria')
 GO
 INSERT INTO _adm_formaspago (formapago) VALUES ('Transferencia')
@@ -5997,7 +6059,7 @@ INSERT INTO _adm_formaspago (formapago) VALUES ('Tarjeta')
 GO
 INSERT INTO _adm_formaspago (formapago) VALUES ('Talón')
 GO
-INSERT INTO bancos (gbbanco, gbempresa, gbcuenta, gbbic, gbsubcuentacontable, gbpreferido) VALUES ('BANCO PRUEBA COLEGIO', 'COAAT', 'ES0000000000000000000001', 'BPRUESMMXXX', '57200001', 1)
+INSERT INTO bancos (gbbanco, gbempresa, gbcuenta, gbbic, gbsubcuentacontable, gbpreferido) VALUES ('BANCO PRUEBA COLEGIO', 'BELLAREX', 'ES0000000000000000000001', 'BPRUESMMXXX', '57200001', 1)
 GO
 INSERT INTO bancos (gbbanco, gbempresa, gbcuenta, gbbic, gbsubcuentacontable, gbpreferido) VALUES ('BANCO PRUEBA AGENCIA', 'AGENCIA', 'ES0000000000000000000002', 'BPRUESMMXXX', '57200002', 0)
 GO
@@ -6005,7 +6067,11 @@ INSERT INTO bancos (gbbanco, gbempresa, gbcuenta, gbbic, gbsubcuentacontable, gb
 GO
 INSERT INTO bancoslistado (lbentidad, lbbic) VALUES ('0000', 'BPRUESMMXXX')
 GO
-INSERT INTO _adm_correoelectronico (mail_host, mail_puerto, mail_ssl, mail_usuario, mail_password, mail_email_from, mail_email_toreply, mail_email_copiadetodo, prioridad) VALUES ('127.0.0.1', 25, 0, 'colegio@localhost', '', 'colegio@localhost', 'colegio@localhost', '', 1)
+INSERT INTO codigosrechazo (codigo, definicion) VALUES ('AM04', 'Fondos insuficientes')
+GO
+INSERT INTO codigosrechazo (codigo, definicion) VALUES ('MD06', 'Devolucion solicitada por el cliente')
+GO
+INSERT INTO _adm_correoelectronico (mail_host, mail_puerto, mail_ssl, mail_usuario, mail_password, mail_email_from, mail_email_toreply, mail_email_copiadetodo, prioridad) VALUES ('127.0.0.1', 2525, 0, 'colegio@localhost', '', 'colegio@localhost', 'colegio@localhost', '', 1)
 GO
 INSERT INTO _textos (codigo, texto) VALUES ('RGPD_Factura_Colegio', 'Sus datos se tratan conforme a la normativa de protección de datos.')
 GO
@@ -6052,6 +6118,12 @@ GO
 INSERT INTO aux_busqueda_cursos (nombrecamporeal, nombrecamporetocado, tipocampo, orden, tablas, [where]) VALUES ('form_cursos.COD_CURSO', 'Código', 'LongExacto', 1, '', '')
 GO
 INSERT INTO aux_busqueda_colegiados_sql (consulta_nombre, consulta_select, consulta_from, consulta_where, consulta_orderby, tipo) VALUES ('Colegiados en alta', '*', 'colegiados', 'situacion=''Alta''', 'nombre', 'COLEGIADO')
+GO
+INSERT INTO aux_busqueda_colegiados_sql (consulta_nombre, consulta_select, consulta_from, consulta_where, consulta_orderby, tipo) VALUES ('Traspaso Cuota Colegial', 'ccolegiado, ccolegiadooficial AS Codigo, nombre AS Nombre, cuotacolegial AS Cuota_Colegial, cccargos AS Cuenta_Cargos, noremesar AS NOREMESAR, acreditado AS tipo', 'colegiados', 'situacion=''Alta'' AND cuotacolegial>0', 'ccolegiadooficial', 'COLEGIADO')
+GO
+INSERT INTO aux_busqueda_colegiados_sql (consulta_nombre, consulta_select, consulta_from, consulta_where, consulta_orderby, tipo) VALUES ('Traspaso SRC1', 'ccolegiado, ccolegiadooficial AS codigo, cccargos, noremesarsrc, src1', 'colegiados', 'conmusat=1 AND situacion=''Alta'' AND src1>0', 'ccolegiadooficial', 'COLEGIADO')
+GO
+INSERT INTO aux_busqueda_colegiados_sql (consulta_nombre, consulta_select, consulta_from, consulta_where, consulta_orderby, tipo) VALUES ('Traspaso SRC2', 'ccolegiado, ccolegiadooficial AS codigo, cccargos, noremesarsrc, src2', 'colegiados', 'conmusat=1 AND situacion=''Alta'' AND src2>0', 'ccolegiadooficial', 'COLEGIADO')
 GO
 
 -- An invoice of colegiado 1 and its collection line

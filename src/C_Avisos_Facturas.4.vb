@@ -46,8 +46,8 @@ Partial Public Class C_Avisos_Facturas
         Dim ImporteIRPF As Double = 0
         For Each fila As DataGridViewRow In datagrid_busqueda.Rows
             If Not fila.IsNewRow Then
-                ImporteIVA = ImporteIVA + Math.Round(fila.Cells("IMPORTE").Value * fila.Cells("iva").Value / 100, 2)
-                ImporteTot = ImporteTot + fila.Cells("IMPORTE").Value
+                ImporteIVA = ImporteIVA + Math.Round(fila.Cells("importe").Value * fila.Cells("iva").Value / 100, 2)
+                ImporteTot = ImporteTot + fila.Cells("importe").Value
             End If
         Next
         If Val(cmbIRPF.Text) <> 0 Then ImporteIRPF = Math.Round(ImporteTot * Val(cmbIRPF.Text) / 100, 2)

@@ -155,6 +155,9 @@ Partial Public Class C_Avisos_Facturas
                 cmbIVA.Text = myRow.Item("iva")
                 lblCuentaContable.Text = myRow.Item("cuentacontable")
                 lblcodconcepto.Text = myRow.Item("CodConcepto")
+                departamento.Text = If(IsDBNull(myRow.Item("departamento")), "0", myRow.Item("departamento"))
+                proyecto.Text = If(IsDBNull(myRow.Item("proyecto")), "0", myRow.Item("proyecto"))
+                incluir347.Text = If(IsDBNull(myRow.Item("incluir347")), "False", myRow.Item("incluir347"))
             Next
             CalcularSubtotalAviso()
         Catch ex As Exception

@@ -24,31 +24,31 @@ Partial Public Class C_Avisos_Facturas
                 datagrid_busqueda.Columns(x).Visible = False
             Next
 
-            'FACTURAS
-            datagrid_busqueda.Columns("NumFact").Visible = True
-            datagrid_busqueda.Columns("NumFact").HeaderText = "Fact"
-            datagrid_busqueda.Columns("NumFact").Width = 40
+            ' Names as LimpiarAviso's query spells them: Mono looks grid columns up case-sensitively.
+            datagrid_busqueda.Columns("Numfact").Visible = True
+            datagrid_busqueda.Columns("Numfact").HeaderText = "Fact"
+            datagrid_busqueda.Columns("Numfact").Width = 40
 
-            datagrid_busqueda.Columns("NumFact").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            datagrid_busqueda.Columns("Numfact").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
-            datagrid_busqueda.Columns("Concepto").Visible = True
-            datagrid_busqueda.Columns("Concepto").HeaderText = "Concepto"
-            datagrid_busqueda.Columns("Concepto").Width = 290
+            datagrid_busqueda.Columns("concepto").Visible = True
+            datagrid_busqueda.Columns("concepto").HeaderText = "Concepto"
+            datagrid_busqueda.Columns("concepto").Width = 290
 
-            datagrid_busqueda.Columns("FVCCuentaContable").Visible = True
-            datagrid_busqueda.Columns("FVCCuentaContable").HeaderText = "Contab."
-            datagrid_busqueda.Columns("FVCCuentaContable").Width = 90
+            datagrid_busqueda.Columns("FVCcuentacontable").Visible = True
+            datagrid_busqueda.Columns("FVCcuentacontable").HeaderText = "Contab."
+            datagrid_busqueda.Columns("FVCcuentacontable").Width = 90
 
             datagrid_busqueda.Columns("importe").Visible = True
             datagrid_busqueda.Columns("importe").HeaderText = "Importe"
             datagrid_busqueda.Columns("importe").Width = 90
-            datagrid_busqueda.Columns("IMPORTE").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            datagrid_busqueda.Columns("importe").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             datagrid_busqueda.Columns("importe").DefaultCellStyle.Format = "##,##0.00"
 
             datagrid_busqueda.Columns("iva").Visible = True
-            datagrid_busqueda.Columns("IVA").HeaderText = "IVA"
-            datagrid_busqueda.Columns("IVA").Width = 80
-            datagrid_busqueda.Columns("IVA").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+            datagrid_busqueda.Columns("iva").HeaderText = "IVA"
+            datagrid_busqueda.Columns("iva").Width = 80
+            datagrid_busqueda.Columns("iva").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
 
             datagrid_busqueda.Columns("TOTAL").Visible = True
@@ -91,18 +91,18 @@ Partial Public Class C_Avisos_Facturas
             GridColegiados.Columns("Nombre").Width = 220
             GridColegiados.Columns("Porcentage").HeaderText = "PART."
             GridColegiados.Columns("Porcentage").Width = 50
-            GridColegiados.Columns("MUSAATPLUS").HeaderText = "MUTUA"
-            GridColegiados.Columns("MUSAATPLUS").Width = 70
+            GridColegiados.Columns("musaatplus").HeaderText = "MUTUA"
+            GridColegiados.Columns("musaatplus").Width = 70
             GridColegiados.Columns("ctipopoliza").HeaderText = "POLIZA"
             GridColegiados.Columns("ctipopoliza").Width = 70
             GridColegiados.Columns("ImporteCobertura").HeaderText = "COBERT."
             GridColegiados.Columns("ImporteCobertura").Width = 70
             GridColegiados.Columns("SITUACION").HeaderText = "SITUC"
             GridColegiados.Columns("SITUACION").Width = 50
-            GridColegiados.Columns("CSITUACION").HeaderText = "ESTADO"
-            GridColegiados.Columns("CSITUACION").Width = 60
-            GridColegiados.Columns("BONOVISADO").HeaderText = "BONO.V."
-            GridColegiados.Columns("BONOVISADO").Width = 60
+            GridColegiados.Columns("cSITUACION").HeaderText = "ESTADO"
+            GridColegiados.Columns("cSITUACION").Width = 60
+            GridColegiados.Columns("BonoVisado").HeaderText = "BONO.V."
+            GridColegiados.Columns("BonoVisado").Width = 60
             GridColegiados.Columns("cc_clave").Visible = False
         Catch ex As Exception
             AlmacenarERROR("Incidencia-322", ex.Message, "C_Avisos_Facturas - cargarGridColegiados", False)

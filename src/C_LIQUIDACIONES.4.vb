@@ -444,18 +444,19 @@ Partial Public Class C_LIQUIDACIONES
         GridColegiados.Columns("Nombre").Width = 220
         GridColegiados.Columns("Porcentage").HeaderText = "PART."
         GridColegiados.Columns("Porcentage").Width = 50
-        GridColegiados.Columns("MUSAATPLUS").HeaderText = "MUTUA"
-        GridColegiados.Columns("MUSAATPLUS").Width = 70
+        ' Names as the query spells them: Mono looks grid columns up case-sensitively.
+        GridColegiados.Columns("musaatplus").HeaderText = "MUTUA"
+        GridColegiados.Columns("musaatplus").Width = 70
         GridColegiados.Columns("ctipopoliza").HeaderText = "POLIZA"
         GridColegiados.Columns("ctipopoliza").Width = 70
         GridColegiados.Columns("ImporteCobertura").HeaderText = "COBERT."
         GridColegiados.Columns("ImporteCobertura").Width = 70
         GridColegiados.Columns("SITUACION").HeaderText = "SITUC"
         GridColegiados.Columns("SITUACION").Width = 50
-        GridColegiados.Columns("CSITUACION").HeaderText = "ESTADO"
-        GridColegiados.Columns("CSITUACION").Width = 60
-        GridColegiados.Columns("BONOVISADO").HeaderText = "BONO.V."
-        GridColegiados.Columns("BONOVISADO").Width = 60
+        GridColegiados.Columns("cSITUACION").HeaderText = "ESTADO"
+        GridColegiados.Columns("cSITUACION").Width = 60
+        GridColegiados.Columns("BonoVisado").HeaderText = "BONO.V."
+        GridColegiados.Columns("BonoVisado").Width = 60
         GridColegiados.Columns("cc_clave").Visible = False
     End Sub
 
@@ -473,8 +474,8 @@ Partial Public Class C_LIQUIDACIONES
         gridClientes.Columns("ccodpropietario").Visible = False
         gridClientes.Columns("Porcentaje").HeaderText = "%"
         gridClientes.Columns("Porcentaje").Width = 45
-        gridClientes.Columns("Cif").HeaderText = "CIF."
-        gridClientes.Columns("Cif").Width = 100
+        gridClientes.Columns("cif").HeaderText = "CIF."
+        gridClientes.Columns("cif").Width = 100
         gridClientes.Columns("Nombre").HeaderText = "NOMBRE"
         gridClientes.Columns("Nombre").Width = 350
 

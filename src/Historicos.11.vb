@@ -18,6 +18,25 @@ Partial Public Class Historicos
     Friend WithEvents Label20 As System.Windows.Forms.Label
 
 #Region "AcoesJanela"
+    ''' <summary>
+    ''' Fills the month (January first: its position gives the month number) and year lists, and
+    ''' shows the buttons of the disk that estado names: 1 Fomento, 2 MUSAAT, 3 Dorteno.
+    ''' </summary>
+    Private Sub Historicos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ComboBoxMes.Items.Clear()
+        For mes As Integer = 1 To 12
+            ComboBoxMes.Items.Add(UCase(MonthName(mes)))
+        Next
+        ComboBoxAno.Items.Clear()
+        For anio As Integer = Year(G_FechaServidor_S) To Year(G_FechaServidor_S) - 10 Step -1
+            ComboBoxAno.Items.Add(anio)
+        Next
+        InicioObra.Visible = (estado = 1) : InicioObra.Enabled = (estado = 1)
+        finObra.Visible = (estado = 1) : finObra.Enabled = (estado = 1)
+        Musaat.Visible = (estado = 2) : Musaat.Enabled = (estado = 2)
+        Button12.Visible = (estado = 3) : Button12.Enabled = (estado = 3)
+    End Sub
+
     Private Sub busDiscoFomento()
         Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Fomento\")
     End Sub

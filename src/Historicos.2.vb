@@ -11,7 +11,7 @@ Imports System.Web.HttpUtility
 Partial Public Class Historicos
     Inherits System.Windows.Forms.Form
 
-    Dim conexion As String
+    Dim conexion As String = "cn"
     Friend WithEvents ComboBoxAno As System.Windows.Forms.ComboBox
     Friend WithEvents ComboBoxMes As System.Windows.Forms.ComboBox
 

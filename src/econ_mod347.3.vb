@@ -230,7 +230,9 @@ Partial Public Class econ_mod347
                 documento = New Document(PageSize.A4, 36, 36, 36, 36)
                 ' With FileShare.None, a letter that is open in another program makes this throw,
                 ' and that row is reported as failed.
-                escritorPDF = PdfWriter.GetInstance(documento, New FileStream(fiche_final, FileMode.Create, FileAccess.Write, FileShare.None))
+                ' The PDF library's writer flushes the stream it is given but does not close it.
+                Dim flujoPDF As New FileStream(fiche_final, FileMode.Create, FileAccess.Write, FileShare.None)
+                escritorPDF = PdfWriter.GetInstance(documento, flujoPDF)
                 'Abriendo el documento
                 documento.Open()
 
@@ -302,6 +304,7 @@ Partial Public Class econ_mod347
 
                 documento.Close()
                 escritorPDF.Close()
+                flujoPDF.Close()
 
                 escritorPDF = Nothing
                 documento = Nothing

@@ -166,6 +166,11 @@ Partial Public Class fPrincipal
 #End Region
 
 #Region "Económico"
+    ' The accounts the invoices take: each billing concept with its ledger account.
+    Private Sub CuentasContablesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CuentasContablesToolStripMenuItem.Click
+        AbrirTablaGeneral("Cuentas Contables", "Select * from conceptos")
+    End Sub
+
     Private Sub FormasDePagoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles FormasDePagoToolStripMenuItem.Click
         AbrirTablaGeneral("Formas de Pago", "Select * from _adm_formaspago")
     End Sub
@@ -228,6 +233,15 @@ Partial Public Class fPrincipal
         fListadosEntreFechas.PanelGeneral.Visible = True
         fListadosEntreFechas.MdiParent = FORM_PRINCIPAL
         fListadosEntreFechas.Show()
+    End Sub
+
+    ' The works started in a month: the Fomento disk window, whose "inicio obra" lists them.
+    Private Sub IniciosDeObraToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles IniciosDeObraToolStripMenuItem.Click
+        Dim vhist As New Historicos
+        vhist.PanelEstadisticaFomento.Visible = True
+        vhist.estado = 1
+        vhist.MdiParent = FORM_PRINCIPAL
+        vhist.Show()
     End Sub
 
     Private Sub InformesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformesToolStripMenuItem.Click

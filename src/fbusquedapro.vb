@@ -63,10 +63,10 @@ Public Class fbusquedapro
         Try
             If Pertence = "fcontratos" Then
                 Me.FormContratos.AgregarPropietario(datagrid_busqueda.Rows(e.RowIndex).Cells(9).Value)
-                Me.Dispose()
+                Me.Close()
             ElseIf Pertence = "fcontratos-clientes" Then
                 Me.FormContratos.AgregarCliente(datagrid_busqueda.Rows(e.RowIndex).Cells(9).Value)
-                Me.Dispose()
+                Me.Close()
             ElseIf Pertence = "fliquidaciones-clientes" Then
                 Me.FormC_Liquidaciones.AgregarCliente(datagrid_busqueda.Rows(e.RowIndex).Cells(9).Value)
                 Me.Dispose()

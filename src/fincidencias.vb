@@ -447,11 +447,15 @@ Public Class fincidencias
             'Load document 
             wrdDoc = appWord.Documents.Add(cadena)
 
+            ' Values read from each row's record: under Mono the grid's cells of a rebound or
+            ' rearranged grid do not follow their columns' names.
             For i As Integer = 0 To GridIncidenciasDetectadas.Rows.Count - 1
-                cadena1 = cadena1 & " " & GridIncidenciasDetectadas.Rows.Item(i).Cells("cifecha").Value
-                cadena1 = cadena1 & " " & GridIncidenciasDetectadas.Rows.Item(i).Cells("ciincidencia").Value
+                If GridIncidenciasDetectadas.Rows(i).IsNewRow Then Continue For
+                Dim registro As DataRowView = GridIncidenciasDetectadas.Rows(i).DataBoundItem
+                cadena1 = cadena1 & " " & registro("cifecha")
+                cadena1 = cadena1 & " " & registro("ciincidencia")
 
-                If GridIncidenciasDetectadas.Rows(i).Cells(5).Value = "PENDIENTE" Then
+                If registro("ciestado") & "" = "PENDIENTE" Then
                     numpendientes = 1
                 End If
                 If numpendientes = 1 Then

@@ -36,26 +36,39 @@ Public Class AdministracionTests
         Return f.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Controles(c)))
     End Function
 
-    ' Answers the innermost input box (or file dialog) with a text and its OK button. A file dialog
-    ' pumps messages while it fills its list, before it shows: until then the answer waits.
-    Private Sub Escribir(texto As String)
-        p.Responder(Sub(f) Teclear(texto))
+    ' Answers for the message boxes, input boxes and file dialogs the program opens, in order. Each
+    ' waits while the innermost window is one of the program's own (a file dialog pumps messages
+    ' while it fills its list, before it shows), so no answer reaches the wrong window.
+    Private ReadOnly respuestas As New Queue(Of Action(Of Form))
+
+    Private Sub Despues(respuesta As Action(Of Form))
+        SyncLock respuestas
+            respuestas.Enqueue(respuesta)
+            If respuestas.Count = 1 Then p.Responder(AddressOf Paso)
+        End SyncLock
     End Sub
 
-    Private Sub Teclear(texto As String)
+    Private Sub Paso(f As Form)
         Dim v = Interior()
-        If v.GetType().FullName.StartsWith("syveZo.") Then
-            p.Responder(Sub(f) Teclear(texto))
-            Return
-        End If
-        ' An input box's text box, or a file dialog's file-name box (its only editable combo box).
-        Dim caja = Controles(v).First(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso DirectCast(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown))
-        caja.Text = texto
-        Programa.Aceptar(v)
+        Dim respuesta As Action(Of Form) = Nothing
+        SyncLock respuestas
+            If Not v.GetType().FullName.StartsWith("syveZo.") Then respuesta = respuestas.Dequeue()
+            If respuestas.Count > 0 Then p.Responder(AddressOf Paso)
+        End SyncLock
+        If respuesta IsNot Nothing Then respuesta(v)
+    End Sub
+
+    ' An input box's text box, or a file dialog's file-name box (its only editable combo box), and OK.
+    Private Sub Escribir(texto As String)
+        Despues(Sub(v)
+                    Dim caja = Controles(v).First(Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso DirectCast(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown))
+                    caja.Text = texto
+                    Programa.Aceptar(v)
+                End Sub)
     End Sub
 
     Private Sub Contestar(resultado As DialogResult)
-        p.Responder(Sub(f) Interior().DialogResult = resultado)
+        Despues(Sub(v) v.DialogResult = resultado)
     End Sub
 
     ' Windows of a type (MDI or not) that a step opened.
@@ -115,6 +128,7 @@ Public Class AdministracionTests
         Dim disco = Global.syveZo.variables.G_HistoricosDiscos & "DiscoExportacionesSabana.txt"
         If IO.File.Exists(disco) Then IO.File.Delete(disco)
         Dim cargados As String = Nothing
+        Dim referencias As Integer
         Dim avisos = p.Modales.Count
         EnDialogo(Sub(f)
                       Dim s = DirectCast(f, Global.syveZo.fSabanaMusaat)
@@ -122,11 +136,21 @@ Public Class AdministracionTests
                       Programa.Clic(s.cmd_buscar)
                       cargados = s.Label4.Text & "|" & s.Label5.Text
                       Programa.Clic(s.Label6)
+                      s.CmdExcel.PerformClick()
                       s.btn_guardar.PerformClick()
                       s.SRC1ToolStripMenuItem.PerformClick()
+                      referencias = p.Tabla("SELECT nreferencia FROM sabana_musaat WHERE ccolegiado=@p0", codigo).Rows.Count
+                      ' Eliminar disco: the load of this year's SRC1 is deleted.
+                      s.EliminarDiscoToolStripMenuItem.PerformClick()
+                      s.ComboBox1.Text = Year(Global.syveZo.variables.G_FechaServidor_S) & "SRC1"
+                      Programa.Clic(s.Label22)
+                      s.CmdBorrar.PerformClick()
                       s.Close()
                   End Sub)
         Escribir(ruta)
+        Contestar(DialogResult.OK)
+        Dim carpeta = Global.Microsoft.Office.Interop.Excel.Application.CarpetaSalida
+        Dim antes = p.Ficheros(carpeta, "*")
         p.Ui(Sub() Menu().ImportarSábanaMUSAATPrimaFijaToolStripMenuItem.PerformClick())
         Assert.True("1|125,50" = cargados, cargados & " avisos: " & Vistos(avisos))
         Dim col = p.Tabla("SELECT src1, npoliza, ctipopoliza, conmusat, musaatplus FROM colegiados WHERE ccolegiado=@p0", codigo).Rows(0)
@@ -134,9 +158,13 @@ Public Class AdministracionTests
         Assert.Equal("12-34567", CStr(col("npoliza")))
         Assert.Equal("Aparejadores", CStr(col("ctipopoliza")))
         Assert.True(CBool(col("conmusat")))
-        Dim hoja = p.Tabla("SELECT nreferencia, ccolegiadooficial, valor FROM sabana_musaat WHERE ccolegiado=@p0", codigo).Rows.Cast(Of DataRow)().Single()
-        Assert.Equal(Year(Global.syveZo.variables.G_FechaServidor_S) & "SRC1", CStr(hoja("nreferencia")))
-        Assert.Equal("1096", CStr(hoja("ccolegiadooficial")))
+        Assert.Equal(1, referencias)
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM sabana_musaat WHERE nreferencia=@p0", Year(Global.syveZo.variables.G_FechaServidor_S) & "SRC1")))
+        ' The printed sheet lists the loaded line.
+        Dim hoja = New ClosedXML.Excel.XLWorkbook(p.Nuevo(carpeta, "*.xls*", antes)).Worksheets.First()
+        Assert.Equal("DISCO SABANA MUSAAT", hoja.Cell(1, 1).GetString())
+        Assert.Equal("4396", hoja.Cell(3, 3).GetString())
+        Assert.Equal(125.5, hoja.Cell(3, 5).GetDouble())
         Assert.Contains("Ok- Poliza: 4396 Colegiado: 1096", IO.File.ReadAllText(Global.syveZo.variables.G_HistoricosDiscos & "InformaSabanaMusaat.txt"))
         ' The SRC1 disk: one line per loaded policy, the amount at the end.
         Dim lineas = IO.File.ReadAllLines(disco)
@@ -308,7 +336,8 @@ Public Class AdministracionTests
             End While
             Escribir(hoy.ToString("dd/MM/yyyy"))
             p.Ui(Sub() Menu().CambioFechaDeOperacionesToolStripMenuItem.PerformClick())
-            p.Ui(Sub() Menu().Timer1.Interval = 60000)
+            ' The timer stays on after the date is set back; the other tests run with it off, as the program starts.
+            p.Ui(Sub() Menu().Timer1.Enabled = False)
         End Try
         Assert.Equal(hoy, CDate(Global.syveZo.variables.G_FechaServidor_S))
     End Sub

@@ -5,6 +5,7 @@ Public Class ArranqueTests
 
     Public Sub New(programa As Programa)
         p = programa
+        p.Preparar()
     End Sub
 
     Private Function Variable(nombre As String, columna As String) As Object

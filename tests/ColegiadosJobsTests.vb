@@ -35,6 +35,19 @@ Public Class ColegiadosJobsTests
         End Using
     End Function
 
+    ' Answers the next window that opens over a window the test is answering (the harness's own
+    ' answers wait until that answer returns), with a timer of its own.
+    Private Shared Sub AvisoDentro(encima As Form, resultado As DialogResult)
+        Dim reloj As New Timer With {.Interval = 100}
+        AddHandler reloj.Tick, Sub()
+                                   Dim aviso = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f IsNot encima AndAlso f.Modal AndAlso f.Visible)
+                                   If aviso Is Nothing Then Return
+                                   reloj.Stop()
+                                   aviso.DialogResult = resultado
+                               End Sub
+        reloj.Start()
+    End Sub
+
     ' A click on a control that has no PerformClick (picture, label), raised the way the control raises it.
     Private Shared Sub Clic(c As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {EventArgs.Empty})
@@ -191,13 +204,13 @@ Public Class ColegiadosJobsTests
         Dim mensaje As String = Nothing
         p.Responder(Sub(v)
                         Dim vu = DirectCast(v, Global.syveZo.Colg_VentanillaUnica)
+                        AvisoDentro(vu, DialogResult.OK)
                         vu.cmdImportar.PerformClick()
                         vu.OvuArquitectoTecnico.Checked = True
                         vu.cmdGuardar.PerformClick()
                         mensaje = vu.label.Text
                         vu.DialogResult = DialogResult.Cancel
                     End Sub)
-        p.Responder(DialogResult.OK)
         p.Ui(Sub() f.cmdVentanillaUnica.PerformClick())
         Assert.Equal("Guardado Correctamente", mensaje)
         Dim fila = p.Tabla("SELECT vunombre, vuapellidos, vudomicilio, vucp, vuarquitectotecnico FROM colegiados WHERE ccolegiado=1").Rows(0)
@@ -294,7 +307,15 @@ Public Class ColegiadosJobsTests
 
     <Fact>
     Public Sub J15_Datos_del_seguro_SRC_de_Catalana_Occidente()
-        Dim f = Ficha("PRUEBA UNO")
+        ' The Catalana Occidente button shows on the record of a member insured (SRC) with DORTENO.
+        Dim f = Ficha("PRUEBA TRES")
+        p.Ui(Sub()
+                 f.cmbMUSAATPLUS.Text = "DORTENO"
+                 f.GuardarToolStripMenuItem.PerformClick()
+                 Assert.Equal("Guardado Correctamente", f.label.Text)
+                 f.Close()
+             End Sub)
+        f = Ficha("PRUEBA TRES")
         Dim mensaje As String = Nothing
         p.Responder(Sub(v)
                         Dim d = DirectCast(v, Global.syveZo.Colg_Dorteno)
@@ -306,8 +327,8 @@ Public Class ColegiadosJobsTests
                         d.DialogResult = DialogResult.Cancel
                     End Sub)
         p.Ui(Sub() f.Button4.PerformClick())
-        Dim fila = p.Tabla("SELECT ccolegiadooficial, zur_alta, zur_data_alta FROM colegiados_dorteno WHERE ccolegiado=1").Rows.Cast(Of DataRow)().Single()
-        Assert.Equal("1001", CStr(fila("ccolegiadooficial")))
+        Dim fila = p.Tabla("SELECT ccolegiadooficial, zur_alta, zur_data_alta FROM colegiados_dorteno WHERE ccolegiado=3").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("1003", CStr(fila("ccolegiadooficial")))
         Assert.Equal("S", CStr(fila("zur_alta")))
         Assert.Equal(New Date(2026, 2, 1), CDate(fila("zur_data_alta")))
         ' The record shows the new date of the SRC insurance and asks to be saved.
@@ -317,6 +338,125 @@ Public Class ColegiadosJobsTests
                  f.Modificacion = False
                  f.Close()
              End Sub)
+    End Sub
+    ' Shows a file or folder with the desktop's program: Mono has none here (Process.Start of a
+    ' document or folder throws Win32Exception). The work before it is what the tests check.
+    Private Sub SinVisor(paso As Action)
+        Try
+            p.Ui(paso)
+        Catch ex As Exception When TypeOf ex.InnerException Is ComponentModel.Win32Exception AndAlso ex.InnerException.StackTrace.Contains("System.Diagnostics.Process.Start")
+        End Try
+    End Sub
+
+    ' An answer for an InputBox: writes the text and clicks OK.
+    Private Shared Function Escribir(texto As String) As Action(Of Form)
+        Return Sub(f)
+                   f.Controls.OfType(Of TextBox)().First().Text = texto
+                   Programa.Aceptar(f)
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub J17_Contactos_para_Outlook_y_Cede_Datos_de_residentes()
+        ' Consent to pass on the address, given on the member's record.
+        Dim f = Ficha("PRUEBA UNO")
+        p.Ui(Sub()
+                 f.ProteccionDatos0.Checked = True
+                 f.GuardarToolStripMenuItem.PerformClick()
+                 Assert.Equal("Guardado Correctamente", f.label.Text)
+                 f.Close()
+             End Sub)
+        Dim b = Busqueda()
+        p.Ui(Sub() b.ColegiadosGenerarCSVOutlookToolStripMenuItem.PerformClick())
+        Dim lineas = IO.File.ReadAllLines(Global.syveZo.variables.G_PathBDDhistorico & "contactos.txt")
+        Assert.Equal("Nombre,E-mail", lineas(0))
+        Assert.Contains("1001 - PRUEBA UNO ANA,ana@localhost", lineas)
+        Assert.Contains("1002 - PRUEBA DOS LUIS,luis@localhost", lineas)
+        Assert.DoesNotContain(lineas, Function(l) l.Contains("PRUEBA TRES"))
+
+        Dim carpeta = Global.Microsoft.Office.Interop.Excel.Application.CarpetaSalida
+        Dim antes = p.Ficheros(carpeta, "*")
+        p.Ui(Sub() b.ResidentesDeAltaToolStripMenuItem.PerformClick())
+        Dim hoja = Filas(p.Nuevo(carpeta, "*.xlsx", antes))
+        Assert.Equal({"Nº", "Apellidos,Nombre", "Dirección", "Telf/Email", "Titulación"}, hoja(0))
+        Dim ana = hoja.Single(Function(r) r(0) = "1001")
+        Assert.Equal("PRUEBA UNO, ANA", ana(1))
+        Assert.Equal("CALLE MAYOR 1", ana(2))
+        ' Only residents: PRUEBA DOS is not one.
+        Assert.DoesNotContain(hoja, Function(r) r(0) = "1002")
+    End Sub
+
+    <Fact>
+    Public Sub J18_Bajas_para_Activatie_y_altas_para_la_plataforma_compartida()
+        ' PRUEBA TRES (on Baja since 31/12/2020) marked for Activatie in Ventanilla Única.
+        Dim f = Ficha("PRUEBA TRES")
+        p.Responder(Sub(v)
+                        Dim vu = DirectCast(v, Global.syveZo.Colg_VentanillaUnica)
+                        vu.conActivatie.Checked = True
+                        vu.cmdGuardar.PerformClick()
+                        vu.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Ui(Sub() f.cmdVentanillaUnica.PerformClick())
+        p.Ui(Sub() f.Close())
+        Dim b = Busqueda()
+        p.Responder(Escribir("01/01/2020"))
+        p.Ui(Sub() b.BajasDesdeFechaToolStripMenuItem.PerformClick())
+        Assert.Equal({"00000003A"}, IO.File.ReadAllLines(Global.syveZo.variables.G_HistoricosDiscos & "Importacion_Activatie_Bajas.csv"))
+
+        p.Responder(DialogResult.OK)
+        SinVisor(Sub() b.ImportaciónMasivaTodosLosColegiadosToolStripMenuItem.PerformClick())
+        Dim csv = IO.File.ReadAllLines(Global.syveZo.variables.G_HistoricosDiscos & "Plataforma_Compartida_Altas.csv")
+        Assert.StartsWith("Nombre;Apellidos;DNI;", csv(0))
+        Dim ana = csv.Single(Function(l) l.Contains(";00000001R;")).Split(";"c)
+        Assert.Equal("1001", ana(11))
+        Assert.Equal("ana@localhost", ana(6))
+        Assert.Equal("c1001", ana(14))
+        Assert.DoesNotContain(csv, Function(l) l.Contains("00000003A"))
+    End Sub
+
+    <Fact>
+    Public Sub J19_Ventanilla_Unica_genera_el_XML_de_colegiados()
+        ' The program's build makes this folder beside it (datos\historicos\VentanillaWS); the tests' build does not.
+        IO.Directory.CreateDirectory(Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS")
+        Dim b = Busqueda()
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub() b.GenerarXMLVentanillaÚnicaToolStripMenuItem.PerformClick())
+        Dim contenido = IO.File.ReadAllText(Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS\VentanillaUnica.xml", Text.Encoding.GetEncoding("ISO-8859-1"))
+        Dim doc = System.Xml.Linq.XDocument.Parse(contenido)
+        Assert.Equal("fichero_intercambio", doc.Root.Name.LocalName)
+        Assert.Contains("00000001R", doc.Root.Element("lista_colegiados").ToString())
+        Assert.DoesNotContain("00000002W", contenido)
+        Dim resumen = IO.File.ReadAllText(Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS\Resumen_VentanillaUnica.txt", Text.Encoding.Default)
+        Assert.Contains("Colegiados Residentes de Alta", resumen)
+        ' What the one-stop shop will refuse is listed for the college to complete.
+        Assert.Contains("Colegiado 1003 no tiene asignado el DOMICILIO", resumen)
+    End Sub
+
+    <Fact>
+    Public Sub J21_Facturas_de_cuota_colegial_con_su_cargo_en_cuenta()
+        ' The member's fee and direct-debit account, kept on the record.
+        Dim f = Ficha("PRUEBA DOS")
+        p.Ui(Sub()
+                 f.Tcolegiado20.Text = "25,50"
+                 f.tcolegiado19.Text = "ES9121000418450200051332"
+                 f.GuardarToolStripMenuItem.PerformClick()
+                 Assert.Equal("Guardado Correctamente", f.label.Text)
+                 f.Close()
+             End Sub)
+        Dim b = Busqueda()
+        p.Responder(AddressOf Programa.Aceptar)
+        p.Responder(AddressOf Programa.Aceptar)
+        p.Ui(Sub() b.CrearFacturasDeCuotaColegialToolStripMenuItem.PerformClick())
+        Dim factura = p.Tabla("SELECT numfact, concepto, importe, fvcformapago, remesaelectronica FROM RENSARO2026 WHERE codcolegiado=2").Rows.Cast(Of DataRow)().Single()
+        Assert.StartsWith("CUOTA COLEGIAL MES DE ", CStr(factura("concepto")))
+        Assert.Equal(25.5D, CDec(factura("importe")))
+        Assert.Equal("Cargo en cuenta: ES9121000418450200051332", CStr(factura("fvcformapago")))
+        Dim cobro = p.Tabla("SELECT rimporte, rtipoorigen, rorigenoficial, rclavefactura FROM remesas WHERE rlinea='RENSARO2026' AND rorigen=2").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(25.5D, CDec(cobro("rimporte")))
+        Assert.Equal("1002", CStr(cobro("rorigenoficial")))
+        Assert.Equal(CLng(factura("numfact")), CLng(cobro("rclavefactura")))
+        ' The run is remembered: this month is done.
+        Assert.Equal(Month(Global.syveZo.variables.G_FechaServidor_S), CDate(p.Valor("SELECT vvalorf FROM Variables WHERE vnombre='FechaUltimaCuotaColegial'")).Month)
     End Sub
 End Class
 

@@ -5,12 +5,13 @@ Public Class ColegiadosTests
 
     Public Sub New(programa As Programa)
         p = programa
+        p.Preparar()
     End Sub
 
     ' fondo "colegiados" opens (or brings back) the search window.
     Private Function Busqueda() As Global.syveZo.fbusquedacol
         Return p.Ui(Function()
-                        p.Principal.MdiChildren.OfType(Of Global.syveZo.fprincipal_fondo)().First().cmdColegiados.PerformClick()
+                        p.Fondo().cmdColegiados.PerformClick()
                         Dim b = Global.syveZo.variables.Public_form_fBusquedasColegiados
                         b.txtAnadir.Text = "" : b.txt_busqueda0.Text = "" : b.txt_busqueda1.Text = "" : b.txt_busqueda2.Text = ""
                         Return b

@@ -54,7 +54,7 @@ Public Class Contratos2Tests
     End Sub
 
     ' Runs steps inside the modal window the step "abrir" shows, then closes it.
-    Private Sub EnModal(Of T As Form)(abrir As Action, pasos As Action(Of T))
+    Private Sub EnModal(Of T As Form)(abrir As Action, pasos As Action(Of T), Optional interior As Action = Nothing)
         Dim fallo As Exception = Nothing
         Dim visto As String = Nothing
         p.Responder(Sub(m)
@@ -66,6 +66,7 @@ Public Class Contratos2Tests
                         End Try
                         If Not m.IsDisposed Then m.DialogResult = DialogResult.Cancel
                     End Sub)
+        If interior IsNot Nothing Then interior()
         p.Ui(abrir)
         ' Not shown: a blank window takes the answer, so that no later window gets it.
         If visto Is Nothing Then p.Ui(Sub() Call New Form().ShowDialog())
@@ -102,8 +103,9 @@ Public Class Contratos2Tests
                                                 Sub(m)
                                                     Dim fila = m.GridIncidencias.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "FALTA LA HOJA DE ENCARGO")
                                                     Celda(m.GridIncidencias, "OnCellDoubleClick", fila.Index, 1)
-                                                    m.CmdImprimir.PerformClick()
                                                 End Sub)
+        ' Opened again, the contract's incidences go to the Word letter.
+        EnModal(Of Global.syveZo.fincidencias)(Sub() f.IncidenciasToolStripMenuItem.PerformClick(), Sub(m) m.CmdImprimir.PerformClick())
         Dim t = p.Tabla("SELECT ciincidencia, ciestado, ciresponsable FROM contratosincidencias2 WHERE cicontrato=1")
         Dim r0 = t.Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("ciincidencia")) = "FALTA LA HOJA DE ENCARGO")
         Assert.Equal("PENDIENTE", CStr(r0("ciestado")))
@@ -188,5 +190,201 @@ Public Class Contratos2Tests
             lector.Close()
             Assert.Contains("Certificado colegial", pagina)
         End Sub)
+    End Sub
+    ' Answers a modal window that a step inside another modal window opens: the program's answer goes to
+    ' the outer one, so this one is found among the open windows.
+    Private Sub EnModalInterior(Of T As Form)(pasos As Action(Of T))
+        p.Responder(Sub(exterior)
+                        Dim m = Application.OpenForms.OfType(Of T)().Single()
+                        pasos(m)
+                        m.DialogResult = DialogResult.Cancel
+                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J42_Liquidacion_del_contrato_guarda_un_aviso_de_honorarios()
+        ConContrato("2026/0001", Sub(f)
+            Dim texto As String = Nothing
+            p.Ui(Sub() f.C_GestionCobro.Checked = True)
+            EnModal(Of Global.syveZo.C_LIQUIDACIONES)(Sub() f.cmdLiquidaciones.PerformClick(),
+                Sub(m)
+                    m.cmdNuevoAvisoFactura.PerformClick()
+                    Celda(m.GridColegiados, "OnCellClick", 0)
+                    m.cmdMasConceptos.PerformClick()
+                    m.cmbConcepto.SelectedIndex = m.cmbConcepto.Items.IndexOf("Curso de formación")
+                    m.cmdAceptarConcepto.PerformClick()
+                    m.cmdGuardarFactura.PerformClick()
+                    texto = m.lblMensajes.Text
+                End Sub)
+            Dim fila = p.Tabla("SELECT numfact, codcolegiado, importe FROM AVISOS2015 WHERE numcontrato=1 AND concepto='Curso de formación'").Rows.Cast(Of DataRow)().Single()
+            Assert.Equal("Aviso " & CStr(fila("numfact")) & " guardado", texto)
+            Assert.Equal(1, CInt(fila("codcolegiado")))
+            Assert.Equal(120D, CDec(fila("importe")))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J43_Carta_de_reclamacion_a_la_propiedad_en_PDF()
+        ConContrato("2026/0001", Sub(f)
+            Dim carpeta = Global.syveZo.variables.G_PathReportsNET_temporales
+            Dim antes = p.Ficheros(carpeta, "*.pdf")
+            Dim filas As Integer = -1
+            p.Ui(Sub() f.C_GestionCobro.Checked = True)
+            EnModal(Of Global.syveZo.C_LIQUIDACIONES)(Sub() f.cmdLiquidaciones.PerformClick(), Sub(m) m.cmdReclamaciones.PerformClick(),
+                Sub() EnModalInterior(Of Global.syveZo.C_Reclamacion_Cartas)(
+                    Sub(c)
+                        filas = c.midatagrid.Rows.Count
+                        c.midatagrid.CurrentCell = c.midatagrid.Rows(0).Cells(1)
+                        c.CmdImprimir.PerformClick()
+                    End Sub))
+            Assert.Equal(1, filas)
+            Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(carpeta, "*.pdf", antes)))
+            Dim pagina = Text.Encoding.GetEncoding(1252).GetString(lector.GetPageContent(1))
+            lector.Close()
+            Assert.Contains("PROMOTORA DE PRUEBA SA", pagina)
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub J44_Asignar_una_tarifa_al_contrato_desde_las_normas()
+        ConContrato("2026/0001", Sub(f)
+            Dim tarifa As String = Nothing
+            EnModal(Of Global.syveZo.C_Normas)(Sub() f.cmdTarifa.PerformClick(),
+                Sub(m)
+                    m.miTreeView.SelectedNode = m.miTreeView.Nodes("N2")
+                    tarifa = m.lblTarifaVisado.Text
+                    m.CmdNorma.PerformClick()
+                End Sub)
+            Assert.Equal("40,00 €", tarifa)
+            p.Ui(Sub() Assert.Equal("N2", f.Norma.Text))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J45_Historico_de_movimientos_muestra_y_anota_movimientos()
+        ConContrato("2026/0001", Sub(f)
+            Dim filas As Integer = -1
+            EnModal(Of Global.syveZo.C_Movimientos)(Sub() f.cmdObservaciones.PerformClick(),
+                Sub(m)
+                    m.txtDenominacion.Text = "LLAMADA"
+                    m.txtDescripcion.Text = "Llamada al promotor"
+                    m.cmdAgregar.PerformClick()
+                    filas = DirectCast(m.gridMovimientos.DataSource, DataTable).Select("mov_denominacion='LLAMADA'").Length
+                End Sub)
+            Assert.Equal(1, filas)
+            Dim fila = p.Tabla("SELECT mov_descripcion, mov_usuario FROM contrato_movimientos WHERE mov_ncontrato=1 AND mov_denominacion='LLAMADA'").Rows(0)
+            Assert.Equal("Llamada al promotor", CStr(fila("mov_descripcion")))
+            Assert.Equal("Administrador", CStr(fila("mov_usuario")))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J46_Almacen_crea_un_contenedor_y_guarda_su_ubicacion()
+        ConContrato("2026/0001", Sub(f)
+            Dim texto As String = Nothing
+            Dim numero As String = Nothing
+            EnModal(Of Global.syveZo.Almacen)(Sub() f.AlmacenToolStripMenuItem.PerformClick(),
+                Sub(m)
+                    Programa.Clic(m.CmdNuevo)
+                    numero = m.CmbContenedor.Text
+                    m.TxtPasillo.Text = "P3"
+                    m.TxtCelda.Text = "C7"
+                    m.CmdGuardar.PerformClick()
+                    texto = m.LblResultado2.Text
+                End Sub)
+            Assert.Equal(CStr(Year(Global.syveZo.variables.G_FechaServidor_S)), numero.Substring(0, 4))
+            Assert.Equal("El contenedor: " & numero & " se ha guardado correctamente", texto)
+            Dim fila = p.Tabla("SELECT ub_pasillo, ub_celda FROM almacen WHERE num_contenedor=@p0", numero).Rows(0)
+            Assert.Equal("P3", CStr(fila("ub_pasillo")))
+            Assert.Equal("C7", CStr(fila("ub_celda")))
+        End Sub)
+    End Sub
+    <Fact>
+    Public Sub J47_Volcar_a_Excel_la_busqueda_de_contratos()
+        Dim b = Busqueda()
+        Dim carpeta = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim antes = p.Ficheros(carpeta, "*.xls*")
+        p.Ui(Sub()
+                 b.cbo_busqueda0.Text = "Expediente"
+                 b.txt_busqueda0.Text = "2026/0001"
+                 Programa.Clic(b.cmd_buscar)
+                 b.VolcarAExcelLaBúsquedaToolStripMenuItem.PerformClick()
+             End Sub)
+        Dim ruta = p.Nuevo(carpeta, "*.xls*", antes)
+        Dim hoja = New ClosedXML.Excel.XLWorkbook(New IO.MemoryStream(Programa.Leer(ruta))).Worksheets.First()
+        Assert.Equal("LISTADO DE EXPEDIENTES", hoja.Cell(1, 1).GetString())
+        Assert.Contains("2026/0001", hoja.RangeUsed().Cells().Select(Function(c) c.GetString()))
+    End Sub
+
+    ' Search > Libros: the lists of order and incident books given between two dates.
+    <Fact>
+    Public Sub J48_Listados_de_libros_de_ordenes_y_de_incidencias()
+        Dim b = Busqueda()
+        Dim listas = p.Ui(Function()
+                              b.LibrosDeÓrdenesToolStripMenuItem.PerformClick()
+                              b.LibrosDeIncidenciasToolStripMenuItem.PerformClick()
+                              Dim o = Application.OpenForms.OfType(Of Global.syveZo.C_ListadoLibroOrdenes)().Single()
+                              Dim i = Application.OpenForms.OfType(Of Global.syveZo.C_ListadoLibroIncidencias)().Single()
+                              o.dtpDesde.Value = #1/1/2026# : o.cmdBuscar.PerformClick()
+                              i.dtpDesde.Value = #1/1/2026# : i.cmdBuscar.PerformClick()
+                              Dim r = {DirectCast(o.gridLibros.DataSource, DataTable), DirectCast(i.gridLibros.DataSource, DataTable)}
+                              o.Close() : i.Close()
+                              Return r
+                          End Function)
+        Assert.Contains("LO-2026/0001", listas(0).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("locodigo"))))
+        Assert.Contains("LI-2026/0001", listas(1).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("licodigo"))))
+    End Sub
+
+    <Fact>
+    Public Sub J49_Eliminar_bloqueos_de_contratos_y_de_visados()
+        ConContrato("2026/0001", Sub(f)
+            ' An open contract is locked.
+            Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contratos_bloqueo WHERE ncontratobloqueado=1")))
+            Dim b = Busqueda()
+            p.Ui(Sub()
+                     Global.syveZo.funcionesGenerales.LanzarSQL("UPDATE variables SET vvalori=1 WHERE vnombre='CalculandoCodigoVisado'", "cn")
+                     b.EliminarBloqueoDeContratosToolStripMenuItem.PerformClick()
+                     b.EliminarBloqueoDeVisadosToolStripMenuItem.PerformClick()
+                 End Sub)
+            Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM contratos_bloqueo")))
+            Assert.Equal(0, CInt(p.Valor("SELECT vvalori FROM variables WHERE vnombre='CalculandoCodigoVisado'")))
+        End Sub)
+    End Sub
+    ' Agency mode: fondo "contr. internos", the internal contracts' search, a double-click opens the
+    ' contract (college database) and ESTADÍSTICA shows its statistics sheet.
+    <Fact>
+    Public Sub J50_Buscar_y_abrir_un_contrato_interno_con_su_estadistica()
+        ' The start screen as an agency's start lays it out (the button is shown only then).
+        Dim b = p.Ui(Function()
+                         Dim modo = Global.syveZo.variables.G_MODO_TRABAJO
+                         Global.syveZo.variables.G_MODO_TRABAJO = "Agencia"
+                         Dim agencia As New Global.syveZo.fprincipal_fondo With {.MdiParent = p.Principal}
+                         Try
+                             agencia.Show()
+                             agencia.cmdContratosInternos.PerformClick()
+                         Finally
+                             Global.syveZo.variables.G_MODO_TRABAJO = modo
+                             agencia.Close()
+                         End Try
+                         Return Global.syveZo.variables.Public_form_fBusquedasContratosInternos
+                     End Function)
+        Assert.NotNull(b)
+        Dim f = p.Abiertos(Of Global.syveZo.fCONTRATOSInterno)(Sub()
+                                                                    b.cbo_busqueda0.Text = "Expediente"
+                                                                    b.txt_busqueda0.Text = "I-2026/0001"
+                                                                    Programa.Clic(b.cmd_buscar)
+                                                                    Programa.DobleClic(b.fxg_busqueda, 0)
+                                                                End Sub).Single()
+        Try
+            Dim superficie As Double
+            p.Ui(Sub() Assert.Equal("I-2026/0001", f.CodExpediente.Text))
+            EnModal(Of Global.syveZo.festadisticaCinternos)(Sub() f.cmdEstadistica.PerformClick(), Sub(m) superficie = CDbl(m.TColegiado49.Text))
+            Assert.Equal(200.0, superficie)
+            Using c As New SqlClient.SqlConnection(Global.syveZo.variables.cnColegio.ConnectionString)
+                c.Open()
+                Assert.Equal(1, CInt(New SqlClient.SqlCommand("SELECT COUNT(*) FROM contratos_bloqueo WHERE ncontratobloqueado=1", c).ExecuteScalar()))
+            End Using
+        Finally
+            p.Ui(Sub() f.Close())
+        End Try
     End Sub
 End Class

@@ -5,6 +5,7 @@ Public Class ContratosTests
 
     Public Sub New(programa As Programa)
         p = programa
+        p.Preparar()
     End Sub
 
     ' A click on a control that is not a button (a label used as one).
@@ -12,10 +13,27 @@ Public Class ContratosTests
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {EventArgs.Empty})
     End Sub
 
+    ' A modal window opened above another one (an InputBox above a search) is answered here with OK:
+    ' the shared answers go to the first modal window found, the one below.
+    Private Shared Sub AceptarEncima(debajo As Form)
+        Dim reloj As New Timer With {.Interval = 100}
+        AddHandler reloj.Tick, Sub()
+                                   For Each x As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                       If x IsNot debajo AndAlso x.Modal AndAlso x.Visible Then
+                                           reloj.Stop()
+                                           reloj.Dispose()
+                                           Programa.Aceptar(x)
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        reloj.Start()
+    End Sub
+
     ' fondo "contratos" opens (or brings back) the contracts' search.
     Private Function Busqueda() As Global.syveZo.fbusquedacon
         Return p.Ui(Function()
-                        p.Principal.MdiChildren.OfType(Of Global.syveZo.fprincipal_fondo)().First().cmdContratos.PerformClick()
+                        p.Fondo().cmdContratos.PerformClick()
                         Dim b = Global.syveZo.variables.Public_form_fBusquedasContratos
                         b.txt_busqueda0.Text = "" : b.txt_busqueda1.Text = "" : b.txt_busqueda2.Text = ""
                         b.txt_busqueda3.Text = "" : b.txt_busqueda4.Text = "" : b.txt_busqueda5.Text = ""
@@ -45,6 +63,55 @@ Public Class ContratosTests
         Return p.Tabla("SELECT * FROM contratos WHERE codexpediente=@p0", cod).Rows.Cast(Of DataRow)().Single()
     End Function
 
+    ' "+" member on a contract: the members' search, a double-click on the member, 100 % in the InputBox.
+    Private Sub AnadirColegiado(f As Global.syveZo.fCONTRATOS, nombre As String)
+        p.Responder(Sub(b As Form)
+                        Dim s = DirectCast(b, Global.syveZo.fbusquedacol)
+                        s.BuscarSoloColegiados.Checked = True
+                        s.cbo_busqueda0.Text = "Nombre"
+                        s.txt_busqueda0.Text = nombre
+                        s.Button1.PerformClick()
+                        AceptarEncima(s)
+                        Programa.DobleClic(s.datagrid_busqueda, 0)
+                    End Sub)
+        p.Ui(Sub() f.cmdAnadirColegiado.PerformClick())
+    End Sub
+
+    ' Estadística: intervention type 1, private promoter, 100 m2 of dwellings above grade, Guardar; returns the statistics window's message.
+    Private Function Estadistica(f As Global.syveZo.fCONTRATOS) As String
+        Dim mensaje = ""
+        p.Responder(Sub(b As Form)
+                        Dim s = DirectCast(b, Global.syveZo.festadistica)
+                        s.TColegiado37.Text = "1"
+                        s.TColegiado46.Text = "A"
+                        s.TColegiado49.Text = "100" : s.TColegiado50.Text = "100" : s.TColegiado55.Text = "100"
+                        s.TColegiado53.Text = "90000"
+                        s.CmdGuardar.PerformClick()
+                        mensaje = s.LblMensaje.Text
+                        s.Close()
+                    End Sub)
+        p.Ui(Sub() f.cmdEstadistica.PerformClick())
+        Return mensaje
+    End Function
+
+    ' A new contract with a member, its statistics and the data a save requires, saved with Guardar.
+    Private Function Completo() As Global.syveZo.fCONTRATOS
+        Dim f = Nuevo()
+        AnadirColegiado(f, "PRUEBA UNO")
+        Assert.Equal("Guardado Correctamente", Estadistica(f))
+        p.Ui(Sub()
+                 f.ClaseTrabajo.Text = "DIRECCION DE OBRA"
+                 f.CodPos.Text = "28001"
+                 f.Provincia.Text = "MADRID"
+                 f.Municipio.Text = "MADRID"
+                 f.CnewDireccion.Text = "MAYOR"
+                 f.CnewNumero.Text = "5"
+                 f.cmdGuardar.PerformClick()
+                 Assert.Equal("Guardado Correctamente", f.lblmensajes.Text)
+             End Sub)
+        Return f
+    End Function
+
     <Fact>
     Public Sub J26_Nuevo_contrato_se_guarda_con_su_expediente_estadistica_y_entrada()
         Dim f = Nuevo()
@@ -56,57 +123,171 @@ Public Class ContratosTests
              End Sub)
         Dim n = CLng(fila("ncontrato"))
         Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM estadistica WHERE encontrato=@p0", n)))
-        Assert.Equal("ENTRADA PAPEL", CStr(p.Valor("SELECT denominacion FROM contrato_movimientos WHERE cncontrato=@p0 AND denominacion='ENTRADA PAPEL'", n)))
+        Assert.Equal("ENTRADA PAPEL", CStr(p.Valor("SELECT mov_denominacion FROM contrato_movimientos WHERE mov_ncontrato=@p0 AND mov_denominacion='ENTRADA PAPEL'", n)))
     End Sub
 
     <Fact>
-    Public Sub J27_Editar_anadir_colegiado_y_propietario_y_guardar()
+    Public Sub J27_Anadir_colegiado_y_propietario_completar_estadistica_editar_y_guardar()
         Dim f = Nuevo()
-        ' "+" member: the members' search, a double-click on the member, 100 %.
-        p.Responder(Sub(b As Form)
-                        Dim s = DirectCast(b, Global.syveZo.fbusquedacol)
-                        s.BuscarSoloColegiados.Checked = True
-                        s.cbo_busqueda0.Text = "Nombre"
-                        s.txt_busqueda0.Text = "PRUEBA UNO"
-                        s.Button1.PerformClick()
-                        Programa.DobleClic(s.datagrid_busqueda, 0)
-                    End Sub)
-        p.Responder(DialogResult.OK)
-        p.Ui(Sub() f.cmdAnadirColegiado.PerformClick())
+        Dim n = CLng(Contrato(f)("ncontrato"))
+        AnadirColegiado(f, "PRUEBA UNO")
         ' "+" owner: the owners' search and a double-click.
         p.Responder(Sub(b As Form)
                         Dim s = DirectCast(b, Global.syveZo.fbusquedapro)
                         s.cbo_busqueda0.Text = "Nombre"
-                        s.txt_busqueda0.Text = "PROMOTOR"
+                        s.txt_busqueda0.Text = "PROMOTORA DE PRUEBA"
                         s.Button1.PerformClick()
                         Programa.DobleClic(s.datagrid_busqueda, 0)
                     End Sub)
         p.Ui(Sub() f.cmdAnadirPropietario.PerformClick())
+        ' Without the intervention type (Estadística) the contract is not saved.
         p.Ui(Sub()
                  f.ClaseTrabajo.Text = "DIRECCION DE OBRA"
+                 f.CodPos.Text = "28001"
                  f.CnewDireccion.Text = "MAYOR"
                  f.CnewNumero.Text = "5"
-                 f.CodPos.Text = "28001"
-                 f.PRESUPUESTO.Text = "120000"
+                 f.Observaciones.Text = "OBRA EDITADA"
+                 f.cmdGuardar.PerformClick()
+                 Assert.Equal("Obligatorio: Estadisticas) Tipo de Intervención", f.lblmensajes.Text)
+             End Sub)
+        Assert.Equal("Guardado Correctamente", Estadistica(f))
+        p.Ui(Sub()
                  Assert.True(f.cmdGuardar.Enabled)
                  f.cmdGuardar.PerformClick()
+                 Assert.Equal("Guardado Correctamente", f.lblmensajes.Text)
              End Sub)
         Dim fila = Contrato(f)
-        p.Ui(Sub() Assert.Equal("Guardado Correctamente", f.lblmensajes.Text))
+        Assert.Equal(n, CLng(fila("ncontrato")))
         Assert.Equal("DIRECCION DE OBRA", CStr(fila("clasetrabajo")))
         Assert.Equal(" MAYOR Nº 5", CStr(fila("emplazamiento")))
-        Assert.Equal(120000.0, CDbl(fila("presupuesto")))
-        Dim n = CLng(fila("ncontrato"))
+        Assert.Equal("OBRA EDITADA", CStr(fila("observaciones")))
+        Assert.Equal("1", CStr(p.Valor("SELECT tipointervencionprofesional FROM estadistica WHERE encontrato=@p0", n)))
         Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contratoscolegiados WHERE cncontrato=@p0 AND cccolegiado=1 AND porcentage=100", n)))
-        Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contratadopor WHERE cporcontrato=@p0", n)))
+        Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contratadopor WHERE cporcontrato=@p0 AND cporpropietario=1", n)))
         p.Ui(Sub() f.Close())
     End Sub
 
     <Fact>
     Public Sub J25_Buscar_contratos_y_abrir_el_expediente()
+        Dim avisos = p.Modales.Count
         Dim f = Abrir("2026/0001")
+        Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.Contains("no funciona") OrElse m.Contains("rechazado"))
+        ' The search first brings in the contracts registered on the web (extranet 501 and 502).
+        Assert.Equal(2L, CLng(p.Valor("SELECT COUNT(*) FROM contratos WHERE observaciones LIKE 'galvaTor: W-2026/050%'")))
         p.Ui(Sub()
                  Assert.Equal("2026/0001", f.CodExpediente.Text)
+                 f.Close()
+             End Sub)
+    End Sub
+    <Fact>
+    Public Sub J28_Cambiar_fecha_de_entrada_y_eliminar_el_expediente()
+        Dim f = Completo()
+        Dim n = CLng(Contrato(f)("ncontrato"))
+        ' Archivo > Cambiar Fecha Entrada: confirm, type the new date.
+        p.Responder(DialogResult.OK)
+        p.Responder(Sub(b As Form)
+                        b.Controls.OfType(Of TextBox)().First().Text = "03/03/2026"
+                        Programa.Aceptar(b)
+                    End Sub)
+        p.Ui(Sub() f.CambiarFechaEntradaToolStripMenuItem.PerformClick())
+        Assert.Equal(New Date(2026, 3, 3), CDate(p.Valor("SELECT fechacontrato FROM contratos WHERE ncontrato=@p0", n)))
+        ' Archivo > Eliminar el Expediente Actual: the contract and its rows go, the deletion is recorded.
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub() f.DESVisarExpedienteToolStripMenuItem.PerformClick())
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM contratos WHERE ncontrato=@p0", n)))
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM estadistica WHERE encontrato=@p0", n)))
+        Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contrato_movimientos WHERE mov_ncontrato=@p0 AND mov_denominacion='Expediente Eliminado Voluntariamente'", n)))
+        Assert.True(p.Ui(Function() f.IsDisposed OrElse Not f.Visible))
+    End Sub
+
+    ' Files of a pattern anywhere under the program's folder (expediente folders are built from the contract).
+    Private Shared Function Todos(patron As String) As String()
+        Return IO.Directory.GetFiles(Application.StartupPath, patron, IO.SearchOption.AllDirectories)
+    End Function
+
+    Private Shared Function NuevoFichero(patron As String, antes As String()) As String
+        Dim nuevos = Todos(patron).Except(antes).ToArray()
+        Assert.True(nuevos.Length = 1, nuevos.Length & " ficheros nuevos " & patron)
+        Return nuevos(0)
+    End Function
+
+    ' The PDF's text: its streams, inflated where compressed (iTextSharp writes FlateDecode).
+    Private Shared Function TextoPdf(fichero As String) As String
+        Dim latin = System.Text.Encoding.GetEncoding(28591)
+        Dim bytes = IO.File.ReadAllBytes(fichero)
+        Dim todo = latin.GetString(bytes)
+        Dim texto As New System.Text.StringBuilder(todo)
+        Dim i = todo.IndexOf("stream" & vbLf)
+        While i >= 0
+            Dim inicio = i + 7
+            Dim fin = todo.IndexOf("endstream", inicio)
+            If fin < 0 Then Exit While
+            Try
+                Using z As New IO.Compression.DeflateStream(New IO.MemoryStream(bytes, inicio + 2, fin - inicio - 2), IO.Compression.CompressionMode.Decompress), r As New IO.StreamReader(z, latin)
+                    texto.Append(r.ReadToEnd())
+                End Using
+            Catch
+            End Try
+            i = todo.IndexOf("stream" & vbLf, fin + 9)
+        End While
+        Return texto.ToString()
+    End Function
+
+    <Fact>
+    Public Sub J33_Datos_del_contrato_en_PDF()
+        Dim f = Completo()
+        Dim cod = p.Ui(Function() f.CodExpediente.Text)
+        Dim antes = Todos("*_DatosContrato.pdf")
+        Dim avisos = p.Modales.Count
+        p.Ui(Sub() f.DatosContratoToolStripMenuItem.PerformClick())
+        ' Only the last step, showing the PDF (Process.Start), fails here: Mono has no viewer.
+        Assert.Equal({"MessageBoxForm Incidencia al crear archivo"}, p.Modales.Skip(avisos).ToArray())
+        Dim pdf = NuevoFichero("*_DatosContrato.pdf", antes)
+        Assert.Contains("(" & cod & ")", TextoPdf(pdf))
+        p.Ui(Sub() f.Close())
+    End Sub
+    <Fact>
+    Public Sub J37_Libro_de_ordenes_nuevo()
+        Dim f = Completo()
+        Dim n = CLng(Contrato(f)("ncontrato"))
+        Dim mensaje = ""
+        p.Responder(Sub(b As Form)
+                        Dim l = DirectCast(b, Global.syveZo.C_LibroOrdenes)
+                        Clic(l.cmdNuevo)
+                        mensaje = l.LblMensajes.Text
+                        l.Close()
+                    End Sub)
+        p.Ui(Sub() f.LibroDeÓrdenesToolStripMenuItem.PerformClick())
+        Assert.Equal("LIBRO CREADO CORRECTAMENTE", mensaje)
+        Dim fila = p.Tabla("SELECT lonumero, lodireccion FROM libroordenes WHERE locontrato=@p0", n).Rows.Cast(Of DataRow)().Single()
+        Assert.True(CLng(fila("lonumero")) >= 1)
+        p.Ui(Sub() f.Close())
+    End Sub
+    <Fact>
+    Public Sub J35_Panel_MUSAAT_agrega_un_alta()
+        ' A member insured with MUSAAT (modality BASICA), added to a new contract.
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, apellidos, dni, poblacion, provincia, situacion, csituacion, acreditado, delegacion, sociedad, conmusat, musaatplus) VALUES (9351, '9351', 'ASEGURADO CONTRATO, BEA', 'ASEGURADO CONTRATO', '93510000A', 'MADRID', 'MADRID', 'Alta', 'Ejerciente', 'Residente', '1', 0, 1, 'BASICA')")
+        Dim f = Completo()
+        AnadirColegiado(f, "ASEGURADO CONTRATO")
+        Dim n = CLng(Contrato(f)("ncontrato"))
+        Dim m = p.Ui(Function()
+                         f.Button1.PerformClick()
+                         Return Application.OpenForms.OfType(Of Global.syveZo.fComunicacionesMUSAAT)().Last()
+                     End Function)
+        Console.WriteLine("DIAG " & p.Valor("SELECT COUNT(*) FROM contratoscolegiados WHERE cncontrato=@p0", n) & " " & p.Ui(Function() m.Label3.Text & "|" & m.nContrato & "|" & m.Visible))
+        p.Ui(Sub()
+                 Assert.Equal({"ASEGURADO CONTRATO BEA"}, m.ComboBox2.Items.Cast(Of String)().ToArray())
+                 m.ComboBox1.Text = "1 - Alta"
+                 m.ComboBox2.Text = "ASEGURADO CONTRATO BEA"
+                 m.Button1.PerformClick()
+             End Sub)
+        Dim fila = p.Tabla("SELECT t_visado_reg, ccolegiado, porcetage, generada FROM musaat_historico_mensual WHERE ncontrato=@p0", n).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(1L, CLng(fila("t_visado_reg")))
+        Assert.Equal(9351L, CLng(fila("ccolegiado")))
+        Assert.Equal(100.0, CDbl(fila("porcetage")))
+        p.Ui(Sub()
+                 Assert.Equal(1, m.datagrid_busqueda.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+                 m.Close()
                  f.Close()
              End Sub)
     End Sub

@@ -1,7 +1,9 @@
 ''' <summary>Economic and tax jobs: transfers, SEPA transfer file, accounting export, tax forms, cash desk, fee report, master data.</summary>
 <Collection("Programa")>
 Public Class EconomicoTests
+    Implements IDisposable
     Private ReadOnly p As Programa
+    Private ReadOnly dialogos As New List(Of Form)
     Private Const IBAN As String = "ES9121000418450200051332"
 
     Public Sub New(programa As Programa)
@@ -11,6 +13,23 @@ Public Class EconomicoTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("es-ES")
     End Sub
+
+    ' The dialogs a test answered are disposed after it: a closed dialog left undisposed keeps the
+    ' message boxes it owned, and Mono fails finalizing them when the test process ends.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        p.Ui(Sub()
+                 For Each d In dialogos
+                     If Not d.IsDisposed Then d.Dispose()
+                 Next
+             End Sub)
+    End Sub
+
+    ' The program's working date, where its forms take their default dates from.
+    Private Shared ReadOnly Property Hoy As Date
+        Get
+            Return CDate(Global.syveZo.variables.G_FechaServidor_S).Date
+        End Get
+    End Property
 
     Private Function Fondo() As Global.syveZo.fprincipal_fondo
         Return p.Principal.MdiChildren.OfType(Of Global.syveZo.fprincipal_fondo)().First()
@@ -36,6 +55,7 @@ Public Class EconomicoTests
         errorDialogo = Nothing
         p.Responder(Sub(f)
                         Dim d = Interior()
+                        dialogos.Add(d)
                         d.BeginInvoke(New MethodInvoker(
                             Sub()
                                 Try
@@ -280,16 +300,25 @@ Public Class EconomicoTests
         p.Responder(Sub(f) Programa.Aceptar(Interior()))
     End Sub
 
-    ' The one workbook a step showed, as rows of cell texts.
-    Private Function HojaNueva(paso As Action, Optional hoja As String = Nothing) As List(Of String())
+    ' The one workbook a step showed.
+    Private Function LibroNuevo(paso As Action) As String
         Dim carpeta = Global.Microsoft.Office.Interop.Excel.Application.CarpetaSalida
         Dim antes = p.Ficheros(carpeta, "*")
         paso()
-        Using libro As New ClosedXML.Excel.XLWorkbook(p.Nuevo(carpeta, "*.xlsx", antes))
-            Dim h = If(hoja Is Nothing, libro.Worksheets.First(), libro.Worksheet(hoja))
+        Return p.Nuevo(carpeta, "*.xlsx", antes)
+    End Function
+
+    ' A sheet of a workbook (the first if none is named), as rows of cell texts.
+    Private Shared Function Hoja(libro As String, Optional nombre As String = Nothing) As List(Of String())
+        Using xl As New ClosedXML.Excel.XLWorkbook(libro)
+            Dim h = If(nombre Is Nothing, xl.Worksheets.First(), xl.Worksheet(nombre))
             Dim ultima = h.LastCellUsed().Address.ColumnNumber
             Return h.RowsUsed().Select(Function(r) Enumerable.Range(1, ultima).Select(Function(c) r.Cell(c).GetFormattedString()).ToArray()).ToList()
         End Using
+    End Function
+
+    Private Function HojaNueva(paso As Action, Optional nombre As String = Nothing) As List(Of String())
+        Return Hoja(LibroNuevo(paso), nombre)
     End Function
 
     <Fact>
@@ -345,10 +374,7 @@ Public Class EconomicoTests
         Assert.StartsWith("21822025" & Global.syveZo.variables.G_CIFColegio & "69000001X" & Space(9) & "DONANTE J69, ROSA".PadRight(40) & "28I000000000000025025 0000000F", detalle)
     End Sub
 
-    ' The served PDF library's writer does not close the stream it is given (its stream wrapper
-    ' does not dispose the inner one), so the program's file stays open until collected.
     Private Shared Function TextoPdf(ruta As String) As String
-        GC.Collect() : GC.WaitForPendingFinalizers()
         Dim lector As New iTextSharp.text.pdf.PdfReader(ruta)
         Try
             Return Text.Encoding.GetEncoding(1252).GetString(lector.GetPageContent(1))
@@ -393,7 +419,7 @@ Public Class EconomicoTests
     <Fact>
     Public Sub J71_Fichero_fiscal_de_colegiados()
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, cconfiscal) VALUES (7101, '7101', 'FISCAL J71, ANA', '71000001X', 'Alta', 1)")
-        p.Valor("INSERT INTO FACTVARIOSCUOTA2026 (numfact, codcolegiado, concepto, importe, iva, fecha, numfactcompleto) VALUES (7101, 7101, 'CUOTA J71', 100, 21, @p0, 'VC26/')", Date.Today)
+        p.Valor("INSERT INTO FACTVARIOSCUOTA2026 (numfact, codcolegiado, concepto, importe, iva, fecha, numfactcompleto) VALUES (7101, 7101, 'CUOTA J71', 100, 21, @p0, 'VC26/')", Hoy)
         Dim filas As List(Of String()) = Nothing
         EnDialogo(Sub(f)
                       Dim m = DirectCast(f, Global.syveZo.econ_fiscal)
@@ -409,7 +435,7 @@ Public Class EconomicoTests
 
     <Fact>
     Public Sub J72_Libro_de_facturas_emitidas()
-        p.Valor("INSERT INTO COAATISS2026 (numfact, codcolegiado, fvccliente, concepto, importe, iva, irpf, fecha) VALUES (7201, 0, 1, 'SERVICIO J72', 200, 21, 15, @p0)", Date.Today)
+        p.Valor("INSERT INTO COAATISS2026 (numfact, codcolegiado, fvccliente, concepto, importe, iva, irpf, fecha) VALUES (7201, 0, 1, 'SERVICIO J72', 200, 21, 15, @p0)", Hoy)
         Dim filas As List(Of String()) = Nothing
         EnDialogo(Sub(f)
                       Dim m = DirectCast(f, Global.syveZo.econ_libro_facturas_emitidas)
@@ -421,5 +447,109 @@ Public Class EconomicoTests
         Dim fila = filas.Single(Function(r) r(0) = "Servicios Colegiales 2026" AndAlso r(1) = "7201")
         Assert.Equal({"CLIENTE DE PRUEBA SL", "B00000001", "200", "42", "30", "212"}, fila.Skip(3).Take(6).ToArray())
         Assert.Contains(filas, Function(r) r(4) = "TOTALES")
+    End Sub
+
+    ' One of the program's table windows (fGeneral_Grid) opened from a menu, with its rows.
+    Private Function TablaGeneral(menu As ToolStripMenuItem) As Global.syveZo.fGeneral_Grid
+        Return p.Abiertos(Of Global.syveZo.fGeneral_Grid)(Sub() menu.PerformClick()).Single()
+    End Function
+
+    Private Shared Function FilasDe(g As Global.syveZo.fGeneral_Grid) As DataTable
+        Return DirectCast(DirectCast(g.midatagrid.DataSource, BindingSource).DataSource, DataTable)
+    End Function
+
+    <Fact>
+    Public Sub J73_Salidas_de_caja_y_cuadre_de_caja()
+        ' Económico > Salidas de Caja: a cash-out typed into the table and saved.
+        Dim g = TablaGeneral(Menu().SalidasDeCajaToolStripMenuItem)
+        Dim mensaje = p.Ui(Function()
+                               Dim fila = FilasDe(g).NewRow()
+                               fila("scconcepto") = "SELLOS J73" : fila("scentidad") = "COAAT" : fila("scfecha") = Hoy : fila("scimporte") = 15.3
+                               FilasDe(g).Rows.Add(fila)
+                               g.btn_guardar.PerformClick()
+                               g.Close()
+                               Return g.lblMensajes.Text
+                           End Function)
+        Assert.Equal("GUARDADO CORRECTAMENTE", mensaje)
+        Assert.Equal(15.3, CDbl(p.Valor("SELECT scimporte FROM salidascaja WHERE scconcepto='SELLOS J73'")))
+        ' A cash collection of an invoice today.
+        p.Valor("INSERT INTO COAATISS2026 (numfact, codcolegiado, concepto, importe, iva, fecha, numfactcompleto) VALUES (7301, 1, 'SERVICIO J73', 40, 0, @p0, 'SS26/')", Hoy)
+        p.Valor("INSERT INTO remesas (rpagado, rfechapago, rformapago, rcuentasalida, rtipoorigen, anulado, abono, rlinea, rclavefactura, rorigen, rorigenoficial, rimporte) VALUES (1, @p0, 'Caja', 'COLEGIO1', 'COBRO2', 0, 0, 'COAATISS2026', 7301, 1, '1001', 40)", Hoy)
+        ' Económico > Listado Cuadre de Caja, for the college, today.
+        Dim filas As List(Of String()) = Nothing
+        EnDialogo(Sub(f)
+                      Dim m = DirectCast(f, Global.syveZo.econ_cuadre_caja)
+                      filas = HojaNueva(Sub() m.cmdgenerar.PerformClick(), "cuadre_caja")
+                      m.Close()
+                  End Sub)
+        p.Ui(Sub() Menu().ListadoDeCajaToolStripMenuItem.PerformClick())
+        Comprobar()
+        Dim cobro = filas.Single(Function(r) r(0) = "SS26/7301")
+        Assert.Equal({"1001", "PRUEBA UNO, ANA", "40", "40", "Caja"}, {cobro(1), cobro(2), cobro(3), cobro(6), cobro(7)})
+        Dim salida = filas.Single(Function(r) r(2) = "SELLOS J73")
+        Assert.Equal("15.3", salida(6))
+        Dim resumen = filas.FindIndex(Function(r) r(2) = "TOTAL SALDO CAJA")
+        ' Balance: cash in less cash out.
+        Dim saldo = filas(resumen + 1).Take(3).Select(Function(v) Double.Parse(v, Globalization.CultureInfo.InvariantCulture)).ToArray()
+        Assert.Equal(saldo(0) - saldo(1), saldo(2), 2)
+    End Sub
+
+    <Fact>
+    Public Sub J74_Informe_de_cuota_bimestral()
+        p.Valor("INSERT INTO COAATICC2026 (numfact, codcolegiado, concepto, importe, fecha, departamento, fvccuentacontable, fvcformapago) VALUES (7401, 1, 'CUOTA J74', 60, @p0, '01', '7200000001', 'Metálico')", Date.Today)
+        p.Valor("INSERT INTO remesas (rnumremesa, rclavefactura, rlinea, rconcepto1, rorigen, rorigenoficial, rimporte) VALUES (7401, 7401, 'COAATICC2026', 'CUOTA BIMESTRAL J74', 1, '1001', 60)")
+        ' Listados > Informe Cuota Bimestral.
+        Dim libro = LibroNuevo(Sub()
+                                   p.Ui(Sub()
+                                            Menu().InformeCuotaBimestralToolStripMenuItem.PerformClick()
+                                            Dim f = Abierto(Of Global.syveZo.econ_informe_cuotas_TE)()
+                                            f.bimestre.Text = "NOV-DIC 2026" : f.ano.Text = "2026" : f.remesa_c.Text = "7401"
+                                            f.finicio.Text = Format(Date.Today, "dd/MM/yyyy") : f.ffin.Text = Format(Date.Today, "dd/MM/yyyy")
+                                            f.cmdgenerar.PerformClick()
+                                            f.Close()
+                                        End Sub)
+                               End Sub)
+        ' Summary: fees of delegation 01 in the remittance; cash fees of the period.
+        Dim resumen = Hoja(libro, "Resumen")
+        Assert.Contains(resumen, Function(r) r(1) = "NOV-DIC 2026")
+        Assert.Contains(resumen, Function(r) r(5) = "60" AndAlso r(6) = "7401")
+        Dim remesa = Hoja(libro, "Remesa N. 7401")
+        Assert.Equal({"7401", "CUOTA J74", "1001", "60", "7200000001", "1"}, remesa.Single(Function(r) r(0) = "7401").Take(6).ToArray())
+        Assert.Contains(Hoja(libro, "Metálico"), Function(r) r(5) = "60")
+    End Sub
+
+    <Fact>
+    Public Sub J75_Datos_maestros_contables()
+        ' Económico > Cuentas Contables: a concept with its ledger account, saved.
+        Dim cuentas = TablaGeneral(Menu().CuentasContablesToolStripMenuItem)
+        Dim mensaje = p.Ui(Function()
+                               Assert.Contains(FilasDe(cuentas).Rows.Cast(Of DataRow)(), Function(r) CStr(r("cuentacontable")) = "70500000")
+                               Dim fila = FilasDe(cuentas).NewRow()
+                               fila("concepto") = "Peritaje J75" : fila("descripcion") = "Peritaje J75" : fila("cuentacontable") = "70590000" : fila("iva") = 21
+                               FilasDe(cuentas).Rows.Add(fila)
+                               cuentas.btn_guardar.PerformClick()
+                               cuentas.Close()
+                               Return cuentas.lblMensajes.Text
+                           End Function)
+        Assert.Equal("GUARDADO CORRECTAMENTE", mensaje)
+        Assert.Equal("70590000", CStr(p.Valor("SELECT cuentacontable FROM conceptos WHERE descripcion='Peritaje J75'")))
+        ' Formas de Pago: a new one, saved; Bancos and Administrador > Tablas Facturación list theirs.
+        Dim formas = TablaGeneral(Menu().FormasDePagoToolStripMenuItem)
+        p.Ui(Sub()
+                 Dim fila = FilasDe(formas).NewRow()
+                 fila("formapago") = "Pagaré J75"
+                 FilasDe(formas).Rows.Add(fila)
+                 formas.btn_guardar.PerformClick()
+                 formas.Close()
+             End Sub)
+        Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM _adm_formaspago WHERE formapago='Pagaré J75'")))
+        Dim bancos = TablaGeneral(Menu().BancosToolStripMenuItem)
+        Dim tablas = TablaGeneral(Menu().TablasFacturaciónToolStripMenuItem)
+        p.Ui(Sub()
+                 Assert.Contains(FilasDe(bancos).Rows.Cast(Of DataRow)(), Function(r) CStr(r("gbbanco")) = "BANCO PRUEBA COLEGIO" AndAlso CStr(r("gbsubcuentacontable")) = "57200001")
+                 Assert.Contains(FilasDe(tablas).Rows.Cast(Of DataRow)(), Function(r) CStr(r("tablafacturasreal")) = "COAATICC2026")
+                 bancos.Close()
+                 tablas.Close()
+             End Sub)
     End Sub
 End Class

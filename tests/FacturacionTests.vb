@@ -5,10 +5,11 @@ Public Class FacturacionTests
 
     Public Sub New(programa As Programa)
         p = programa
+        p.Preparar()
     End Sub
 
     Private Function Fondo() As Global.syveZo.fprincipal_fondo
-        Return p.Principal.MdiChildren.OfType(Of Global.syveZo.fprincipal_fondo)().First()
+        Return p.Fondo()
     End Function
 
     ' A message box keeps its text in a private field; other windows show it in labels.
@@ -65,18 +66,12 @@ Public Class FacturacionTests
         Return texto.ToString()
     End Function
 
-    ' A click on a control that is no button (a label the user clicks).
-    Private Shared Sub Clic(c As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {EventArgs.Empty})
-    End Sub
-
     Private Shared Sub Elegir(c As ComboBox, texto As String)
         c.SelectedIndex = c.FindStringExact(texto)
     End Sub
 
     <Fact>
     Public Sub J51_Nueva_factura_a_un_cliente_elegido_en_la_busqueda()
-        Dim antes = CLng(p.Valor("SELECT COUNT(*) FROM FACTVARIOSCUOTA2026"))
         Dim numero = CLng(p.Valor("SELECT MAX(numfact) FROM FACTVARIOSCUOTA2026")) + 1
         Dim mensaje As String = Nothing
         Dim pdfs = p.Ficheros(Global.syveZo.variables.G_PathReportsNET_temporales, "*.pdf")
@@ -125,7 +120,7 @@ Public Class FacturacionTests
                         Dim b = Global.syveZo.variables.Public_form_fBusquedasFacturas_V2
                         b.txt_busqueda1.Text = "" : b.txt_busqueda2.Text = "" : b.txt_busqueda3.Text = ""
                         Elegir(b.cbo_busqueda0, serie)
-                        Clic(b.cmd_buscar)
+                        Programa.Clic(b.cmd_buscar)
                         Return b
                     End Function)
     End Function
@@ -200,7 +195,7 @@ Public Class FacturacionTests
     Private Shared Sub BuscarCobros(c As Global.syveZo.econ_BusquedaCobros_v2, campo As String, valor As String)
         c.cbo_busqueda0.Text = campo
         c.txt_busqueda0.Text = valor
-        Clic(c.cmd_buscar)
+        Programa.Clic(c.cmd_buscar)
     End Sub
 
     <Fact>
@@ -208,11 +203,14 @@ Public Class FacturacionTests
         p.Valor("INSERT INTO COAATIBB2026 (numfact, codcolegiado, concepto, importe, fecha, iva, irpf, pagado, numcontrato, fvccliente, fvcabono, fvccontabilizada, fvcformapago, remesaelectronica, fvccuentacontable) VALUES (5, 2, 'Anuncio cobro', 100, @p0, 21, 0, 0, 0, 0, 0, 0, 'Caja', 0, '70540000')", Date.Today)
         p.Valor("INSERT INTO remesas (rclavefactura, rlinea, rtipoorigen, rorigen, rorigenoficial, rcliente, rfechacreacion, rimporte, rconcepto1, rformapago, rnum_vencimiento, rpagado, rpendiente, rremesaelectronica, rcobrocontabilizado, anulado, abono, rcuentasalida) VALUES (5, 'COAATIBB2026', 'COBRO2', 2, '1002', 0, @p0, 121, 'BB26/5/1', 'Caja', 1, 0, 0, 0, 0, 0, 0, 'COLEGIO1')", Date.Today)
         Dim filas As Integer = -1, mensaje As String = Nothing
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim hojas = p.Ficheros(temporales, "*.xls")
         Dim avisos = Modal(Sub() Fondo().cmdCobros.PerformClick(),
                            Sub(f)
                                Dim c = DirectCast(f, Global.syveZo.econ_BusquedaCobros_v2)
                                BuscarCobros(c, "Concepto", "BB26/5/")
                                filas = c.DGridRemesas.Rows.Count
+                               c.VolcarBúsquedaActualAExcelToolStripMenuItem.PerformClick()
                                DobleClic(c.DGridRemesas, 0, 1)
                            End Sub,
                            Sub(g)
@@ -225,6 +223,12 @@ Public Class FacturacionTests
                                g.DialogResult = DialogResult.OK
                            End Sub)
         Assert.Equal(1, filas)
+        ' Listado > Volcar búsqueda a Excel: the row found, under the title.
+        Using libro As New ClosedXML.Excel.XLWorkbook(New IO.MemoryStream(Programa.Leer(p.Nuevo(temporales, "*.xls", hojas))))
+            Dim hoja = libro.Worksheets.First()
+            Assert.Equal("LISTADO DE COBROS", hoja.Cell(1, 1).GetString())
+            Assert.Contains("BB26/5/1", hoja.Row(3).CellsUsed().Select(Function(c) c.GetString()))
+        End Using
         Assert.True(mensaje = "Cobro/s guardado/s correctamente", mensaje & " | " & String.Join(" | ", avisos))
         Dim r = p.Tabla("SELECT rpagado, rfechapago, rimporte FROM remesas WHERE rlinea='COAATIBB2026' AND rclavefactura=5").Rows.Cast(Of DataRow)().Single()
         Assert.True(CBool(r("rpagado")))
@@ -343,5 +347,276 @@ Public Class FacturacionTests
         Assert.Contains("Se pasarón 1 recibos devueltos a pendientes de remesar.", String.Join(" | ", avisos))
         Assert.True(CBool(p.Valor("SELECT anulado FROM remesas WHERE rclave=@p0", otro)))
         Assert.Equal(48.4D, CDec(p.Valor("SELECT rimporte FROM remesas WHERE rconcepto1='SS26/51/1-bis'")))
+    End Sub
+
+    Private Shared Function Controles(f As Control) As List(Of Control)
+        Dim todos As New List(Of Control)
+        Dim pila As New Stack(Of Control)(f.Controls.Cast(Of Control)())
+        While pila.Count > 0
+            Dim c = pila.Pop() : todos.Add(c)
+            For Each h As Control In c.Controls : pila.Push(h) : Next
+        End While
+        Return todos
+    End Function
+
+    ' The open-file dialog opened over a window: the file name typed in, then its accept button.
+    Private Shared Function ElegirFichero(ruta As String) As Action(Of Form)
+        Return Sub(f)
+                   Controles(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = ruta
+                   DirectCast(f.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
+    ' An input box: the text typed in, then OK.
+    Private Shared Function Escribir(texto As String) As Action(Of Form)
+        Return Sub(f)
+                   Controles(f).OfType(Of TextBox)().First().Text = texto
+                   If f.AcceptButton IsNot Nothing Then DirectCast(f.AcceptButton, Button).PerformClick() Else f.DialogResult = DialogResult.OK
+               End Sub
+    End Function
+
+    Private Shared Function Boton(r As DialogResult) As Action(Of Form)
+        Return Sub(f) f.DialogResult = r
+    End Function
+
+    ' A SEPA return file (pain.002) with one returned receipt.
+    Private Function FicheroDevoluciones(recibo As Long, importe As String, codigo As String) As String
+        Dim ruta = IO.Path.Combine(p.Salida, "devoluciones_" & recibo & ".xml")
+        IO.Directory.CreateDirectory(p.Salida)
+        IO.File.WriteAllText(ruta, "<?xml version=""1.0"" encoding=""UTF-8""?><Document xmlns=""urn:iso:std:iso:20022:tech:xsd:pain.002.001.03""><CstmrPmtStsRpt>" &
+            "<GrpHdr><MsgId>DEV1</MsgId><CreDtTm>2026-12-10T09:00:00</CreDtTm><InitgPty><Nm>BANCO PRUEBA</Nm><Id><OrgId><Othr><Id>ES00000Q2800001A</Id></Othr></OrgId></Id></InitgPty></GrpHdr>" &
+            "<OrgnlGrpInfAndSts><OrgnlMsgId>RMSA1</OrgnlMsgId><OrgnlMsgNmId>pain.008.001.02</OrgnlMsgNmId><OrgnlNbOfTxs>1</OrgnlNbOfTxs><OrgnlCtrlSum>" & importe & "</OrgnlCtrlSum></OrgnlGrpInfAndSts>" &
+            "<OrgnlPmtInfAndSts><OrgnlPmtInfId>RMSA1-1</OrgnlPmtInfId><TxInfAndSts><StsId>1</StsId><TxSts>RJCT</TxSts><StsRsnInf><Rsn><Cd>" & codigo & "</Cd></Rsn></StsRsnInf>" &
+            "<OrgnlTxRef><Amt><InstdAmt Ccy=""EUR"">" & importe & "</InstdAmt></Amt><MndtRltdInf><MndtId>" & recibo & "</MndtId></MndtRltdInf>" &
+            "<RmtInf><Ustrd>Recibo devuelto</Ustrd></RmtInf><Dbtr><Nm>PRUEBA UNO, ANA</Nm></Dbtr></OrgnlTxRef></TxInfAndSts></OrgnlPmtInfAndSts></CstmrPmtStsRpt></Document>")
+        Return ruta
+    End Function
+
+    <Fact>
+    Public Sub J60_Procesar_un_fichero_SEPA_de_devoluciones()
+        Dim clave = Recibo("COAATIBB2026", "BB26/60/1", 121, Date.Today.AddDays(-10))
+        Dim fichero = FicheroDevoluciones(clave, "121.00", "AM04")
+        Dim numero = CLng(p.Valor("SELECT ISNULL(MAX(rnumremesadevolucion), 0) FROM remesas")) + 1
+        Dim leido As String = Nothing, resultado As String = Nothing
+        Dim avisos = Modal(Sub() Fondo().cmdCobros.PerformClick(),
+                           Sub(f) DirectCast(f, Global.syveZo.econ_BusquedaCobros_v2).ProcesarDiscosSEPAXMLDeDevolucionesToolStripMenuItem.PerformClick(),
+                           Sub(g)
+                               Dim d = DirectCast(g, Global.syveZo.fDevoluciones)
+                               Programa.Clic(d.cmd_buscar)
+                               leido = String.Join(";", d.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(fila) String.Join("|", fila.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value))))
+                               d.btn_guardar.PerformClick()
+                               resultado = d.Label10.Text
+                           End Sub,
+                           ElegirFichero(fichero))
+        Assert.True(leido = clave & "|PRUEBA UNO, ANA|Recibo devuelto|AM04 Fondos insuficientes|121,00", leido & " | " & String.Join(" | ", avisos))
+        Assert.Equal("Nº Remesa Devol: " & numero & " - Total de devoluciones procesadas correctamente: 1", resultado)
+        Dim r = p.Tabla("SELECT rdevolucionpendiente, rdevolucion, rfechadevolucion, rnumremesadevolucion, rcontabilizardevolucion FROM remesas WHERE rclave=@p0", clave).Rows(0)
+        Assert.True(CBool(r("rdevolucionpendiente")))
+        Assert.Equal("AM04 Fondos insuficientes", CStr(r("rdevolucion")))
+        Assert.Equal(New Date(2026, 12, 10), CDate(r("rfechadevolucion")))
+        Assert.Equal(numero, CLng(r("rnumremesadevolucion")))
+    End Sub
+
+    <Fact>
+    Public Sub J61_Remesa_de_devoluciones_manuales()
+        Dim clave = Recibo("COAATIBB2026", "BB26/61/1", 60.5D, Date.Today.AddDays(-20))
+        Dim numero = CLng(p.Valor("SELECT ISNULL(MAX(rnumremesadevolucion), 0) FROM remesas")) + 1
+        Dim filas As Integer = 0
+        ' Devoluciones > Remesa Devolución Manual: a receipt of the program by its number, then the batch.
+        Dim avisos = Modal(Sub() Fondo().cmdCobros.PerformClick(),
+                           Sub(f)
+                               DirectCast(f, Global.syveZo.econ_BusquedaCobros_v2).AgregarNuevaRemesaToolStripMenuItem.PerformClick()
+                               Dim m = Application.OpenForms.OfType(Of Global.syveZo.econ_DevolucionesManuales)().Single()
+                               m.rgalvator.Checked = True
+                               m.txtrecibo.Text = CStr(clave)
+                               m.cmd_agregar.PerformClick()
+                               filas = m.tabla.Rows.Count
+                               m.cmd_volcar.PerformClick()
+                               ' A return the bank reported for a member, typed in by hand.
+                               m.rgalvator.Checked = False
+                               m.txtcolegiado.Text = "1002"
+                               m.txtrecibo.Text = "DEVOLUCION BANCO 7"
+                               m.txtimporte.Text = "30,50"
+                               m.cbobancos.Text = "BANCO PRUEBA COLEGIO"
+                               m.cmd_agregar.PerformClick()
+                               m.cmd_volcar.PerformClick()
+                               m.Close()
+                           End Sub)
+        Assert.Equal(1, filas)
+        Assert.Equal(2, avisos.Where(Function(a) a.Contains("1 recibos devueltos.")).Count())
+        Dim r = p.Tabla("SELECT rdevolucionpendiente, rnumremesadevolucion, rfechadevolucion FROM remesas WHERE rclave=@p0", clave).Rows(0)
+        Assert.True(CBool(r("rdevolucionpendiente")))
+        Assert.Equal(numero, CLng(r("rnumremesadevolucion")))
+        Assert.Equal(Date.Today, CDate(r("rfechadevolucion")).Date)
+        Dim m2 = p.Tabla("SELECT rorigen, rimporte, rnumremesadevolucion, rcuentasalida, rcuentacontablebanco, rtipoorigen FROM remesas WHERE rconcepto1='DEVOLUCION BANCO 7'").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(2L, CLng(m2("rorigen")))
+        Assert.Equal(30.5D, CDec(m2("rimporte")))
+        Assert.Equal(numero + 1, CLng(m2("rnumremesadevolucion")))
+        Assert.Equal("COLEGIO1", CStr(m2("rcuentasalida")))
+        Assert.Equal("57200001", CStr(m2("rcuentacontablebanco")))
+    End Sub
+
+    <Fact>
+    Public Sub J53_Facturar_las_cuotas_SRC1_de_los_asegurados()
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, noremesar, sociedad, conmusat, src1, src2, cccargos) VALUES (53, '1053', 'ASEGURADO SRC, PEPE', '00000053X', 'Alta', 0, 0, 1, 180.5, 0, 'ES9121000418450200051332')")
+        Dim numero = CLng(p.Valor("SELECT ISNULL(MAX(numfact), 0) FROM FACTMUSAAT2026")) + 1
+        Dim avisos = Modal(Sub() Fondo().cmdFactS.PerformClick(),
+                           Sub(f)
+                               Dim n = DirectCast(f, Global.syveZo.econ_NuevaFactura_v2)
+                               n.TabControl1.SelectedTab = n.TabPage1
+                               n.Button3.PerformClick()
+                           End Sub,
+                           Escribir("SRC1 Primer semestre"), Boton(DialogResult.OK), Boton(DialogResult.OK))
+        Assert.True(avisos.Any(Function(a) a.Contains("Se traspasaron 1 facturas.")), String.Join(" | ", avisos))
+        Dim fila = p.Tabla("SELECT codcolegiado, concepto, importe, fvcformapago, numfactcompleto FROM FACTMUSAAT2026 WHERE numfact=@p0", numero).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(53L, CLng(fila("codcolegiado")))
+        Assert.Equal("SRC1 Primer semestre", CStr(fila("concepto")))
+        Assert.Equal(180.5D, CDec(fila("importe")))
+        Assert.Equal("Cargo en cuenta: ES9121000418450200051332", CStr(fila("fvcformapago")))
+        ' The fee is charged to the member's account in the next remittance of the agency.
+        Dim cobro = p.Tabla("SELECT rimporte, rorigenoficial, rnumremesa, rcuentasalida, rconcepto1 FROM remesas WHERE rlinea='FACTMUSAAT2026' AND rclavefactura=@p0", numero).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(180.5D, CDec(cobro("rimporte")))
+        Assert.Equal("1053", CStr(cobro("rorigenoficial")))
+        Assert.Equal(0L, CLng(cobro("rnumremesa")))
+        Assert.Equal("COLEGIO2", CStr(cobro("rcuentasalida")))
+        Assert.Equal("M(2026)-" & numero & "/1 SRC1 Primer semestre", CStr(cobro("rconcepto1")))
+    End Sub
+
+    <Fact>
+    Public Sub J63_Generar_el_fichero_SEPA_de_una_remesa_y_su_listado()
+        Const Iban As String = "ES9100000418450200051332"
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, noremesar, sociedad, cccargos) VALUES (63, '1063', 'DOMICILIADO J63, ROSA', '00000063Z', 'Alta', 0, 0, @p0)", Iban)
+        Dim numero = CLng(p.Valor("SELECT MAX(rnumremesa) FROM remesas")) + 1
+        Dim claves As New List(Of Long)
+        For Each importe In {90D, 45.5D}
+            claves.Add(Recibo("COAATICC2026", "CC26/63/" & claves.Count + 1, importe, Date.Today))
+            p.Valor("UPDATE remesas SET rorigen=63, rorigenoficial='1063', rnumremesa=@p1, rpendiente=1 WHERE rclave=@p0", claves.Last(), numero)
+        Next
+        Dim carpeta = Global.syveZo.variables.G_HistoricosDiscos & "Remesas"
+        Dim excel = Global.Microsoft.Office.Interop.Excel.Application.CarpetaSalida
+        Dim listados = p.Ficheros(excel, "*.xlsx")
+        Dim banco As String = Nothing, resumen As String = Nothing
+        ' fondo "remesas": remittance number, remesar, then siguiente > with the preferred bank.
+        Dim avisos = Modal(Sub() Fondo().btnRemesas.PerformClick(),
+                           Sub(f)
+                               Dim r = DirectCast(f, Global.syveZo.fRemesas)
+                               r.Nremesa.Text = CStr(numero)
+                               r.Button4.PerformClick()
+                               banco = r.ComboBoxBanco.Text
+                               r.Button10.PerformClick()
+                               resumen = r.Label1.Text & " " & r.Label2.Text
+                               r.Button5.PerformClick()
+                           End Sub)
+        Assert.True(banco = "BANCO PRUEBA COLEGIO", banco & " | " & String.Join(" | ", avisos))
+        Assert.Equal("Recibos: 2 Importe total: 135,50", resumen)
+        Dim doc = Xml.Linq.XDocument.Load(carpeta & "\Rmsa_COL_" & numero & ".xml")
+        Dim ns As Xml.Linq.XNamespace = "urn:iso:std:iso:20022:tech:xsd:pain.008.001.02"
+        Dim pago = doc.Descendants(ns + "PmtInf").Single()
+        Assert.Equal("135.50", pago.Element(ns + "CtrlSum").Value)
+        Assert.Equal("CORE", pago.Descendants(ns + "LclInstrm").Single().Value)
+        Assert.Equal("ES0000000000000000000001", pago.Element(ns + "CdtrAcct").Descendants(ns + "IBAN").Single().Value)
+        Dim cargos = pago.Elements(ns + "DrctDbtTxInf").ToList()
+        Assert.Equal({"90.00", "45.50"}, cargos.Select(Function(c) c.Element(ns + "InstdAmt").Value))
+        Assert.All(cargos, Sub(c)
+                               Assert.Equal("DOMICILIADO J63, ROSA", c.Element(ns + "Dbtr").Value)
+                               Assert.Equal(Iban, c.Element(ns + "DbtrAcct").Value)
+                               Assert.Equal("BPRUESMMXXX", c.Element(ns + "DbtrAgt").Value)
+                           End Sub)
+        ' The receipts are marked collected through that bank.
+        For Each clave In claves
+            Dim fila = p.Tabla("SELECT rpagado, rpendiente, rbanco, rcuentacontablebanco FROM remesas WHERE rclave=@p0", clave).Rows(0)
+            Assert.True(CBool(fila("rpagado")))
+            Assert.False(CBool(fila("rpendiente")))
+            Assert.Equal("BANCO PRUEBA COLEGIO", CStr(fila("rbanco")))
+            Assert.Equal("57200001", CStr(fila("rcuentacontablebanco")))
+        Next
+        ' The remittance listing on the Excel template.
+        Using libro As New ClosedXML.Excel.XLWorkbook(p.Nuevo(excel, "*.xlsx", listados))
+            Dim hoja = libro.Worksheets.First()
+            Assert.StartsWith("LISTADO REMESA BANCARIA", hoja.Cell(2, 1).GetString())
+            Assert.Equal("DOMICILIADO J63, ROSA", hoja.Cell(5, 2).GetString())
+            Assert.Equal(90.0, hoja.Cell(5, 6).GetDouble())
+            Assert.Equal(45.5, hoja.Cell(7, 6).GetDouble())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J52_Importar_facturas_desde_un_CSV()
+        Dim csv = IO.Path.Combine(p.Salida, "facturas_j52.csv")
+        IO.Directory.CreateDirectory(p.Salida)
+        IO.File.WriteAllLines(csv, {
+            "Factura;Cod.Colegiado;Cod.Cliente;Cod.Concepto;BASE;IVA;IRPF;Linea;Fact.Rectificada;ConceptoGeneral;FormaPago;ImporteCobro;Pagado;FechaCobro;Contrato",
+            "1;1002;;2;15;21;0;RECIBOS_COLEGIO2026;;;1;18,15;N;;",
+            "2;;1;3;120;21;0;RECIBOS_COLEGIO2026;;Curso de marzo;3;145,2;S;10/12/2026;"}, Text.Encoding.Default)
+        Dim primera = CLng(p.Valor("SELECT ISNULL(MAX(numfact), 0) FROM RECIBOS_COLEGIO2026")) + 1
+        Dim validado As String = Nothing, importado As String = Nothing
+        Modal(Sub() Fondo().cmdFactS.PerformClick(),
+              Sub(f)
+                  Dim n = DirectCast(f, Global.syveZo.econ_NuevaFactura_v2)
+                  n.TabControl1.SelectedTab = n.tabFacturadoListas
+                  n.txt_Pathexcel.Text = csv
+                  n.cmdValidarExcel.PerformClick()
+                  validado = n.TXTMENSAJES.Text
+                  n.cmdImportarExcel.PerformClick()
+                  importado = n.TXTMENSAJES.Text
+              End Sub)
+        Assert.Contains("PROCESADAS 2 LINEAS", validado)
+        Assert.Contains("Ultima factura insertada: " & primera + 1, importado)
+        Dim lineas = p.Tabla("SELECT numfact, codcolegiado, fvccliente, concepto, importe, iva, fvcformapago FROM RECIBOS_COLEGIO2026 WHERE numfact>=@p0 ORDER BY numfact, importe DESC", primera)
+        Assert.Equal(3, lineas.Rows.Count)
+        Assert.Equal({primera, 2L, 0L}, {CLng(lineas.Rows(0)("numfact")), CLng(lineas.Rows(0)("codcolegiado")), CLng(lineas.Rows(0)("fvccliente"))})
+        Assert.Equal("Certificado colegial", CStr(lineas.Rows(0)("concepto")))
+        Assert.Equal({primera + 1, 1L}, {CLng(lineas.Rows(1)("numfact")), CLng(lineas.Rows(1)("fvccliente"))})
+        Assert.Equal("Curso de formación", CStr(lineas.Rows(1)("concepto")))
+        Assert.Equal("Curso de marzo", CStr(lineas.Rows(2)("concepto")))
+        ' One collection per invoice: a direct debit for the member, a paid cash one for the client.
+        Dim cobros = p.Tabla("SELECT rclavefactura, rtipoorigen, rorigenoficial, rcliente, rimporte, rpagado, rformapago, rnumremesa, rconcepto1 FROM remesas WHERE rlinea='RECIBOS_COLEGIO2026' AND rclavefactura>=@p0 ORDER BY rclavefactura", primera)
+        Assert.Equal(2, cobros.Rows.Count)
+        Assert.Equal("COBRO", CStr(cobros.Rows(0)("rtipoorigen")))
+        Assert.Equal("1002", CStr(cobros.Rows(0)("rorigenoficial")))
+        Assert.Equal(18.15D, CDec(cobros.Rows(0)("rimporte")))
+        Assert.Equal(0L, CLng(cobros.Rows(0)("rnumremesa")))
+        Assert.Equal(1L, CLng(cobros.Rows(1)("rcliente")))
+        Assert.Equal(145.2D, CDec(cobros.Rows(1)("rimporte")))
+        Assert.True(CBool(cobros.Rows(1)("rpagado")))
+        Assert.Equal("Caja", CStr(cobros.Rows(1)("rformapago")))
+        Assert.Equal("RC26/" & primera + 1 & "/1-Curso de marzo", CStr(cobros.Rows(1)("rconcepto1")))
+    End Sub
+
+    <Fact>
+    Public Sub J53_Una_factura_con_cuota_SRC_se_comunica_a_MUSAAT()
+        ' Only members insured with MUSAAT (its basic or plus policy) are reported.
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, noremesar, sociedad, conmusat, musaatplus) VALUES (54, '1054', 'ASEGURADO PLUS, JUAN', '00000054B', 'Alta', 0, 0, 1, 'PLUS')")
+        p.Valor("INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage, cantidad, total) VALUES (2, 54, 50, 750, 907.5)")
+        Dim mensaje As String = Nothing, comunicacion As Boolean
+        Modal(Sub() Fondo().cmdFactS.PerformClick(),
+              Sub(f)
+                  Dim n = DirectCast(f, Global.syveZo.econ_NuevaFactura_v2)
+                  Elegir(n.cboLineaFacturacion, "Facturas Varias 2026")
+                  n.cmdNuevoColegiado.PerformClick()
+                  ' The invoice belongs to the member's work (contract 2).
+                  n.TabControl1.SelectedTab = n.tabContrato
+                  n.tncontrato.Text = "2"
+                  n.cmdBuscarContrato.PerformClick()
+                  n.cmdMasConceptos.PerformClick()
+                  Elegir(n.cmbConcepto, "Seguro RC profesional")
+                  n.cmdAceptarConcepto.PerformClick()
+                  n.TabControl1.SelectedTab = n.TabFormaPago
+                  n.txttotalvenci.Text = "1"
+                  n.cmdGuardarFactura.PerformClick()
+                  mensaje = n.lblMensajes.Text
+                  ' Saving opens the communication to MUSAAT with the insurance fee.
+                  Dim m = Application.OpenForms.OfType(Of Global.syveZo.fComunicacionesMUSAAT)().SingleOrDefault()
+                  comunicacion = m IsNot Nothing
+                  If comunicacion Then m.Close()
+              End Sub,
+              ElegirColegiado("ASEGURADO PLUS"))
+        Assert.Equal("Factura guardada correctamente", mensaje)
+        Assert.True(comunicacion)
+        Dim fila = p.Tabla("SELECT ccolegiadooficial, importe, musaat_fact, ncontrato FROM musaat_historico_mensual WHERE ccolegiado=54").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(2L, CLng(fila("ncontrato")))
+        Assert.Equal("1054", CStr(fila("ccolegiadooficial")))
+        Assert.Equal(60D, CDec(fila("importe")))
+        Assert.True(CBool(fila("musaat_fact")))
     End Sub
 End Class

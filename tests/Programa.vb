@@ -131,10 +131,13 @@ Public Class Programa
         If ok IsNot Nothing Then ok.PerformClick() Else f.DialogResult = DialogResult.OK
     End Sub
 
-    ' Ticks on the UI thread, also inside a modal loop.
+    ' Ticks on the UI thread, also inside a modal loop. The answer runs as a message of its own, not
+    ' inside the tick: a window it opens in turn (a message box, another dialog) is then closed by a
+    ' later tick instead of blocking the timer.
+    Private ReadOnly atendiendo As New HashSet(Of Form)
     Private Sub CerrarModales()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Not f.Modal OrElse Not f.Visible Then Continue For
+            If Not f.Modal OrElse Not f.Visible OrElse atendiendo.Contains(f) Then Continue For
             Dim texto = TextoDe(f)
             SyncLock Modales
                 Modales.Add(texto)
@@ -144,7 +147,18 @@ Public Class Programa
             SyncLock respuestas
                 If respuestas.Count > 0 Then respuesta = respuestas.Dequeue()
             End SyncLock
-            If respuesta IsNot Nothing Then respuesta(f) Else f.DialogResult = DialogResult.Cancel
+            Dim ventana = f
+            atendiendo.Add(ventana)
+            Dim destino As Control = If(Principal, CType(ventana, Control))
+            destino.BeginInvoke(New MethodInvoker(
+                Sub()
+                    Try
+                        If ventana.IsDisposed Then Return
+                        If respuesta IsNot Nothing Then respuesta(ventana) Else ventana.DialogResult = DialogResult.Cancel
+                    Finally
+                        atendiendo.Remove(ventana)
+                    End Try
+                End Sub))
             Exit For
         Next
     End Sub
@@ -159,6 +173,23 @@ Public Class Programa
             If TypeOf c Is Label Then partes.Add(c.Text)
         Next
         Return String.Join(" ", partes.Where(Function(p) Not String.IsNullOrEmpty(p)))
+    End Function
+
+    ''' <summary>Called by each test's constructor: no answers left over from an earlier test.</summary>
+    Public Sub Preparar()
+        SyncLock respuestas
+            respuestas.Clear()
+        End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' The background menu, shown again the way a user does (Ventanas > Activar Menú) in case an
+    ''' earlier test hid or closed it. Works from a test or inside a step.
+    ''' </summary>
+    Public Function Fondo() As Global.syveZo.fprincipal_fondo
+        If Principal.InvokeRequired Then Return Ui(Function() Fondo())
+        DirectCast(Principal, Global.syveZo.fPrincipal).ActivarMenúToolStripMenuItem.PerformClick()
+        Return Principal.MdiChildren.OfType(Of Global.syveZo.fprincipal_fondo)().First()
     End Function
 
     ''' <summary>Reads the main database on a connection of the tests' own.</summary>

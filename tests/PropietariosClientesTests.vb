@@ -5,16 +5,13 @@ Public Class PropietariosClientesTests
 
     Public Sub New(programa As Programa)
         p = programa
+        p.Preparar()
     End Sub
-
-    Private Function Fondo() As Global.syveZo.fprincipal_fondo
-        Return p.Principal.MdiChildren.OfType(Of Global.syveZo.fprincipal_fondo)().First()
-    End Function
 
     ' fondo "propietarios" opens (or brings back) the owners' search.
     Private Function BusquedaPropietarios() As Global.syveZo.fbusquedapro
         Return p.Ui(Function()
-                        Fondo().Button3.PerformClick()
+                        p.Fondo().Button3.PerformClick()
                         Dim b = Global.syveZo.variables.Public_form_fBusquedasPropietarios
                         b.txtAnadir.Text = "" : b.txt_busqueda0.Text = "" : b.txt_busqueda1.Text = "" : b.txt_busqueda2.Text = ""
                         Return b
@@ -23,7 +20,7 @@ Public Class PropietariosClientesTests
 
     Private Function BusquedaClientes() As Global.syveZo.fbusquedacli
         Return p.Ui(Function()
-                        Fondo().Button4.PerformClick()
+                        p.Fondo().Button4.PerformClick()
                         Dim b = Global.syveZo.variables.Public_form_fBusquedasClientes
                         b.txtAnadir.Text = "" : b.txt_busqueda0.Text = "" : b.txt_busqueda1.Text = "" : b.txt_busqueda2.Text = ""
                         Return b
