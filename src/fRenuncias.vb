@@ -400,7 +400,7 @@ Public Class fRenuncias
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        ' Dispose closes the form; nothing unsaved is checked first.
-        Me.Dispose()
+        ' Closes the form; nothing unsaved is checked first.
+        Me.Close()
     End Sub
 End Class

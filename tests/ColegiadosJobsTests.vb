@@ -60,7 +60,7 @@ Public Class ColegiadosJobsTests
     End Function
 
     <Fact>
-    Public Sub J05_Certificado_de_expedientes_en_Excel()
+    Public Sub J05_Certificado_de_expedientes_en_Excel_y_PDF()
         Dim f = Ficha("PRUEBA UNO")
         Dim carpeta = Global.Microsoft.Office.Interop.Excel.Application.CarpetaSalida
         Dim antes = p.Ficheros(carpeta, "*")
@@ -76,6 +76,27 @@ Public Class ColegiadosJobsTests
         Dim obra = hoja.Single(Function(r) r.Length > 4 AndAlso r(3) = "2026/0001")
         Assert.Equal("2026/0001", obra(5))
         Assert.Contains("PROMOTORA DE PRUEBA SA", obra(9))
+
+        ' The left "imprimir": the same works as a PDF certificate.
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim previos = p.Ficheros(temporales, "*.pdf")
+        p.Responder(Sub(v) v.BeginInvoke(New MethodInvoker(
+                        Sub()
+                            Dim c = DirectCast(v, Global.syveZo.Certificados_Contratos)
+                            c.cmbcEstadoDigital.Text = "TODOS"
+                            c.DialogResult = DialogResult.Cancel
+                            Try
+                                c.Button1.PerformClick()
+                            Catch ex As ComponentModel.Win32Exception
+                                ' No desktop program shows the PDF under Mono (Process.Start).
+                            End Try
+                        End Sub)))
+        p.Ui(Sub() f.CertificadoDeExpedientesToolStripMenuItem.PerformClick())
+        Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(temporales, "*.pdf", previos)))
+        Dim pagina = Text.Encoding.GetEncoding(1252).GetString(lector.GetPageContent(1))
+        lector.Close()
+        Assert.Contains("CERTIFICADO DE OBRAS", pagina)
+        Assert.Contains("2026/0001", pagina)
         p.Ui(Sub() f.Close())
     End Sub
 

@@ -43,7 +43,10 @@ Public Class ColegiadosTests
 
     ' A new member saved through its record's Colegiado > Guardar.
     Private Function NuevoGuardado(nif As String, numero As String, nombre As String) As Global.syveZo.fcolegiados
-        Dim f = Incluir(Busqueda(), nif).Single()
+        Dim b = Busqueda()
+        Dim fichas = Incluir(b, nif)
+        Assert.True(fichas.Count = 1, "INCLUIR " & nif & " no abrió la ficha: " & p.Ui(Function() b.lbl_Resultados.Text & " / " & b.txtcifnifcorrecto.Text))
+        Dim f = fichas(0)
         Dim ok = p.Ui(Function()
                           f.tcolegiado1.Text = numero
                           f.tcolegiado2.Text = nombre

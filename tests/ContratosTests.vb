@@ -274,7 +274,6 @@ Public Class ContratosTests
                          f.Button1.PerformClick()
                          Return Application.OpenForms.OfType(Of Global.syveZo.fComunicacionesMUSAAT)().Last()
                      End Function)
-        Console.WriteLine("DIAG " & p.Valor("SELECT COUNT(*) FROM contratoscolegiados WHERE cncontrato=@p0", n) & " " & p.Ui(Function() m.Label3.Text & "|" & m.nContrato & "|" & m.Visible))
         p.Ui(Sub()
                  Assert.Equal({"ASEGURADO CONTRATO BEA"}, m.ComboBox2.Items.Cast(Of String)().ToArray())
                  m.ComboBox1.Text = "1 - Alta"
@@ -290,5 +289,98 @@ Public Class ContratosTests
                  m.Close()
                  f.Close()
              End Sub)
+    End Sub
+    ' The text of a Word document written by the Word stand-in (OpenXml, whatever its extension).
+    Private Shared Function TextoDocx(fichero As String) As String
+        Using z As New IO.Compression.ZipArchive(IO.File.OpenRead(fichero))
+            Using r As New IO.StreamReader(z.GetEntry("word/document.xml").Open())
+                Return System.Text.RegularExpressions.Regex.Replace(r.ReadToEnd(), "<[^>]+>", "")
+            End Using
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub J32_Oficio_al_ayuntamiento_en_Word()
+        Dim f = Completo()
+        Dim antes = Todos("OficioAyto.doc")
+        p.Ui(Sub() f.OficioAyuntamientoToolStripMenuItem.PerformClick())
+        Dim texto = TextoDocx(NuevoFichero("OficioAyto.doc", antes))
+        Assert.Contains("DIRECCION DE OBRA", texto)
+        Assert.Contains("MAYOR", texto)
+        Assert.Contains("(1001) PRUEBA UNO, ANA", texto)
+        p.Ui(Sub() f.Close())
+    End Sub
+    <Fact>
+    Public Sub J34_Renuncia_del_colegiado_con_fecha_y_porcentaje()
+        Dim f = Completo()
+        Dim n = CLng(Contrato(f)("ncontrato"))
+        p.Responder(Sub(b As Form)
+                        Dim r = DirectCast(b, Global.syveZo.fRenuncias)
+                        r.avisoFecha.Text = "10/12/2026"
+                        r.txtPorcentaje.Text = "40"
+                        r.txtObserv.Text = "DEJA LA OBRA"
+                        r.btn_guardar.PerformClick()
+                        r.Button2.PerformClick()
+                    End Sub)
+        p.Ui(Sub()
+                 f.GridColegiados.CurrentCell = f.GridColegiados.Rows(0).Cells("CColegiadoOficial")
+                 f.Button2.PerformClick()
+             End Sub)
+        Dim fila = p.Tabla("SELECT ccfecharenuncia0, porcentage FROM contratoscolegiados WHERE cncontrato=@p0 AND cccolegiado=1", n).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(New Date(2026, 12, 10), CDate(fila("ccfecharenuncia0")))
+        Assert.Equal(40.0, CDbl(fila("porcentage")))
+        Assert.Equal("Fecha de Renuncia 10/12/2026: DEJA LA OBRA - porcentaje de renuncia: 40%", CStr(p.Valor("SELECT mov_descripcion FROM contrato_movimientos WHERE mov_ncontrato=@p0 AND mov_denominacion='RENUNCIA'", n)))
+        p.Ui(Sub() f.Close())
+    End Sub
+    <Fact>
+    Public Sub J29_Visar_un_contrato()
+        Dim f = Completo()
+        Dim n = CLng(Contrato(f)("ncontrato"))
+        p.Ui(Sub()
+                 f.Cctp.Checked = True
+                 f.cmdVisado.PerformClick()
+                 Assert.True(f.lblVisado.Visible)
+                 Assert.NotEqual("", f.CodVisado.Text)
+             End Sub)
+        Dim fila = Contrato(f)
+        Assert.True(CBool(fila("visar")))
+        Assert.Equal(p.Ui(Function() f.CodVisado.Text), CStr(fila("codvisado")))
+        Assert.Equal(CDate(Global.syveZo.variables.G_FechaServidor_S).Date, CDate(fila("fechavisado")).Date)
+        Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contrato_movimientos WHERE mov_ncontrato=@p0 AND mov_denominacion='VISADO'", n)))
+        Assert.Equal(0L, CLng(p.Valor("SELECT vvalori FROM variables WHERE vnombre='CalculandoCodigoVisado'")))
+        p.Ui(Sub() f.Close())
+    End Sub
+    <Fact>
+    Public Sub J36_Visar_un_contrato_de_un_asegurado_en_Catalana_lo_registra()
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, apellidos, dni, poblacion, provincia, situacion, csituacion, acreditado, delegacion, sociedad, conmusat, musaatplus) VALUES (9361, '9361', 'ASEGURADO CATALANA, IVO', 'ASEGURADO CATALANA', '93610000B', 'MADRID', 'MADRID', 'Alta', 'Ejerciente', 'Residente', '1', 0, 0, 'DORTENO')")
+        p.Valor("INSERT INTO colegiados_dorteno (ccolegiado, ccolegiadooficial, zur_pol, zur_codcolegiado) VALUES (9361, '9361', 'POL-9361', 'Z9361')")
+        Dim f = Completo()
+        AnadirColegiado(f, "ASEGURADO CATALANA")
+        p.Responder(Sub(b As Form)
+                        Dim s = DirectCast(b, Global.syveZo.fbusquedapro)
+                        s.cbo_busqueda0.Text = "Nombre"
+                        s.txt_busqueda0.Text = "PROMOTORA DE PRUEBA"
+                        s.Button1.PerformClick()
+                        Programa.DobleClic(s.datagrid_busqueda, 0)
+                    End Sub)
+        p.Ui(Sub() f.cmdAnadirPropietario.PerformClick())
+        Dim n = CLng(Contrato(f)("ncontrato"))
+        ' Visar opens the Catalana Occidente (Dorteno) window; "nuevo" registers the contract.
+        Dim filas = -1
+        p.Responder(Sub(b As Form)
+                        Dim d = DirectCast(b, Global.syveZo.Dorteno)
+                        AceptarEncima(d)
+                        Clic(d.cmdNuevo)
+                        filas = d.GridDorteno.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow)
+                        d.Close()
+                    End Sub)
+        p.Ui(Sub()
+                 f.Cctp.Checked = True
+                 f.cmdVisado.PerformClick()
+             End Sub)
+        Dim reg = p.Tabla("SELECT * FROM dorteno_registros WHERE zur_ncontrato=@p0", n)
+        Assert.Equal(1, reg.Rows.Count)
+        Assert.Equal(1, filas)
+        p.Ui(Sub() f.Close())
     End Sub
 End Class

@@ -171,7 +171,7 @@ Public Class EconomicoTests
             Assert.Equal("L-(2026/6501) HONORARIOS OBRA J65", hoja.Cell(6, 1).GetString())
         End Using
         Dim carpeta = Global.syveZo.variables.G_HistoricosDiscos & "Transferencias"
-        Dim antes = p.Ficheros(carpeta, "*.xml")
+        Dim inicio = Now.AddSeconds(-1)
         Dim empresa As String = Nothing
         EnDialogo(Sub(f)
                       Dim s = DirectCast(f, Global.syveZo.TransferenciasSepa)
@@ -183,7 +183,12 @@ Public Class EconomicoTests
         p.Ui(Sub() t.Musaat.PerformClick())
         Comprobar()
         Assert.Equal(Global.syveZo.variables.G_nickColegio, empresa)
-        Dim doc = Xml.Linq.XDocument.Load(p.Nuevo(carpeta, "*.xml", antes))
+        ' The transfers are marked sent with the file's remittance number, which names the file.
+        Dim remesada = p.Tabla("SELECT tremesado, tnumremesa FROM transferencias WHERE tclave=@p0", clave).Rows(0)
+        Assert.True(CBool(remesada("tremesado")))
+        Dim fichero = IO.Path.Combine(carpeta, "Trf_" & empresa & "_" & CInt(remesada("tnumremesa")) & ".xml")
+        Assert.True(IO.File.Exists(fichero) AndAlso IO.File.GetLastWriteTime(fichero) >= inicio, fichero & ": " & String.Join(" | ", p.Modales))
+        Dim doc = Xml.Linq.XDocument.Load(fichero)
         Dim ns As Xml.Linq.XNamespace = "urn:iso:std:iso:20022:tech:xsd:pain.001.001.03"
         Dim pago = doc.Descendants(ns + "PmtInf").Single()
         Assert.Equal(Global.syveZo.variables.G_NombreColegio, pago.Element(ns + "Dbtr").Element(ns + "Nm").Value)
@@ -192,9 +197,6 @@ Public Class EconomicoTests
         Assert.Equal("LIQUIDADO J65, PEDRO", tx.Element(ns + "Cdtr").Element(ns + "Nm").Value)
         Assert.Equal(IBAN, tx.Descendants(ns + "IBAN").Single().Value)
         Assert.Equal("121.00", tx.Descendants(ns + "InstdAmt").Single().Value)
-        Dim remesada = p.Tabla("SELECT tremesado, tnumremesa FROM transferencias WHERE tclave=@p0", clave).Rows(0)
-        Assert.True(CBool(remesada("tremesado")))
-        Assert.NotEqual(DBNull.Value, remesada("tnumremesa"))
     End Sub
 
     ' The lines a step added to a text file (the accounting files are written in append mode).
@@ -326,6 +328,7 @@ Public Class EconomicoTests
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, cp, situacion) VALUES (6801, '6801', 'RETENIDO J68, LUIS', '68000001X', '28004', 'Alta')")
         p.Valor("INSERT INTO FACTVISADOSPROPIETARIOS2025 (numfact, codcolegiado, concepto, importe, irpf_vi, fecha) VALUES (6801, 6801, 'VISADO J68', 1000, 15, '2025-06-10')")
         Dim fichero = Global.syveZo.variables.G_HistoricosDiscos & "modelo190.txt"
+        If IO.File.Exists(fichero) Then IO.File.Delete(fichero)
         Dim filas As List(Of String()) = Nothing
         EnDialogo(Sub(f)
                       Dim m = DirectCast(f, Global.syveZo.econ_mod190)
@@ -356,6 +359,7 @@ Public Class EconomicoTests
         ' A rectifying invoice of the same year lowers the amount declared, cents included.
         p.Valor("INSERT INTO COAATICR2025 (numfact, codcolegiado, concepto, importe, fecha) VALUES (6901, 6901, 'ABONO J69', -50.25, '2025-05-01')")
         Dim fichero = Global.syveZo.variables.G_HistoricosDiscos & "modelo182.txt"
+        If IO.File.Exists(fichero) Then IO.File.Delete(fichero)
         Dim filas As List(Of String()) = Nothing
         EnDialogo(Sub(f)
                       Dim m = DirectCast(f, Global.syveZo.econ_mod182)

@@ -83,7 +83,13 @@ Public Class Programa
         Principal.EndInvoke(r)
         If err IsNot Nothing Then Throw New Exception("Error en la interfaz: " & err.Message, err)
         ' An event handler's error (e.g. in a form's Load) is not thrown to the caller: the loop reports it.
-        If ErroresBucle.Count > errores Then Throw New Exception("Error en un evento: " & ErroresBucle(errores).Message, ErroresBucle(errores))
+        ' One that already came up before this step (a window left behind by an earlier test) is not this step's.
+        Dim nuevo As Exception
+        SyncLock ErroresBucle
+            Dim previos = ErroresBucle.Take(errores).Select(Function(e) e.GetType().Name & e.Message).ToList()
+            nuevo = ErroresBucle.Skip(errores).FirstOrDefault(Function(e) Not previos.Contains(e.GetType().Name & e.Message))
+        End SyncLock
+        If nuevo IsNot Nothing Then Throw New Exception("Error en un evento: " & nuevo.Message, nuevo)
     End Sub
 
     Public Function Ui(Of T)(paso As Func(Of T)) As T
