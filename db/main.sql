@@ -1417,6 +1417,8 @@ CREATE TABLE dorteno_registros (
     vor_t nvarchar(255) NULL,
     zur_cer nvarchar(255) NULL,
     zur_cob nvarchar(255) NULL,
+    zur_codcolegiado int NULL,
+    zur_codpropietario int NULL,
     zur_ncontrato int NULL,
     zur_pol nvarchar(255) NULL,
     zur_tram nvarchar(255) NULL

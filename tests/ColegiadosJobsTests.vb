@@ -302,24 +302,27 @@ Public Class ColegiadosJobsTests
                  Assert.False(sms.cmdSMS.Enabled)
                  sms.Close()
              End Sub)
-        ' "@" writes to the address beside it, through the college's mail server.
-        Using servidor As New ServidorSmtp(25)
-            Dim correo = p.Ui(Function()
-                                  f.tweb.Text = "ana.web@localhost"
-                                  Clic(f.labelEmail2)
-                                  Return p.Principal.MdiChildren.OfType(Of Global.syveZo.email)().Single()
-                              End Function)
-            p.Ui(Sub()
-                     Assert.Equal("ana.web@localhost", correo.txtPara.Text)
-                     correo.txtAsunto.Text = "Asunto J14"
-                     correo.txtContenido.Text = "Texto del correo J14"
-                     correo.cmdEnviar.PerformClick()
-                 End Sub)
-            Dim mensaje = servidor.Recibido()
-            Assert.Contains("RCPT TO:<ana.web@localhost>", mensaje)
-            Assert.Contains("Subject: Asunto J14", mensaje)
-            Assert.Contains("Texto del correo J14", mensaje)
-        End Using
+        ' "@" writes to the address beside it, through the college's mail server (the mail stand-in
+        ' of tests/run.sh keeps each message as an .eml in $SYVEZO_MAIL_OUT).
+        Dim buzon = If(Environment.GetEnvironmentVariable("SYVEZO_MAIL_OUT"), "/tmp/syveZo-mail")
+        IO.Directory.CreateDirectory(buzon)
+        Dim antes = IO.Directory.GetFiles(buzon, "*.eml")
+        Dim correo = p.Ui(Function()
+                              f.tweb.Text = "ana.web@localhost"
+                              Clic(f.labelEmail2)
+                              Return p.Principal.MdiChildren.OfType(Of Global.syveZo.email)().Single()
+                          End Function)
+        p.Ui(Sub()
+                 Assert.Equal("ana.web@localhost", correo.txtPara.Text)
+                 correo.txtAsunto.Text = "Asunto J14"
+                 correo.txtContenido.Text = "Texto del correo J14"
+                 correo.cmdEnviar.PerformClick()
+             End Sub)
+        Assert.Contains(p.Modales, Function(m) m.Contains("Correo enviado"))
+        Dim mensaje = IO.File.ReadAllText(IO.Directory.GetFiles(buzon, "*.eml").Except(antes).Single())
+        Assert.Matches("(?m)^To: ana.web@localhost\r?$", mensaje)
+        Assert.Matches("(?m)^Subject: Asunto J14\r?$", mensaje)
+        Assert.Contains("Texto del correo J14", mensaje)
         p.Ui(Sub()
                  f.Modificacion = False
                  f.Close()
@@ -478,53 +481,5 @@ Public Class ColegiadosJobsTests
         Assert.Equal(CLng(factura("numfact")), CLng(cobro("rclavefactura")))
         ' The run is remembered: this month is done.
         Assert.Equal(Month(Global.syveZo.variables.G_FechaServidor_S), CDate(p.Valor("SELECT vvalorf FROM Variables WHERE vnombre='FechaUltimaCuotaColegial'")).Month)
-    End Sub
-End Class
-
-''' <summary>A mail server on this machine for one test: takes one message and keeps what it was told.</summary>
-Friend Class ServidorSmtp
-    Implements IDisposable
-    Private ReadOnly escucha As Net.Sockets.TcpListener
-    Private ReadOnly tarea As Threading.Tasks.Task(Of String)
-
-    Public Sub New(puerto As Integer)
-        escucha = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, puerto)
-        escucha.Start()
-        tarea = Threading.Tasks.Task.Run(Function() Atender())
-    End Sub
-
-    Private Function Atender() As String
-        Dim texto As New Text.StringBuilder
-        Using cliente = escucha.AcceptTcpClient(), flujo = cliente.GetStream()
-            Dim lector As New IO.StreamReader(flujo, Text.Encoding.UTF8), escritor As New IO.StreamWriter(flujo) With {.AutoFlush = True, .NewLine = vbCrLf}
-            escritor.WriteLine("220 localhost")
-            Dim datos = False
-            Do
-                Dim linea = lector.ReadLine()
-                If linea Is Nothing Then Exit Do
-                texto.AppendLine(linea)
-                If datos Then
-                    If linea = "." Then datos = False : escritor.WriteLine("250 OK")
-                ElseIf linea.StartsWith("EHLO", StringComparison.OrdinalIgnoreCase) Then
-                    escritor.WriteLine("250 localhost")
-                ElseIf linea.StartsWith("DATA", StringComparison.OrdinalIgnoreCase) Then
-                    datos = True : escritor.WriteLine("354 go")
-                ElseIf linea.StartsWith("QUIT", StringComparison.OrdinalIgnoreCase) Then
-                    escritor.WriteLine("221 bye") : Exit Do
-                Else
-                    escritor.WriteLine("250 OK")
-                End If
-            Loop
-        End Using
-        Return texto.ToString()
-    End Function
-
-    Public Function Recibido() As String
-        Assert.True(tarea.Wait(TimeSpan.FromSeconds(30)), "ningún correo llegó al servidor")
-        Return tarea.Result
-    End Function
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        escucha.Stop()
     End Sub
 End Class

@@ -48,7 +48,9 @@ Public Class ContratosTests
                                                             b.cbo_busqueda0.Text = "Expediente"
                                                             b.txt_busqueda0.Text = expediente
                                                             Clic(b.cmd_buscar)
-                                                            Programa.DobleClic(b.fxg_busqueda, 0)
+                                                            ' The search finds codes containing the text; the row with this very code is opened.
+                                                            Dim fila = b.fxg_busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = expediente)
+                                                            Programa.DobleClic(b.fxg_busqueda, fila.Index)
                                                         End Sub).Single()
     End Function
 
@@ -167,18 +169,38 @@ Public Class ContratosTests
         p.Ui(Sub() f.Close())
     End Sub
 
+    ' Runs a statement on the program's web (extranet) database, through its own connection.
+    Private Function Extranet(sql As String, ParamArray valores() As Object) As Object
+        Return p.Ui(Function()
+                        Dim cmd As New SqlClient.SqlCommand(sql, Global.syveZo.variables.cnExtranet)
+                        For i = 0 To valores.Length - 1
+                            cmd.Parameters.AddWithValue("@p" & i, valores(i))
+                        Next
+                        Return cmd.ExecuteScalar()
+                    End Function)
+    End Function
+
     <Fact>
-    Public Sub J25_Buscar_contratos_y_abrir_el_expediente()
+    Public Sub J25_Buscar_contratos_importa_los_de_la_web_y_abre_el_expediente()
+        ' A contract registered on the web by member 1001, not yet imported.
+        Extranet("INSERT INTO contratos (ncontrato, ccolegiado, c_gestioncobro, codexpediente, clasetrabajo, provincia, tipo, norma, estado, cestadoexportacion, fechaaltadig, fechacontrato) VALUES (525, 1, 0, 'W-2026/0525', 'VIVIENDA PAREADA', 'MADRID', 'DO', 'LOE', '1', 0, '2026-11-20', '2026-11-19')")
+        Extranet("INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage) VALUES (525, 1, 100)")
+        p.Valor("UPDATE variables SET vvalorf='2026-12-01 08:00:00' WHERE vnombre='FechaUltimaMigraciongalvaTorCloud'")
         Dim avisos = p.Modales.Count
         Dim f = Abrir("2026/0001")
         Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.Contains("no funciona") OrElse m.Contains("rechazado"))
-        ' The search first brings in the contracts registered on the web (extranet 501 and 502).
-        Assert.Equal(2L, CLng(p.Valor("SELECT COUNT(*) FROM contratos WHERE observaciones LIKE 'galvaTor: W-2026/050%'")))
         p.Ui(Sub()
                  Assert.Equal("2026/0001", f.CodExpediente.Text)
+                 Assert.Equal("DIRECCION DE OBRA", f.ClaseTrabajo.Text)
                  f.Close()
              End Sub)
+        ' The search first brought in the web contract, with its member, and marked it exported.
+        Dim n = CLng(p.Valor("SELECT ncontrato FROM contratos WHERE observaciones LIKE 'galvaTor: W-2026/0525%'"))
+        Assert.Equal("VIVIENDA PAREADA", CStr(p.Valor("SELECT clasetrabajo FROM contratos WHERE ncontrato=@p0", n)))
+        Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contratoscolegiados WHERE cncontrato=@p0 AND cccolegiado=1", n)))
+        Assert.Equal(1L, CLng(Extranet("SELECT cestadoexportacion FROM contratos WHERE ncontrato=525")))
     End Sub
+
     <Fact>
     Public Sub J28_Cambiar_fecha_de_entrada_y_eliminar_el_expediente()
         Dim f = Completo()
@@ -380,7 +402,103 @@ Public Class ContratosTests
              End Sub)
         Dim reg = p.Tabla("SELECT * FROM dorteno_registros WHERE zur_ncontrato=@p0", n)
         Assert.Equal(1, reg.Rows.Count)
+        Assert.Equal(p.Ui(Function() f.CodExpediente.Text), CStr(reg.Rows(0)("codexpediente")))
+        Assert.Equal(9361L, CLng(reg.Rows(0)("zur_codcolegiado")))
         Assert.Equal(1, filas)
         p.Ui(Sub() f.Close())
+    End Sub
+    ' Modal windows opened above another one are handled here, each by the first action that takes it
+    ' (returns True): the shared answers only reach the first modal window found, the one below.
+    Private Shared Sub Encima(debajo As Form, ParamArray acciones() As Func(Of Form, Boolean))
+        Dim hechos As New List(Of Form)
+        Dim reloj As New Timer With {.Interval = 150}
+        AddHandler reloj.Tick, Sub()
+                                   If debajo.IsDisposed OrElse Not debajo.Visible Then reloj.Stop() : reloj.Dispose() : Return
+                                   For Each x As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                       If x IsNot debajo AndAlso x.Modal AndAlso x.Visible AndAlso Not hechos.Contains(x) Then
+                                           hechos.Add(x)
+                                           For Each a In acciones
+                                               If a(x) Then Exit For
+                                           Next
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        reloj.Start()
+    End Sub
+
+    <Fact>
+    Public Sub J31_Correo_a_los_colegiados_desde_la_pantalla_de_firma()
+        Dim f = Completo()
+        Dim puerto = If(Global.syveZo.variables.G_MAIL_host = "", 2525, Global.syveZo.variables.G_MAIL_puerto)
+        Using servidor As New CorreoLocal(puerto)
+            ' FICHEROS opens the signing screen; its "email" writes to the contract's members.
+            p.Responder(Sub(b As Form)
+                            Dim firma = DirectCast(b, Global.syveZo.fFirmaDigital)
+                            Encima(firma, Function(x)
+                                              Dim correo = TryCast(x, Global.syveZo.email)
+                                              If correo Is Nothing Then Return False
+                                              correo.cmdEnviar.PerformClick()
+                                              Return True
+                                          End Function,
+                                   Function(x)
+                                       Programa.Aceptar(x)
+                                       Return True
+                                   End Function)
+                            firma.CmdEnviar.PerformClick()
+                            firma.Close()
+                        End Sub)
+            p.Ui(Sub() f.cmdFirmaDigital.PerformClick())
+            Dim mensaje = servidor.Recibido()
+            Assert.Contains("RCPT TO:<ana@localhost>", mensaje)
+            Assert.Contains(p.Ui(Function() f.CodExpediente.Text), mensaje)
+        End Using
+        p.Ui(Sub() f.Close())
+    End Sub
+End Class
+
+''' <summary>A mail server on this machine for one test: takes one message and keeps what it was told.</summary>
+Friend Class CorreoLocal
+    Implements IDisposable
+    Private ReadOnly escucha As Net.Sockets.TcpListener
+    Private ReadOnly tarea As Threading.Tasks.Task(Of String)
+
+    Public Sub New(puerto As Integer)
+        escucha = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, puerto)
+        escucha.Start()
+        tarea = Threading.Tasks.Task.Run(Function() Atender())
+    End Sub
+
+    Private Function Atender() As String
+        Dim texto As New Text.StringBuilder
+        Using cliente = escucha.AcceptTcpClient(), flujo = cliente.GetStream()
+            Dim lector As New IO.StreamReader(flujo, Text.Encoding.UTF8), escritor As New IO.StreamWriter(flujo) With {.AutoFlush = True, .NewLine = vbCrLf}
+            escritor.WriteLine("220 localhost")
+            Dim datos = False
+            Do
+                Dim linea = lector.ReadLine()
+                If linea Is Nothing Then Exit Do
+                texto.AppendLine(linea)
+                If datos Then
+                    If linea = "." Then datos = False : escritor.WriteLine("250 OK")
+                ElseIf linea.StartsWith("DATA", StringComparison.OrdinalIgnoreCase) Then
+                    datos = True : escritor.WriteLine("354 go")
+                ElseIf linea.StartsWith("QUIT", StringComparison.OrdinalIgnoreCase) Then
+                    escritor.WriteLine("221 bye") : Exit Do
+                Else
+                    escritor.WriteLine("250 OK")
+                End If
+            Loop
+        End Using
+        Return texto.ToString()
+    End Function
+
+    Public Function Recibido() As String
+        Assert.True(tarea.Wait(TimeSpan.FromSeconds(30)), "ningún correo llegó al servidor")
+        Return tarea.Result
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        escucha.Stop()
     End Sub
 End Class

@@ -24,7 +24,8 @@ Public Class FacturacionTests
     ''' <summary>
     ''' A click that opens a modal window; the step runs inside it, then the window is closed. The
     ''' windows opened over it, at any depth (message boxes, pickers), get the answers in order, the
-    ''' rest Cancel (the harness's timer does not tick again inside its own answer). Returns their texts.
+    ''' rest Cancel (a timer does not tick again inside its own tick, so each window gets a timer of its
+    ''' own). Returns their texts.
     ''' </summary>
     Private Function Modal(clic As Action, paso As Action(Of Form), ParamArray respuestas() As Action(Of Form)) As List(Of String)
         Dim textos As New List(Of String)
@@ -33,9 +34,21 @@ Public Class FacturacionTests
                         Dentro(f, paso, cola, textos)
                         If Not f.IsDisposed Then f.DialogResult = DialogResult.Cancel
                     End Sub)
-        p.Ui(clic)
+        ' The harness's timer ticks again once a nested message loop ends (an InputBox): its answers
+        ' here leave the windows to this one.
+        For i = 1 To 5000
+            p.Responder(AddressOf Dejar)
+        Next
+        Try
+            p.Ui(clic)
+        Finally
+            p.Preparar()
+        End Try
         Return textos
     End Function
+
+    Private Shared Sub Dejar(f As Form)
+    End Sub
 
     ' Runs a step on a modal window while a timer of its own answers the windows opened over it.
     Private Shared Sub Dentro(f As Form, paso As Action(Of Form), cola As Queue(Of Action(Of Form)), textos As List(Of String))
