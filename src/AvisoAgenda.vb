@@ -34,7 +34,7 @@ Public Class AvisoAgenda
 
   
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>

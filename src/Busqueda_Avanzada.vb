@@ -130,7 +130,7 @@ Public Class Busqueda_Avanzada
     End Sub
 
     Private Sub SalirToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SalirToolStripMenuItem.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub AyudaToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles AyudaToolStripMenuItem.Click

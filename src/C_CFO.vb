@@ -156,11 +156,11 @@ Public Class C_CFO
     Private Sub CmdSalir_Click(sender As System.Object, e As System.EventArgs) Handles CmdSalir.Click
         If vModificado = True Then
             If MsgBox("¿ Deseas salir sin guardar cambios ?", MsgBoxStyle.OkCancel, "Guardar") = MsgBoxResult.Ok Then
-                Me.Dispose()
+                Me.Close()
                 Me.Close()
             End If
         Else
-            Me.Dispose()
+            Me.Close()
             Me.Close()
         End If
     End Sub

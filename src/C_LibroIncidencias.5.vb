@@ -575,7 +575,7 @@ Partial Public Class C_LibroIncidencias
     End Sub
 
     Private Sub CmdSalir_Click(sender As Object, e As EventArgs) Handles CmdSalir.Click
-        Me.Dispose()
+        Me.Close()
         Me.Close()
     End Sub
 

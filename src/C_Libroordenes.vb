@@ -714,7 +714,7 @@ Public Class C_LibroOrdenes
     End Sub
 
     Private Sub CmdSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSalir.Click
-        Me.Dispose()
+        Me.Close()
         Me.Close()
     End Sub
 

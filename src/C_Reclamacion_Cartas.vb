@@ -104,7 +104,7 @@ Public Class C_Reclamacion_Cartas
         Me.BuscarAvisosCartas()
     End Sub
     Private Sub CmdSalir_Click(sender As Object, e As EventArgs) Handles CmdSalir.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
     Private Sub midatagrid_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles midatagrid.CellContentDoubleClick
 
@@ -339,7 +339,7 @@ Public Class C_Reclamacion_Cartas
             fichaExpe.MdiParent = FORM_PRINCIPAL
             ' This screen is disposed only when the contract for the file was found and shown.
             If fichaExpe.MostrarContrato("Select * from contratos WHERE codexpediente='" & Replace(Texto_codExpediente, "'", "''") & "'") = True Then
-                Me.Dispose()
+                Me.Close()
                 fichaExpe.Show()
 
             End If

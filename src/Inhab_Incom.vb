@@ -228,7 +228,7 @@ Public Class Inhab_Incom
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles cmdSalir.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btn_guardar_Click(sender As Object, e As EventArgs) Handles btn_guardar.Click

@@ -349,6 +349,6 @@ Partial Public Class econ_Cobros_v2
 
     Private Sub tton2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
-        Me.Dispose()
+        Me.Close()
     End Sub
 End Class

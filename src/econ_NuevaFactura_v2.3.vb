@@ -293,7 +293,7 @@ Partial Public Class econ_NuevaFactura_v2
         ' The member and client selections held globally are cleared before the form closes.
         G_Temp_codColegiado = 0
         G_Temp_codCliente = 0
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub cmdNuevoColegiado_Click(sender As Object, e As EventArgs) Handles cmdNuevoColegiado.Click

@@ -178,7 +178,7 @@ Public Class econ_CobroSinFactura_v2
     End Sub
 
     Private Sub Button2_Click_1(sender As System.Object, e As System.EventArgs) Handles Button2.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
     Private Sub cmdNuevoColegiado_Click(sender As Object, e As EventArgs) Handles cmdNuevoColegiado.Click
         Try

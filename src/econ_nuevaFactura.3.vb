@@ -221,7 +221,7 @@ Partial Public Class econ_NuevaFactura
     ''BOTON SALIR
     Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' Disposing the form closes it, and any lines not yet saved are lost.
-        Me.Dispose()
+        Me.Close()
     End Sub
 #End Region
 

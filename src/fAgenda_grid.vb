@@ -82,7 +82,7 @@ Public Class fAgenda_grid
 
 
   Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-    Me.Dispose()
+    Me.Close()
   End Sub
 
   Private Sub btn_nuevo_Click(sender As Object, e As EventArgs) Handles btn_nuevo.Click

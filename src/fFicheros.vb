@@ -120,7 +120,7 @@ Public Class fFicheros
     End Sub
 
     Private Sub btnSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSalir.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub DGridFicheros_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGridFicheros.CellDoubleClick

@@ -56,7 +56,7 @@ Public Class fGeneral_Grid
         Call GuardarDatos()
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
 

@@ -196,7 +196,7 @@ Public Class fRemesas
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 

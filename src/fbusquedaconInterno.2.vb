@@ -11,7 +11,7 @@ Partial Public Class fbusquedaconInterno
     End Sub
     Sub cerrar()
         Public_form_fBusquedasContratosInternos = Nothing
-        Me.Dispose()
+        Me.Close()
     End Sub
     Private Sub fbusquedaconInterno_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         TNumContrato1.Text = Year(G_FechaServidor_S)

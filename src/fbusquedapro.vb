@@ -69,7 +69,7 @@ Public Class fbusquedapro
                 Me.Close()
             ElseIf Pertence = "fliquidaciones-clientes" Then
                 Me.FormC_Liquidaciones.AgregarCliente(datagrid_busqueda.Rows(e.RowIndex).Cells(9).Value)
-                Me.Dispose()
+                Me.Close()
             Else
                 AbrirFormularioDatos(datagrid_busqueda.Rows(e.RowIndex).Cells(9).Value)
             End If

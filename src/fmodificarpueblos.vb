@@ -379,7 +379,7 @@ Public Class fmodificarpueblos
     ''' Handles Button4.Click, the list panel's exit button, despite its name.
     ''' </summary>
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button4.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>

@@ -169,6 +169,8 @@ Public Class AdministracionTests
         ' The SRC1 disk: one line per loaded policy, the amount at the end.
         Dim lineas = IO.File.ReadAllLines(disco)
         Assert.Contains(lineas, Function(l) l.StartsWith("12 34567") AndAlso l.EndsWith("125,50"))
+        ' The insured member (SRC1 to charge) would enter other tests' fee runs.
+        p.Valor("DELETE FROM colegiados WHERE ccolegiado=@p0", codigo)
     End Sub
 
     <Fact>
@@ -192,6 +194,8 @@ Public Class AdministracionTests
         Assert.Equal({"W-2026/0501", "W-2026/0502"}, importados.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
         Assert.Equal("REFORMA DE LOCAL", CStr(importados.Rows(1)("clasetrabajo")))
         Assert.Equal("TOLEDO", CStr(importados.Rows(1)("provincia")))
+        ' The imported numbers would become the last contract number of other tests.
+        p.Valor("DELETE FROM contratos WHERE ncontrato IN (38000, 38001)")
     End Sub
 
     <Fact>
@@ -295,6 +299,15 @@ Public Class AdministracionTests
                  c.Close()
              End Sub)
         Assert.Equal(9, CInt(p.Valor("SELECT prioridad FROM _adm_correoelectronico WHERE mail_email_from='j101@localhost'")))
+        ' ...and deleted again (the program sends through every account it finds).
+        Dim c2 = p.Abiertos(Of Global.syveZo.fGeneral_Grid)(Sub() Menu().CuentasEmailToolStripMenuItem.PerformClick()).Single()
+        p.Ui(Sub()
+                 Dim tabla = DirectCast(DirectCast(c2.midatagrid.DataSource, BindingSource).DataSource, DataTable)
+                 tabla.Select("mail_email_from='j101@localhost'").Single().Delete()
+                 c2.btn_guardar.PerformClick()
+                 c2.Close()
+             End Sub)
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM _adm_correoelectronico WHERE mail_email_from='j101@localhost'")))
         ' Ruta click Once: the folder the program runs from.
         Dim avisos = p.Modales.Count
         p.Ui(Sub() Menu().RutaClickOnceToolStripMenuItem.PerformClick())
@@ -416,6 +429,8 @@ Public Class AdministracionTests
                                                                        Menu().BancosToolStripMenuItem.PerformClick()
                                                                    End Sub)
         Assert.Equal(2, ventanas.Count)
+        Dim estado = p.Ui(Function() Fondo().WindowState)
+        Dim limites = p.Ui(Function() Fondo().Bounds)
         p.Ui(Sub()
                  ' Both windows on top of each other: Cascada spreads them diagonally.
                  For Each v In ventanas
@@ -435,6 +450,9 @@ Public Class AdministracionTests
                  Assert.False(Fondo().Visible)
                  Menu().ActivarMenúToolStripMenuItem.PerformClick()
                  Assert.True(Fondo().Visible)
+                 ' The layouts also moved the background menu: put it back.
+                 Fondo().Bounds = limites
+                 Fondo().WindowState = estado
              End Sub)
     End Sub
 

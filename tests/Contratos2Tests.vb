@@ -74,6 +74,16 @@ Public Class Contratos2Tests
         If fallo IsNot Nothing Then Throw New Exception("En " & visto & ": " & fallo.Message, fallo)
     End Sub
 
+    ' Answers a modal window that a step inside another modal window opens: the program's answer goes to
+    ' the outer one, so this one is found among the open windows.
+    Private Sub EnModalInterior(Of T As Form)(pasos As Action(Of T))
+        p.Responder(Sub(exterior)
+                        Dim m = Application.OpenForms.OfType(Of T)().Single()
+                        pasos(m)
+                        m.DialogResult = DialogResult.Cancel
+                    End Sub)
+    End Sub
+
     Private ReadOnly Property Word As String
         Get
             Return IO.Path.Combine(p.Salida, "word")
@@ -98,70 +108,74 @@ Public Class Contratos2Tests
     <Fact>
     Public Sub J38_Anotar_una_incidencia_al_contrato_e_imprimirla()
         ConContrato("2026/0001", Sub(f)
-        Dim antes = p.Ficheros(Word, "*.docx")
-        EnModal(Of Global.syveZo.fincidencias)(Sub() f.IncidenciasToolStripMenuItem.PerformClick(),
-                                                Sub(m)
-                                                    Dim fila = m.GridIncidencias.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "FALTA LA HOJA DE ENCARGO")
-                                                    Celda(m.GridIncidencias, "OnCellDoubleClick", fila.Index, 1)
-                                                End Sub)
-        ' Opened again, the contract's incidences go to the Word letter.
-        EnModal(Of Global.syveZo.fincidencias)(Sub() f.IncidenciasToolStripMenuItem.PerformClick(), Sub(m) m.CmdImprimir.PerformClick())
-        Dim t = p.Tabla("SELECT ciincidencia, ciestado, ciresponsable FROM contratosincidencias2 WHERE cicontrato=1")
-        Dim r0 = t.Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("ciincidencia")) = "FALTA LA HOJA DE ENCARGO")
-        Assert.Equal("PENDIENTE", CStr(r0("ciestado")))
-        Assert.Equal("Administrador", CStr(r0("ciresponsable")))
-        Dim doc = p.Nuevo(Word, "*.docx", antes)
-        Assert.Contains("FALTA LA HOJA DE ENCARGO", TextoDocx(doc))
-                                 End Sub)
+            Dim antes = p.Ficheros(Word, "*.docx")
+            ' A double-click on an incidence of the list notes it for the contract.
+            EnModal(Of Global.syveZo.fincidencias)(Sub() f.IncidenciasToolStripMenuItem.PerformClick(),
+                Sub(m)
+                    Dim fila = m.GridIncidencias.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "FALTA LA HOJA DE ENCARGO")
+                    Celda(m.GridIncidencias, "OnCellDoubleClick", fila.Index, 1)
+                End Sub)
+            ' Opened again, the contract's pending incidences go to the Word letter.
+            EnModal(Of Global.syveZo.fincidencias)(Sub() f.IncidenciasToolStripMenuItem.PerformClick(), Sub(m) m.CmdImprimir.PerformClick())
+            Dim t = p.Tabla("SELECT ciincidencia, ciestado, ciresponsable FROM contratosincidencias2 WHERE cicontrato=1")
+            Dim r0 = t.Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("ciincidencia")) = "FALTA LA HOJA DE ENCARGO")
+            Assert.Equal("PENDIENTE", CStr(r0("ciestado")))
+            Assert.Equal("Administrador", CStr(r0("ciresponsable")))
+            Dim texto = TextoDocx(p.Nuevo(Word, "*.docx", antes))
+            Assert.Contains("Su expediente 2026/0001", texto)
+            Assert.Contains("FALTA LA HOJA DE ENCARGO", texto)
+        End Sub)
     End Sub
+
     <Fact>
     Public Sub J39_Certificado_final_de_obra_guarda_fechas_y_movimiento()
         ConContrato("2026/0001", Sub(f)
-        Dim texto As String = Nothing
-        EnModal(Of Global.syveZo.C_CFO)(Sub() f.CmdFinObra.PerformClick(),
-                                        Sub(m)
-                                            m.TxtFechaFin.Text = "15/03/2026"
-                                            m.TxtFechaCertificado.Text = "20/03/2026"
-                                            m.txtEjecucion.Text = "2"
-                                            m.CmdFinObra.PerformClick()
-                                            texto = m.LblMensajes.Text
-                                        End Sub)
-        Assert.Equal("GUARDADO CORRECTAMENTE", texto)
-        Dim cfo = p.Tabla("SELECT cfodenominacion, cfofechaparcial, cfofechavisado FROM contratos_cfo WHERE cfoncontrato=1").Rows.Cast(Of DataRow)().Single(Function(r) CDate(r("cfofechavisado")) = #3/20/2026#)
-        Assert.Equal("FIN DE OBRA", CStr(cfo("cfodenominacion")))
-        Assert.Equal(#3/15/2026#, CDate(cfo("cfofechaparcial")))
-        Assert.Equal(#3/15/2026#, CDate(p.Valor("SELECT fechafin FROM contratos WHERE ncontrato=1")))
-        Assert.Equal(2, CInt(p.Valor("SELECT ejecucion FROM estadistica WHERE encontrato=1")))
-        Assert.Contains("Fecha Fin de Obra: 15/03/2026", CStr(p.Valor("SELECT mov_descripcion FROM contrato_movimientos WHERE mov_ncontrato=1 AND mov_denominacion='C.F.O.'")))
-        p.Ui(Sub() Assert.Equal("15/03/2026", f.FechaFin.Text))
-                                 End Sub)
+            Dim texto As String = Nothing
+            EnModal(Of Global.syveZo.C_CFO)(Sub() f.CmdFinObra.PerformClick(),
+                Sub(m)
+                    m.TxtFechaFin.Text = "15/03/2026"
+                    m.TxtFechaCertificado.Text = "20/03/2026"
+                    m.txtEjecucion.Text = "2"
+                    m.CmdFinObra.PerformClick()
+                    texto = m.LblMensajes.Text
+                End Sub)
+            Assert.Equal("GUARDADO CORRECTAMENTE", texto)
+            Dim cfo = p.Tabla("SELECT cfodenominacion, cfofechaparcial, cfofechavisado FROM contratos_cfo WHERE cfoncontrato=1").Rows.Cast(Of DataRow)().Single(Function(r) CDate(r("cfofechavisado")) = #3/20/2026#)
+            Assert.Equal("FIN DE OBRA", CStr(cfo("cfodenominacion")))
+            Assert.Equal(#3/15/2026#, CDate(cfo("cfofechaparcial")))
+            Assert.Equal(#3/15/2026#, CDate(p.Valor("SELECT fechafin FROM contratos WHERE ncontrato=1")))
+            Assert.Equal(2, CInt(p.Valor("SELECT ejecucion FROM estadistica WHERE encontrato=1")))
+            Assert.Contains("Fecha Fin de Obra: 15/03/2026", CStr(p.Valor("SELECT mov_descripcion FROM contrato_movimientos WHERE mov_ncontrato=1 AND mov_denominacion='C.F.O.'")))
+            p.Ui(Sub() Assert.Equal("15/03/2026", f.FechaFin.Text))
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub J40_Hoja_de_estadistica_guarda_en_estadistica_y_en_el_contrato()
         ConContrato("2026/0001", Sub(f)
-        Dim texto As String = Nothing
-        EnModal(Of Global.syveZo.festadistica)(Sub() f.cmdEstadistica.PerformClick(),
-                                               Sub(m)
-                                                   Assert.Equal(300.0, CDbl(m.TColegiado49.Text))
-                                                   m.TColegiado37.Text = "21"
-                                                   m.TColegiado50.Text = "250" : m.TColegiado51.Text = "50" : m.TColegiado52.Text = "0"
-                                                   m.TColegiado55.Text = "300" : m.TColegiado57.Text = "0"
-                                                   m.TColegiado54.Text = "3" : m.TColegiado47.Text = "1" : m.TColegiado46.Text = "A"
-                                                   m.TColegiado60.Text = "1234567VK4713S0001AB"
-                                                   m.Volumen.Text = "950"
-                                                   m.CmdGuardar.PerformClick()
-                                                   texto = m.LblMensaje.Text
-                                               End Sub)
-        Assert.Equal("Guardado Correctamente", texto)
-        Dim e = p.Tabla("SELECT ref_catastral, edifsobrenplantas, edifsobresuperficie, tipointervencionprofesional FROM estadistica WHERE encontrato=1").Rows(0)
-        Assert.Equal("1234567VK4713S0001AB", CStr(e("ref_catastral")))
-        Assert.Equal(3, CInt(e("edifsobrenplantas")))
-        Assert.Equal(300.0, CDbl(e("edifsobresuperficie")))
-        Assert.Equal(950.0, CDbl(p.Valor("SELECT volumen FROM contratos WHERE ncontrato=1")))
-        p.Ui(Sub() Assert.Equal("950", f.VOLUMEN.Text))
-                                 End Sub)
+            Dim texto As String = Nothing
+            EnModal(Of Global.syveZo.festadistica)(Sub() f.cmdEstadistica.PerformClick(),
+                Sub(m)
+                    Assert.Equal(300.0, CDbl(m.TColegiado49.Text))
+                    m.TColegiado37.Text = "21"
+                    m.TColegiado50.Text = "250" : m.TColegiado51.Text = "50" : m.TColegiado52.Text = "0"
+                    m.TColegiado55.Text = "300" : m.TColegiado57.Text = "0"
+                    m.TColegiado54.Text = "3" : m.TColegiado47.Text = "1" : m.TColegiado46.Text = "A"
+                    m.TColegiado60.Text = "1234567VK4713S0001AB"
+                    m.Volumen.Text = "950"
+                    m.CmdGuardar.PerformClick()
+                    texto = m.LblMensaje.Text
+                End Sub)
+            Assert.Equal("Guardado Correctamente", texto)
+            Dim e = p.Tabla("SELECT ref_catastral, edifsobrenplantas, edifsobresuperficie FROM estadistica WHERE encontrato=1").Rows(0)
+            Assert.Equal("1234567VK4713S0001AB", CStr(e("ref_catastral")))
+            Assert.Equal(3, CInt(e("edifsobrenplantas")))
+            Assert.Equal(300.0, CDbl(e("edifsobresuperficie")))
+            Assert.Equal(950.0, CDbl(p.Valor("SELECT volumen FROM contratos WHERE ncontrato=1")))
+            p.Ui(Sub() Assert.Equal("950", f.VOLUMEN.Text))
+        End Sub)
     End Sub
+
     <Fact>
     Public Sub J41_Aviso_de_gastos_del_contrato_se_guarda_y_se_imprime()
         ConContrato("2026/0001", Sub(f)
@@ -190,15 +204,6 @@ Public Class Contratos2Tests
             lector.Close()
             Assert.Contains("Certificado colegial", pagina)
         End Sub)
-    End Sub
-    ' Answers a modal window that a step inside another modal window opens: the program's answer goes to
-    ' the outer one, so this one is found among the open windows.
-    Private Sub EnModalInterior(Of T As Form)(pasos As Action(Of T))
-        p.Responder(Sub(exterior)
-                        Dim m = Application.OpenForms.OfType(Of T)().Single()
-                        pasos(m)
-                        m.DialogResult = DialogResult.Cancel
-                    End Sub)
     End Sub
 
     <Fact>
@@ -244,6 +249,7 @@ Public Class Contratos2Tests
             Assert.Contains("PROMOTORA DE PRUEBA SA", pagina)
         End Sub)
     End Sub
+
     <Fact>
     Public Sub J44_Asignar_una_tarifa_al_contrato_desde_las_normas()
         ConContrato("2026/0001", Sub(f)
@@ -298,6 +304,7 @@ Public Class Contratos2Tests
             Assert.Equal("C7", CStr(fila("ub_celda")))
         End Sub)
     End Sub
+
     <Fact>
     Public Sub J47_Volcar_a_Excel_la_busqueda_de_contratos()
         Dim b = Busqueda()

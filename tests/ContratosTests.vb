@@ -448,6 +448,12 @@ Public Class ContratosTests
                             firma.CmdEnviar.PerformClick()
                             firma.Close()
                         End Sub)
+            ' While the mail window is open above it, the signing screen is left alone (the shared
+            ' answers would otherwise close it with Cancel under its open child, which Mono does not survive).
+            For i = 1 To 80
+                p.Responder(Sub(x As Form)
+                            End Sub)
+            Next
             p.Ui(Sub() f.cmdFirmaDigital.PerformClick())
             Dim mensaje = servidor.Recibido()
             Assert.Contains("RCPT TO:<ana@localhost>", mensaje)
