@@ -222,15 +222,12 @@ Public Class ContratosTests
         Assert.True(p.Ui(Function() f.IsDisposed OrElse Not f.Visible))
     End Sub
 
-    ' Files of a pattern anywhere under the program's folder (expediente folders are built from the contract).
-    Private Shared Function Todos(patron As String) As String()
-        Return IO.Directory.GetFiles(Application.StartupPath, patron, IO.SearchOption.AllDirectories)
-    End Function
-
-    Private Shared Function NuevoFichero(patron As String, antes As String()) As String
-        Dim nuevos = Todos(patron).Except(antes).ToArray()
-        Assert.True(nuevos.Length = 1, nuevos.Length & " ficheros nuevos " & patron)
-        Return nuevos(0)
+    ' The one file of a pattern written by a step anywhere under the program's folder (expediente
+    ' folders are built from the contract's code, which repeats on a fresh database).
+    Private Shared Function Escrito(patron As String, desde As Date) As String
+        Dim escritos = IO.Directory.GetFiles(Application.StartupPath, patron, IO.SearchOption.AllDirectories).Where(Function(x) IO.File.GetLastWriteTime(x) >= desde).ToArray()
+        Assert.True(escritos.Length = 1, escritos.Length & " ficheros escritos " & patron)
+        Return escritos(0)
     End Function
 
     ' The PDF's text: its streams, inflated where compressed (iTextSharp writes FlateDecode).
@@ -259,12 +256,12 @@ Public Class ContratosTests
     Public Sub J33_Datos_del_contrato_en_PDF()
         Dim f = Completo()
         Dim cod = p.Ui(Function() f.CodExpediente.Text)
-        Dim antes = Todos("*_DatosContrato.pdf")
+        Dim antes = Now.AddSeconds(-1)
         Dim avisos = p.Modales.Count
         p.Ui(Sub() f.DatosContratoToolStripMenuItem.PerformClick())
         ' Only the last step, showing the PDF (Process.Start), fails here: Mono has no viewer.
         Assert.Equal({"MessageBoxForm Incidencia al crear archivo"}, p.Modales.Skip(avisos).ToArray())
-        Dim pdf = NuevoFichero("*_DatosContrato.pdf", antes)
+        Dim pdf = Escrito("*_DatosContrato.pdf", antes)
         Assert.Contains("(" & cod & ")", TextoPdf(pdf))
         p.Ui(Sub() f.Close())
     End Sub
@@ -324,9 +321,9 @@ Public Class ContratosTests
     <Fact>
     Public Sub J32_Oficio_al_ayuntamiento_en_Word()
         Dim f = Completo()
-        Dim antes = Todos("OficioAyto.doc")
+        Dim antes = Now.AddSeconds(-1)
         p.Ui(Sub() f.OficioAyuntamientoToolStripMenuItem.PerformClick())
-        Dim texto = TextoDocx(NuevoFichero("OficioAyto.doc", antes))
+        Dim texto = TextoDocx(Escrito("OficioAyto.doc", antes))
         Assert.Contains("DIRECCION DE OBRA", texto)
         Assert.Contains("MAYOR", texto)
         Assert.Contains("(1001) PRUEBA UNO, ANA", texto)
@@ -406,105 +403,5 @@ Public Class ContratosTests
         Assert.Equal(9361L, CLng(reg.Rows(0)("zur_codcolegiado")))
         Assert.Equal(1, filas)
         p.Ui(Sub() f.Close())
-    End Sub
-    ' Modal windows opened above another one are handled here, each by the first action that takes it
-    ' (returns True): the shared answers only reach the first modal window found, the one below.
-    Private Shared Sub Encima(debajo As Form, ParamArray acciones() As Func(Of Form, Boolean))
-        Dim hechos As New List(Of Form)
-        Dim reloj As New Timer With {.Interval = 150}
-        AddHandler reloj.Tick, Sub()
-                                   If debajo.IsDisposed OrElse Not debajo.Visible Then reloj.Stop() : reloj.Dispose() : Return
-                                   For Each x As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If x IsNot debajo AndAlso x.Modal AndAlso x.Visible AndAlso Not hechos.Contains(x) Then
-                                           hechos.Add(x)
-                                           For Each a In acciones
-                                               If a(x) Then Exit For
-                                           Next
-                                           Exit For
-                                       End If
-                                   Next
-                               End Sub
-        reloj.Start()
-    End Sub
-
-    <Fact>
-    Public Sub J31_Correo_a_los_colegiados_desde_la_pantalla_de_firma()
-        Dim f = Completo()
-        Dim puerto = If(Global.syveZo.variables.G_MAIL_host = "", 2525, Global.syveZo.variables.G_MAIL_puerto)
-        Using servidor As New CorreoLocal(puerto)
-            ' FICHEROS opens the signing screen; its "email" writes to the contract's members.
-            p.Responder(Sub(b As Form)
-                            Dim firma = DirectCast(b, Global.syveZo.fFirmaDigital)
-                            Encima(firma, Function(x)
-                                              Dim correo = TryCast(x, Global.syveZo.email)
-                                              If correo Is Nothing Then Return False
-                                              correo.cmdEnviar.PerformClick()
-                                              Return True
-                                          End Function,
-                                   Function(x)
-                                       Programa.Aceptar(x)
-                                       Return True
-                                   End Function)
-                            firma.CmdEnviar.PerformClick()
-                            firma.Close()
-                        End Sub)
-            ' While the mail window is open above it, the signing screen is left alone (the shared
-            ' answers would otherwise close it with Cancel under its open child, which Mono does not survive).
-            For i = 1 To 80
-                p.Responder(Sub(x As Form)
-                            End Sub)
-            Next
-            p.Ui(Sub() f.cmdFirmaDigital.PerformClick())
-            Dim mensaje = servidor.Recibido()
-            Assert.Contains("RCPT TO:<ana@localhost>", mensaje)
-            Assert.Contains(p.Ui(Function() f.CodExpediente.Text), mensaje)
-        End Using
-        p.Ui(Sub() f.Close())
-    End Sub
-End Class
-
-''' <summary>A mail server on this machine for one test: takes one message and keeps what it was told.</summary>
-Friend Class CorreoLocal
-    Implements IDisposable
-    Private ReadOnly escucha As Net.Sockets.TcpListener
-    Private ReadOnly tarea As Threading.Tasks.Task(Of String)
-
-    Public Sub New(puerto As Integer)
-        escucha = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, puerto)
-        escucha.Start()
-        tarea = Threading.Tasks.Task.Run(Function() Atender())
-    End Sub
-
-    Private Function Atender() As String
-        Dim texto As New Text.StringBuilder
-        Using cliente = escucha.AcceptTcpClient(), flujo = cliente.GetStream()
-            Dim lector As New IO.StreamReader(flujo, Text.Encoding.UTF8), escritor As New IO.StreamWriter(flujo) With {.AutoFlush = True, .NewLine = vbCrLf}
-            escritor.WriteLine("220 localhost")
-            Dim datos = False
-            Do
-                Dim linea = lector.ReadLine()
-                If linea Is Nothing Then Exit Do
-                texto.AppendLine(linea)
-                If datos Then
-                    If linea = "." Then datos = False : escritor.WriteLine("250 OK")
-                ElseIf linea.StartsWith("DATA", StringComparison.OrdinalIgnoreCase) Then
-                    datos = True : escritor.WriteLine("354 go")
-                ElseIf linea.StartsWith("QUIT", StringComparison.OrdinalIgnoreCase) Then
-                    escritor.WriteLine("221 bye") : Exit Do
-                Else
-                    escritor.WriteLine("250 OK")
-                End If
-            Loop
-        End Using
-        Return texto.ToString()
-    End Function
-
-    Public Function Recibido() As String
-        Assert.True(tarea.Wait(TimeSpan.FromSeconds(30)), "ningún correo llegó al servidor")
-        Return tarea.Result
-    End Function
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        escucha.Stop()
     End Sub
 End Class

@@ -466,10 +466,10 @@ Public Class ListadosTests
              End Sub)
         Dim llegados = IO.Directory.GetFiles(correo, "*.eml").Except(antes).Select(Function(x) IO.File.ReadAllText(x)).ToList()
         Assert.Equal(destinatarios.Count, llegados.Count)
-        For Each d In destinatarios
-            Assert.Single(llegados, Function(m) Text.RegularExpressions.Regex.IsMatch(m, "(?m)^To: " & Text.RegularExpressions.Regex.Escape(d) & "\r?$"))
+        For Each d In destinatarios.Distinct()
+            Assert.Equal(destinatarios.Count(Function(x) x = d), llegados.Count(Function(m) Text.RegularExpressions.Regex.IsMatch(m, "(?m)^To: " & Text.RegularExpressions.Regex.Escape(d) & "\r?$")))
         Next
-        Dim carta = llegados.Single(Function(m) m.Contains(vbCrLf & "To: ana@localhost" & vbCrLf))
+        Dim carta = llegados.Single(Function(m) m.Contains(vbCrLf & "To: ana@localhost" & vbCrLf) AndAlso m.Contains("filename=C00001001.pdf"))
         Assert.Matches("(?m)^Subject: .*Carta", carta)
         Assert.Contains("filename=C00001001.pdf", carta)
         Assert.Contains(Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("%PDF-1.4 carta")), carta)

@@ -3,16 +3,8 @@
 # in a program started anew on a fresh database, under Mono and Xvfb. Ends with "N passed, N failed".
 set -u
 cd "$(dirname "$0")/.."
-root=$PWD
 dotnet build src/syveZo.vbproj -nologo -v q -p:MaxErrors=0 > /tmp/syveZo-build.log 2>&1
 errors=$(grep -E ": error" /tmp/syveZo-build.log | sed 's/ \[.*//' | sort -u | wc -l)
-if [ -f ci/build-errors ]; then
-  allowed=$(cat ci/build-errors)
-  echo "build errors: $errors (allowed until the first clean build: $allowed)"
-  [ "$errors" -le "$allowed" ] || { grep -E ": error" /tmp/syveZo-build.log | sort -u | head -50; exit 1; }
-  echo "0 passed, 0 failed"
-  exit 0
-fi
 [ "$errors" -eq 0 ] || { grep -E ": error" /tmp/syveZo-build.log | sort -u | head -50; exit 1; }
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q > /tmp/syveZo-stub.log 2>&1 || { cat /tmp/syveZo-stub.log; exit 1; }
 dotnet build stubs/Smtp/Smtp.vbproj -nologo -v q > /tmp/syveZo-smtp.log 2>&1 || { cat /tmp/syveZo-smtp.log; exit 1; }
