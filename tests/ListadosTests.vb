@@ -467,7 +467,7 @@ Public Class ListadosTests
         Dim llegados = IO.Directory.GetFiles(correo, "*.eml").Except(antes).Select(Function(x) IO.File.ReadAllText(x)).ToList()
         Assert.Equal(destinatarios.Count, llegados.Count)
         For Each d In destinatarios.Distinct()
-            Assert.Equal(destinatarios.Count(Function(x) x = d), llegados.Count(Function(m) Text.RegularExpressions.Regex.IsMatch(m, "(?m)^To: " & Text.RegularExpressions.Regex.Escape(d) & "\r?$")))
+            Assert.Equal(destinatarios.Where(Function(x) x = d).Count(), llegados.Where(Function(m) Text.RegularExpressions.Regex.IsMatch(m, "(?m)^To: " & Text.RegularExpressions.Regex.Escape(d) & "\r?$")).Count())
         Next
         Dim carta = llegados.Single(Function(m) m.Contains(vbCrLf & "To: ana@localhost" & vbCrLf) AndAlso m.Contains("filename=C00001001.pdf"))
         Assert.Matches("(?m)^Subject: .*Carta", carta)
