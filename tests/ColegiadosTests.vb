@@ -223,4 +223,19 @@ Public Class ColegiadosTests
             Assert.Equal({"00000001R", "00000002W"}, filas.Skip(1).Select(Function(r) r(nif)).OrderBy(Function(s) s).ToArray())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub J16_Etiquetas_de_la_busqueda_en_PDF()
+        Dim b = Busqueda()
+        Buscar(b, "PRUEBA UNO")
+        Dim carpeta = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim antes = p.Ficheros(carpeta, "*.pdf")
+        p.Responder(AddressOf Programa.Aceptar)
+        p.Ui(Sub() b.cmdLibroConEtiqueta.PerformClick())
+        Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(carpeta, "*.pdf", antes)))
+        Dim pagina = Text.Encoding.GetEncoding(1252).GetString(lector.GetPageContent(1))
+        lector.Close()
+        Assert.Contains("PRUEBA UNO", pagina)
+        Assert.DoesNotContain("PRUEBA DOS", pagina)
+    End Sub
 End Class
