@@ -11,8 +11,9 @@ dotnet build stubs/Smtp/Smtp.vbproj -nologo -v q > /tmp/syveZo-smtp.log 2>&1 || 
 dotnet build tests/syveZo.Tests.vbproj -nologo -v q > /tmp/syveZo-tests.log 2>&1 || { cat /tmp/syveZo-tests.log; exit 1; }
 export MONO_IOMAP=all
 passed=0; failed=0
-for file in tests/*Tests.vb; do
-  class=syveZo.Tests.$(basename "$file" .vb)
+# One class runs in one test process. Mono 6.8's libgdiplus now and then aborts while freeing a font
+# (GdipDeleteFont, double free) and the process then hangs: a class that ends with no summary runs once more.
+run_class() {
   data=$(mktemp -d)
   dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 14330 --schema db --data "$data" > "$data/server.log" 2>&1 &
   server=$!
@@ -23,11 +24,17 @@ for file in tests/*Tests.vb; do
   for i in $(seq 1 100); do grep -q listening "$data/server.log" && grep -q listening "$data/smtp.log" && break; sleep 0.2; done
   # The console runs from the tests' output folder (the build copies it there): the program joins its
   # folders (reports\, datos\) to Application.StartupPath, the folder of the running .exe.
-  (cd tests/bin/Debug/net48 && timeout 1200 xvfb-run -a mono xunit.console.exe syveZo.Tests.dll -noshadow -parallel none -class "$class") > "$data/tests.log" 2>&1
+  (cd tests/bin/Debug/net48 && timeout -k 10 300 xvfb-run -a mono xunit.console.exe syveZo.Tests.dll -noshadow -parallel none -class "$1") > "$data/tests.log" 2>&1
   kill $server $smtp 2>/dev/null; wait $server $smtp 2>/dev/null
-  grep -E "\[FAIL\]" -A12 "$data/tests.log"
-  line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$data/tests.log" | tail -1)
-  echo "$class: ${line:-no summary (see $data/tests.log)}"
+  log="$data/tests.log"
+  line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$log" | tail -1)
+}
+for file in tests/*Tests.vb; do
+  class=syveZo.Tests.$(basename "$file" .vb)
+  run_class "$class"
+  [ -n "$line" ] || { echo "$class: no summary (see $log), once more"; run_class "$class"; }
+  grep -E "\[FAIL\]" -A12 "$log"
+  echo "$class: ${line:-no summary (see $log)}"
   if [ -z "$line" ]; then failed=$((failed + 1)); continue; fi
   total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); errs=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')
   fail=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/'); skip=$(echo "$line" | sed -E 's/.*Skipped: ([0-9]+).*/\1/')
