@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class C_ListadoLibroIncidencias
+Partial Class C_ListadoLibros
     Inherits System.Windows.Forms.Form
 
     'Form reemplaza a Dispose para limpiar la lista de componentes.
@@ -105,7 +105,7 @@ Partial Class C_ListadoLibroIncidencias
         Me.cmdSalir.Text = "salir"
         Me.cmdSalir.UseVisualStyleBackColor = True
         '
-        'C_ListadoLibroIncidencias
+        'C_ListadoLibros
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -118,9 +118,9 @@ Partial Class C_ListadoLibroIncidencias
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.dtpDesde)
         Me.Controls.Add(Me.Label1)
-        Me.Name = "C_ListadoLibroIncidencias"
+        Me.Name = "C_ListadoLibros"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Listado de Libros de Incidencias"
+        Me.Text = "Listado de Libros de Órdenes"
         CType(Me.gridLibros, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
