@@ -29,7 +29,8 @@ run_class() {
   log="$data/tests.log"
   line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$log" | tail -1)
 }
-for file in tests/*Tests.vb; do
+# Arguments, if any, name the test files to run (tests/XTests.vb); by default all of them.
+for file in ${*:-tests/*Tests.vb}; do
   class=syveZo.Tests.$(basename "$file" .vb)
   run_class "$class"
   [ -n "$line" ] || { echo "$class: no summary (see $log), once more"; run_class "$class"; }
