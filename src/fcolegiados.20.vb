@@ -10,6 +10,27 @@ Partial Class fcolegiados
         HabilitarTodoslosControles()
     End Sub
 
+    ' As the search's INCLUIR: the NIF asked for is checked there and, if no member has it, a blank record opens.
+    Private Sub NuevoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NuevoToolStripMenuItem.Click
+        Dim nif As String = InputBox("CIF/NIF del nuevo colegiado: ", "Nuevo colegiado", "")
+        funcionesGenerales.Abrir_Form_Busquedas_Colegiados()
+        Public_form_fBusquedasColegiados.txtAnadir.Text = nif
+        Public_form_fBusquedasColegiados.Button4.PerformClick()
+    End Sub
+
+    ' As the contract's Duplicar: the data on screen stay as a new member, without number and NIF, that Guardar stores.
+    Private Sub DuplicarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DuplicarToolStripMenuItem.Click
+        If MsgBox("¿Desea duplicar el colegiado actual?", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
+            EsNUEVO = True
+            tcolegiado0.Text = ""
+            tcolegiado1.Text = ""
+            MDngalvaTordo.Text = ""
+            HabilitarTodoslosControles()
+            label.Text = "-------------- DUPLICANDO COLEGIADO -------------"
+            label.Visible = True
+        End If
+    End Sub
+
 #Region "Registro"
     ' As the Fundación items do: the member's entries in each register.
     Private Sub RegistroEntradasCOAATToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegistroEntradasCOAATToolStripMenuItem.Click

@@ -58,6 +58,14 @@ Public Class ColegiadosTests
         Return f
     End Function
 
+    ' An answer for an InputBox: writes the text and clicks OK.
+    Private Shared Function Escribir(texto As String) As Action(Of Form)
+        Return Sub(f)
+                   f.Controls.OfType(Of TextBox)().First().Text = texto
+                   Programa.Aceptar(f)
+               End Sub
+    End Function
+
     <Fact>
     Public Sub J01_Buscar_colegiados_y_abrir_la_ficha()
         Dim b = Busqueda()
@@ -114,6 +122,14 @@ Public Class ColegiadosTests
                  Assert.True(f.EsNUEVO)
                  Assert.Equal(CDate(Global.syveZo.variables.G_FechaServidor_S), CDate(f.tcolegiado53.Text))
                  Assert.False(b.Visible)
+             End Sub)
+        ' Colegiado > Nuevo on a record asks for the NIF and does the same.
+        p.Responder(Escribir("55555555k"))
+        Dim otra = p.Abiertos(Of Global.syveZo.fcolegiados)(Sub() f.NuevoToolStripMenuItem.PerformClick()).Single()
+        p.Ui(Sub()
+                 Assert.Equal("55555555K", otra.MDngalvaTordo.Text)
+                 Assert.True(otra.EsNUEVO)
+                 otra.Close()
                  f.Close()
              End Sub)
     End Sub
@@ -162,6 +178,24 @@ Public Class ColegiadosTests
         Assert.Contains(p.Modales.Skip(avisos), Function(m) m.Contains("¿Desea guardar cambios antes de salir?"))
         Assert.True(CBool(p.Valor("SELECT bonovisado FROM colegiados WHERE dni=@p0", "66666666Q")))
         Assert.True(p.Ui(Function() f.IsDisposed))
+    End Sub
+
+    ' Colegiado > Duplicar keeps the data on screen as a new member without number and NIF; Guardar adds a row.
+    <Fact>
+    Public Sub J03_Duplicar_el_colegiado_y_guardarlo_como_uno_nuevo()
+        Dim f = NuevoGuardado("77777777B", "9007", "DUPLICADO PRUEBA, PEDRO")
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub()
+                 f.DuplicarToolStripMenuItem.PerformClick()
+                 Assert.Equal("", f.tcolegiado1.Text & f.MDngalvaTordo.Text)
+                 f.tcolegiado1.Text = "9008"
+                 f.MDngalvaTordo.Text = "88888888Y"
+                 f.GuardarToolStripMenuItem.PerformClick()
+                 Assert.Equal("Guardado Correctamente", f.label.Text)
+                 f.Close()
+             End Sub)
+        Dim filas = p.Tabla("SELECT ccolegiadooficial, dni, acreditado FROM colegiados WHERE nombre=@p0 ORDER BY ccolegiado", "DUPLICADO PRUEBA, PEDRO")
+        Assert.Equal({"9007 77777777B Residente", "9008 88888888Y Residente"}, filas.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(" ", r.ItemArray)).ToArray())
     End Sub
 
     <Fact>
