@@ -94,4 +94,12 @@ Partial Public Class fcolegiados
         End If
     End Sub
 
+    Private Sub HojaDeEncargoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HojaDeEncargoToolStripMenuItem.Click
+        ImprimirCertificadoColegiadoGR()
+    End Sub
+
+    Private Sub CertificadoSRCDortenoWordToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CertificadoSRCDortenoWordToolStripMenuItem.Click
+        CertificadoSRCDortenoWord()
+    End Sub
+
 End Class

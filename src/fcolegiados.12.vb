@@ -175,7 +175,7 @@ Partial Public Class fcolegiados
             End If
         End If
     End Sub
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click, DortenoToolStripMenuItem.Click
         AbrirFormDorteno()
     End Sub
 

@@ -355,6 +355,14 @@ Public Class ColegiadosJobsTests
         Assert.Equal("1003", CStr(fila("ccolegiadooficial")))
         Assert.Equal("S", CStr(fila("zur_alta")))
         Assert.Equal(New Date(2026, 2, 1), CDate(fila("zur_data_alta")))
+        ' Otros Datos > Dorteno opens the same window with what was saved.
+        Dim alta As String = Nothing
+        p.Responder(Sub(v)
+                        alta = DirectCast(v, Global.syveZo.Colg_Dorteno).cmbZUR_ALTA.Text
+                        v.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Ui(Sub() f.DortenoToolStripMenuItem.PerformClick())
+        Assert.Equal("S", alta)
         ' The record shows the new date of the SRC insurance and asks to be saved.
         p.Ui(Sub()
                  Assert.Equal("01/02/2026", f.txtfechabajasrc.Text)

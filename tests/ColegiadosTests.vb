@@ -66,6 +66,15 @@ Public Class ColegiadosTests
                End Sub
     End Function
 
+    ' The text of the one .docx a step wrote into a folder.
+    Private Function TextoWord(carpeta As String, paso As Action) As String
+        Dim antes = p.Ficheros(carpeta, "*.docx")
+        p.Ui(paso)
+        Using doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(p.Nuevo(carpeta, "*.docx", antes), False)
+            Return doc.MainDocumentPart.Document.Body.InnerText
+        End Using
+    End Function
+
     <Fact>
     Public Sub J01_Buscar_colegiados_y_abrir_la_ficha()
         Dim b = Busqueda()
@@ -233,6 +242,30 @@ Public Class ColegiadosTests
         Assert.Contains("ANA PRUEBA UNO", texto)
         Assert.Contains("con el número 1001", texto)
         Assert.Contains(Global.syveZo.variables.G_FechaServidor_S_larga, texto)
+
+        ' Certificado Básico WORD, from the date of first membership typed on the record.
+        texto = TextoWord(carpeta, Sub()
+                                       f.cFechaPrimeraColegiacion.Text = "10/05/2010"
+                                       f.HojaDeEncargoToolStripMenuItem.PerformClick()
+                                   End Sub)
+        Assert.Contains("ANA PRUEBA UNO", texto)
+        Assert.Contains("10 de mayo de 2010", texto)
+        ' Certificado SRC Catalana Word, for a member insured with it.
+        texto = TextoWord(carpeta, Sub()
+                                       f.cmbMUSAATPLUS.Text = "CATALANA OCCIDENTE"
+                                       f.CertificadoSRCDortenoWordToolStripMenuItem.PerformClick()
+                                   End Sub)
+        Assert.Contains("Colegiado Nº 1001", texto)
+        ' Certificado SRC Word and Traslado Expediente Word fill their templates in the temporary folder
+        ' (Mono then has no viewer to show them).
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        texto = TextoWord(temporales, Sub() f.CertificadoSRCWordToolStripMenuItem.PerformClick())
+        Assert.Contains("CATALANA OCCIDENTE", texto)
+        p.Responder(Escribir("COLEGIO DE VALENCIA"))
+        p.Responder(Escribir("SIN DEUDAS"))
+        texto = TextoWord(temporales, Sub() f.CertificadoTrasladoExpedienteWordToolStripMenuItem.PerformClick())
+        Assert.Contains("COLEGIO DE VALENCIA", texto)
+        Assert.Contains("SIN DEUDAS", texto)
         p.Ui(Sub() f.Close())
     End Sub
 
