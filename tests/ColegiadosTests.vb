@@ -58,6 +58,23 @@ Public Class ColegiadosTests
         Return f
     End Function
 
+    ' An answer for an InputBox: writes the text and clicks OK.
+    Private Shared Function Escribir(texto As String) As Action(Of Form)
+        Return Sub(f)
+                   f.Controls.OfType(Of TextBox)().First().Text = texto
+                   Programa.Aceptar(f)
+               End Sub
+    End Function
+
+    ' The text of the one .docx a step wrote into a folder.
+    Private Function TextoWord(carpeta As String, paso As Action) As String
+        Dim antes = p.Ficheros(carpeta, "*.docx")
+        p.Ui(paso)
+        Using doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(p.Nuevo(carpeta, "*.docx", antes), False)
+            Return doc.MainDocumentPart.Document.Body.InnerText
+        End Using
+    End Function
+
     <Fact>
     Public Sub J01_Buscar_colegiados_y_abrir_la_ficha()
         Dim b = Busqueda()
@@ -114,6 +131,14 @@ Public Class ColegiadosTests
                  Assert.True(f.EsNUEVO)
                  Assert.Equal(CDate(Global.syveZo.variables.G_FechaServidor_S), CDate(f.tcolegiado53.Text))
                  Assert.False(b.Visible)
+             End Sub)
+        ' Colegiado > Nuevo on a record asks for the NIF and does the same.
+        p.Responder(Escribir("55555555k"))
+        Dim otra = p.Abiertos(Of Global.syveZo.fcolegiados)(Sub() f.NuevoToolStripMenuItem.PerformClick()).Single()
+        p.Ui(Sub()
+                 Assert.Equal("55555555K", otra.MDngalvaTordo.Text)
+                 Assert.True(otra.EsNUEVO)
+                 otra.Close()
                  f.Close()
              End Sub)
     End Sub
@@ -164,6 +189,24 @@ Public Class ColegiadosTests
         Assert.True(p.Ui(Function() f.IsDisposed))
     End Sub
 
+    ' Colegiado > Duplicar keeps the data on screen as a new member without number and NIF; Guardar adds a row.
+    <Fact>
+    Public Sub J03_Duplicar_el_colegiado_y_guardarlo_como_uno_nuevo()
+        Dim f = NuevoGuardado("77777777B", "9007", "DUPLICADO PRUEBA, PEDRO")
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub()
+                 f.DuplicarToolStripMenuItem.PerformClick()
+                 Assert.Equal("", f.tcolegiado1.Text & f.MDngalvaTordo.Text)
+                 f.tcolegiado1.Text = "9008"
+                 f.MDngalvaTordo.Text = "88888888Y"
+                 f.GuardarToolStripMenuItem.PerformClick()
+                 Assert.Equal("Guardado Correctamente", f.label.Text)
+                 f.Close()
+             End Sub)
+        Dim filas = p.Tabla("SELECT ccolegiadooficial, dni, acreditado FROM colegiados WHERE nombre=@p0 ORDER BY ccolegiado", "DUPLICADO PRUEBA, PEDRO")
+        Assert.Equal({"9007 77777777B Residente", "9008 88888888Y Residente"}, filas.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(" ", r.ItemArray)).ToArray())
+    End Sub
+
     <Fact>
     Public Sub J03_Guardar_sin_datos_obligatorios_o_con_cuenta_erronea_no_graba()
         Dim f = Incluir(Busqueda(), "44444444A").Single()
@@ -199,6 +242,30 @@ Public Class ColegiadosTests
         Assert.Contains("ANA PRUEBA UNO", texto)
         Assert.Contains("con el número 1001", texto)
         Assert.Contains(Global.syveZo.variables.G_FechaServidor_S_larga, texto)
+
+        ' Certificado Básico WORD, from the date of first membership typed on the record.
+        texto = TextoWord(carpeta, Sub()
+                                       f.cFechaPrimeraColegiacion.Text = "10/05/2010"
+                                       f.HojaDeEncargoToolStripMenuItem.PerformClick()
+                                   End Sub)
+        Assert.Contains("ANA PRUEBA UNO", texto)
+        Assert.Contains("10 de mayo de 2010", texto)
+        ' Certificado SRC Catalana Word, for a member insured with it.
+        texto = TextoWord(carpeta, Sub()
+                                       f.cmbMUSAATPLUS.Text = "CATALANA OCCIDENTE"
+                                       f.CertificadoSRCDortenoWordToolStripMenuItem.PerformClick()
+                                   End Sub)
+        Assert.Contains("Colegiado Nº 1001", texto)
+        ' Certificado SRC Word and Traslado Expediente Word fill their templates in the temporary folder
+        ' (Mono then has no viewer to show them).
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        texto = TextoWord(temporales, Sub() f.CertificadoSRCWordToolStripMenuItem.PerformClick())
+        Assert.Contains("CATALANA OCCIDENTE", texto)
+        p.Responder(Escribir("COLEGIO DE VALENCIA"))
+        p.Responder(Escribir("SIN DEUDAS"))
+        texto = TextoWord(temporales, Sub() f.CertificadoTrasladoExpedienteWordToolStripMenuItem.PerformClick())
+        Assert.Contains("COLEGIO DE VALENCIA", texto)
+        Assert.Contains("SIN DEUDAS", texto)
         p.Ui(Sub() f.Close())
     End Sub
 
