@@ -6351,9 +6351,9 @@ INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_ID', '')
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_REMITENTE', '')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Usuario', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Usuario', 'colegio.madrid')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Pass', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Pass', 'auzalan')
 GO
 -- Incidences of contract 9102 in the old one-row-per-contract table (Administrador > Traspaso Incidencias copies them to CONTRATOSINCIDENCIAS2)
 INSERT INTO contratosincidencias (iclave, ifechaincidencia, iincidencia1, iincidencia2) VALUES (9102, '2026-03-15', 'FALTA LA HOJA DE ENCARGO', 'FALTA EL ESTUDIO DE SEGURIDAD')

@@ -140,12 +140,22 @@ Public Class ListadosTests
 
     <Fact>
     Public Sub J78_Auzalan_abre_la_pagina_de_acceso()
-        Assert.Contains("Internet Explorer: https://auzalan.net/views/login/login.aspx", Consola(Sub() Fondo().btnAuzalan.PerformClick()))
+        Dim escrito = Consola(Sub() Fondo().btnAuzalan.PerformClick())
+        Assert.Contains("Internet Explorer: https://auzalan.net/views/login/login.aspx", escrito)
+        ' The college's account (AUZALAN_* rows) fills the login form, which is then sent.
+        Assert.Contains("Internet Explorer: txtUsuario.value = colegio.madrid", escrito)
+        Assert.Contains("Internet Explorer: txtPassword.value = auzalan", escrito)
+        Assert.Contains("Internet Explorer: clic en btnLoguear", escrito)
     End Sub
 
     <Fact>
     Public Sub J79_Formacion_abre_el_sitio_de_formacion()
-        Assert.Contains("Internet Explorer: https://formacion.auzalan.net/project/login/login.aspx", Consola(Sub() Fondo().cmdformacion.PerformClick()))
+        Dim escrito = Consola(Sub() Fondo().cmdformacion.PerformClick())
+        Assert.Contains("Internet Explorer: https://formacion.auzalan.net/project/login/login.aspx", escrito)
+        ' The training site's form is filled and left for the user to send.
+        Assert.Contains("Internet Explorer: txtusuario.value = colegio.madrid", escrito)
+        Assert.Contains("Internet Explorer: txtpassword.value = auzalan", escrito)
+        Assert.DoesNotContain("clic en", escrito)
     End Sub
 
     <Fact>

@@ -1,7 +1,7 @@
 ' Stand-in for Internet Explorer automation: SHDocVw.InternetExplorer and the mshtml document types
 ' that fprincipal_fondo uses to open a web page and fill in its login form. There is no Internet
-' Explorer and no network here: Navigate notes the address (LocationURL) and the page it "loads" has
-' no elements, so the code that looks for the form's inputs finds none and carries on.
+' Explorer and no network here: Navigate notes the address (LocationURL) and the page it "loads" holds
+' only the login form's inputs, which keep the values set and note on the console what is set and clicked.
 Namespace Global.SHDocVw
 
     Public Enum tagREADYSTATE
@@ -63,11 +63,15 @@ Namespace Global.mshtml
         ReadOnly Property length As Integer
     End Interface
 
-    ' An element of the page: its attributes are kept; click does nothing.
+    ' An element of the page: its attributes are kept; a value set and a click are noted on the console.
     Public Class HTMLElement
         Implements IHTMLElement
 
         Private ReadOnly _atributos As New System.Collections.Generic.Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+
+        Friend Sub New(nombre As String)
+            _atributos("name") = nombre
+        End Sub
 
         Public Function getAttribute(strAttributeName As String, Optional lFlags As Integer = 0) As Object Implements IHTMLElement.getAttribute
             Dim v As Object = Nothing
@@ -77,9 +81,11 @@ Namespace Global.mshtml
 
         Public Sub setAttribute(strAttributeName As String, AttributeValue As Object, Optional lFlags As Integer = 1) Implements IHTMLElement.setAttribute
             _atributos(strAttributeName) = AttributeValue
+            System.Console.WriteLine("Internet Explorer: " & CStr(_atributos("name")) & "." & strAttributeName & " = " & CStr(AttributeValue))
         End Sub
 
         Public Sub click() Implements IHTMLElement.click
+            System.Console.WriteLine("Internet Explorer: clic en " & CStr(_atributos("name")))
         End Sub
     End Class
 
@@ -99,10 +105,20 @@ Namespace Global.mshtml
         End Function
     End Class
 
-    ' The page: no page can be loaded here, so it holds no elements.
+    ' The page: no page can be loaded here, so it holds the inputs of the Auzalan login forms alone, by the
+    ' names the two sites give them (auzalan.net: txtUsuario, txtPassword, btnLoguear; its training site:
+    ' txtusuario, txtpassword).
     Public Class HTMLDocument
+        Private ReadOnly _entradas As New HTMLElementCollection()
+
+        Public Sub New()
+            For Each nombre In {"txtUsuario", "txtPassword", "btnLoguear", "txtusuario", "txtpassword"}
+                _entradas.Elementos.Add(New HTMLElement(nombre))
+            Next
+        End Sub
+
         Public Function getElementsByTagName(v As String) As IHTMLElementCollection
-            Return New HTMLElementCollection()
+            Return If(v = "input", _entradas, New HTMLElementCollection())
         End Function
     End Class
 
