@@ -377,9 +377,9 @@ Partial Public Class fPrincipal
 #End Region
 
 #Region "zalvovel"
-    Private Sub RemesasTodoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RemesasTodoToolStripMenuItem.Click
+    Private Sub RemesasTodoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RemesasTodoToolStripMenuItem.Click, ImportarSábanaPREMAATToolStripMenuItem.Click
         Try
-            Process.Start(G_galvatorV2, "REMESAS_TODO " & G_FechaServidor_S)
+            Process.Start(G_galvatorV2, If(sender Is ImportarSábanaPREMAATToolStripMenuItem, "PREMAAT ", "REMESAS_TODO ") & G_FechaServidor_S)
         Catch ex As Exception
             AlmacenarERROR("Incidencia-168-4", ex.Message, "Acceso a syveZo v2", False)
         End Try
