@@ -5,6 +5,7 @@ set -u
 cd "$(dirname "$0")"
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q >/dev/null || exit 1
 dotnet build stubs/Smtp/Smtp.vbproj -nologo -v q >/dev/null || exit 1
+dotnet build stubs/Programas/Programas.vbproj -nologo -v q >/dev/null || exit 1
 dotnet build src/syveZo.vbproj -nologo -v q >/dev/null || exit 1
 mkdir -p data
 dotnet stubs/SqlServer/bin/Debug/net10.0/SqlServer.dll --port 14330 --schema db --data data > data/server.log 2>&1 &
@@ -15,4 +16,7 @@ smtp=$!
 trap 'kill $server $smtp 2>/dev/null' EXIT
 for i in $(seq 1 100); do grep -q listening data/server.log && grep -q listening data/smtp.log && break; sleep 0.2; done
 export MONO_IOMAP=all
+# The outside programs' stand-in: explorer.exe found on the PATH, syveZoV2.exe where the galvatorV2 row points;
+# each start is noted in data/programas (explorer.txt, syveZoV2.txt).
+export PATH="$PWD/stubs/Programas/bin/Debug/net10.0:$PATH" SYVEZO_PROGRAMAS_OUT="$PWD/data/programas"
 if [ -n "${DISPLAY:-}" ]; then mono src/bin/Debug/net48/syveZo.exe; else xvfb-run -a mono src/bin/Debug/net48/syveZo.exe; fi

@@ -6275,7 +6275,8 @@ INSERT INTO Variables (vnombre, vvalors) VALUES ('PathCertificadoDigitalBELLAREX
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('pass_Certificado_COAATIE', 'syveZo')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('galvatorV2', 'syveZoV2.exe')
+-- The companion program's stand-in (stubs/Programas), built in the repository; the program's folder is bin\Debug\net48 of src or tests.
+INSERT INTO Variables (vnombre, vvalors) VALUES ('galvatorV2', '..\..\..\..\stubs\Programas\bin\Debug\net10.0\syveZoV2.exe')
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('PathgalvaTorAutentication', 'http://127.0.0.1/autenticacion.asp')
 GO

@@ -443,8 +443,13 @@ Public Class ColegiadosJobsTests
         ' The program's build makes this folder beside it (datos\historicos\VentanillaWS); the tests' build does not.
         IO.Directory.CreateDirectory(Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS")
         Dim b = Busqueda()
+        Dim avisos = p.Modales.Count
         p.Responder(DialogResult.OK)
-        p.Ui(Sub() b.GenerarXMLVentanillaÚnicaToolStripMenuItem.PerformClick())
+        Dim abiertos = p.Iniciados("explorer", 2, Sub() b.GenerarXMLVentanillaÚnicaToolStripMenuItem.PerformClick())
+        ' The summary and its folder are opened in Explorer (Mono's argument parser drops the "" of the path).
+        Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.Contains("Incidencia"))
+        Assert.Contains(abiertos, Function(a) a.EndsWith("VentanillaWSResumen_VentanillaUnica.txt"))
+        Assert.Contains(abiertos, Function(a) a.EndsWith("VentanillaWS"))
         Dim contenido = IO.File.ReadAllText(Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS\VentanillaUnica.xml", Text.Encoding.GetEncoding("ISO-8859-1"))
         Dim doc = System.Xml.Linq.XDocument.Parse(contenido)
         Assert.Equal("fichero_intercambio", doc.Root.Name.LocalName)
@@ -454,6 +459,19 @@ Public Class ColegiadosJobsTests
         Assert.Contains("Colegiados Residentes de Alta", resumen)
         ' What the one-stop shop will refuse is listed for the college to complete.
         Assert.Contains("Colegiado 1003 no tiene asignado el DOMICILIO", resumen)
+    End Sub
+
+    <Fact>
+    Public Sub J20_Importar_la_sabana_PREMAAT_abre_syveZo_v2()
+        ' fbusquedacol PREMAAT > Importar Sábana PREMAAT, and the same item of the main menu (Agencia).
+        Dim b = Busqueda()
+        Dim arranques = p.Iniciados("syveZoV2", 2, Sub()
+                                                       b.ImportarSábanaPREMAATToolStripMenuItem.PerformClick()
+                                                       DirectCast(p.Principal, Global.syveZo.fPrincipal).ImportarSábanaPREMAATToolStripMenuItem.PerformClick()
+                                                   End Sub)
+        ' The working date as the program (Spanish) writes it.
+        Dim esperado = "PREMAAT " & Global.syveZo.variables.G_FechaServidor_S.ToString("d", New Globalization.CultureInfo("es-ES"))
+        Assert.Equal({esperado, esperado}, arranques)
     End Sub
 
     <Fact>
@@ -468,9 +486,13 @@ Public Class ColegiadosJobsTests
                  f.Close()
              End Sub)
         Dim b = Busqueda()
+        Dim avisos = p.Modales.Count
         p.Responder(AddressOf Programa.Aceptar)
         p.Responder(AddressOf Programa.Aceptar)
-        p.Ui(Sub() b.CrearFacturasDeCuotaColegialToolStripMenuItem.PerformClick())
+        Dim abiertos = p.Iniciados("explorer", 1, Sub() b.CrearFacturasDeCuotaColegialToolStripMenuItem.PerformClick())
+        ' The run's report is opened in Explorer once all is saved.
+        Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.Contains("Incidencia"))
+        Assert.EndsWith("Facturas_Cuotas_Colegiales.txt", abiertos.Single())
         Dim factura = p.Tabla("SELECT numfact, concepto, importe, fvcformapago, remesaelectronica FROM RENSARO2026 WHERE codcolegiado=2").Rows.Cast(Of DataRow)().Single()
         Assert.StartsWith("CUOTA COLEGIAL MES DE ", CStr(factura("concepto")))
         Assert.Equal(25.5D, CDec(factura("importe")))

@@ -496,6 +496,13 @@ Public Class FacturacionTests
     End Sub
 
     <Fact>
+    Public Sub J62_Remesas_Todo_abre_syveZo_v2()
+        ' zalvovel > Remesas Todo: the companion program manages the return remittances from the working date.
+        Dim arranque = p.Iniciados("syveZoV2", 1, Sub() DirectCast(p.Principal, Global.syveZo.fPrincipal).RemesasTodoToolStripMenuItem.PerformClick())
+        Assert.Equal("REMESAS_TODO " & Global.syveZo.variables.G_FechaServidor_S.ToString("d", New Globalization.CultureInfo("es-ES")), arranque.Single())
+    End Sub
+
+    <Fact>
     Public Sub J63_Generar_el_fichero_SEPA_de_una_remesa_y_su_listado()
         Const Iban As String = "ES9100000418450200051332"
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, noremesar, sociedad, cccargos) VALUES (63, '1063', 'DOMICILIADO J63, ROSA', '00000063Z', 'Alta', 0, 0, @p0)", Iban)

@@ -238,6 +238,23 @@ Public Class Programa
     End Function
 
     ''' <summary>
+    ''' Runs a step and returns what the outside programs' stand-in (stubs/Programas) noted of the starts of
+    ''' one program (explorer, syveZoV2) it made: the arguments of each. The stand-in runs apart from the
+    ''' program, so the starts expected are waited for.
+    ''' </summary>
+    Public Function Iniciados(programa As String, cuantos As Integer, paso As Action) As String()
+        Dim fichero = IO.Path.Combine(Environment.GetEnvironmentVariable("SYVEZO_PROGRAMAS_OUT"), programa & ".txt")
+        Dim lineas = Function() If(IO.File.Exists(fichero), IO.File.ReadAllLines(fichero), New String() {})
+        Dim antes = lineas().Length
+        Ui(paso)
+        Dim limite = Date.Now.AddSeconds(20)
+        While lineas().Length < antes + cuantos AndAlso Date.Now < limite
+            Threading.Thread.Sleep(100)
+        End While
+        Return lineas().Skip(antes).ToArray()
+    End Function
+
+    ''' <summary>
     ''' A file's bytes. The PDF library flushes but does not close the program's FileStream (opened
     ''' with FileShare.None), so Mono refuses a second open until that stream is finalized.
     ''' </summary>

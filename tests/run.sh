@@ -8,8 +8,11 @@ errors=$(grep -E ": error" /tmp/syveZo-build.log | sed 's/ \[.*//' | sort -u | w
 [ "$errors" -eq 0 ] || { grep -E ": error" /tmp/syveZo-build.log | sort -u | head -50; exit 1; }
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q > /tmp/syveZo-stub.log 2>&1 || { cat /tmp/syveZo-stub.log; exit 1; }
 dotnet build stubs/Smtp/Smtp.vbproj -nologo -v q > /tmp/syveZo-smtp.log 2>&1 || { cat /tmp/syveZo-smtp.log; exit 1; }
+dotnet build stubs/Programas/Programas.vbproj -nologo -v q > /tmp/syveZo-programas.log 2>&1 || { cat /tmp/syveZo-programas.log; exit 1; }
 dotnet build tests/syveZo.Tests.vbproj -nologo -v q > /tmp/syveZo-tests.log 2>&1 || { cat /tmp/syveZo-tests.log; exit 1; }
 export MONO_IOMAP=all
+# The outside programs' stand-in: explorer.exe found on the PATH (syveZoV2.exe is where the galvatorV2 row points).
+export PATH="$PWD/stubs/Programas/bin/Debug/net10.0:$PATH"
 passed=0; failed=0
 # One class runs in one test process. Mono 6.8's libgdiplus now and then aborts while freeing a font
 # (GdipDeleteFont, double free) and the process then hangs: a class that ends with no summary runs once more.
@@ -21,6 +24,8 @@ run_class() {
   dotnet stubs/Smtp/bin/Debug/net10.0/Smtp.dll --port 2525 --out "$data/mail" > "$data/smtp.log" 2>&1 &
   smtp=$!
   export SYVEZO_MAIL_OUT="$data/mail"
+  # Each start of explorer.exe or syveZoV2.exe is noted in $SYVEZO_PROGRAMAS_OUT/explorer.txt or syveZoV2.txt.
+  export SYVEZO_PROGRAMAS_OUT="$data/programas"
   for i in $(seq 1 100); do grep -q listening "$data/server.log" && grep -q listening "$data/smtp.log" && break; sleep 0.2; done
   # The console runs from the tests' output folder (the build copies it there): the program joins its
   # folders (reports\, datos\) to Application.StartupPath, the folder of the running .exe.

@@ -1,0 +1,13 @@
+' Stands in for the outside programs that syveZo starts with Process.Start: Windows Explorer (explorer.exe,
+' asked to open a folder or file once a job has written it) and the companion program syveZo v2
+' (syveZoV2.exe, started with "PREMAAT <date>" or "REMESAS_TODO <date>").
+' Each start adds one line, the arguments it was given, to <name it was started as>.txt (explorer.txt,
+' syveZoV2.txt) in the folder $SYVEZO_PROGRAMAS_OUT, or beside the program when that is not set.
+Module Program
+    Sub Main(args As String())
+        Dim programa = IO.Path.GetFileNameWithoutExtension(Environment.ProcessPath)
+        Dim carpeta = If(Environment.GetEnvironmentVariable("SYVEZO_PROGRAMAS_OUT"), AppContext.BaseDirectory)
+        IO.Directory.CreateDirectory(carpeta)
+        IO.File.AppendAllText(IO.Path.Combine(carpeta, programa & ".txt"), String.Join(" ", args) & Environment.NewLine)
+    End Sub
+End Module
