@@ -6275,7 +6275,8 @@ INSERT INTO Variables (vnombre, vvalors) VALUES ('PathCertificadoDigitalBELLAREX
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('pass_Certificado_COAATIE', 'syveZo')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('galvatorV2', 'syveZoV2.exe')
+-- The companion program's stand-in (stubs/Programas), built in the repository; the program's folder is bin\Debug\net48 of src or tests.
+INSERT INTO Variables (vnombre, vvalors) VALUES ('galvatorV2', '..\..\..\..\stubs\Programas\bin\Debug\net10.0\syveZoV2.exe')
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('PathgalvaTorAutentication', 'http://127.0.0.1/autenticacion.asp')
 GO
@@ -6351,9 +6352,9 @@ INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_ID', '')
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_REMITENTE', '')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Usuario', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Usuario', 'colegio.madrid')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Pass', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Pass', 'auzalan')
 GO
 -- Incidences of contract 9102 in the old one-row-per-contract table (Administrador > Traspaso Incidencias copies them to CONTRATOSINCIDENCIAS2)
 INSERT INTO contratosincidencias (iclave, ifechaincidencia, iincidencia1, iincidencia2) VALUES (9102, '2026-03-15', 'FALTA LA HOJA DE ENCARGO', 'FALTA EL ESTUDIO DE SEGURIDAD')
