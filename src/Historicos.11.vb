@@ -38,7 +38,7 @@ Partial Public Class Historicos
     End Sub
 
     Private Sub busDiscoFomento()
-        Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Fomento\")
+        Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Fomento")
     End Sub
 
     ''' <summary>
@@ -92,7 +92,7 @@ Partial Public Class Historicos
 #Region "Musaat"
     Private Sub busDiscoMusaat()
         Try
-            Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Musaat\")
+            Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Musaat")
         Catch ex As Exception
 
         End Try
@@ -102,7 +102,7 @@ Partial Public Class Historicos
 #Region "Catalana Occidente"
     Private Sub busDiscoDorteno()
         Try
-            Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Catalana\")
+            Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Catalana")
         Catch ex As Exception
 
         End Try
@@ -435,7 +435,7 @@ Partial Public Class Historicos
     End Sub
 
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
-        Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Musaat\")
+        Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Musaat")
         ' almacenado is reset before the panel advances, just as it is at the start of
         ' ProcesoMusaat.
         almacenado = False
@@ -446,7 +446,7 @@ Partial Public Class Historicos
     End Sub
 
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
-        Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Musaat\")
+        Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Musaat")
         almacenado = False
         cambiarPanel()
     End Sub
@@ -529,7 +529,7 @@ Partial Public Class Historicos
                 Next
                 FileClose(15)
 
-                Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Musaat\")
+                Process.Start("explorer.exe", variables.G_HistoricosDiscos & "Musaat")
             Else
                 MsgBox("No se pueden exportar los errores puesto que no existen errores", vbInformation, "INFORMACION")
             End If

@@ -326,7 +326,7 @@ Partial Public Class Historicos
                             funcionesAgentes.F_VolcadoValores(NombreDiscoC, txt_fin_obra, OpenMode.Output, 1)
                         End If
 
-                        Process.Start("explorer.exe", G_HistoricosDiscos & "Fomento\")
+                        Process.Start("explorer.exe", G_HistoricosDiscos & "Fomento")
                     Else
                         MsgBox("No se encuentran coincidencias con este Mes-Año.")
                     End If

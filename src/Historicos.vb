@@ -464,7 +464,7 @@ Partial Public Class Historicos
                         If ROW.Count > 1 Then
                             F_VolcadoValores(nomfich, ROW, OpenMode.Output, 1)
                         End If
-                        System.Diagnostics.Process.Start("explorer.exe", G_HistoricosDiscos & "Fomento\")
+                        System.Diagnostics.Process.Start("explorer.exe", G_HistoricosDiscos & "Fomento")
                     Else
                         MsgBox("No se encuentran coincidencias con este Mes-Año.")
                     End If

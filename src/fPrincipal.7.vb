@@ -266,7 +266,7 @@ Partial Public Class fPrincipal
     End Sub
 
     Private Sub HistóricoDeRemesasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HistóricoDeRemesasToolStripMenuItem.Click
-        Process.Start("explorer.exe", G_HistoricosDiscos & "Remesas\")
+        Process.Start("explorer.exe", G_HistoricosDiscos & "Remesas")
     End Sub
 
     Private Sub DEMONuevasRemesasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DEMONuevasRemesasToolStripMenuItem.Click

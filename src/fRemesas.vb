@@ -1079,7 +1079,7 @@ Public Class fRemesas
     End Function
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Process.Start("explorer.exe", G_HistoricosDiscos & "Remesas\")
+        Process.Start("explorer.exe", G_HistoricosDiscos & "Remesas")
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -1095,6 +1095,6 @@ Public Class fRemesas
     End Sub
 
     Private Sub Button7_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
-        Process.Start("explorer.exe", G_HistoricosDiscos & "Remesas\")
+        Process.Start("explorer.exe", G_HistoricosDiscos & "Remesas")
     End Sub
 End Class

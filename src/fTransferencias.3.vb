@@ -105,7 +105,7 @@ Partial Public Class fTransferencias
                             MsgBox("SE HA PRODUCIDO UN ERROR", MsgBoxStyle.Critical)
                             F_VolcadoValores(G_HistoricosDiscos & "Transferencias\Errores.txt", Errores, OpenMode.Output, 0)
                             ' Opens the folder that holds Errores.txt.
-                            System.Diagnostics.Process.Start("explorer.exe", G_HistoricosDiscos & "Transferencias\")
+                            System.Diagnostics.Process.Start("explorer.exe", G_HistoricosDiscos & "Transferencias")
                         Else
                             MOntar.CargarDatos(DS_Generica, "no")
                             MOntar.ftransfe = Me
@@ -117,7 +117,7 @@ Partial Public Class fTransferencias
                     If VolcarRemesas_Generica(Errores) = False Then
                         MsgBox("SE HA PRODUCIDO UN ERROR", MsgBoxStyle.Critical)
                         F_VolcadoValores(G_HistoricosDiscos & "Transferencias\Errores.txt", Errores, OpenMode.Output, 0)
-                        System.Diagnostics.Process.Start("explorer.exe", G_HistoricosDiscos & "Transferencias\")
+                        System.Diagnostics.Process.Start("explorer.exe", G_HistoricosDiscos & "Transferencias")
                     Else
                         ' A batch with a single company passes "si=" plus its code, e.g. "si=" &
                         ' "X1" gives "si=X1". A mixed batch passes "no" instead. If every row has
@@ -370,7 +370,7 @@ Partial Public Class fTransferencias
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        System.Diagnostics.Process.Start("explorer.exe", G_HistoricosDiscos & "Transferencias\")
+        System.Diagnostics.Process.Start("explorer.exe", G_HistoricosDiscos & "Transferencias")
     End Sub
 
     Private Sub Musaat_Click(sender As Object, e As EventArgs) Handles Musaat.Click

@@ -269,7 +269,10 @@ Public Class ListadosTests
     Public Sub J85_Disco_mensual_de_Fomento_inicios_de_obra()
         ' Contract 2: visado 10/06/2025, a new building (intervention 12).
         Dim h = Historico(Function(b) b.EstadísticaMensualFomentoToolStripMenuItem, 6, 2025)
-        Abriendo(Sub() h.InicioObra.PerformClick())
+        Dim avisos = p.Modales.Count
+        ' The disk's folder is opened in Explorer once it is written (Mono's argument parser drops the \ of the path).
+        Assert.EndsWith("Fomento", p.Iniciados("explorer", 1, Sub() h.InicioObra.PerformClick()).Single())
+        Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.Contains("Incidencia"))
         Dim lineas = IO.File.ReadAllLines(Disco("Fomento", "JUNIO_2025_INICIO_OBRAS.txt"))
         Assert.Equal(1, lineas.Length)
         Assert.Contains("10062025", lineas(0))
@@ -444,7 +447,10 @@ Public Class ListadosTests
                  h.ComboBoxMes.SelectedIndex = 5
                  h.ComboBoxAno.Text = "2025"
              End Sub)
-        Abriendo(Sub() h.InicioObra.PerformClick())
+        Dim avisos = p.Modales.Count
+        ' The disk's folder is opened in Explorer once it is written (Mono's argument parser drops the \ of the path).
+        Assert.EndsWith("Fomento", p.Iniciados("explorer", 1, Sub() h.InicioObra.PerformClick()).Single())
+        Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.Contains("Incidencia"))
         Dim lineas = IO.File.ReadAllLines(Disco("Fomento", "JUNIO_2025_INICIO_OBRAS.txt"))
         Assert.Equal(1, lineas.Length)
         Assert.Contains("10062025", lineas(0))
