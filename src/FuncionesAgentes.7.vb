@@ -101,7 +101,8 @@ Partial Module funcionesAgentes
 
                 ' A4 with 36-point margins on every side.
                 Dim document As Document = New Document(PageSize.A4, 36, 36, 36, 36)   ' Formato del Documento DIN A4
-                Dim writer As PdfWriter = PdfWriter.GetInstance(document, New FileStream(miRuta, FileMode.Create, FileAccess.Write, FileShare.None))
+                Dim fsPdf As New FileStream(miRuta, FileMode.Create, FileAccess.Write, FileShare.None)
+                Dim writer As PdfWriter = PdfWriter.GetInstance(document, fsPdf)
 
                 document.Open()    'abrimos el contenido	
 
@@ -305,6 +306,8 @@ Partial Module funcionesAgentes
 
                 writer.Flush()
                 document.Close()
+                ' The PDF package's writer leaves the file stream open; it is closed here.
+                fsPdf.Close()
                 writer = Nothing
                 document = Nothing  'libera memoria     
             Next

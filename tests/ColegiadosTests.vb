@@ -199,6 +199,20 @@ Public Class ColegiadosTests
         Assert.Contains("ANA PRUEBA UNO", texto)
         Assert.Contains("con el número 1001", texto)
         Assert.Contains(Global.syveZo.variables.G_FechaServidor_S_larga, texto)
+        ' Traslado Expediente PDF: the college and the remarks asked for, then the letter's protected copy.
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim pdfs = p.Ficheros(temporales, "*.pdf")
+        For Each respuesta In {"GRANADA", "TRASLADO A PETICION PROPIA"}
+            p.Responder(Sub(v)
+                            v.Controls.OfType(Of TextBox)().First().Text = respuesta
+                            Programa.Aceptar(v)
+                        End Sub)
+        Next
+        p.Ui(Sub() f.CertificadoTrasladoExpedienteToolStripMenuItem.PerformClick())
+        Dim protegidos = p.Ficheros(temporales, "*.pdf").Except(pdfs).Select(Function(r) New iTextSharp.text.pdf.PdfReader(Programa.Leer(r))).Where(Function(l) l.IsEncrypted()).ToList()
+        Assert.True(protegidos.Count = 1, String.Join(" | ", p.Modales))
+        Dim pagina = Text.Encoding.GetEncoding(1252).GetString(protegidos(0).GetPageContent(1))
+        Assert.Contains("Técnicos de GRANADA como", pagina)
         p.Ui(Sub() f.Close())
     End Sub
 
