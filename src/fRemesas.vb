@@ -551,7 +551,7 @@ Public Class fRemesas
             FechaFirma = "2013-01-01"
 
             ReDim CamposSalida(0)
-            CamposSalida(0) = "<?xml version=""1.0"" encoding=""ISO-8859-1"" ?><Document xmlns=""urn:iso:std:iso:20022:tech:xsd:pain.008.001.02"" xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"">"
+            CamposSalida(0) = "<?xml version=""1.0"" encoding=""UTF-8"" ?><Document xmlns=""urn:iso:std:iso:20022:tech:xsd:pain.008.001.02"" xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"">"
 
             ReDim Preserve CamposSalida(UBound(CamposSalida) + 1)
             CamposSalida(UBound(CamposSalida)) = "<CstmrDrctDbtInitn>"
@@ -631,8 +631,9 @@ Public Class fRemesas
             End If
 
             ' The file name holds the prefix and the batch number, so generating the same batch
-            ' again targets the same file.
-            Call funcionesAgentes.F_VolcadoValores(InforNecesaria(4), CamposSalida, OpenMode.Output, 0)
+            ' again targets the same file. It is written in the encoding its header declares,
+            ' whatever the system's.
+            File.WriteAllLines(InforNecesaria(4), CamposSalida, New System.Text.UTF8Encoding(False))
 
             GenerarXML = True
 

@@ -498,7 +498,7 @@ Public Class FacturacionTests
     <Fact>
     Public Sub J63_Generar_el_fichero_SEPA_de_una_remesa_y_su_listado()
         Const Iban As String = "ES9100000418450200051332"
-        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, noremesar, sociedad, cccargos) VALUES (63, '1063', 'DOMICILIADO J63, ROSA', '00000063Z', 'Alta', 0, 0, @p0)", Iban)
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, noremesar, sociedad, cccargos) VALUES (63, '1063', 'DOMICILIADO J63, JOSÉ', '00000063Z', 'Alta', 0, 0, @p0)", Iban)
         Dim numero = CLng(p.Valor("SELECT MAX(rnumremesa) FROM remesas")) + 1
         Dim claves As New List(Of Long)
         For Each importe In {90D, 45.5D}
@@ -531,7 +531,7 @@ Public Class FacturacionTests
         Dim cargos = pago.Elements(ns + "DrctDbtTxInf").ToList()
         Assert.Equal({"90.00", "45.50"}, cargos.Select(Function(c) c.Element(ns + "InstdAmt").Value))
         Assert.All(cargos, Sub(c)
-                               Assert.Equal("DOMICILIADO J63, ROSA", c.Element(ns + "Dbtr").Value)
+                               Assert.Equal("DOMICILIADO J63, JOSÉ", c.Element(ns + "Dbtr").Value)
                                Assert.Equal(Iban, c.Element(ns + "DbtrAcct").Value)
                                Assert.Equal("BPRUESMMXXX", c.Element(ns + "DbtrAgt").Value)
                            End Sub)
@@ -547,7 +547,7 @@ Public Class FacturacionTests
         Using libro As New ClosedXML.Excel.XLWorkbook(p.Nuevo(excel, "*.xlsx", listados))
             Dim hoja = libro.Worksheets.First()
             Assert.StartsWith("LISTADO REMESA BANCARIA", hoja.Cell(2, 1).GetString())
-            Assert.Equal("DOMICILIADO J63, ROSA", hoja.Cell(5, 2).GetString())
+            Assert.Equal("DOMICILIADO J63, JOSÉ", hoja.Cell(5, 2).GetString())
             Assert.Equal(90.0, hoja.Cell(5, 6).GetDouble())
             Assert.Equal(45.5, hoja.Cell(7, 6).GetDouble())
         End Using
