@@ -79,9 +79,11 @@ Public Class Inhab_Incom
                 txtColegiado.Text = fila1("CColegiadooficial") & " - " & fila1("nombre")
                 ' Both start dates default to the server date before the record's values are read.
                 ' A member with no stored start date therefore shows today, and saving writes that
-                ' date.
+                ' date. The other fields are cleared: the window is reused for the next member.
                 txtInc_fecha_inicio.Text = G_FechaServidor_S
                 txtInh_fecha_inicio.Text = G_FechaServidor_S
+                txtInc_fecha_fin.Text = "" : txtInc_organismo.Text = "" : txtInc_descripcion.Text = ""
+                cmbInh_cod_origen_inhabilitacion.Text = "" : cmbInh_cod_tipo_inhabilitacion.Text = "" : txtInh_fecha_fin.Text = "" : txtInh_descripcion.Text = ""
                 If Not IsDBNull(fila1("Incom_f_inicio")) Then txtInc_fecha_inicio.Text = fila1("Incom_f_inicio")
                 If Not IsDBNull(fila1("Incom_f_fin")) Then Me.txtInc_fecha_fin.Text = (fila1("Incom_f_fin"))
                 If Not IsDBNull(fila1("Incom_organismo")) Then txtInc_organismo.Text = fila1("Incom_organismo")

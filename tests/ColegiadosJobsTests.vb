@@ -164,6 +164,20 @@ Public Class ColegiadosJobsTests
         Assert.Equal(New Date(2026, 12, 31), CDate(fila("incom_f_fin")))
         Assert.Equal("AYUNTAMIENTO DE PRUEBA", CStr(fila("incom_organismo")))
         p.Ui(Sub() f.Close())
+        ' Opened again for another member, the window shows that member's data, not the last one's.
+        Dim otra = Ficha("PRUEBA UNO")
+        Dim organismo As String = Nothing
+        p.Responder(DialogResult.OK)
+        p.Responder(Sub(v)
+                        organismo = DirectCast(v, Global.syveZo.Inhab_Incom).txtInc_organismo.Text
+                        v.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Ui(Sub()
+                 otra.Incom_Activo.Checked = True
+                 Clic(otra.cmd_Incom_Activo)
+             End Sub)
+        Assert.Equal("", organismo)
+        p.Ui(Sub() otra.Close())
     End Sub
 
     <Fact>
