@@ -12,14 +12,14 @@ Public Class AvisoAgenda
 
     Private Sub AvisoAgenda_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        ' In edit mode CargarAviso has already filled the combo, so it is not filled twice.
+        ' In edit mode CargarAviso has already filled the combo and the date, so neither is set again.
         If Me.Text <> "Modificar Aviso" Then
             RellenarCombo("Select Distinct Departamento as Para From Usuarios UNION Select Usuario as Para from Usuarios", cmbPara, "cn")
             cmbPara.Items.Add("Todos")
             cmbPara.Text = G_Login_S
+            avisoFecha.Value = G_FechaServidor_S
 
         End If
-        avisoFecha.Value = G_FechaServidor_S
 
 
         ' These limits replace the designer's 10 and 150.

@@ -120,6 +120,7 @@ Public Class ListadosTests
                  Assert.Equal(Global.syveZo.variables.G_Login_S, a.cmbPara.Text)
                  a.txtTitulo.Text = "LLAMAR A PRUEBA"
                  a.txtObserv.Text = "Recordatorio de la agenda"
+                 a.avisoFecha.Value = Global.syveZo.variables.G_FechaServidor_S.AddDays(-3)
                  a.btn_guardar.PerformClick()
              End Sub)
         Dim fila = p.Tabla("SELECT id, para, pendiente FROM agenda_avisos WHERE tituloaviso=@p0", "LLAMAR A PRUEBA").Rows.Cast(Of DataRow)().Single()
@@ -132,6 +133,7 @@ Public Class ListadosTests
         p.Ui(Sub()
                  Assert.Equal("Modificar Aviso", m.Text)
                  Assert.Equal("Recordatorio de la agenda", m.txtObserv.Text)
+                 Assert.Equal(Global.syveZo.variables.G_FechaServidor_S.AddDays(-3), m.avisoFecha.Value.Date)
                  m.btnEliminar.PerformClick()
              End Sub)
         Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM agenda_avisos WHERE id=@p0", fila("id"))))
