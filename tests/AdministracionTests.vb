@@ -523,6 +523,7 @@ Public Class AdministracionTests
         Dim hoja = New ClosedXML.Excel.XLWorkbook(p.Nuevo(temporales, "*.xlsx", antes)).Worksheet("Hoja1")
         Assert.Equal("CURSO J112 DE PREVENCION", hoja.Cell("D1").GetString())
         Assert.Equal(80.0, hoja.Cell("C7").GetDouble())
+        Assert.Equal("Precio colegiado", hoja.Cell("B7").GetString())
         ' FICHEROS: the course's document folders.
         p.Ui(Sub()
                  abiertos.Single().cmdFicheros.PerformClick()
