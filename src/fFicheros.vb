@@ -65,10 +65,10 @@ Public Class fFicheros
             For Each archivo As String In My.Computer.FileSystem.GetFiles(L_ruta, Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories, "*.pdf")
                 Fila = DS.Tables("NuevoRegistro").Rows.Add()
                 tmp_Archivo = archivo
-                ' Splitting on "\" leaves the file name last, so index Numero-2 is the folder that
-                ' holds the file. For example, with root "C:\Cursos\12",
+                ' Splitting on "\" (and on "/", Mono's separator) leaves the file name last, so index
+                ' Numero-2 is the folder that holds the file. For example, with root "C:\Cursos\12",
                 ' "C:\Cursos\12\Actas\a.pdf" gives "Actas", and "C:\Cursos\12\a.pdf" gives "12".
-                Carpeta = tmp_Archivo.Split("\".ToCharArray())
+                Carpeta = tmp_Archivo.Split("\/".ToCharArray())
                 Numero = Carpeta.Length
 
                 For i = 0 To Numero - 2

@@ -524,13 +524,21 @@ Public Class AdministracionTests
         Assert.Equal("CURSO J112 DE PREVENCION", hoja.Cell("D1").GetString())
         Assert.Equal(80.0, hoja.Cell("C7").GetDouble())
         Assert.Equal("Precio colegiado", hoja.Cell("B7").GetString())
-        ' FICHEROS: the course's document folders.
+        ' FICHEROS: the course's document folders; a file is listed with its subfolder.
+        Dim carpeta = IO.Path.Combine(Global.syveZo.variables.G_PathContabilidad_ruta.Replace("\", "/"), "DOC_CURSO", CStr(codigo))
+        IO.Directory.CreateDirectory(IO.Path.Combine(carpeta, "ACTAS"))
+        IO.File.WriteAllText(IO.Path.Combine(carpeta, "ACTAS", "acta.pdf"), "%PDF-1.4")
+        Dim subcarpeta As String = Nothing
+        p.Responder(Sub(v)
+                        subcarpeta = CStr(DirectCast(v, Global.syveZo.fFicheros).DGridFicheros.Rows(0).Cells("Subcarpeta").Value)
+                        v.DialogResult = DialogResult.Cancel
+                    End Sub)
         p.Ui(Sub()
                  abiertos.Single().cmdFicheros.PerformClick()
                  abiertos.Single().Close()
                  b.Close()
              End Sub)
-        Dim carpeta = IO.Path.Combine(Global.syveZo.variables.G_PathContabilidad_ruta.Replace("\", "/"), "DOC_CURSO", CStr(codigo))
+        Assert.Equal("ACTAS", subcarpeta)
         Assert.True(IO.Directory.Exists(IO.Path.Combine(carpeta, "05_CERTIFICADOS")), carpeta)
         Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM form_cursos WHERE cod_curso=@p0", codigo)))
     End Sub
