@@ -266,6 +266,15 @@ Public Class ColegiadosTests
         texto = TextoWord(temporales, Sub() f.CertificadoTrasladoExpedienteWordToolStripMenuItem.PerformClick())
         Assert.Contains("COLEGIO DE VALENCIA", texto)
         Assert.Contains("SIN DEUDAS", texto)
+        ' Traslado Expediente PDF: the college and the remarks asked for, then the letter's protected copy.
+        Dim pdfs = p.Ficheros(temporales, "*.pdf")
+        p.Responder(Escribir("GRANADA"))
+        p.Responder(Escribir("TRASLADO A PETICION PROPIA"))
+        p.Ui(Sub() f.CertificadoTrasladoExpedienteToolStripMenuItem.PerformClick())
+        Dim protegidos = p.Ficheros(temporales, "*.pdf").Except(pdfs).Select(Function(r) New iTextSharp.text.pdf.PdfReader(Programa.Leer(r))).Where(Function(l) l.IsEncrypted()).ToList()
+        Assert.True(protegidos.Count = 1, String.Join(" | ", p.Modales))
+        Dim pagina = Text.Encoding.GetEncoding(1252).GetString(protegidos(0).GetPageContent(1))
+        Assert.Contains("Técnicos de GRANADA como", pagina)
         p.Ui(Sub() f.Close())
     End Sub
 

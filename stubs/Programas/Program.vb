@@ -8,6 +8,14 @@ Module Program
         Dim programa = IO.Path.GetFileNameWithoutExtension(Environment.ProcessPath)
         Dim carpeta = If(Environment.GetEnvironmentVariable("SYVEZO_PROGRAMAS_OUT"), AppContext.BaseDirectory)
         IO.Directory.CreateDirectory(carpeta)
-        IO.File.AppendAllText(IO.Path.Combine(carpeta, programa & ".txt"), String.Join(" ", args) & Environment.NewLine)
+        ' Two starts at once (a file and its folder) write one after the other.
+        For intento = 1 To 100
+            Try
+                IO.File.AppendAllText(IO.Path.Combine(carpeta, programa & ".txt"), String.Join(" ", args) & Environment.NewLine)
+                Exit For
+            Catch ex As IO.IOException
+                Threading.Thread.Sleep(20)
+            End Try
+        Next
     End Sub
 End Module
