@@ -37,9 +37,6 @@ Partial Public Class fCONTRATOSInterno
             Public_form_fBusquedasContratosInternos.TabControl1.SelectedIndex = 2
             Public_form_fBusquedasContratosInternos.rellenar_flexgrid_Busquedas_2(SQL, vWhere_, "", "", "", "")
             Public_form_fBusquedasContratosInternos.Show()
-            Public_form_fBusquedasContratosInternos.TabControl1.TabPages.Insert(2, Public_form_fBusquedasContratos.TabPage3)
-            Public_form_fBusquedasContratosInternos.TabControl1.TabPages.Remove(Public_form_fBusquedasContratos.TabPage1)
-            Public_form_fBusquedasContratosInternos.TabControl1.TabPages.Remove(Public_form_fBusquedasContratos.TabPage2)
 
 
         Catch ex As ArgumentException
