@@ -1,7 +1,7 @@
 Partial Public Class C_LIQUIDACIONES
     Inherits System.Windows.Forms.Form
 
-    Private Sub GENERAR_CARTAS_RECLAMACION_SIN_FACTURA_PROPIETARIOS_LARIOJA()
+    Private Sub GENERAR_CARTAS_RECLAMACION_SIN_FACTURA_PROPIETARIOS_LARIOJA() Handles CrearFacturasPropiedad2.Click
 
         If GRIDPROPIEDAD.Rows.Count > 0 Then
             Dim cmd As New SqlClient.SqlCommand
