@@ -417,17 +417,18 @@ Partial Public Class C_Avisos_Facturas
             gridAvisos.Columns("Booleano1").HeaderText = "Facturada"
             gridAvisos.Columns("Booleano1").Width = 75
 
-            gridAvisos.Columns("Booleano2").HeaderText = "Pagado TPV"
-            gridAvisos.Columns("Booleano2").Width = 90
+            ' Spelt as the query above spells it: Mono looks grid columns up case-sensitively.
+            gridAvisos.Columns("booleano2").HeaderText = "Pagado TPV"
+            gridAvisos.Columns("booleano2").Width = 90
 
             ' The card-payment column is shown only when the prefix is "LO". Everywhere else the
             ' value is still loaded but hidden.
             Select Case G_ProvinciaColegio_Prefijo
 
                 Case "LO"
-                    gridAvisos.Columns("Booleano2").Visible = True
+                    gridAvisos.Columns("booleano2").Visible = True
                 Case Else
-                    gridAvisos.Columns("Booleano2").Visible = False
+                    gridAvisos.Columns("booleano2").Visible = False
             End Select
 
 
