@@ -222,8 +222,8 @@ Partial Public Class fCONTRATOSInterno
             GridColegiados.Columns("ccfecharenuncia0").Width = 80
             GridColegiados.Columns("conmusat").HeaderText = "SRC"
             GridColegiados.Columns("conmusat").Width = 30
-            GridColegiados.Columns("MUSAATPLUS").HeaderText = "MUTUA"
-            GridColegiados.Columns("MUSAATPLUS").Width = 70
+            GridColegiados.Columns("musaatplus").HeaderText = "MUTUA"
+            GridColegiados.Columns("musaatplus").Width = 70
             GridColegiados.Columns("ctipopoliza").HeaderText = "POLIZA"
             GridColegiados.Columns("ctipopoliza").Width = 70
             GridColegiados.Columns("ImporteCobertura").Visible = False
@@ -234,12 +234,12 @@ Partial Public Class fCONTRATOSInterno
             GridColegiados.Columns("SITUACION").Width = 50
             GridColegiados.Columns("SITUACION").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
-            GridColegiados.Columns("CSITUACION").HeaderText = "SITUACION"
-            GridColegiados.Columns("CSITUACION").Width = 70
-            GridColegiados.Columns("CSITUACION").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
+            GridColegiados.Columns("cSITUACION").HeaderText = "SITUACION"
+            GridColegiados.Columns("cSITUACION").Width = 70
+            GridColegiados.Columns("cSITUACION").DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
-            GridColegiados.Columns("BONOVISADO").HeaderText = "BONO.V."
-            GridColegiados.Columns("BONOVISADO").Width = 60
+            GridColegiados.Columns("BonoVisado").HeaderText = "BONO.V."
+            GridColegiados.Columns("BonoVisado").Width = 60
 
             GridColegiados.Columns("cc_clave").Visible = False
 
@@ -252,7 +252,7 @@ Partial Public Class fCONTRATOSInterno
             Select Case UCase(G_ProvinciaColegio)
 
                 Case Is = "CACERES", "TENERIFE"
-                    GridColegiados.Columns("BONOVISADO").Visible = False
+                    GridColegiados.Columns("BonoVisado").Visible = False
 
             End Select
 
