@@ -17,9 +17,10 @@ Partial Public Class C_Avisos_Facturas
 
     Public FormContrato As fCONTRATOS
     ''' <summary>
-    ''' Without an As clause this is an Object that stays Nothing until it is assigned.
+    ''' Without an As clause this is an Object. It stays 0 (no contract) when the window is opened
+    ''' from Listados > Avisos de Gastos, which no contract assigns.
     ''' </summary>
-    Public L_ncontrato
+    Public L_ncontrato = 0
 
     Public L_RutaCarpeta As String
 
