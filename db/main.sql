@@ -228,8 +228,9 @@ CREATE TABLE almacen (
 )
 GO
 
+-- A contract stored in a container: avclave is the container's clave (almacen), shared by its contracts.
 CREATE TABLE almacen_visados (
-    avclave int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    avclave int NULL,
     avncontrato int NULL
 )
 GO
