@@ -5918,7 +5918,7 @@ GO
 INSERT INTO propietarios (codpropietario, nombre, cif, direccion, cp, municipio, provincia, telefono, email) VALUES (1, 'PROMOTORA DE PRUEBA SA', 'A00000001', 'CALLE OBRA 5', '28001', 'MADRID', 'MADRID', '910000002', 'promotora@localhost')
 GO
 
-INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechacontrato, fechavisado, clasetrabajo, norma, tipo, cnewdireccion, emplazamiento, municipio, provincia, codpos, presupuesto, superficie, volumen, pemseguridad, anulado, cestadodigital, cestadoexportacion, intercolegial, delegacion, observaciones) VALUES (1, '2026/0001', '2026/0001', '2026-02-02', '2026-02-10', 'DIRECCION DE OBRA', 'N1', 'VISADO', 'CALLE OBRA 5', 'CALLE OBRA 5', 'MADRID', 'MADRID', '28001', 250000, 300, 900, 5000, 0, 0, 0, 0, '1', '')
+INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechacontrato, fechavisado, clasetrabajo, norma, tipo, cnewdireccion, emplazamiento, municipio, provincia, codpos, presupuesto, superficie, volumen, pemseguridad, anulado, cestadodigital, cestadoexportacion, intercolegial, delegacion, observaciones) VALUES (1, 'C-2026/00001', '2026/0001', '2026-02-02', '2026-02-10', 'DIRECCION DE OBRA', 'N1', 'VISADO', 'CALLE OBRA 5', 'CALLE OBRA 5', 'MADRID', 'MADRID', '28001', 250000, 300, 900, 5000, 0, 0, 0, 0, '1', '')
 GO
 INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage, cantidad, total, primerplazo, irpf, iva, src, coberturamusaat) VALUES (1, 1, 100, 3000, 3630, 0, 15, 21, 0, 0)
 GO
@@ -5929,7 +5929,7 @@ GO
 INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional, destinoprincipal, clasepromotor, nedificios, nviviendas, supertotal, superdestvivienda, superdestgaraje, superdestotrosusos, edifsobresuperficie, edifbajosuperficie) VALUES (1, 1, 1, 1, 'A', 1, 4, 300, 250, 50, 0, 250, 50)
 GO
 -- A 2025 work of PRUEBA DOS, approved (visar) with an intervention type of the MUSAAT cessation report (11-17).
-INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechacontrato, fechavisado, visar, clasetrabajo, norma, tipo, emplazamiento, municipio, provincia, codpos, presupuesto, superficie, volumen, pemseguridad, anulado, cestadodigital, cestadoexportacion, intercolegial, delegacion, observaciones) VALUES (2, '2025/0901', '2025/0901', '2025-06-02', '2025-06-10', 1, 'DIRECCION DE OBRA', 'N1', 'VISADO', 'AVENIDA CENTRAL 20', 'ALCALA DE HENARES', 'MADRID', '28801', 120000, 150, 450, 2000, 0, 0, 0, 0, '1', '')
+INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechacontrato, fechavisado, visar, clasetrabajo, norma, tipo, emplazamiento, municipio, provincia, codpos, presupuesto, superficie, volumen, pemseguridad, anulado, cestadodigital, cestadoexportacion, intercolegial, delegacion, observaciones) VALUES (2, 'C-2025/00901', '2025/0901', '2025-06-02', '2025-06-10', 1, 'DIRECCION DE OBRA', 'N1', 'VISADO', 'AVENIDA CENTRAL 20', 'ALCALA DE HENARES', 'MADRID', '28801', 120000, 150, 450, 2000, 0, 0, 0, 0, '1', '')
 GO
 INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage, cantidad, total, primerplazo, irpf, iva, src, coberturamusaat) VALUES (2, 2, 100, 1500, 1815, 0, 15, 21, 0, 0)
 GO
@@ -5978,7 +5978,8 @@ INSERT INTO aux_busqueda_colegiados (nombrecamporeal, nombrecamporetocado, tipoc
 GO
 
 -- Invoice lines of 2026: each names its real table, created above
-INSERT INTO _adm_facturaciontablas (tablafacturasreal, tablafacturasmostrar, linea, empresa, ejercicio, abono, rectificada, plantilla, numfactcompleto, factura) VALUES ('FACTVARIOSCUOTA2026', 'Facturas Varias 2026', 'FACTVARIOSCUOTA2026', 'COAAT', 2026, 0, 0, 'Factura_COAATIE_v1.png', 'FV26/', 'Facturas Varias')
+-- Facturas Varias is line 'F' + year: the line of expense invoices made from notices and settlements (LineaF).
+INSERT INTO _adm_facturaciontablas (tablafacturasreal, tablafacturasmostrar, linea, empresa, ejercicio, abono, rectificada, plantilla, numfactcompleto, factura) VALUES ('FACTVARIOSCUOTA2026', 'Facturas Varias 2026', 'F2026', 'COAAT', 2026, 0, 0, 'Factura_COAATIE_v1.png', 'FV26/', 'Facturas Varias')
 GO
 INSERT INTO _adm_facturaciontablas (tablafacturasreal, tablafacturasmostrar, linea, empresa, ejercicio, abono, rectificada, plantilla, numfactcompleto, factura) VALUES ('FACTVARIOSCUOTAABONOS2026', 'Abonos Facturas Varias 2026', 'FACTVARIOSCUOTAABONOS2026', 'COAAT', 2026, 1, 1, 'Factura_COAATIE_v1.png', 'AFV26/', 'Abonos Facturas Varias')
 GO
@@ -5994,7 +5995,7 @@ INSERT INTO _adm_facturaciontablas (tablafacturasreal, tablafacturasmostrar, lin
 GO
 INSERT INTO _adm_facturaciontablas (tablafacturasreal, tablafacturasmostrar, linea, empresa, ejercicio, abono, rectificada, plantilla, numfactcompleto, factura) VALUES ('RECIBOS_COLEGIO2026', 'Recibos Colegio 2026', 'RECIBOS_COLEGIO2026', 'COAAT', 2026, 0, 0, 'Factura_COAATIE_v1.png', 'RC26/', 'Recibos Colegio')
 GO
-INSERT INTO _adm_facturaciontablas (tablafacturasreal, tablafacturasmostrar, linea, empresa, ejercicio, abono, rectificada, plantilla, numfactcompleto, factura) VALUES ('FACTLIQUIDACION2026', 'Liquidaciones 2026', 'F2026', 'COAAT', 2026, 0, 0, 'Factura_Liquidacion.png', 'L26/', 'Liquidaciones')
+INSERT INTO _adm_facturaciontablas (tablafacturasreal, tablafacturasmostrar, linea, empresa, ejercicio, abono, rectificada, plantilla, numfactcompleto, factura) VALUES ('FACTLIQUIDACION2026', 'Liquidaciones 2026', 'FACTLIQUIDACION2026', 'COAAT', 2026, 0, 0, 'Factura_Liquidacion.png', 'L26/', 'Liquidaciones')
 GO
 INSERT INTO _adm_facturaciontablas (tablafacturasreal, tablafacturasmostrar, linea, empresa, ejercicio, abono, rectificada, plantilla, numfactcompleto, factura) VALUES ('FACTVISADOSPROPIETARIOS2026', 'Facturas Propietarios 2026', 'FACTVISADOSPROPIETARIOS2026', 'COAAT', 2026, 0, 0, 'Factura_Propietarios.png', 'P26/', 'Facturas Propietarios')
 GO

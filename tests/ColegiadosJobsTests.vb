@@ -73,7 +73,7 @@ Public Class ColegiadosJobsTests
         p.Ui(Sub() f.CertificadoDeExpedientesToolStripMenuItem.PerformClick())
         Dim hoja = Filas(p.Nuevo(carpeta, "*.xlsx", antes))
         Assert.Contains(hoja, Function(r) r.Length > 0 AndAlso r(0).Contains("1001 - PRUEBA UNO, ANA"))
-        Dim obra = hoja.Single(Function(r) r.Length > 4 AndAlso r(3) = "2026/0001")
+        Dim obra = hoja.Single(Function(r) r.Length > 4 AndAlso r(3) = "C-2026/00001")
         Assert.Equal("2026/0001", obra(5))
         Assert.Contains("PROMOTORA DE PRUEBA SA", obra(9))
 
@@ -96,7 +96,7 @@ Public Class ColegiadosJobsTests
         Dim pagina = Text.Encoding.GetEncoding(1252).GetString(lector.GetPageContent(1))
         lector.Close()
         Assert.Contains("CERTIFICADO DE OBRAS", pagina)
-        Assert.Contains("2026/0001", pagina)
+        Assert.Contains("C-2026/00001", pagina)
         p.Ui(Sub() f.Close())
     End Sub
 
@@ -110,7 +110,7 @@ Public Class ColegiadosJobsTests
         Assert.Equal({"ID", "Num_Aseg", "Dni_Aseg", "Gestor", "Visado"}, hoja(0).Take(5).ToArray())
         Assert.Equal(2, hoja.Count)
         Assert.Equal("00000002W", hoja(1)(2))
-        Assert.Equal("2025/0901", hoja(1)(4))
+        Assert.Equal("C-2025/00901", hoja(1)(4))
         Assert.Equal("12", hoja(1)(6))
         p.Ui(Sub() f.Close())
     End Sub

@@ -107,7 +107,7 @@ Public Class Contratos2Tests
 
     <Fact>
     Public Sub J38_Anotar_una_incidencia_al_contrato_e_imprimirla()
-        ConContrato("2026/0001", Sub(f)
+        ConContrato("C-2026/00001", Sub(f)
             Dim antes = p.Ficheros(Word, "*.docx")
             ' A double-click on an incidence of the list notes it for the contract.
             EnModal(Of Global.syveZo.fincidencias)(Sub() f.IncidenciasToolStripMenuItem.PerformClick(),
@@ -122,14 +122,14 @@ Public Class Contratos2Tests
             Assert.Equal("PENDIENTE", CStr(r0("ciestado")))
             Assert.Equal("Administrador", CStr(r0("ciresponsable")))
             Dim texto = TextoDocx(p.Nuevo(Word, "*.docx", antes))
-            Assert.Contains("Su expediente 2026/0001", texto)
+            Assert.Contains("Su expediente C-2026/00001", texto)
             Assert.Contains("FALTA LA HOJA DE ENCARGO", texto)
         End Sub)
     End Sub
 
     <Fact>
     Public Sub J39_Certificado_final_de_obra_guarda_fechas_y_movimiento()
-        ConContrato("2026/0001", Sub(f)
+        ConContrato("C-2026/00001", Sub(f)
             Dim texto As String = Nothing
             EnModal(Of Global.syveZo.C_CFO)(Sub() f.CmdFinObra.PerformClick(),
                 Sub(m)
@@ -152,7 +152,7 @@ Public Class Contratos2Tests
 
     <Fact>
     Public Sub J40_Hoja_de_estadistica_guarda_en_estadistica_y_en_el_contrato()
-        ConContrato("2026/0001", Sub(f)
+        ConContrato("C-2026/00001", Sub(f)
             Dim texto As String = Nothing
             EnModal(Of Global.syveZo.festadistica)(Sub() f.cmdEstadistica.PerformClick(),
                 Sub(m)
@@ -178,7 +178,7 @@ Public Class Contratos2Tests
 
     <Fact>
     Public Sub J41_Aviso_de_gastos_del_contrato_se_guarda_y_se_imprime()
-        ConContrato("2026/0001", Sub(f)
+        ConContrato("C-2026/00001", Sub(f)
             Dim carpeta = Global.syveZo.variables.G_PathReportsNET_temporales
             Dim antes = p.Ficheros(carpeta, "*.pdf")
             Dim texto As String = Nothing
@@ -208,7 +208,7 @@ Public Class Contratos2Tests
 
     <Fact>
     Public Sub J42_Liquidacion_del_contrato_guarda_un_aviso_de_honorarios()
-        ConContrato("2026/0001", Sub(f)
+        ConContrato("C-2026/00001", Sub(f)
             Dim texto As String = Nothing
             p.Ui(Sub() f.C_GestionCobro.Checked = True)
             EnModal(Of Global.syveZo.C_LIQUIDACIONES)(Sub() f.cmdLiquidaciones.PerformClick(),
@@ -230,7 +230,7 @@ Public Class Contratos2Tests
 
     <Fact>
     Public Sub J43_Carta_de_reclamacion_a_la_propiedad_en_PDF()
-        ConContrato("2026/0001", Sub(f)
+        ConContrato("C-2026/00001", Sub(f)
             Dim carpeta = Global.syveZo.variables.G_PathReportsNET_temporales
             Dim antes = p.Ficheros(carpeta, "*.pdf")
             Dim filas As Integer = -1
@@ -252,7 +252,7 @@ Public Class Contratos2Tests
 
     <Fact>
     Public Sub J44_Asignar_una_tarifa_al_contrato_desde_las_normas()
-        ConContrato("2026/0001", Sub(f)
+        ConContrato("C-2026/00001", Sub(f)
             Dim tarifa As String = Nothing
             EnModal(Of Global.syveZo.C_Normas)(Sub() f.cmdTarifa.PerformClick(),
                 Sub(m)
@@ -267,7 +267,7 @@ Public Class Contratos2Tests
 
     <Fact>
     Public Sub J45_Historico_de_movimientos_muestra_y_anota_movimientos()
-        ConContrato("2026/0001", Sub(f)
+        ConContrato("C-2026/00001", Sub(f)
             Dim filas As Integer = -1
             EnModal(Of Global.syveZo.C_Movimientos)(Sub() f.cmdObservaciones.PerformClick(),
                 Sub(m)
@@ -285,7 +285,7 @@ Public Class Contratos2Tests
 
     <Fact>
     Public Sub J46_Almacen_crea_un_contenedor_y_guarda_su_ubicacion()
-        ConContrato("2026/0001", Sub(f)
+        ConContrato("C-2026/00001", Sub(f)
             Dim texto As String = Nothing
             Dim numero As String = Nothing
             EnModal(Of Global.syveZo.Almacen)(Sub() f.AlmacenToolStripMenuItem.PerformClick(),
@@ -312,14 +312,14 @@ Public Class Contratos2Tests
         Dim antes = p.Ficheros(carpeta, "*.xls*")
         p.Ui(Sub()
                  b.cbo_busqueda0.Text = "Expediente"
-                 b.txt_busqueda0.Text = "2026/0001"
+                 b.txt_busqueda0.Text = "C-2026/00001"
                  Programa.Clic(b.cmd_buscar)
                  b.VolcarAExcelLaBúsquedaToolStripMenuItem.PerformClick()
              End Sub)
         Dim ruta = p.Nuevo(carpeta, "*.xls*", antes)
         Dim hoja = New ClosedXML.Excel.XLWorkbook(New IO.MemoryStream(Programa.Leer(ruta))).Worksheets.First()
         Assert.Equal("LISTADO DE EXPEDIENTES", hoja.Cell(1, 1).GetString())
-        Assert.Contains("2026/0001", hoja.RangeUsed().Cells().Select(Function(c) c.GetString()))
+        Assert.Contains("C-2026/00001", hoja.RangeUsed().Cells().Select(Function(c) c.GetString()))
     End Sub
 
     ' Search > Libros: the lists of order and incident books given between two dates.
@@ -343,7 +343,7 @@ Public Class Contratos2Tests
 
     <Fact>
     Public Sub J49_Eliminar_bloqueos_de_contratos_y_de_visados()
-        ConContrato("2026/0001", Sub(f)
+        ConContrato("C-2026/00001", Sub(f)
             ' An open contract is locked.
             Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contratos_bloqueo WHERE ncontratobloqueado=1")))
             Dim b = Busqueda()

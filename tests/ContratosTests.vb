@@ -187,10 +187,10 @@ Public Class ContratosTests
         Extranet("INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage) VALUES (525, 1, 100)")
         p.Valor("UPDATE variables SET vvalorf='2026-12-01 08:00:00' WHERE vnombre='FechaUltimaMigraciongalvaTorCloud'")
         Dim avisos = p.Modales.Count
-        Dim f = Abrir("2026/0001")
+        Dim f = Abrir("C-2026/00001")
         Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.Contains("no funciona") OrElse m.Contains("rechazado"))
         p.Ui(Sub()
-                 Assert.Equal("2026/0001", f.CodExpediente.Text)
+                 Assert.Equal("C-2026/00001", f.CodExpediente.Text)
                  Assert.Equal("DIRECCION DE OBRA", f.ClaseTrabajo.Text)
                  f.Close()
              End Sub)

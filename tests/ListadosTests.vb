@@ -234,7 +234,7 @@ Public Class ListadosTests
         Dim disco = IO.Directory.GetFiles(Global.syveZo.variables.G_HistoricosDiscos.Replace("\", "/") & "Consejo", "Disco_Consejo_20260201_20260301*.txt").Single()
         Dim lineas = IO.File.ReadAllLines(disco)
         Assert.Equal(1, lineas.Length)
-        Assert.StartsWith("   2026/0001" & "10/02/2026", lineas(0))
+        Assert.StartsWith("C-2026/00001" & "10/02/2026", lineas(0))
         p.Ui(Sub() f.Close())
     End Sub
     ' Historico > disks (Fomento, MUSAAT, Catalana) open a Historicos window for the month chosen.
