@@ -85,6 +85,7 @@ Public Class FacturacionTests
 
     <Fact>
     Public Sub J51_Nueva_factura_a_un_cliente_elegido_en_la_busqueda()
+        Dim desde = CLng(p.Valor("SELECT ISNULL(MAX(id), 0) FROM logs"))
         Dim numero = CLng(p.Valor("SELECT MAX(numfact) FROM FACTVARIOSCUOTA2026")) + 1
         Dim mensaje As String = Nothing
         Dim pdfs = p.Ficheros(Global.syveZo.variables.G_PathReportsNET_temporales, "*.pdf")
@@ -110,6 +111,8 @@ Public Class FacturacionTests
                                Programa.DobleClic(c.datagrid_busqueda, 0)
                            End Sub)
         Assert.True(mensaje = "Factura guardada correctamente", mensaje & " | " & String.Join(" | ", avisos))
+        ' The lines' grid is formatted on opening (no Incidencia-364).
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM logs WHERE id>@p0 AND incidencia='Incidencia-364'", desde)))
         Dim fila = p.Tabla("SELECT fvccliente, codcolegiado, concepto, importe, iva FROM FACTVARIOSCUOTA2026 WHERE numfact=@p0", numero).Rows.Cast(Of DataRow)().Single()
         Assert.Equal(1L, CLng(fila("fvccliente")))
         Assert.Equal("Certificado colegial", CStr(fila("concepto")))
