@@ -178,10 +178,12 @@ Public Class Contratos2Tests
 
     <Fact>
     Public Sub J41_Aviso_de_gastos_del_contrato_se_guarda_y_se_imprime()
+        Dim desde = CLng(p.Valor("SELECT ISNULL(MAX(id), 0) FROM logs"))
         ConContrato("C-2026/00001", Sub(f)
             Dim carpeta = Global.syveZo.variables.G_PathReportsNET_temporales
             Dim antes = p.Ficheros(carpeta, "*.pdf")
             Dim texto As String = Nothing
+            Dim factura As String() = Nothing
             EnModal(Of Global.syveZo.C_Avisos_Facturas)(Sub() f.cmdCalcular.PerformClick(),
                 Sub(m)
                     m.cmdNuevoAvisoFactura.PerformClick()
@@ -193,7 +195,13 @@ Public Class Contratos2Tests
                     texto = m.lblMensajes.Text
                     m.gridAvisos.Rows(0).Cells(0).Selected = True
                     m.cmdImprimirAviso.PerformClick()
+                    ' Facturar Aviso: the expense invoice opens on its line and with the contract's code.
+                    m.cmdNuevaFacturaGastos.PerformClick()
+                    Dim n = Application.OpenForms.OfType(Of Global.syveZo.econ_NuevaFactura_v2)().Last()
+                    factura = {n.cboLineaFacturacion.Text, n.TnumContrato1.Text & "/" & n.TnumContrato2.Text}
+                    n.Close()
                 End Sub)
+            Assert.Equal({"Facturas Varias 2026", "2026/00001"}, factura)
             Dim fila = p.Tabla("SELECT numfact, codcolegiado, importe, iva FROM AVISOS2015 WHERE numcontrato=1 AND concepto='Certificado colegial'").Rows.Cast(Of DataRow)().Last()
             Assert.Equal("Aviso " & CStr(fila("numfact")) & " guardado", texto)
             Assert.Equal(1, CInt(fila("codcolegiado")))
@@ -204,10 +212,14 @@ Public Class Contratos2Tests
             lector.Close()
             Assert.Contains("Certificado colegial", pagina)
         End Sub)
+        ' Listados > Reclamaciones > Avisos de Gastos: the same window with no contract.
+        EnModal(Of Global.syveZo.C_Avisos_Facturas)(Sub() DirectCast(p.Principal, Global.syveZo.fPrincipal).AvisosDeGastosToolStripMenuItem.PerformClick(), Sub(m) Assert.Equal(0, m.gridAvisos.Rows.Count))
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM logs WHERE id>@p0 AND incidencia IN ('Incidencia-322', 'Incidencia-126-1')", desde)))
     End Sub
 
     <Fact>
     Public Sub J42_Liquidacion_del_contrato_guarda_un_aviso_de_honorarios()
+        Dim desde = CLng(p.Valor("SELECT ISNULL(MAX(id), 0) FROM logs"))
         ConContrato("C-2026/00001", Sub(f)
             Dim texto As String = Nothing
             p.Ui(Sub() f.C_GestionCobro.Checked = True)
@@ -220,7 +232,10 @@ Public Class Contratos2Tests
                     m.cmdAceptarConcepto.PerformClick()
                     m.cmdGuardarFactura.PerformClick()
                     texto = m.lblMensajes.Text
+                    ' Pressed again: a new blank notice, its lines' grid formatted (no Incidencia-322, "--xx35--").
+                    m.cmdNuevoAvisoFactura.PerformClick()
                 End Sub)
+            Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM logs WHERE id>@p0 AND incidencia='Incidencia-322'", desde)))
             Dim fila = p.Tabla("SELECT numfact, codcolegiado, importe FROM AVISOS2015 WHERE numcontrato=1 AND concepto='Curso de formación'").Rows.Cast(Of DataRow)().Single()
             Assert.Equal("Aviso " & CStr(fila("numfact")) & " guardado", texto)
             Assert.Equal(1, CInt(fila("codcolegiado")))
@@ -234,15 +249,26 @@ Public Class Contratos2Tests
             Dim carpeta = Global.syveZo.variables.G_PathReportsNET_temporales
             Dim antes = p.Ficheros(carpeta, "*.pdf")
             Dim filas As Integer = -1
+            ' A settlement of the contract's fees, billed to its owner.
+            p.Valor("INSERT INTO FACTLIQUIDACION2026 (flnumfact, flcodcolegiado, flpropietario, flnumcontrato, flfecha, flconcepto, flhonorarios, flconceptoshonorarios1, flcantidadhonorarios1, fliva, flporcentajeirpf, fltransferenciaelectronica) VALUES (1, 1, 1, 1, @p0, 'LIQUIDACION', 1000, 'HONORARIOS DIRECCION DE OBRA', 1000, 21, 15, 0)", Date.Today)
             p.Ui(Sub() f.C_GestionCobro.Checked = True)
-            EnModal(Of Global.syveZo.C_LIQUIDACIONES)(Sub() f.cmdLiquidaciones.PerformClick(), Sub(m) m.cmdReclamaciones.PerformClick(),
+            ' Crear facturas propiedad, then the owners' panel's Crear Facturas: the owner's claim letters.
+            EnModal(Of Global.syveZo.C_LIQUIDACIONES)(Sub() f.cmdLiquidaciones.PerformClick(),
+                Sub(m)
+                    m.GridLiquidacion.CurrentCell = m.GridLiquidacion.Rows(0).Cells("NumIntger1")
+                    m.cmdCrearFacturasPropiedad.PerformClick()
+                    m.CrearFacturasPropiedad2.PerformClick()
+                    m.Button5.PerformClick()
+                    m.cmdReclamaciones.PerformClick()
+                End Sub,
                 Sub() EnModalInterior(Of Global.syveZo.C_Reclamacion_Cartas)(
                     Sub(c)
                         filas = c.midatagrid.Rows.Count
                         c.midatagrid.CurrentCell = c.midatagrid.Rows(0).Cells(1)
                         c.CmdImprimir.PerformClick()
                     End Sub))
-            Assert.Equal(1, filas)
+            Assert.Equal({1060D, 1060D, 1060D, 1060D, 1060D}, p.Tabla("SELECT acimporte FROM avisoscartas WHERE acfacturaorigentabla='FACTLIQUIDACION2026' AND acfacturaorigen=1 AND accodpropietario=1 ORDER BY acmodelo").Rows.Cast(Of DataRow)().Select(Function(r) CDec(r(0))).ToArray())
+            Assert.Equal(6, filas)
             Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(carpeta, "*.pdf", antes)))
             Dim pagina = Text.Encoding.GetEncoding(1252).GetString(lector.GetPageContent(1))
             lector.Close()
@@ -287,7 +313,7 @@ Public Class Contratos2Tests
     Public Sub J46_Almacen_crea_un_contenedor_y_guarda_su_ubicacion()
         ConContrato("C-2026/00001", Sub(f)
             Dim texto As String = Nothing
-            Dim numero As String = Nothing
+            Dim numero As String = Nothing, contenido As String = Nothing, encontrados As Integer
             EnModal(Of Global.syveZo.Almacen)(Sub() f.AlmacenToolStripMenuItem.PerformClick(),
                 Sub(m)
                     Programa.Clic(m.CmdNuevo)
@@ -296,9 +322,21 @@ Public Class Contratos2Tests
                     m.TxtCelda.Text = "C7"
                     m.CmdGuardar.PerformClick()
                     texto = m.LblResultado2.Text
+                    ' The contracts since 2025 found, ticked and stored in the container with ">>".
+                    m.DTPdesde.Value = #1/1/2025#
+                    Programa.Clic(m.CmdBuscar)
+                    For Each expediente As DataGridViewRow In m.DGExpedientes.Rows
+                        expediente.Cells("almacenar").Value = True
+                    Next
+                    Programa.Clic(m.LblAgregar)
+                    encontrados = m.DGExpedientes.Rows.Count
+                    contenido = m.LblResultado2.Text & " " & m.DGContenedor.Rows.Count
                 End Sub)
             Assert.Equal(CStr(Year(Global.syveZo.variables.G_FechaServidor_S)), numero.Substring(0, 4))
             Assert.Equal("El contenedor: " & numero & " se ha guardado correctamente", texto)
+            Assert.True(encontrados >= 2, encontrados & " expedientes")
+            Assert.Equal("Expediente(s): " & encontrados & " " & encontrados, contenido)
+            Assert.Equal(CLng(encontrados), CLng(p.Valor("SELECT COUNT(*) FROM almacen_visados, almacen WHERE avclave=clave AND num_contenedor=@p0", numero)))
             Dim fila = p.Tabla("SELECT ub_pasillo, ub_celda FROM almacen WHERE num_contenedor=@p0", numero).Rows(0)
             Assert.Equal("P3", CStr(fila("ub_pasillo")))
             Assert.Equal("C7", CStr(fila("ub_celda")))
@@ -360,6 +398,7 @@ Public Class Contratos2Tests
     ' contract (college database) and ESTADÍSTICA shows its statistics sheet.
     <Fact>
     Public Sub J50_Buscar_y_abrir_un_contrato_interno_con_su_estadistica()
+        Dim desde = CLng(p.Valor("SELECT ISNULL(MAX(id), 0) FROM logs"))
         ' The start screen as an agency's start lays it out (the button is shown only then).
         Dim b = p.Ui(Function()
                          Dim modo = Global.syveZo.variables.G_MODO_TRABAJO
@@ -386,10 +425,26 @@ Public Class Contratos2Tests
             p.Ui(Sub() Assert.Equal("I-2026/0001", f.CodExpediente.Text))
             EnModal(Of Global.syveZo.festadisticaCinternos)(Sub() f.cmdEstadistica.PerformClick(), Sub(m) superficie = CDbl(m.TColegiado49.Text))
             Assert.Equal(200.0, superficie)
+            ' Otros > RENUNCIA DE CONTRATOS: the selected member's renunciation, as the renuncias button
+            ' shows it for the college database (read only).
+            Dim renuncia As String = Nothing
+            EnModal(Of Global.syveZo.fRenuncias)(Sub()
+                                                     f.GridColegiados.CurrentCell = f.GridColegiados.Rows(0).Cells("CColegiadoOficial")
+                                                     f.DemoNuevaRenunciaDeContratoToolStripMenuItem.PerformClick()
+                                                 End Sub, Sub(m) renuncia = m.lblseguro.Text)
+            Assert.StartsWith("Colegiado(2001) - PRUEBA INTERNO, JUAN:", renuncia)
+            ' "..." (site) with the contracts' search closed: the internal search keeps its one page.
+            p.Ui(Sub()
+                     Global.syveZo.variables.Public_form_fBusquedasContratos?.Close()
+                     f.cmdEmplazamiento.PerformClick()
+                     Assert.Equal({"Buscar Expediente"}, b.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(t) t.Text).ToArray())
+                 End Sub)
             Using c As New SqlClient.SqlConnection(Global.syveZo.variables.cnColegio.ConnectionString)
                 c.Open()
                 Assert.Equal(1, CInt(New SqlClient.SqlCommand("SELECT COUNT(*) FROM contratos_bloqueo WHERE ncontratobloqueado=1", c).ExecuteScalar()))
             End Using
+            ' The members' grid (Incidencia-235) and the site search (Incidencia-265-2) load without errors.
+            Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM logs WHERE id>@p0 AND incidencia IN ('Incidencia-235', 'Incidencia-265-2')", desde)))
         Finally
             p.Ui(Sub() f.Close())
         End Try
