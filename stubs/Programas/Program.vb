@@ -11,7 +11,9 @@ Module Program
         ' Two starts at once (a file and its folder) write one after the other.
         For intento = 1 To 100
             Try
-                IO.File.AppendAllText(IO.Path.Combine(carpeta, programa & ".txt"), String.Join(" ", args) & Environment.NewLine)
+                Using fichero As New IO.StreamWriter(New IO.FileStream(IO.Path.Combine(carpeta, programa & ".txt"), IO.FileMode.Append, IO.FileAccess.Write, IO.FileShare.None))
+                    fichero.WriteLine(String.Join(" ", args))
+                End Using
                 Exit For
             Catch ex As IO.IOException
                 Threading.Thread.Sleep(20)
