@@ -8,6 +8,7 @@ errors=$(grep -E ": error" /tmp/syveZo-build.log | sed 's/ \[.*//' | sort -u | w
 [ "$errors" -eq 0 ] || { grep -E ": error" /tmp/syveZo-build.log | sort -u | head -50; exit 1; }
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q > /tmp/syveZo-stub.log 2>&1 || { cat /tmp/syveZo-stub.log; exit 1; }
 dotnet build stubs/Smtp/Smtp.vbproj -nologo -v q > /tmp/syveZo-smtp.log 2>&1 || { cat /tmp/syveZo-smtp.log; exit 1; }
+dotnet build stubs/Web/Web.vbproj -nologo -v q > /tmp/syveZo-web.log 2>&1 || { cat /tmp/syveZo-web.log; exit 1; }
 dotnet build tests/syveZo.Tests.vbproj -nologo -v q > /tmp/syveZo-tests.log 2>&1 || { cat /tmp/syveZo-tests.log; exit 1; }
 export MONO_IOMAP=all
 passed=0; failed=0
@@ -21,11 +22,15 @@ run_class() {
   dotnet stubs/Smtp/bin/Debug/net10.0/Smtp.dll --port 2525 --out "$data/mail" > "$data/smtp.log" 2>&1 &
   smtp=$!
   export SYVEZO_MAIL_OUT="$data/mail"
-  for i in $(seq 1 100); do grep -q listening "$data/server.log" && grep -q listening "$data/smtp.log" && break; sleep 0.2; done
+  # The web services stand-in (SMS gateways, Ventanilla Única) at SMS_URL and VU_URL; tests read $SYVEZO_WEB_OUT.
+  dotnet stubs/Web/bin/Debug/net10.0/Web.dll --port 8088 --out "$data/web" > "$data/web.log" 2>&1 &
+  web=$!
+  export SYVEZO_WEB_OUT="$data/web"
+  for i in $(seq 1 100); do grep -q listening "$data/server.log" && grep -q listening "$data/smtp.log" && grep -q listening "$data/web.log" && break; sleep 0.2; done
   # The console runs from the tests' output folder (the build copies it there): the program joins its
   # folders (reports\, datos\) to Application.StartupPath, the folder of the running .exe.
   (cd tests/bin/Debug/net48 && timeout -k 10 300 xvfb-run -a mono xunit.console.exe syveZo.Tests.dll -noshadow -parallel none -class "$1") > "$data/tests.log" 2>&1
-  kill $server $smtp 2>/dev/null; wait $server $smtp 2>/dev/null
+  kill $server $smtp $web 2>/dev/null; wait $server $smtp $web 2>/dev/null
   log="$data/tests.log"
   line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$log" | tail -1)
 }
