@@ -6332,7 +6332,7 @@ GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('Honorarios_CuentaContable', '70520000')
 GO
 
--- Working mode, SEPA, timeouts, outside services (no SMS provider: the SMS screen says so)
+-- Working mode, SEPA, timeouts, outside services (SMS_URL and VU_URL: the web services stand-in, stubs/Web)
 INSERT INTO Variables (vnombre, vvalors) VALUES ('MODO_TRABAJO', 'COAAT')
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('SEPA_CORE', 'CORE')
@@ -6341,15 +6341,19 @@ INSERT INTO Variables (vnombre, vvalori) VALUES ('TimeOut', 300)
 GO
 INSERT INTO Variables (vnombre, vvalori) VALUES ('PUNTOCONTROL_B', 0)
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_PROVEEDOR', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_PROVEEDOR', 'descomsms')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_Usuario', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_Usuario', 'colegio')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_Pass', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_Pass', 'syveZo')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_ID', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_ID', '1')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_REMITENTE', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_REMITENTE', 'COLEGIO')
+GO
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_URL', 'http://127.0.0.1:8088')
+GO
+INSERT INTO Variables (vnombre, vvalors) VALUES ('VU_URL', 'http://127.0.0.1:8088')
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Usuario', '')
 GO

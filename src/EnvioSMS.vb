@@ -34,10 +34,10 @@ Public Class EnvioSMS
             Select Case G_SMS_PROVEEDOR
                 Case "descomsms"
                     Destinatarios = "0034" & Trim(txtMovil.Text)
-                    URLpeticion = "https://www.descomsms.com/dmapi/dmsend.php?usuario=" & System.Web.HttpUtility.UrlEncode(G_SMS_Usuario) & "&clave=" & System.Web.HttpUtility.UrlEncode(G_SMS_Pass) & "&idc=" & System.Web.HttpUtility.UrlEncode(G_SMS_ID) & "&dest=" & System.Web.HttpUtility.UrlEncode(Destinatarios) & "&texto=" & System.Web.HttpUtility.UrlEncode(txtContenido.Text)
+                    URLpeticion = G_SMS_URL & "/dmapi/dmsend.php?usuario=" & System.Web.HttpUtility.UrlEncode(G_SMS_Usuario) & "&clave=" & System.Web.HttpUtility.UrlEncode(G_SMS_Pass) & "&idc=" & System.Web.HttpUtility.UrlEncode(G_SMS_ID) & "&dest=" & System.Web.HttpUtility.UrlEncode(Destinatarios) & "&texto=" & System.Web.HttpUtility.UrlEncode(txtContenido.Text)
                 Case "afilnet"
                     Destinatarios = "34" & Trim(txtMovil.Text)
-                    URLpeticion = "https://www.afilnet.com/api/http/?class=sms&method=sendsms&user=" & System.Web.HttpUtility.UrlEncode(G_SMS_Usuario) & "&password=" & System.Web.HttpUtility.UrlEncode(G_SMS_Pass) & "&from=" & System.Web.HttpUtility.UrlEncode(G_SMS_REMITENTE) & "&to=" & System.Web.HttpUtility.UrlEncode(Destinatarios) & "&sms=" & System.Web.HttpUtility.UrlEncode(txtContenido.Text) & "&scheduledatetime=&output="
+                    URLpeticion = G_SMS_URL & "/api/http/?class=sms&method=sendsms&user=" & System.Web.HttpUtility.UrlEncode(G_SMS_Usuario) & "&password=" & System.Web.HttpUtility.UrlEncode(G_SMS_Pass) & "&from=" & System.Web.HttpUtility.UrlEncode(G_SMS_REMITENTE) & "&to=" & System.Web.HttpUtility.UrlEncode(Destinatarios) & "&sms=" & System.Web.HttpUtility.UrlEncode(txtContenido.Text) & "&scheduledatetime=&output="
             End Select
             If URLpeticion = "" Then Exit Sub
 

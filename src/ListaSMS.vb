@@ -302,11 +302,11 @@ Public Class ListaSMS
                                 Destinatarios = "0034" & gridlistas.Rows(i).Cells("Movil").Value
                                 ' Every parameter is URL-encoded so that spaces, accents and
                                 ' symbols in the message survive the query string.
-                                URLpeticion = "https://www.descomsms.com/dmapi/dmsend.php?usuario=" & System.Web.HttpUtility.UrlEncode(User) & "&clave=" & System.Web.HttpUtility.UrlEncode(Pass) & "&idc=" & System.Web.HttpUtility.UrlEncode(G_SMS_ID) & "&dest=" & System.Web.HttpUtility.UrlEncode(Destinatarios) & "&texto=" & System.Web.HttpUtility.UrlEncode(txtContenido.Text)
+                                URLpeticion = G_SMS_URL & "/dmapi/dmsend.php?usuario=" & System.Web.HttpUtility.UrlEncode(User) & "&clave=" & System.Web.HttpUtility.UrlEncode(Pass) & "&idc=" & System.Web.HttpUtility.UrlEncode(G_SMS_ID) & "&dest=" & System.Web.HttpUtility.UrlEncode(Destinatarios) & "&texto=" & System.Web.HttpUtility.UrlEncode(txtContenido.Text)
 
                             Case "afilnet"
                                 Destinatarios = "34" & gridlistas.Rows(i).Cells("Movil").Value
-                                URLpeticion = "https://www.afilnet.com/api/http/?class=sms&method=sendsms&user=" & System.Web.HttpUtility.UrlEncode(User) & "&password=" & System.Web.HttpUtility.UrlEncode(Pass) & "&from=" & System.Web.HttpUtility.UrlEncode(G_SMS_REMITENTE) & "&to=" & System.Web.HttpUtility.UrlEncode(Destinatarios) & "&sms=" & System.Web.HttpUtility.UrlEncode(txtContenido.Text) & "&scheduledatetime=&output="
+                                URLpeticion = G_SMS_URL & "/api/http/?class=sms&method=sendsms&user=" & System.Web.HttpUtility.UrlEncode(User) & "&password=" & System.Web.HttpUtility.UrlEncode(Pass) & "&from=" & System.Web.HttpUtility.UrlEncode(G_SMS_REMITENTE) & "&to=" & System.Web.HttpUtility.UrlEncode(Destinatarios) & "&sms=" & System.Web.HttpUtility.UrlEncode(txtContenido.Text) & "&scheduledatetime=&output="
 
                         End Select
 

@@ -296,19 +296,19 @@ Partial Module funcionesAgentes
         ' and the property assignments below then throw NullReferenceException.
         Select Case UCase(Solicitud)
             Case "SOLICITUDES"
-                Dim Request As HttpWebRequest = WebRequest.Create("http://www.vu-at.es/vu/src/main/webapp/ws/SolicitudWS.asmx")
+                Dim Request As HttpWebRequest = WebRequest.Create(G_VU_URL & "/vu/src/main/webapp/ws/SolicitudWS.asmx")
                 CreateWebRequestWS = Request
 
             Case "COLEGIADOS"
-                Dim Request As HttpWebRequest = WebRequest.Create("http://www.vu-at.es/vu/src/main/webapp/ws/ColegiadoWS.asmx")
+                Dim Request As HttpWebRequest = WebRequest.Create(G_VU_URL & "/vu/src/main/webapp/ws/ColegiadoWS.asmx")
                 CreateWebRequestWS = Request
 
             Case "SOCIEDADES"
-                Dim Request As HttpWebRequest = WebRequest.Create("http://www.vu-at.es/vu/src/main/webapp/ws/SociedadWS.asmx")
+                Dim Request As HttpWebRequest = WebRequest.Create(G_VU_URL & "/vu/src/main/webapp/ws/SociedadWS.asmx")
                 CreateWebRequestWS = Request
 
             Case "TRAMITES"
-                Dim Request As HttpWebRequest = WebRequest.Create("http://www.vu-at.es/vu/src/main/webapp/ws/TramiteWS.asmx")
+                Dim Request As HttpWebRequest = WebRequest.Create(G_VU_URL & "/vu/src/main/webapp/ws/TramiteWS.asmx")
                 CreateWebRequestWS = Request
 
         End Select

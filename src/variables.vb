@@ -96,7 +96,8 @@ Public Module variables
     Public G_SEPA_CORE As String
     Public G_TimeOut As Integer
     Public G_PUNTOCONTROL_B As Boolean
-    Public G_SMS_PROVEEDOR, G_SMS_Usuario, G_SMS_Pass, G_SMS_ID, G_SMS_REMITENTE As String
+    Public G_SMS_PROVEEDOR, G_SMS_Usuario, G_SMS_Pass, G_SMS_ID, G_SMS_REMITENTE, G_SMS_URL As String
+    Public G_VU_URL As String
     Public G_AUZALAN_Usuario, G_AUZALAN_Pass As String
 
     ' ------------------------------ Correo (funcionesGenerales.ConfigurarEmaildeSalida) ------------------------------

@@ -292,16 +292,25 @@ Public Class ColegiadosJobsTests
     End Sub
 
     <Fact>
-    Public Sub J14_SMS_sin_proveedor_y_correo_al_colegiado()
+    Public Sub J14_SMS_y_correo_al_colegiado()
         Dim f = Ficha("PRUEBA UNO")
-        ' No SMS provider is set up: the window opens with the member's mobile and sending off.
+        ' The SMS goes to the provider SMS_PROVEEDOR names (descomsms) at SMS_URL: the web services stand-in of
+        ' tests/run.sh, which keeps each message in $SYVEZO_WEB_OUT. Its reply is stored with the message.
+        Dim web = If(Environment.GetEnvironmentVariable("SYVEZO_WEB_OUT"), "/tmp/syveZo-web")
+        Dim enviados = p.Ficheros(web, "sms-*.txt")
         p.Ui(Sub()
                  Clic(f.lblSMS1)
                  Dim sms = Global.syveZo.My.MyProject.Forms.EnvioSMS
                  Assert.Equal("600000001", sms.txtMovil.Text)
-                 Assert.False(sms.cmdSMS.Enabled)
-                 sms.Close()
+                 sms.txtContenido.Text = "Texto del SMS J14"
+                 sms.cmdSMS.PerformClick()
              End Sub)
+        Dim sms1 = IO.File.ReadAllText(p.Nuevo(web, "sms-*.txt", enviados))
+        Assert.Contains("Destinatario: 0034600000001", sms1)
+        Assert.Contains("Texto: Texto del SMS J14", sms1)
+        Dim estado = CStr(p.Valor("SELECT estado FROM historicosms WHERE mensaje='Texto del SMS J14' AND cod='1001'"))
+        Assert.StartsWith("OK ID:", estado)
+        Assert.Contains(p.Modales, Function(m) m.Contains("SMS enviado: " & estado))
         ' "@" writes to the address beside it, through the college's mail server (the mail stand-in
         ' of tests/run.sh keeps each message as an .eml in $SYVEZO_MAIL_OUT).
         Dim buzon = If(Environment.GetEnvironmentVariable("SYVEZO_MAIL_OUT"), "/tmp/syveZo-mail")

@@ -141,7 +141,8 @@ Namespace My
             G_TimeOut = I("TimeOut")
             G_PUNTOCONTROL_B = I("PUNTOCONTROL_B") <> 0
             G_SMS_PROVEEDOR = S("SMS_PROVEEDOR") : G_SMS_Usuario = S("SMS_Usuario") : G_SMS_Pass = S("SMS_Pass")
-            G_SMS_ID = S("SMS_ID") : G_SMS_REMITENTE = S("SMS_REMITENTE")
+            G_SMS_ID = S("SMS_ID") : G_SMS_REMITENTE = S("SMS_REMITENTE") : G_SMS_URL = S("SMS_URL")
+            G_VU_URL = S("VU_URL")
             G_AUZALAN_Usuario = S("AUZALAN_Usuario") : G_AUZALAN_Pass = S("AUZALAN_Pass")
 
             ' Usuario de este equipo
