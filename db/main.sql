@@ -826,7 +826,7 @@ GO
 
 CREATE TABLE coeficientes (
     nomcoef nvarchar(100) NOT NULL PRIMARY KEY,
-    valorcoef decimal(18,4) NULL
+    valorcoef nvarchar(255) NULL
 )
 GO
 
@@ -6358,6 +6358,13 @@ GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Usuario', '')
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Pass', '')
+GO
+-- The college's account at the Ventanilla Única web service
+INSERT INTO coeficientes (nomcoef, valorcoef) VALUES ('VU_LOGIN', 'colegio')
+GO
+INSERT INTO coeficientes (nomcoef, valorcoef) VALUES ('VU_PASSWORD', 'syveZo')
+GO
+INSERT INTO coeficientes (nomcoef, valorcoef) VALUES ('VU_EMAIL', 'ventanilla@localhost')
 GO
 -- Incidences of contract 9102 in the old one-row-per-contract table (Administrador > Traspaso Incidencias copies them to CONTRATOSINCIDENCIAS2)
 INSERT INTO contratosincidencias (iclave, ifechaincidencia, iincidencia1, iincidencia2) VALUES (9102, '2026-03-15', 'FALTA LA HOJA DE ENCARGO', 'FALTA EL ESTUDIO DE SEGURIDAD')

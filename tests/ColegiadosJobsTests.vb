@@ -463,6 +463,22 @@ Public Class ColegiadosJobsTests
         Assert.Contains("Colegiados Residentes de Alta", resumen)
         ' What the one-stop shop will refuse is listed for the college to complete.
         Assert.Contains("Colegiado 1003 no tiene asignado el DOMICILIO", resumen)
+        ' 2) Comunicar datos ONLINE sends the residents marked for it (wsactualizar) to the one-stop shop's web service
+        ' at VU_URL, the stand-in of tests/run.sh (each request kept in $SYVEZO_WEB_OUT): one complete, one without surnames.
+        For Each c In {"9191, '9191', 'VENTANILLA, UNO', '91910000A', 'UNO', 'VENTANILLA'", "9192, '9192', 'VENTANILLA, DOS', '91920000B', 'DOS', NULL"}
+            p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, vunombre, vuapellidos, situacion, acreditado, wsactualizar, cfuncionario, casalariado, cliberal, cotros) VALUES (" & c & ", 'Alta', 'Residente', 1, 0, 0, 1, 0)")
+        Next
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub() b.ComunicarDatosVentanillaÚnicaToolStripMenuItem.PerformClick())
+        Dim envio = IO.File.ReadAllText(IO.Path.Combine(If(Environment.GetEnvironmentVariable("SYVEZO_WEB_OUT"), "/tmp/syveZo-web"), "vu-AltaModificacionColegiado-9191.xml"))
+        Assert.Contains("<usuario>colegio</usuario>", envio)
+        Assert.Contains("<nif>91910000A</nif>", envio)
+        Assert.Equal(0, CInt(p.Valor("SELECT wsactualizar FROM colegiados WHERE ccolegiado=9191")))
+        Assert.Equal(1, CInt(p.Valor("SELECT wsactualizar FROM colegiados WHERE ccolegiado=9192")))
+        resumen = IO.File.ReadAllText(Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS\Resumen_VentanillaUnica.txt", Text.Encoding.Default)
+        Assert.Contains("-Colegiado 9191- VENTANILLA, UNO subido correctamente.", resumen)
+        Assert.Contains("-Colegiado 9192- VENTANILLA, DOS ha generado el siguiente", resumen)
+        Assert.Contains("ERROR en el sevidor: -3, Faltan los datos: apellidos", resumen)
     End Sub
 
     <Fact>
