@@ -227,7 +227,7 @@ Public Class ListaSMS
             gridlistas.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCellsExceptHeader
 
             For Each dr In dt.Rows
-                Me.gridlistas.Rows.Add(dr("ccolegiadooficial"), "Colegiado", dr("nombre"), dr("Movil"))
+                Me.gridlistas.Rows.Add(If(dt.Columns.Contains("NºCOL"), dr("NºCOL"), dr("ccolegiadooficial")), "Colegiado", If(dt.Columns.Contains("NOMBRE_COL"), dr("NOMBRE_COL"), dr("nombre")), dr("Movil"))
             Next
 
             For i = 0 To gridlistas.RowCount - 1

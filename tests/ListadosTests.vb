@@ -353,8 +353,8 @@ Public Class ListadosTests
 
     <Fact>
     Public Sub J91_Lista_parametrizable_guardada_se_ve_y_pasa_a_Excel()
-        ' A list saved from the advanced search: the members in Alta.
-        p.Valor("INSERT INTO aux_busqueda_colegiados_sql (consulta_nombre, consulta_select, consulta_from, consulta_where, consulta_orderby, tipo) VALUES ('LISTA PRUEBA ALTAS', 'ccolegiadooficial, nombre', 'colegiados', 'situacion=''Alta'' and nombre like ''PRUEBA%''', 'nombre', 'colegiados')")
+        ' A list saved from the advanced search ("lista por búsqueda", Busqueda_Avanzada's select): the members in Alta.
+        p.Valor("INSERT INTO aux_busqueda_colegiados_sql (consulta_nombre, consulta_select, consulta_from, consulta_where, consulta_orderby, tipo) VALUES ('LISTA PRUEBA ALTAS', 'ccolegiado, ccolegiadooficial as NºCOL, nombre as NOMBRE_COL ', 'Colegiados', 'situacion=''Alta'' and nombre like ''PRUEBA%''', 'nombre', 'colegiados')")
         Dim filas As DataTable = Nothing, libros As List(Of String) = Nothing
         EnVentana(Of Global.syveZo.util_Listas)(Sub() Menu().CertificadoContratoToolStripMenuItem.PerformClick(),
                                                 Sub(f)
@@ -363,9 +363,35 @@ Public Class ListadosTests
                                                     filas = DirectCast(f.gridlistas.DataSource, DataTable)
                                                     libros = Escritos(Sub() f.cmdExcel.PerformClick(), "*.xls*")
                                                 End Sub)
-        Assert.Equal({"PRUEBA DOS, LUIS", "PRUEBA UNO, ANA"}, filas.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("nombre"))).ToArray())
+        Assert.Equal({"PRUEBA DOS, LUIS", "PRUEBA UNO, ANA"}, filas.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("NOMBRE_COL"))).ToArray())
         Dim hoja = Hojas(libros.Last()).Worksheets.First()
         Assert.Contains(hoja.CellsUsed(), Function(c) c.GetString() = "PRUEBA UNO, ANA")
+        ' SMS to the list: its members with their mobiles, sent to the SMS provider (the web services stand-in of
+        ' tests/run.sh, which keeps each message in $SYVEZO_WEB_OUT); each is stored with the provider's reply.
+        Dim web = If(Environment.GetEnvironmentVariable("SYVEZO_WEB_OUT"), "/tmp/syveZo-web")
+        Dim enviados = p.Ficheros(web, "sms-*.txt")
+        Dim destinatarios As String() = Nothing
+        p.Responder(Sub(f)
+                        Dim l = DirectCast(f, Global.syveZo.util_Listas)
+                        l.cmbListas.Text = "LISTA PRUEBA ALTAS"
+                        l.cmdSMS.PerformClick()
+                        l.Close()
+                    End Sub)
+        p.Responder(Sub(f)
+                        Dim sms = DirectCast(f, Global.syveZo.ListaSMS)
+                        destinatarios = sms.gridlistas.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("COD").Value & " " & r.Cells("Nombre").Value & " " & r.Cells("Movil").Value)).ToArray()
+                        sms.txtContenido.Text = "Aviso a la lista J91"
+                        sms.cmdSMS.PerformClick()
+                        sms.Close()
+                    End Sub)
+        p.Ui(Sub() Menu().CertificadoContratoToolStripMenuItem.PerformClick())
+        Assert.Equal({"1002 PRUEBA DOS, LUIS 600000002", "1001 PRUEBA UNO, ANA 600000001"}, destinatarios)
+        Dim recibidos = p.Ficheros(web, "sms-*.txt").Except(enviados).Select(Function(r) IO.File.ReadAllText(r)).ToList()
+        Assert.Equal(2, recibidos.Count)
+        Assert.Contains(recibidos, Function(r) r.Contains("Destinatario: 0034600000002") AndAlso r.Contains("Texto: Aviso a la lista J91"))
+        Dim estados = p.Tabla("SELECT movil, estado FROM historicosms WHERE mensaje='Aviso a la lista J91'").Rows.Cast(Of DataRow)()
+        Assert.Equal({"600000001", "600000002"}, estados.Select(Function(r) CStr(r("movil"))).OrderBy(Function(m) m).ToArray())
+        Assert.All(estados, Sub(r) Assert.StartsWith("OK ID:", CStr(r("estado"))))
     End Sub
 
     <Fact>
