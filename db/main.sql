@@ -827,7 +827,7 @@ GO
 
 CREATE TABLE coeficientes (
     nomcoef nvarchar(100) NOT NULL PRIMARY KEY,
-    valorcoef decimal(18,4) NULL
+    valorcoef nvarchar(255) NULL
 )
 GO
 
@@ -6335,7 +6335,7 @@ GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('Honorarios_CuentaContable', '70520000')
 GO
 
--- Working mode, SEPA, timeouts, outside services (no SMS provider: the SMS screen says so)
+-- Working mode, SEPA, timeouts, outside services (SMS_URL and VU_URL: the web services stand-in, stubs/Web)
 INSERT INTO Variables (vnombre, vvalors) VALUES ('MODO_TRABAJO', 'COAAT')
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('SEPA_CORE', 'CORE')
@@ -6344,19 +6344,30 @@ INSERT INTO Variables (vnombre, vvalori) VALUES ('TimeOut', 300)
 GO
 INSERT INTO Variables (vnombre, vvalori) VALUES ('PUNTOCONTROL_B', 0)
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_PROVEEDOR', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_PROVEEDOR', 'descomsms')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_Usuario', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_Usuario', 'colegio')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_Pass', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_Pass', 'syveZo')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_ID', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_ID', '1')
 GO
-INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_REMITENTE', '')
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_REMITENTE', 'COLEGIO')
+GO
+INSERT INTO Variables (vnombre, vvalors) VALUES ('SMS_URL', 'http://127.0.0.1:8088')
+GO
+INSERT INTO Variables (vnombre, vvalors) VALUES ('VU_URL', 'http://127.0.0.1:8088')
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Usuario', 'colegio.madrid')
 GO
 INSERT INTO Variables (vnombre, vvalors) VALUES ('AUZALAN_Pass', 'auzalan')
+GO
+-- The college's account at the Ventanilla Única web service
+INSERT INTO coeficientes (nomcoef, valorcoef) VALUES ('VU_LOGIN', 'colegio')
+GO
+INSERT INTO coeficientes (nomcoef, valorcoef) VALUES ('VU_PASSWORD', 'syveZo')
+GO
+INSERT INTO coeficientes (nomcoef, valorcoef) VALUES ('VU_EMAIL', 'ventanilla@localhost')
 GO
 -- Incidences of contract 9102 in the old one-row-per-contract table (Administrador > Traspaso Incidencias copies them to CONTRATOSINCIDENCIAS2)
 INSERT INTO contratosincidencias (iclave, ifechaincidencia, iincidencia1, iincidencia2) VALUES (9102, '2026-03-15', 'FALTA LA HOJA DE ENCARGO', 'FALTA EL ESTUDIO DE SEGURIDAD')

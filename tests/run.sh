@@ -9,6 +9,7 @@ errors=$(grep -E ": error" /tmp/syveZo-build.log | sed 's/ \[.*//' | sort -u | w
 dotnet build stubs/SqlServer/SqlServer.vbproj -nologo -v q > /tmp/syveZo-stub.log 2>&1 || { cat /tmp/syveZo-stub.log; exit 1; }
 dotnet build stubs/Smtp/Smtp.vbproj -nologo -v q > /tmp/syveZo-smtp.log 2>&1 || { cat /tmp/syveZo-smtp.log; exit 1; }
 dotnet build stubs/Programas/Programas.vbproj -nologo -v q > /tmp/syveZo-programas.log 2>&1 || { cat /tmp/syveZo-programas.log; exit 1; }
+dotnet build stubs/Web/Web.vbproj -nologo -v q > /tmp/syveZo-web.log 2>&1 || { cat /tmp/syveZo-web.log; exit 1; }
 dotnet build tests/syveZo.Tests.vbproj -nologo -v q > /tmp/syveZo-tests.log 2>&1 || { cat /tmp/syveZo-tests.log; exit 1; }
 export MONO_IOMAP=all
 # The outside programs' stand-in: explorer.exe found on the PATH (syveZoV2.exe is where the galvatorV2 row points).
@@ -26,11 +27,15 @@ run_class() {
   export SYVEZO_MAIL_OUT="$data/mail"
   # Each start of explorer.exe or syveZoV2.exe is noted in $SYVEZO_PROGRAMAS_OUT/explorer.txt or syveZoV2.txt.
   export SYVEZO_PROGRAMAS_OUT="$data/programas"
-  for i in $(seq 1 100); do grep -q listening "$data/server.log" && grep -q listening "$data/smtp.log" && break; sleep 0.2; done
+  # The web services stand-in (SMS gateways, Ventanilla Única) at SMS_URL and VU_URL; tests read $SYVEZO_WEB_OUT.
+  dotnet stubs/Web/bin/Debug/net10.0/Web.dll --port 8088 --out "$data/web" > "$data/web.log" 2>&1 &
+  web=$!
+  export SYVEZO_WEB_OUT="$data/web"
+  for i in $(seq 1 100); do grep -q listening "$data/server.log" && grep -q listening "$data/smtp.log" && grep -q listening "$data/web.log" && break; sleep 0.2; done
   # The console runs from the tests' output folder (the build copies it there): the program joins its
   # folders (reports\, datos\) to Application.StartupPath, the folder of the running .exe.
   (cd tests/bin/Debug/net48 && timeout -k 10 300 xvfb-run -a mono xunit.console.exe syveZo.Tests.dll -noshadow -parallel none -class "$1") > "$data/tests.log" 2>&1
-  kill $server $smtp 2>/dev/null; wait $server $smtp 2>/dev/null
+  kill $server $smtp $web 2>/dev/null; wait $server $smtp $web 2>/dev/null
   log="$data/tests.log"
   line=$(grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" "$log" | tail -1)
 }
