@@ -869,6 +869,7 @@ CREATE TABLE colegiados (
     ccolegiadoconsaldo bit NULL,
     ccolegiadooficial nvarchar(20) NULL,
     cconfiscal bit NULL,
+    cdemarcacion nvarchar(255) NULL,
     cejerciente nvarchar(255) NULL,
     cfechacaducidad datetime NULL,
     cfechafintitulacion0 datetime NULL,
@@ -5904,7 +5905,7 @@ GO
 INSERT INTO pueblos (cp, poblacion, municipio, ayuntamiento, provincia, codigo_municipio, codigo_provincia) VALUES ('19001', 'GUADALAJARA', 'GUADALAJARA', 'GUADALAJARA', 'GUADALAJARA', '130', '19')
 GO
 
-INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, apellidos, dni, direccion, cp, poblacion, provincia, movil, [e-mail], sexo, situacion, csituacion, acreditado, conmusat, conpremaat, musaatplus, ctipopoliza, importecobertura, fechacolegiado, fechanacimiento, cuentacontabledeudor, cuentacontableacreedor, delegacion, sociedad, inhab_activo, incom_activo, noremesar) VALUES (1, '1001', 'PRUEBA UNO, ANA', 'PRUEBA UNO', '00000001R', 'CALLE MAYOR 1', '28001', 'MADRID', 'MADRID', '600000001', 'ana@localhost', 'M', 'Alta', 'Ejerciente', 'Residente', 1, 0, '', 'A', 150000, '2010-05-10', '1980-02-15', '430000001', '410000001', '1', 0, 0, 0, 0)
+INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, apellidos, dni, direccion, cp, poblacion, provincia, movil, [e-mail], sexo, situacion, csituacion, acreditado, conmusat, conpremaat, musaatplus, ctipopoliza, importecobertura, responsabilidadcivil, fechacolegiado, fechanacimiento, cuentacontabledeudor, cuentacontableacreedor, delegacion, sociedad, inhab_activo, incom_activo, noremesar) VALUES (1, '1001', 'PRUEBA UNO, ANA', 'PRUEBA UNO', '00000001R', 'CALLE MAYOR 1', '28001', 'MADRID', 'MADRID', '600000001', 'ana@localhost', 'M', 'Alta', 'Ejerciente', 'Residente', 1, 0, '', 'A', 150000, 1, '2010-05-10', '1980-02-15', '430000001', '410000001', '1', 0, 0, 0, 0)
 GO
 INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, apellidos, dni, direccion, cp, poblacion, provincia, movil, [e-mail], sexo, situacion, csituacion, acreditado, conmusat, conpremaat, musaatplus, ctipopoliza, importecobertura, fechacolegiado, fechanacimiento, cuentacontabledeudor, cuentacontableacreedor, delegacion, sociedad, inhab_activo, incom_activo, noremesar) VALUES (2, '1002', 'PRUEBA DOS, LUIS', 'PRUEBA DOS', '00000002W', 'AVENIDA CENTRAL 2', '28801', 'ALCALA DE HENARES', 'MADRID', '600000002', 'luis@localhost', 'H', 'Alta', 'Ejerciente', 'No Residente', 0, 1, '', 'B', 0, '2015-09-01', '1985-07-20', '430000002', '410000002', '1', 0, 0, 0, 0)
 GO

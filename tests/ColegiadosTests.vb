@@ -184,7 +184,7 @@ Public Class ColegiadosTests
     End Sub
 
     <Fact>
-    Public Sub J04_Certificado_de_colegiacion_en_Word()
+    Public Sub J04_Certificado_de_colegiacion_en_Word_y_acreditacion_en_PDF()
         Dim b = Busqueda()
         Buscar(b, "PRUEBA UNO")
         Dim f = p.Abiertos(Of Global.syveZo.fcolegiados)(Sub() Programa.DobleClic(b.datagrid_busqueda, 0)).Single()
@@ -199,6 +199,14 @@ Public Class ColegiadosTests
         Assert.Contains("ANA PRUEBA UNO", texto)
         Assert.Contains("con el número 1001", texto)
         Assert.Contains(Global.syveZo.variables.G_FechaServidor_S_larga, texto)
+        ' Acreditación PDF: the form filled with the member (only showing it fails under Mono).
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim previos = p.Ficheros(temporales, "*.pdf")
+        p.Ui(Sub() f.FichaDatosToolStripMenuItem.PerformClick())
+        Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(temporales, "*.pdf", previos)))
+        Dim contenido = String.Concat(Enumerable.Range(1, lector.XrefSize - 1).Select(Function(i) lector.GetPdfObject(i)).OfType(Of iTextSharp.text.pdf.PRStream)().Select(Function(s) Text.Encoding.GetEncoding(1252).GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(s))))
+        lector.Close()
+        Assert.Contains("PRUEBA UNO, ANA", contenido)
         p.Ui(Sub() f.Close())
     End Sub
 
