@@ -6062,6 +6062,111 @@ INSERT INTO _adm_formaspago (formapago) VALUES ('Tarjeta')
 GO
 INSERT INTO _adm_formaspago (formapago) VALUES ('Talón')
 GO
+-- The provincial colleges (code, province): the lists of colleges (Catalana Occidente, training)
+INSERT INTO minoraciones (codigo, provincia) VALUES ('A', 'ALICANTE')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('AB', 'ALBACETE')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('AM', 'ALMERIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('AS', 'ASTURIAS')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('AV', 'AVILA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('BZ', 'BADAJOZ')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('IB', 'BALEARES')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('BA', 'BARCELONA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('BU', 'BURGOS')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CC', 'CACERES')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CA', 'CADIZ')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CN', 'CANTABRIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CS', 'CASTELLON')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CE', 'CEUTA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CR', 'CIUDAD REAL')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CO', 'CORDOBA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LC', 'LA CORUÑA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CU', 'CUENCA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('GI', 'GIRONA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('GR', 'GRANADA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('GU', 'GUADALAJARA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('GP', 'GUIPUZCOA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('HL', 'HUELVA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('HU', 'HUESCA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('JA', 'JAEN')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LE', 'LEON')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LL', 'LLEIDA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LO', 'LA RIOJA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LU', 'LUGO')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('MA', 'MADRID')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('ML', 'MALAGA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('ME', 'MELILLA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('MU', 'MURCIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('NA', 'NAVARRA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('OU', 'OURENSE')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('PA', 'PALENCIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LP', 'LAS PALMAS')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('PO', 'PONTEVEDRA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('SA', 'SALAMANCA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('TE', 'SANTA CRUZ DE TENERIFE')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('SG', 'SEGOVIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('SE', 'SEVILLA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('SO', 'SORIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('TA', 'TARRAGONA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('TL', 'TERUEL')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('TO', 'TOLEDO')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('VA', 'VALENCIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('VL', 'VALLADOLID')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('VI', 'ALAVA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('VZ', 'VIZCAYA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('ZA', 'ZAMORA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('ZG', 'ZARAGOZA')
+GO
 INSERT INTO bancos (gbbanco, gbempresa, gbcuenta, gbbic, gbsubcuentacontable, gbpreferido) VALUES ('BANCO PRUEBA COLEGIO', 'BELLAREX', 'ES0000000000000000000001', 'BPRUESMMXXX', '57200001', 1)
 GO
 INSERT INTO bancos (gbbanco, gbempresa, gbcuenta, gbbic, gbsubcuentacontable, gbpreferido) VALUES ('BANCO PRUEBA AGENCIA', 'AGENCIA', 'ES0000000000000000000002', 'BPRUESMMXXX', '57200002', 0)

@@ -346,13 +346,16 @@ Public Class ColegiadosJobsTests
                         d.cmbZUR_ALTA.Text = "S - Alta"
                         d.ZUR_DATA_ALTA.Text = "01/02/2026"
                         d.txtZUR_Num_Sin.Text = "0"
+                        ' The colleges to choose the member's resident college from: code and province.
+                        d.cmbColegioResidencia.SelectedItem = "MA   MADRID"
                         d.btn_guardar.PerformClick()
                         mensaje = d.label.Text
                         d.DialogResult = DialogResult.Cancel
                     End Sub)
         p.Ui(Sub() f.Button4.PerformClick())
-        Dim fila = p.Tabla("SELECT ccolegiadooficial, zur_alta, zur_data_alta FROM colegiados_dorteno WHERE ccolegiado=3").Rows.Cast(Of DataRow)().Single()
+        Dim fila = p.Tabla("SELECT ccolegiadooficial, zur_alta, zur_data_alta, cole_col FROM colegiados_dorteno WHERE ccolegiado=3").Rows.Cast(Of DataRow)().Single()
         Assert.Equal("1003", CStr(fila("ccolegiadooficial")))
+        Assert.Equal("MA", CStr(fila("cole_col")))
         Assert.Equal("S", CStr(fila("zur_alta")))
         Assert.Equal(New Date(2026, 2, 1), CDate(fila("zur_data_alta")))
         ' The record shows the new date of the SRC insurance and asks to be saved.
