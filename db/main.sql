@@ -1488,8 +1488,8 @@ CREATE TABLE estadistica (
     superdestvivienda decimal(18,2) NULL,
     supermaterialproyecto decimal(18,2) NULL,
     supertotal decimal(18,2) NULL,
-    tipointervencionprofesional int NULL,
-    tipoobra int NULL,
+    tipointervencionprofesional nvarchar(255) NULL,
+    tipoobra nvarchar(255) NULL,
     usoedificio nvarchar(255) NULL
 )
 GO

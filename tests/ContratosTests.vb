@@ -370,7 +370,7 @@ Public Class ContratosTests
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
-    Public Sub J36_Visar_un_contrato_de_un_asegurado_en_Catalana_lo_registra()
+    Public Sub J36_Visar_un_contrato_de_un_asegurado_en_Catalana_lo_registra_y_Exportar_lo_envia_a_la_web()
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, apellidos, dni, poblacion, provincia, situacion, csituacion, acreditado, delegacion, sociedad, conmusat, musaatplus) VALUES (9361, '9361', 'ASEGURADO CATALANA, IVO', 'ASEGURADO CATALANA', '93610000B', 'MADRID', 'MADRID', 'Alta', 'Ejerciente', 'Residente', '1', 0, 0, 'DORTENO')")
         p.Valor("INSERT INTO colegiados_dorteno (ccolegiado, ccolegiadooficial, zur_pol, zur_codcolegiado) VALUES (9361, '9361', 'POL-9361', 'Z9361')")
         Dim f = Completo()
@@ -403,5 +403,17 @@ Public Class ContratosTests
         Assert.Equal(9361L, CLng(reg.Rows(0)("zur_codcolegiado")))
         Assert.Equal(1, filas)
         p.Ui(Sub() f.Close())
+        ' Exportar, on a contract the search brought in from the web with its statistics, sends them back to galvaTorCloud.
+        Extranet("INSERT INTO contratos (ncontrato, ccolegiado, c_gestioncobro, codexpediente, clasetrabajo, provincia, tipo, norma, estado, cestadoexportacion, fechaaltadig, fechacontrato) VALUES (536, 1, 0, 'W-2026/0536', 'VIVIENDA ADOSADA', 'MADRID', 'DO', 'LOE', '1', 0, '2026-11-20', '2026-11-19')")
+        Extranet("INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage) VALUES (536, 1, 100)")
+        Extranet("INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional) VALUES (536, '1', '12')")
+        p.Valor("UPDATE variables SET vvalorf='2026-12-01 08:00:00' WHERE vnombre='FechaUltimaMigraciongalvaTorCloud'")
+        Dim buscador = Busqueda()
+        p.Ui(Sub() Clic(buscador.cmd_buscar))
+        Dim web = Abrir(CStr(p.Valor("SELECT codexpediente FROM contratos WHERE cncontratoexportacion=536")))
+        Dim avisos = p.Modales.Count
+        p.Ui(Sub() web.cmdExportar.PerformClick())
+        Assert.Contains(p.Modales.Skip(avisos), Function(m) m.Contains("Proceso COMPLETADO correctamente"))
+        p.Ui(Sub() web.Close())
     End Sub
 End Class
