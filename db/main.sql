@@ -4759,26 +4759,25 @@ CREATE TABLE KRDS_MUSAAT (
 GO
 
 CREATE TABLE libroincidencias (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    licodigo int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     li_apellidos nvarchar(255) NULL,
     li_ccolegiadooficial nvarchar(255) NULL,
     li_nombre nvarchar(255) NULL,
     li_opt_nproyecto nvarchar(255) NULL,
-    liautor int NULL,
+    liautor nvarchar(255) NULL,
     licodexpediente nvarchar(255) NULL,
-    licodigo nvarchar(255) NULL,
-    licontratista int NULL,
+    licontratista nvarchar(255) NULL,
     licontrato nvarchar(255) NULL,
-    licoordinador int NULL,
-    licoordinadorproyecto int NULL,
-    lidireccion int NULL,
-    lidirectorejecucionmaterial int NULL,
-    lidirectorobra int NULL,
+    licoordinador nvarchar(255) NULL,
+    licoordinadorproyecto nvarchar(255) NULL,
+    lidireccion nvarchar(255) NULL,
+    lidirectorejecucionmaterial nvarchar(255) NULL,
+    lidirectorobra nvarchar(255) NULL,
     lifecha datetime NULL,
     linumero int NULL,
-    liobra int NULL,
-    lipromotor int NULL,
-    liproyectista int NULL,
+    liobra nvarchar(255) NULL,
+    lipromotor nvarchar(255) NULL,
+    liproyectista nvarchar(255) NULL,
     numlibro nvarchar(255) NULL,
     numpagina1 nvarchar(255) NULL,
     numpagina2 nvarchar(255) NULL
@@ -4786,14 +4785,13 @@ CREATE TABLE libroincidencias (
 GO
 
 CREATE TABLE libroordenes (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    locodigo int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     lo_apellidos nvarchar(255) NULL,
     lo_ccolegiadooficial nvarchar(255) NULL,
     lo_dni nvarchar(255) NULL,
     lo_ncontratodigital nvarchar(255) NULL,
     lo_nombre nvarchar(255) NULL,
     lo_opt_nproyecto nvarchar(255) NULL,
-    locodigo nvarchar(255) NULL,
     locolaborador nvarchar(255) NULL,
     locontratista nvarchar(255) NULL,
     locontrato nvarchar(255) NULL,
@@ -4802,7 +4800,7 @@ CREATE TABLE libroordenes (
     lodireccion nvarchar(255) NULL,
     lodirectorobra nvarchar(255) NULL,
     lofecha datetime NULL,
-    lonumero nvarchar(255) NULL,
+    lonumero int NULL,
     loobra nvarchar(255) NULL,
     lopromotor nvarchar(255) NULL,
     loresponsable nvarchar(255) NULL,
@@ -5938,9 +5936,9 @@ GO
 
 INSERT INTO listaincidencias (liincidencia) VALUES ('FALTA LA HOJA DE ENCARGO')
 GO
-INSERT INTO libroordenes (locontrato, locodigo, lofecha, numlibro, lo_nombre) VALUES ('1', 'LO-2026/0001', '2026-03-02', '1', 'ANA')
+INSERT INTO libroordenes (locontrato, lonumero, lofecha, numlibro, lo_nombre) VALUES ('1', 1, '2026-03-02', '1', 'ANA')
 GO
-INSERT INTO libroincidencias (licontrato, licodigo, lifecha, numlibro, li_nombre) VALUES ('1', 'LI-2026/0001', '2026-03-03', '1', 'ANA')
+INSERT INTO libroincidencias (licontrato, linumero, lifecha, numlibro, li_nombre) VALUES ('1', 1, '2026-03-03', '1', 'ANA')
 GO
 INSERT INTO avisoscartas (acncontrato, accodpropietario, acccolegiado, acfechaemision, acimporte, aciva, acirpf, acmodelo, acimpreso, acnumaviso, acpagado, acconceptoshonorarios1, accantidadhonorarios1) VALUES (1, 1, 1, '2026-03-01', 1210, 21, 0, 'A', 0, 1, 0, 'HONORARIOS DIRECCION DE OBRA', 1000)
 GO

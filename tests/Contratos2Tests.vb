@@ -337,8 +337,9 @@ Public Class Contratos2Tests
                               o.Close() : i.Close()
                               Return r
                           End Function)
-        Assert.Contains("LO-2026/0001", listas(0).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("locodigo"))))
-        Assert.Contains("LI-2026/0001", listas(1).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("licodigo"))))
+        ' The books of contract 1 given on 02/03/2026 and 03/03/2026.
+        Assert.Contains(listas(0).Rows.Cast(Of DataRow)(), Function(r) CStr(r("locontrato")) = "1" AndAlso CDate(r("lofecha")) = #3/2/2026#)
+        Assert.Contains(listas(1).Rows.Cast(Of DataRow)(), Function(r) CStr(r("licontrato")) = "1" AndAlso CDate(r("lifecha")) = #3/3/2026#)
     End Sub
 
     <Fact>

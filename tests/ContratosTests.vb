@@ -233,7 +233,7 @@ Public Class ContratosTests
     ' The PDF's text: its streams, inflated where compressed (iTextSharp writes FlateDecode).
     Private Shared Function TextoPdf(fichero As String) As String
         Dim latin = System.Text.Encoding.GetEncoding(28591)
-        Dim bytes = IO.File.ReadAllBytes(fichero)
+        Dim bytes = Programa.Leer(fichero)
         Dim todo = latin.GetString(bytes)
         Dim texto As New System.Text.StringBuilder(todo)
         Dim i = todo.IndexOf("stream" & vbLf)
@@ -266,20 +266,43 @@ Public Class ContratosTests
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
-    Public Sub J37_Libro_de_ordenes_nuevo()
+    Public Sub J37_Libros_de_ordenes_y_de_incidencias_crear_imprimir_y_eliminar()
         Dim f = Completo()
         Dim n = CLng(Contrato(f)("ncontrato"))
         Dim mensaje = ""
+        ' Two books; the older one (second row, newest first) is chosen and deleted (Eliminar asks OK).
         p.Responder(Sub(b As Form)
                         Dim l = DirectCast(b, Global.syveZo.C_LibroOrdenes)
                         Clic(l.cmdNuevo)
                         mensaje = l.LblMensajes.Text
+                        Clic(l.cmdNuevo)
+                        l.GridLibroOrdenes.CurrentCell = l.GridLibroOrdenes.Rows(1).Cells("lonumero")
+                        Clic(l.CmdEliminar)
                         l.Close()
                     End Sub)
+        p.Responder(DialogResult.OK)
         p.Ui(Sub() f.LibroDeÓrdenesToolStripMenuItem.PerformClick())
         Assert.Equal("LIBRO CREADO CORRECTAMENTE", mensaje)
         Dim fila = p.Tabla("SELECT lonumero, lodireccion FROM libroordenes WHERE locontrato=@p0", n).Rows.Cast(Of DataRow)().Single()
-        Assert.True(CLng(fila("lonumero")) >= 1)
+        Assert.Equal(CLng(p.Valor("SELECT MAX(lonumero) FROM libroordenes")), CLng(fila("lonumero")))
+        ' The incidence book: two books, the PDF of the chosen one names the contract's technician, then it is deleted.
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim antes = p.Ficheros(temporales, "*.pdf")
+        p.Responder(Sub(b As Form)
+                        Dim l = DirectCast(b, Global.syveZo.C_LibroIncidencias)
+                        Clic(l.cmdGuardar)
+                        Clic(l.cmdGuardar)
+                        l.GridLibroIncidencias.CurrentCell = l.GridLibroIncidencias.Rows(1).Cells("linumero")
+                        Clic(l.cmdImprimir)
+                        Clic(l.CmdEliminar)
+                        l.Close()
+                    End Sub)
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub() f.LibroDeIncidenciasToolStripMenuItem.PerformClick())
+        Dim pdf = TextoPdf(p.Nuevo(temporales, "*.pdf", antes))
+        Assert.Contains("PRUEBA UNO", pdf)
+        Dim libros = p.Tabla("SELECT linumero FROM libroincidencias WHERE licontrato=@p0", CStr(n))
+        Assert.Equal(CLng(p.Valor("SELECT MAX(linumero) FROM libroincidencias")), CLng(libros.Rows.Cast(Of DataRow)().Single()("linumero")))
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
