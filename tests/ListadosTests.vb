@@ -86,7 +86,22 @@ Public Class ListadosTests
     End Function
 
     <Fact>
-    Public Sub J76_Registro_de_entradas_guarda_numera_y_busca()
+    Public Sub J76_Registro_de_entradas_de_la_Fundacion_y_del_COAAT_guarda_numera_y_busca()
+        ' Fundación > Registro > Entradas: two entries in a row, each listed after saving.
+        Dim fundacion = Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Menu().EntradasToolStripMenuItem2.PerformClick()).Single()
+        For Each asunto In {"DONACION", "CONVENIO"}
+            p.Ui(Sub()
+                     fundacion.cbo_datos.Text = "Instancia"
+                     fundacion.txtDatos3.Text = "AYUNTAMIENTO DE PRUEBA"
+                     fundacion.txt_datos2.Text = asunto
+                     fundacion.btn_guardar.PerformClick()
+                 End Sub)
+        Next
+        p.Ui(Sub()
+                 Assert.Equal({"CONVENIO", "DONACION"}, fundacion.G_Busqueda.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(4).Value)).ToArray())
+                 fundacion.Close()
+             End Sub)
+        ' Then the COAAT register.
         Dim f = Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Fondo().cmdCOAATRegEntrada.PerformClick()).Single()
         Dim anio = CDate(Global.syveZo.variables.G_FechaServidor_S).Year
         Dim numeros As New List(Of String)
