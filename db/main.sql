@@ -4706,22 +4706,25 @@ GO
 
 CREATE TABLE histomovimientocolegiados (
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
-    hmcacreditados nvarchar(255) NULL,
-    hmcaltasnoresidentes nvarchar(255) NULL,
-    hmcaltasresidentes nvarchar(255) NULL,
+    hmcacreditados int NULL,
+    hmcaltasnoresidentes int NULL,
+    hmcaltasresidentes int NULL,
     hmcanyo int NULL,
-    hmcbajasnoresidentes nvarchar(255) NULL,
-    hmcbajasresidentes nvarchar(255) NULL,
-    hmcconmusaat nvarchar(255) NULL,
-    hmcconpremaat nvarchar(255) NULL,
+    hmcbajasnoresidentes int NULL,
+    hmcbajasresidentes int NULL,
+    hmcconmusaat int NULL,
+    hmcconpremaat int NULL,
+    hmcg2000 int NULL,
+    hmcgbasico int NULL,
     hmcmes int NULL,
-    hmcnoresidentes nvarchar(255) NULL,
-    hmcresidentes nvarchar(255) NULL,
+    hmcnoresidentes int NULL,
+    hmcococ int NULL,
+    hmcresidentes int NULL,
     hmcsincuota decimal(18,2) NULL,
-    hmcsinmusaat nvarchar(255) NULL,
-    hmcsinpremaat nvarchar(255) NULL,
-    hmcsociedades nvarchar(255) NULL,
-    hmcsociedadesconmusaat nvarchar(255) NULL
+    hmcsinmusaat int NULL,
+    hmcsinpremaat int NULL,
+    hmcsociedades int NULL,
+    hmcsociedadesconmusaat int NULL
 )
 GO
 

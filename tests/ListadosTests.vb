@@ -209,10 +209,11 @@ Public Class ListadosTests
     End Sub
 
     <Fact>
-    Public Sub J83_Estadillo_movimientos_del_mes()
+    Public Sub J83_Estadillo_movimientos_del_mes_y_Recalcular()
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, acreditado, situacion, fechacolegiado) VALUES (9831, '9831', 'ALTA ESTADILLO, EVA', '98310000A', 'Residente', 'Alta', @p0)", New Date(2016, 3, 15))
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, acreditado, situacion, fechacolegiado, fechabaja) VALUES (9832, '9832', 'BAJA ESTADILLO, JOSE', '98320000B', 'No Residente', 'Baja', @p0, @p1)", New Date(2001, 1, 1), New Date(2016, 3, 20))
-        Dim libros As List(Of String) = Nothing
+        Dim libros As List(Of String) = Nothing, resumen As List(Of String) = Nothing
+        Dim mes = CDate(Global.syveZo.variables.G_FechaServidor_S).AddMonths(-1)
         Dim b = p.Ui(Function()
                          Fondo().cmdColegiados.PerformClick()
                          Return Global.syveZo.variables.Public_form_fBusquedasColegiados
@@ -228,6 +229,20 @@ Public Class ListadosTests
         Assert.Equal("ALTA ESTADILLO, EVA", libro.Worksheet("altas").Cell(8, 4).GetString())
         Assert.Equal("", libro.Worksheet("altas").Cell(9, 4).GetString())
         Assert.Equal("BAJA ESTADILLO, JOSE", libro.Worksheet("bajas").Cell(8, 4).GetString())
+        ' Recalcular (a notice, then OK to the confirmation) stores last month's counts; that month's summary adds them up.
+        p.Responder(Sub(v)
+                        Dim f = DirectCast(v, Global.syveZo.fListadosEntreFechas)
+                        f.Button3.PerformClick()
+                        f.CmbAnio.Text = CStr(mes.Year)
+                        f.CmbMes.SelectedIndex = mes.Month - 1
+                        resumen = Escritos(Sub() f.CmdMovimientos.PerformClick(), "*.xls*")
+                        f.Close()
+                    End Sub)
+        p.Responder(DialogResult.OK)
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub() b.EstadilloColegiadosToolStripMenuItem.PerformClick())
+        Dim cuentas = p.Tabla("SELECT hmcresidentes, hmcnoresidentes FROM histomovimientocolegiados WHERE hmcmes=@p0 AND hmcanyo=@p1", mes.Month, mes.Year).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(CDbl(CLng(cuentas(0)) + CLng(cuentas(1))), Hojas(resumen.Single()).Worksheet("resumen").Cell(15, 4).GetDouble())
     End Sub
 
     <Fact>
