@@ -804,7 +804,7 @@ INSERT INTO Variables (vnombre, vvalori) VALUES ('CalculandoCodigoVisado', 0)
 GO
 INSERT INTO pueblos (cp, poblacion, municipio, ayuntamiento, provincia, codigo_municipio, codigo_provincia) VALUES ('19001', 'GUADALAJARA', 'GUADALAJARA', 'GUADALAJARA', 'GUADALAJARA', '130', '19')
 GO
-INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, direccion, cp, poblacion, provincia, situacion, csituacion, acreditado, conmusat, musaatplus, ctipopoliza, importecobertura, fechacolegiado, inhab_activo, incom_activo) VALUES (1, '2001', 'PRUEBA INTERNO, JUAN', '00000004G', 'CALLE REAL 4', '19001', 'GUADALAJARA', 'GUADALAJARA', 'Alta', 'Ejerciente', 'Residente', 1, '', 'A', 150000, '2012-01-15', 0, 0)
+INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, direccion, cp, poblacion, provincia, situacion, csituacion, acreditado, conmusat, musaatplus, ctipopoliza, importecobertura, fechacolegiado, inhab_activo, incom_activo, sociedad) VALUES (1, '2001', 'PRUEBA INTERNO, JUAN', '00000004G', 'CALLE REAL 4', '19001', 'GUADALAJARA', 'GUADALAJARA', 'Alta', 'Ejerciente', 'Residente', 1, 'BASICA', 'A', 150000, '2012-01-15', 0, 0, 0)
 GO
 INSERT INTO tiposobras (idtiposobras, descripcion, clase) VALUES (1, 'Edificación de nueva planta', 'OBRA')
 GO

@@ -360,7 +360,7 @@ Public Class Contratos2Tests
     ' Agency mode: fondo "contr. internos", the internal contracts' search, a double-click opens the
     ' contract (college database) and ESTADÍSTICA shows its statistics sheet.
     <Fact>
-    Public Sub J50_Buscar_y_abrir_un_contrato_interno_con_su_estadistica()
+    Public Sub J50_Buscar_y_abrir_un_contrato_interno_con_su_estadistica_y_su_panel_MUSAAT()
         ' The start screen as an agency's start lays it out (the button is shown only then).
         Dim b = p.Ui(Function()
                          Dim modo = Global.syveZo.variables.G_MODO_TRABAJO
@@ -387,6 +387,16 @@ Public Class Contratos2Tests
             p.Ui(Sub() Assert.Equal("I-2026/0001", f.CodExpediente.Text))
             EnModal(Of Global.syveZo.festadisticaCinternos)(Sub() f.cmdEstadistica.PerformClick(), Sub(m) superficie = CDbl(m.TColegiado49.Text))
             Assert.Equal(200.0, superficie)
+            ' musaat: the panel lists the contract's member; sociedad, for a member who is not a company, shows nothing and logs no error.
+            Dim desde = CLng(p.Valor("SELECT ISNULL(MAX(id), 0) FROM logs"))
+            p.Ui(Sub()
+                     f.Button1.PerformClick()
+                     Dim m = Application.OpenForms.OfType(Of Global.syveZo.fComunicacionesMUSAAT)().Last()
+                     Assert.Equal({"PRUEBA INTERNO JUAN"}, m.ComboBox2.Items.Cast(Of String)().ToArray())
+                     m.Close()
+                     f.cmdSociedad.PerformClick()
+                 End Sub)
+            Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM logs WHERE id>@p0", desde)))
             Using c As New SqlClient.SqlConnection(Global.syveZo.variables.cnColegio.ConnectionString)
                 c.Open()
                 Assert.Equal(1, CInt(New SqlClient.SqlCommand("SELECT COUNT(*) FROM contratos_bloqueo WHERE ncontratobloqueado=1", c).ExecuteScalar()))
