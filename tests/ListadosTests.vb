@@ -297,23 +297,29 @@ Public Class ListadosTests
     End Sub
 
     <Fact>
-    Public Sub J86_Disco_MUSAAT_del_mes()
+    Public Sub J86_Disco_MUSAAT_del_mes_y_su_historico_sin_duplicar()
         ' A member insured with MUSAAT (basic cover) and a contract of his visado on 05/03/2017.
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, direccion, cp, conmusat, musaatplus, importecobertura, situacion, sociedad) VALUES (9861, '9861', 'ASEGURADO MUSAAT, PIO', '98610000C', 'CALLE SEGURO 1', '28001', 1, 'BASICA', 150000, 'Alta', 0)")
         p.Valor("INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechavisado, presupuesto, superficie, volumen, codpos, municipio, provincia, emplazamiento) VALUES (9861, '2017/0861', '2017/0861', @p0, 100000, 120, 360, '28001', 'MADRID', 'MADRID', 'CALLE OBRA 9')", New Date(2017, 3, 5))
         p.Valor("INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional, destinoprincipal) VALUES (9861, 1, 12, 1)")
         p.Valor("INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage, src) VALUES (9861, 9861, 100, 0)")
-        Dim h = Historico(Function(b) b.DemoMUSAATGenerarDiscoToolStripMenuItem, 3, 2017)
-        Abriendo(Sub() h.Musaat.PerformClick())
-        Assert.Equal("1", p.Ui(Function() h.Label10.Text))
-        ' "siguiente >" keeps the month's records in the history and writes the disk.
-        Abriendo(Sub() h.Button8.PerformClick())
+        ' Run twice for the month: the second run replaces the month's history instead of adding to it.
+        For vez = 1 To 2
+            Dim h = Historico(Function(b) b.DemoMUSAATGenerarDiscoToolStripMenuItem, 3, 2017)
+            Abriendo(Sub() h.Musaat.PerformClick())
+            Assert.Equal("1", p.Ui(Function() h.Label10.Text))
+            ' "siguiente >" keeps the month's records in the history, shows them and writes the disk.
+            Abriendo(Sub() h.Button8.PerformClick())
+            p.Ui(Sub()
+                     Assert.Equal({"032017"}, h.DataGridView2.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("M_LIQUID").Value)).ToArray())
+                     h.Close()
+                 End Sub)
+        Next
         Dim fila = p.Tabla("SELECT nom_apel, m_liquid FROM musaat_historico WHERE contrato=@p0", 9861).Rows.Cast(Of DataRow)().Single()
         Assert.Equal("032017", CStr(fila("m_liquid")))
         Assert.StartsWith("ASEGURADO MUSAAT, PIO", CStr(fila("nom_apel")))
         Dim lineas = IO.File.ReadAllLines(Disco("Musaat", "2017_MARZO_MUSAAT.txt"))
-        Assert.Contains(lineas, Function(l) l.Contains("ASEGURADO MUSAAT, PIO"))
-        p.Ui(Sub() h.Close())
+        Assert.Single(lineas, Function(l) l.Contains("ASEGURADO MUSAAT, PIO"))
     End Sub
 
     <Fact>

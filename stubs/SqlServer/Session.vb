@@ -391,11 +391,11 @@ Public Class Session
         Return name
     End Function
 
-    ''' <summary>The declared type of a column in the tables named after FROM or JOIN in a statement.</summary>
+    ''' <summary>The declared type of a column in the tables named after FROM, JOIN or UPDATE in a statement.</summary>
     Private Function DeclaredType(st As List(Of Tok), column As String) As String
         For k = 1 To st.Count - 1
             Dim table = st(k).Name
-            If table Is Nothing OrElse Not st(k - 1).IsW("FROM", "JOIN") Then Continue For
+            If table Is Nothing OrElse Not st(k - 1).IsW("FROM", "JOIN", "UPDATE") Then Continue For
             Dim d As ColDecl = Nothing
             If Decls(table).TryGetValue(column, d) Then Return d.Type
         Next

@@ -1,5 +1,5 @@
 ' Stands in for SQL Server's T-SQL dialect: splits a batch into statements and turns each
-' T-SQL statement into SQLite's dialect (functions, TOP, dates, names, '+' on strings).
+' T-SQL statement into SQLite's dialect (functions, TOP, dates, names, '+' on strings, text columns compared with numbers).
 
 Public Class Tok
     ' W word, Q quoted name, S string, N number, P @parameter, O operator, X hex blob,
@@ -262,6 +262,14 @@ Public Module Translator
                         l(i + 1) = New Tok("W"c, If(nx.Text.ToUpperInvariant().Contains("_AI"), "CIAI", "CI"))
                     ElseIf t.IsW("WITH") AndAlso nx IsNot Nothing AndAlso nx.Kind = "G"c AndAlso nx.Kids.Count > 0 AndAlso nx.Kids(0).IsW("NOLOCK", "ROWLOCK", "UPDLOCK", "READPAST", "HOLDLOCK", "TABLOCK", "TABLOCKX", "READUNCOMMITTED") Then
                         l.RemoveRange(i, 2) : Continue While
+                    ElseIf NumberCompared(l, i) Then
+                        ' A character column compared with a number: SQL Server converts the column to the number's type.
+                        Dim start = If(i >= 2 AndAlso l(i - 1).IsO("."), i - 2, i)
+                        Dim col = l.GetRange(start, i + 1 - start)
+                        col.AddRange({New Tok("W"c, "AS"), New Tok("W"c, "REAL")})
+                        l.RemoveRange(start, i + 1 - start)
+                        l.InsertRange(start, {New Tok("W"c, "CAST"), New Tok("G"c, "", col)})
+                        i = start + 1
                     ElseIf t.Kind = "W"c AndAlso nx IsNot Nothing AndAlso nx.Kind = "G"c Then
                         FunctionCall(l, i)
                     End If
@@ -286,6 +294,18 @@ Public Module Translator
         End While
         Plus(l)
     End Sub
+
+    ''' <summary>l(i) is a column of a character type declared in the statement's tables, in a condition
+    ''' (after WHERE, AND, ON... or first in parentheses), compared with a number: col = 092022, t.col &lt;&gt; -1.</summary>
+    Private Function NumberCompared(l As List(Of Tok), i As Integer) As Boolean
+        If ColumnType Is Nothing OrElse l(i).Name Is Nothing OrElse i + 2 >= l.Count OrElse l(i + 1).Kind <> "O"c Then Return False
+        If Not {"=", "<>", "!=", "<", ">", "<=", ">="}.Contains(l(i + 1).Text) Then Return False
+        If l(i + 2).Kind <> "N"c AndAlso Not (l(i + 2).IsO("-") AndAlso i + 3 < l.Count AndAlso l(i + 3).Kind = "N"c) Then Return False
+        Dim start = If(i >= 2 AndAlso l(i - 1).IsO("."), i - 2, i)
+        If start > 0 AndAlso Not l(start - 1).IsW("WHERE", "AND", "OR", "NOT", "ON", "WHEN", "HAVING") Then Return False
+        Dim typ = ColType.FromDecl(ColumnType(l(i).Name))
+        Return typ IsNot Nothing AndAlso typ.Tds = &HE7
+    End Function
 
     ''' <summary>Rewrites a function call at l(i) (name) + l(i+1) (arguments).</summary>
     Private Sub FunctionCall(l As List(Of Tok), i As Integer)
