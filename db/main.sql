@@ -870,6 +870,7 @@ CREATE TABLE colegiados (
     ccolegiadoconsaldo bit NULL,
     ccolegiadooficial nvarchar(20) NULL,
     cconfiscal bit NULL,
+    cdemarcacion nvarchar(255) NULL,
     cejerciente nvarchar(255) NULL,
     cfechacaducidad datetime NULL,
     cfechafintitulacion0 datetime NULL,
@@ -1488,8 +1489,8 @@ CREATE TABLE estadistica (
     superdestvivienda decimal(18,2) NULL,
     supermaterialproyecto decimal(18,2) NULL,
     supertotal decimal(18,2) NULL,
-    tipointervencionprofesional int NULL,
-    tipoobra int NULL,
+    tipointervencionprofesional nvarchar(255) NULL,
+    tipoobra nvarchar(255) NULL,
     usoedificio nvarchar(255) NULL
 )
 GO
@@ -4706,22 +4707,25 @@ GO
 
 CREATE TABLE histomovimientocolegiados (
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
-    hmcacreditados nvarchar(255) NULL,
-    hmcaltasnoresidentes nvarchar(255) NULL,
-    hmcaltasresidentes nvarchar(255) NULL,
+    hmcacreditados int NULL,
+    hmcaltasnoresidentes int NULL,
+    hmcaltasresidentes int NULL,
     hmcanyo int NULL,
-    hmcbajasnoresidentes nvarchar(255) NULL,
-    hmcbajasresidentes nvarchar(255) NULL,
-    hmcconmusaat nvarchar(255) NULL,
-    hmcconpremaat nvarchar(255) NULL,
+    hmcbajasnoresidentes int NULL,
+    hmcbajasresidentes int NULL,
+    hmcconmusaat int NULL,
+    hmcconpremaat int NULL,
+    hmcg2000 int NULL,
+    hmcgbasico int NULL,
     hmcmes int NULL,
-    hmcnoresidentes nvarchar(255) NULL,
-    hmcresidentes nvarchar(255) NULL,
+    hmcnoresidentes int NULL,
+    hmcococ int NULL,
+    hmcresidentes int NULL,
     hmcsincuota decimal(18,2) NULL,
-    hmcsinmusaat nvarchar(255) NULL,
-    hmcsinpremaat nvarchar(255) NULL,
-    hmcsociedades nvarchar(255) NULL,
-    hmcsociedadesconmusaat nvarchar(255) NULL
+    hmcsinmusaat int NULL,
+    hmcsinpremaat int NULL,
+    hmcsociedades int NULL,
+    hmcsociedadesconmusaat int NULL
 )
 GO
 
@@ -4759,26 +4763,25 @@ CREATE TABLE KRDS_MUSAAT (
 GO
 
 CREATE TABLE libroincidencias (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    licodigo int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     li_apellidos nvarchar(255) NULL,
     li_ccolegiadooficial nvarchar(255) NULL,
     li_nombre nvarchar(255) NULL,
     li_opt_nproyecto nvarchar(255) NULL,
-    liautor int NULL,
+    liautor nvarchar(255) NULL,
     licodexpediente nvarchar(255) NULL,
-    licodigo nvarchar(255) NULL,
-    licontratista int NULL,
+    licontratista nvarchar(255) NULL,
     licontrato nvarchar(255) NULL,
-    licoordinador int NULL,
-    licoordinadorproyecto int NULL,
-    lidireccion int NULL,
-    lidirectorejecucionmaterial int NULL,
-    lidirectorobra int NULL,
+    licoordinador nvarchar(255) NULL,
+    licoordinadorproyecto nvarchar(255) NULL,
+    lidireccion nvarchar(255) NULL,
+    lidirectorejecucionmaterial nvarchar(255) NULL,
+    lidirectorobra nvarchar(255) NULL,
     lifecha datetime NULL,
     linumero int NULL,
-    liobra int NULL,
-    lipromotor int NULL,
-    liproyectista int NULL,
+    liobra nvarchar(255) NULL,
+    lipromotor nvarchar(255) NULL,
+    liproyectista nvarchar(255) NULL,
     numlibro nvarchar(255) NULL,
     numpagina1 nvarchar(255) NULL,
     numpagina2 nvarchar(255) NULL
@@ -4786,14 +4789,13 @@ CREATE TABLE libroincidencias (
 GO
 
 CREATE TABLE libroordenes (
-    id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
+    locodigo int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     lo_apellidos nvarchar(255) NULL,
     lo_ccolegiadooficial nvarchar(255) NULL,
     lo_dni nvarchar(255) NULL,
     lo_ncontratodigital nvarchar(255) NULL,
     lo_nombre nvarchar(255) NULL,
     lo_opt_nproyecto nvarchar(255) NULL,
-    locodigo nvarchar(255) NULL,
     locolaborador nvarchar(255) NULL,
     locontratista nvarchar(255) NULL,
     locontrato nvarchar(255) NULL,
@@ -4802,7 +4804,7 @@ CREATE TABLE libroordenes (
     lodireccion nvarchar(255) NULL,
     lodirectorobra nvarchar(255) NULL,
     lofecha datetime NULL,
-    lonumero nvarchar(255) NULL,
+    lonumero int NULL,
     loobra nvarchar(255) NULL,
     lopromotor nvarchar(255) NULL,
     loresponsable nvarchar(255) NULL,
@@ -5636,7 +5638,7 @@ CREATE TABLE registro_entradas_fundacion (
     ccodigocsv nvarchar(50) NULL,
     entrada nvarchar(255) NULL,
     fundacion nvarchar(255) NULL,
-    rccliente nvarchar(255) NULL,
+    rccliente int NULL,
     rccolegiadooficial nvarchar(255) NULL,
     rcodexpediente nvarchar(255) NULL,
     rconceptoasunto nvarchar(255) NULL,
@@ -5689,7 +5691,7 @@ CREATE TABLE registro_salidas_fundacion (
     id int IDENTITY(1,1) NOT NULL PRIMARY KEY,
     ccodigocsv nvarchar(50) NULL,
     fundacion nvarchar(255) NULL,
-    rccliente nvarchar(255) NULL,
+    rccliente int NULL,
     rccolegiadooficial nvarchar(255) NULL,
     rcodexpediente nvarchar(255) NULL,
     rconceptoasunto nvarchar(255) NULL,
@@ -5905,7 +5907,7 @@ GO
 INSERT INTO pueblos (cp, poblacion, municipio, ayuntamiento, provincia, codigo_municipio, codigo_provincia) VALUES ('19001', 'GUADALAJARA', 'GUADALAJARA', 'GUADALAJARA', 'GUADALAJARA', '130', '19')
 GO
 
-INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, apellidos, dni, direccion, cp, poblacion, provincia, movil, [e-mail], sexo, situacion, csituacion, acreditado, conmusat, conpremaat, musaatplus, ctipopoliza, importecobertura, fechacolegiado, fechanacimiento, cuentacontabledeudor, cuentacontableacreedor, delegacion, sociedad, inhab_activo, incom_activo, noremesar) VALUES (1, '1001', 'PRUEBA UNO, ANA', 'PRUEBA UNO', '00000001R', 'CALLE MAYOR 1', '28001', 'MADRID', 'MADRID', '600000001', 'ana@localhost', 'M', 'Alta', 'Ejerciente', 'Residente', 1, 0, '', 'A', 150000, '2010-05-10', '1980-02-15', '430000001', '410000001', '1', 0, 0, 0, 0)
+INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, apellidos, dni, direccion, cp, poblacion, provincia, movil, [e-mail], sexo, situacion, csituacion, acreditado, conmusat, conpremaat, musaatplus, ctipopoliza, importecobertura, responsabilidadcivil, fechacolegiado, fechanacimiento, cuentacontabledeudor, cuentacontableacreedor, delegacion, sociedad, inhab_activo, incom_activo, noremesar) VALUES (1, '1001', 'PRUEBA UNO, ANA', 'PRUEBA UNO', '00000001R', 'CALLE MAYOR 1', '28001', 'MADRID', 'MADRID', '600000001', 'ana@localhost', 'M', 'Alta', 'Ejerciente', 'Residente', 1, 0, '', 'A', 150000, 1, '2010-05-10', '1980-02-15', '430000001', '410000001', '1', 0, 0, 0, 0)
 GO
 INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, apellidos, dni, direccion, cp, poblacion, provincia, movil, [e-mail], sexo, situacion, csituacion, acreditado, conmusat, conpremaat, musaatplus, ctipopoliza, importecobertura, fechacolegiado, fechanacimiento, cuentacontabledeudor, cuentacontableacreedor, delegacion, sociedad, inhab_activo, incom_activo, noremesar) VALUES (2, '1002', 'PRUEBA DOS, LUIS', 'PRUEBA DOS', '00000002W', 'AVENIDA CENTRAL 2', '28801', 'ALCALA DE HENARES', 'MADRID', '600000002', 'luis@localhost', 'H', 'Alta', 'Ejerciente', 'No Residente', 0, 1, '', 'B', 0, '2015-09-01', '1985-07-20', '430000002', '410000002', '1', 0, 0, 0, 0)
 GO
@@ -5938,9 +5940,9 @@ GO
 
 INSERT INTO listaincidencias (liincidencia) VALUES ('FALTA LA HOJA DE ENCARGO')
 GO
-INSERT INTO libroordenes (locontrato, locodigo, lofecha, numlibro, lo_nombre) VALUES ('1', 'LO-2026/0001', '2026-03-02', '1', 'ANA')
+INSERT INTO libroordenes (locontrato, lonumero, lofecha, numlibro, lo_nombre) VALUES ('1', 1, '2026-03-02', '1', 'ANA')
 GO
-INSERT INTO libroincidencias (licontrato, licodigo, lifecha, numlibro, li_nombre) VALUES ('1', 'LI-2026/0001', '2026-03-03', '1', 'ANA')
+INSERT INTO libroincidencias (licontrato, linumero, lifecha, numlibro, li_nombre) VALUES ('1', 1, '2026-03-03', '1', 'ANA')
 GO
 INSERT INTO avisoscartas (acncontrato, accodpropietario, acccolegiado, acfechaemision, acimporte, aciva, acirpf, acmodelo, acimpreso, acnumaviso, acpagado, acconceptoshonorarios1, accantidadhonorarios1) VALUES (1, 1, 1, '2026-03-01', 1210, 21, 0, 'A', 0, 1, 0, 'HONORARIOS DIRECCION DE OBRA', 1000)
 GO
@@ -6062,6 +6064,111 @@ GO
 INSERT INTO _adm_formaspago (formapago) VALUES ('Tarjeta')
 GO
 INSERT INTO _adm_formaspago (formapago) VALUES ('Talón')
+GO
+-- The provincial colleges (code, province): the lists of colleges (Catalana Occidente, training)
+INSERT INTO minoraciones (codigo, provincia) VALUES ('A', 'ALICANTE')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('AB', 'ALBACETE')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('AM', 'ALMERIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('AS', 'ASTURIAS')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('AV', 'AVILA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('BZ', 'BADAJOZ')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('IB', 'BALEARES')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('BA', 'BARCELONA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('BU', 'BURGOS')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CC', 'CACERES')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CA', 'CADIZ')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CN', 'CANTABRIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CS', 'CASTELLON')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CE', 'CEUTA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CR', 'CIUDAD REAL')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CO', 'CORDOBA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LC', 'LA CORUÑA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('CU', 'CUENCA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('GI', 'GIRONA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('GR', 'GRANADA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('GU', 'GUADALAJARA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('GP', 'GUIPUZCOA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('HL', 'HUELVA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('HU', 'HUESCA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('JA', 'JAEN')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LE', 'LEON')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LL', 'LLEIDA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LO', 'LA RIOJA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LU', 'LUGO')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('MA', 'MADRID')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('ML', 'MALAGA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('ME', 'MELILLA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('MU', 'MURCIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('NA', 'NAVARRA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('OU', 'OURENSE')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('PA', 'PALENCIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('LP', 'LAS PALMAS')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('PO', 'PONTEVEDRA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('SA', 'SALAMANCA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('TE', 'SANTA CRUZ DE TENERIFE')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('SG', 'SEGOVIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('SE', 'SEVILLA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('SO', 'SORIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('TA', 'TARRAGONA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('TL', 'TERUEL')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('TO', 'TOLEDO')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('VA', 'VALENCIA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('VL', 'VALLADOLID')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('VI', 'ALAVA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('VZ', 'VIZCAYA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('ZA', 'ZAMORA')
+GO
+INSERT INTO minoraciones (codigo, provincia) VALUES ('ZG', 'ZARAGOZA')
 GO
 INSERT INTO bancos (gbbanco, gbempresa, gbcuenta, gbbic, gbsubcuentacontable, gbpreferido) VALUES ('BANCO PRUEBA COLEGIO', 'BELLAREX', 'ES0000000000000000000001', 'BPRUESMMXXX', '57200001', 1)
 GO

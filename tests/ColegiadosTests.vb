@@ -227,7 +227,7 @@ Public Class ColegiadosTests
     End Sub
 
     <Fact>
-    Public Sub J04_Certificado_de_colegiacion_en_Word()
+    Public Sub J04_Certificado_de_colegiacion_en_Word_y_acreditacion_en_PDF()
         Dim b = Busqueda()
         Buscar(b, "PRUEBA UNO")
         Dim f = p.Abiertos(Of Global.syveZo.fcolegiados)(Sub() Programa.DobleClic(b.datagrid_busqueda, 0)).Single()
@@ -275,6 +275,13 @@ Public Class ColegiadosTests
         Assert.True(protegidos.Count = 1, String.Join(" | ", p.Modales))
         Dim pagina = Text.Encoding.GetEncoding(1252).GetString(protegidos(0).GetPageContent(1))
         Assert.Contains("Técnicos de GRANADA como", pagina)
+        ' Acreditación PDF: the form filled with the member (only showing it fails under Mono).
+        Dim previos = p.Ficheros(temporales, "*.pdf")
+        p.Ui(Sub() f.FichaDatosToolStripMenuItem.PerformClick())
+        Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(temporales, "*.pdf", previos)))
+        Dim contenido = String.Concat(Enumerable.Range(1, lector.XrefSize - 1).Select(Function(i) lector.GetPdfObject(i)).OfType(Of iTextSharp.text.pdf.PRStream)().Select(Function(s) Text.Encoding.GetEncoding(1252).GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(s))))
+        lector.Close()
+        Assert.Contains("PRUEBA UNO, ANA", contenido)
         p.Ui(Sub() f.Close())
     End Sub
 

@@ -375,8 +375,9 @@ Public Class Contratos2Tests
                               o.Close() : i.Close()
                               Return r
                           End Function)
-        Assert.Contains("LO-2026/0001", listas(0).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("locodigo"))))
-        Assert.Contains("LI-2026/0001", listas(1).Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("licodigo"))))
+        ' The books of contract 1 given on 02/03/2026 and 03/03/2026.
+        Assert.Contains(listas(0).Rows.Cast(Of DataRow)(), Function(r) CStr(r("locontrato")) = "1" AndAlso CDate(r("lofecha")) = #3/2/2026#)
+        Assert.Contains(listas(1).Rows.Cast(Of DataRow)(), Function(r) CStr(r("licontrato")) = "1" AndAlso CDate(r("lifecha")) = #3/3/2026#)
     End Sub
 
     <Fact>
@@ -397,7 +398,7 @@ Public Class Contratos2Tests
     ' Agency mode: fondo "contr. internos", the internal contracts' search, a double-click opens the
     ' contract (college database) and ESTADÍSTICA shows its statistics sheet.
     <Fact>
-    Public Sub J50_Buscar_y_abrir_un_contrato_interno_con_su_estadistica()
+    Public Sub J50_Buscar_y_abrir_un_contrato_interno_con_su_estadistica_y_su_panel_MUSAAT()
         Dim desde = CLng(p.Valor("SELECT ISNULL(MAX(id), 0) FROM logs"))
         ' The start screen as an agency's start lays it out (the button is shown only then).
         Dim b = p.Ui(Function()
@@ -439,6 +440,15 @@ Public Class Contratos2Tests
                      f.cmdEmplazamiento.PerformClick()
                      Assert.Equal({"Buscar Expediente"}, b.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(t) t.Text).ToArray())
                  End Sub)
+            ' musaat: the panel lists the contract's member; sociedad, for a member who is not a company, shows nothing and logs no error.
+            p.Ui(Sub()
+                     f.Button1.PerformClick()
+                     Dim m = Application.OpenForms.OfType(Of Global.syveZo.fComunicacionesMUSAAT)().Last()
+                     Assert.Equal({"PRUEBA INTERNO JUAN"}, m.ComboBox2.Items.Cast(Of String)().ToArray())
+                     m.Close()
+                     f.cmdSociedad.PerformClick()
+                 End Sub)
+            Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM logs WHERE id>@p0", desde)))
             Using c As New SqlClient.SqlConnection(Global.syveZo.variables.cnColegio.ConnectionString)
                 c.Open()
                 Assert.Equal(1, CInt(New SqlClient.SqlCommand("SELECT COUNT(*) FROM contratos_bloqueo WHERE ncontratobloqueado=1", c).ExecuteScalar()))

@@ -233,7 +233,7 @@ Public Class ContratosTests
     ' The PDF's text: its streams, inflated where compressed (iTextSharp writes FlateDecode).
     Private Shared Function TextoPdf(fichero As String) As String
         Dim latin = System.Text.Encoding.GetEncoding(28591)
-        Dim bytes = IO.File.ReadAllBytes(fichero)
+        Dim bytes = Programa.Leer(fichero)
         Dim todo = latin.GetString(bytes)
         Dim texto As New System.Text.StringBuilder(todo)
         Dim i = todo.IndexOf("stream" & vbLf)
@@ -266,20 +266,43 @@ Public Class ContratosTests
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
-    Public Sub J37_Libro_de_ordenes_nuevo()
+    Public Sub J37_Libros_de_ordenes_y_de_incidencias_crear_imprimir_y_eliminar()
         Dim f = Completo()
         Dim n = CLng(Contrato(f)("ncontrato"))
         Dim mensaje = ""
+        ' Two books; the older one (second row, newest first) is chosen and deleted (Eliminar asks OK).
         p.Responder(Sub(b As Form)
                         Dim l = DirectCast(b, Global.syveZo.C_LibroOrdenes)
                         Clic(l.cmdNuevo)
                         mensaje = l.LblMensajes.Text
+                        Clic(l.cmdNuevo)
+                        l.GridLibroOrdenes.CurrentCell = l.GridLibroOrdenes.Rows(1).Cells("lonumero")
+                        Clic(l.CmdEliminar)
                         l.Close()
                     End Sub)
+        p.Responder(DialogResult.OK)
         p.Ui(Sub() f.LibroDeÓrdenesToolStripMenuItem.PerformClick())
         Assert.Equal("LIBRO CREADO CORRECTAMENTE", mensaje)
         Dim fila = p.Tabla("SELECT lonumero, lodireccion FROM libroordenes WHERE locontrato=@p0", n).Rows.Cast(Of DataRow)().Single()
-        Assert.True(CLng(fila("lonumero")) >= 1)
+        Assert.Equal(CLng(p.Valor("SELECT MAX(lonumero) FROM libroordenes")), CLng(fila("lonumero")))
+        ' The incidence book: two books, the PDF of the chosen one names the contract's technician, then it is deleted.
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim antes = p.Ficheros(temporales, "*.pdf")
+        p.Responder(Sub(b As Form)
+                        Dim l = DirectCast(b, Global.syveZo.C_LibroIncidencias)
+                        Clic(l.cmdGuardar)
+                        Clic(l.cmdGuardar)
+                        l.GridLibroIncidencias.CurrentCell = l.GridLibroIncidencias.Rows(1).Cells("linumero")
+                        Clic(l.cmdImprimir)
+                        Clic(l.CmdEliminar)
+                        l.Close()
+                    End Sub)
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub() f.LibroDeIncidenciasToolStripMenuItem.PerformClick())
+        Dim pdf = TextoPdf(p.Nuevo(temporales, "*.pdf", antes))
+        Assert.Contains("PRUEBA UNO", pdf)
+        Dim libros = p.Tabla("SELECT linumero FROM libroincidencias WHERE licontrato=@p0", CStr(n))
+        Assert.Equal(CLng(p.Valor("SELECT MAX(linumero) FROM libroincidencias")), CLng(libros.Rows.Cast(Of DataRow)().Single()("linumero")))
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
@@ -370,7 +393,7 @@ Public Class ContratosTests
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
-    Public Sub J36_Visar_un_contrato_de_un_asegurado_en_Catalana_lo_registra()
+    Public Sub J36_Visar_un_contrato_de_un_asegurado_en_Catalana_lo_registra_y_Exportar_lo_envia_a_la_web()
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, apellidos, dni, poblacion, provincia, situacion, csituacion, acreditado, delegacion, sociedad, conmusat, musaatplus) VALUES (9361, '9361', 'ASEGURADO CATALANA, IVO', 'ASEGURADO CATALANA', '93610000B', 'MADRID', 'MADRID', 'Alta', 'Ejerciente', 'Residente', '1', 0, 0, 'DORTENO')")
         p.Valor("INSERT INTO colegiados_dorteno (ccolegiado, ccolegiadooficial, zur_pol, zur_codcolegiado) VALUES (9361, '9361', 'POL-9361', 'Z9361')")
         Dim f = Completo()
@@ -403,5 +426,17 @@ Public Class ContratosTests
         Assert.Equal(9361L, CLng(reg.Rows(0)("zur_codcolegiado")))
         Assert.Equal(1, filas)
         p.Ui(Sub() f.Close())
+        ' Exportar, on a contract the search brought in from the web with its statistics, sends them back to galvaTorCloud.
+        Extranet("INSERT INTO contratos (ncontrato, ccolegiado, c_gestioncobro, codexpediente, clasetrabajo, provincia, tipo, norma, estado, cestadoexportacion, fechaaltadig, fechacontrato) VALUES (536, 1, 0, 'W-2026/0536', 'VIVIENDA ADOSADA', 'MADRID', 'DO', 'LOE', '1', 0, '2026-11-20', '2026-11-19')")
+        Extranet("INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage) VALUES (536, 1, 100)")
+        Extranet("INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional) VALUES (536, '1', '12')")
+        p.Valor("UPDATE variables SET vvalorf='2026-12-01 08:00:00' WHERE vnombre='FechaUltimaMigraciongalvaTorCloud'")
+        Dim buscador = Busqueda()
+        p.Ui(Sub() Clic(buscador.cmd_buscar))
+        Dim web = Abrir(CStr(p.Valor("SELECT codexpediente FROM contratos WHERE cncontratoexportacion=536")))
+        Dim avisos = p.Modales.Count
+        p.Ui(Sub() web.cmdExportar.PerformClick())
+        Assert.Contains(p.Modales.Skip(avisos), Function(m) m.Contains("Proceso COMPLETADO correctamente"))
+        p.Ui(Sub() web.Close())
     End Sub
 End Class

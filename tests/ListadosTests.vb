@@ -86,7 +86,22 @@ Public Class ListadosTests
     End Function
 
     <Fact>
-    Public Sub J76_Registro_de_entradas_guarda_numera_y_busca()
+    Public Sub J76_Registro_de_entradas_de_la_Fundacion_y_del_COAAT_guarda_numera_y_busca()
+        ' Fundación > Registro > Entradas: two entries in a row, each listed after saving.
+        Dim fundacion = Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Menu().EntradasToolStripMenuItem2.PerformClick()).Single()
+        For Each asunto In {"DONACION", "CONVENIO"}
+            p.Ui(Sub()
+                     fundacion.cbo_datos.Text = "Instancia"
+                     fundacion.txtDatos3.Text = "AYUNTAMIENTO DE PRUEBA"
+                     fundacion.txt_datos2.Text = asunto
+                     fundacion.btn_guardar.PerformClick()
+                 End Sub)
+        Next
+        p.Ui(Sub()
+                 Assert.Equal({"CONVENIO", "DONACION"}, fundacion.G_Busqueda.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(4).Value)).ToArray())
+                 fundacion.Close()
+             End Sub)
+        ' Then the COAAT register.
         Dim f = Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Fondo().cmdCOAATRegEntrada.PerformClick()).Single()
         Dim anio = CDate(Global.syveZo.variables.G_FechaServidor_S).Year
         Dim numeros As New List(Of String)
@@ -206,10 +221,11 @@ Public Class ListadosTests
     End Sub
 
     <Fact>
-    Public Sub J83_Estadillo_movimientos_del_mes()
+    Public Sub J83_Estadillo_movimientos_del_mes_y_Recalcular()
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, acreditado, situacion, fechacolegiado) VALUES (9831, '9831', 'ALTA ESTADILLO, EVA', '98310000A', 'Residente', 'Alta', @p0)", New Date(2016, 3, 15))
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, acreditado, situacion, fechacolegiado, fechabaja) VALUES (9832, '9832', 'BAJA ESTADILLO, JOSE', '98320000B', 'No Residente', 'Baja', @p0, @p1)", New Date(2001, 1, 1), New Date(2016, 3, 20))
-        Dim libros As List(Of String) = Nothing
+        Dim libros As List(Of String) = Nothing, resumen As List(Of String) = Nothing
+        Dim mes = CDate(Global.syveZo.variables.G_FechaServidor_S).AddMonths(-1)
         Dim b = p.Ui(Function()
                          Fondo().cmdColegiados.PerformClick()
                          Return Global.syveZo.variables.Public_form_fBusquedasColegiados
@@ -225,6 +241,20 @@ Public Class ListadosTests
         Assert.Equal("ALTA ESTADILLO, EVA", libro.Worksheet("altas").Cell(8, 4).GetString())
         Assert.Equal("", libro.Worksheet("altas").Cell(9, 4).GetString())
         Assert.Equal("BAJA ESTADILLO, JOSE", libro.Worksheet("bajas").Cell(8, 4).GetString())
+        ' Recalcular (a notice, then OK to the confirmation) stores last month's counts; that month's summary adds them up.
+        p.Responder(Sub(v)
+                        Dim f = DirectCast(v, Global.syveZo.fListadosEntreFechas)
+                        f.Button3.PerformClick()
+                        f.CmbAnio.Text = CStr(mes.Year)
+                        f.CmbMes.SelectedIndex = mes.Month - 1
+                        resumen = Escritos(Sub() f.CmdMovimientos.PerformClick(), "*.xls*")
+                        f.Close()
+                    End Sub)
+        p.Responder(DialogResult.OK)
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub() b.EstadilloColegiadosToolStripMenuItem.PerformClick())
+        Dim cuentas = p.Tabla("SELECT hmcresidentes, hmcnoresidentes FROM histomovimientocolegiados WHERE hmcmes=@p0 AND hmcanyo=@p1", mes.Month, mes.Year).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(CDbl(CLng(cuentas(0)) + CLng(cuentas(1))), Hojas(resumen.Single()).Worksheet("resumen").Cell(15, 4).GetDouble())
     End Sub
 
     <Fact>
@@ -282,23 +312,29 @@ Public Class ListadosTests
     End Sub
 
     <Fact>
-    Public Sub J86_Disco_MUSAAT_del_mes()
+    Public Sub J86_Disco_MUSAAT_del_mes_y_su_historico_sin_duplicar()
         ' A member insured with MUSAAT (basic cover) and a contract of his visado on 05/03/2017.
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, direccion, cp, conmusat, musaatplus, importecobertura, situacion, sociedad) VALUES (9861, '9861', 'ASEGURADO MUSAAT, PIO', '98610000C', 'CALLE SEGURO 1', '28001', 1, 'BASICA', 150000, 'Alta', 0)")
         p.Valor("INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechavisado, presupuesto, superficie, volumen, codpos, municipio, provincia, emplazamiento) VALUES (9861, '2017/0861', '2017/0861', @p0, 100000, 120, 360, '28001', 'MADRID', 'MADRID', 'CALLE OBRA 9')", New Date(2017, 3, 5))
         p.Valor("INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional, destinoprincipal) VALUES (9861, 1, 12, 1)")
         p.Valor("INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage, src) VALUES (9861, 9861, 100, 0)")
-        Dim h = Historico(Function(b) b.DemoMUSAATGenerarDiscoToolStripMenuItem, 3, 2017)
-        Abriendo(Sub() h.Musaat.PerformClick())
-        Assert.Equal("1", p.Ui(Function() h.Label10.Text))
-        ' "siguiente >" keeps the month's records in the history and writes the disk.
-        Abriendo(Sub() h.Button8.PerformClick())
+        ' Run twice for the month: the second run replaces the month's history instead of adding to it.
+        For vez = 1 To 2
+            Dim h = Historico(Function(b) b.DemoMUSAATGenerarDiscoToolStripMenuItem, 3, 2017)
+            Abriendo(Sub() h.Musaat.PerformClick())
+            Assert.Equal("1", p.Ui(Function() h.Label10.Text))
+            ' "siguiente >" keeps the month's records in the history, shows them and writes the disk.
+            Abriendo(Sub() h.Button8.PerformClick())
+            p.Ui(Sub()
+                     Assert.Equal({"032017"}, h.DataGridView2.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("M_LIQUID").Value)).ToArray())
+                     h.Close()
+                 End Sub)
+        Next
         Dim fila = p.Tabla("SELECT nom_apel, m_liquid FROM musaat_historico WHERE contrato=@p0", 9861).Rows.Cast(Of DataRow)().Single()
         Assert.Equal("032017", CStr(fila("m_liquid")))
         Assert.StartsWith("ASEGURADO MUSAAT, PIO", CStr(fila("nom_apel")))
         Dim lineas = IO.File.ReadAllLines(Disco("Musaat", "2017_MARZO_MUSAAT.txt"))
-        Assert.Contains(lineas, Function(l) l.Contains("ASEGURADO MUSAAT, PIO"))
-        p.Ui(Sub() h.Close())
+        Assert.Single(lineas, Function(l) l.Contains("ASEGURADO MUSAAT, PIO"))
     End Sub
 
     <Fact>
