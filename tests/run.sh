@@ -1,5 +1,5 @@
 #!/bin/bash
-# Builds the program, the SQL Server and mail stand-ins and the tests, then runs each test class (tests/*Tests.vb)
+# Builds the program, the stand-ins (stubs/) and the tests, then runs each test class (tests/*Tests.vb)
 # in a program started anew on a fresh database, under Mono and Xvfb. Ends with "N passed, N failed".
 set -u
 cd "$(dirname "$0")/.."
