@@ -269,6 +269,10 @@ Partial Public Class fPrincipal
         Process.Start("explorer.exe", G_HistoricosDiscos & "Remesas\")
     End Sub
 
+    Private Sub AyudaGenerarCuotasColegialesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AyudaGenerarCuotasColegialesToolStripMenuItem.Click
+        Process.Start("http://ayuda.example/827-2/")
+    End Sub
+
     Private Sub DEMONuevasRemesasToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DEMONuevasRemesasToolStripMenuItem.Click
         fRemesas.ShowDialog()
     End Sub

@@ -153,6 +153,9 @@ Public Class ListadosTests
         Dim f = Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Fondo().cmdCOAATRegSalida.PerformClick()).Single()
         Abriendo(Sub() f.Button1.PerformClick(), "frm_registros_generales.Button1_Click")
         p.Ui(Sub() f.Close())
+        ' Remesas > Ayuda generar cuotas colegiales opens the fees' help page (here it fails there: no viewer).
+        Dim fallo = Assert.ThrowsAny(Of Exception)(Sub() p.Ui(Sub() Menu().AyudaGenerarCuotasColegialesToolStripMenuItem.PerformClick()))
+        Assert.Contains("fPrincipal.AyudaGenerarCuotasColegialesToolStripMenuItem_Click", fallo.InnerException.StackTrace)
     End Sub
 
     <Fact>
