@@ -57,17 +57,14 @@ Partial Public Class fPrincipal
 
     ''' <summary>
     ''' With a contract window active, signs through that contract (as its FICHEROS button does);
-    ''' otherwise the signing form opens on its default folder, with no contract.
+    ''' otherwise the user is told to open one first.
     ''' </summary>
     Private Sub SellarYFirmarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SellarYFirmarToolStripMenuItem.Click
         Try
             If TypeOf Me.ActiveMdiChild Is fCONTRATOS Then
                 CType(Me.ActiveMdiChild, fCONTRATOS).cmdFirmaDigital.PerformClick()
             Else
-                fFirmaDigital.FormContrato = Nothing
-                fFirmaDigital.L_ncontrato = 0
-                fFirmaDigital.L_codExpediente = ""
-                fFirmaDigital.ShowDialog()
+                MsgBox("Abra primero el contrato cuyos documentos quiere sellar y firmar", MsgBoxStyle.Exclamation)
             End If
         Catch ex As Exception
             AlmacenarERROR("Incidencia-89", ex.Message, "SellarYFirmarToolStripMenuItem_Click", False)

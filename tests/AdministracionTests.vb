@@ -407,6 +407,16 @@ Public Class AdministracionTests
         Assert.Equal(provincia, Global.syveZo.variables.G_ProvinciaColegio)
     End Sub
 
+    ' Colegio > Sellar y Firmar with no contract window in front: the user is told to open one, and the
+    ' signing screen is not shown.
+    <Fact>
+    Public Sub J29_Sellar_y_firmar_sin_contrato_abierto()
+        Dim avisos = p.Modales.Count
+        p.Ui(Sub() Menu().SellarYFirmarToolStripMenuItem.PerformClick())
+        Assert.Contains(p.Modales.Skip(avisos), Function(m) m.Contains("Abra primero el contrato"))
+        Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.StartsWith("fFirmaDigital"))
+    End Sub
+
     <Fact>
     Public Sub J107_Insert_into_contratos_y_eliminar_colegiados_de_la_web()
         Escribir("SELECT * FROM CONTRATOS WHERE ncontrato=501")
