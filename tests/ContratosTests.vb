@@ -14,10 +14,16 @@ Public Class ContratosTests
     End Sub
 
     ' A modal window opened above another one (an InputBox above a search) is answered here with OK:
-    ' the shared answers go to the first modal window found, the one below.
+    ' the shared answers go to the first modal window found, the one below. Once that window is closed
+    ' with none above it, no later window is answered.
     Private Shared Sub AceptarEncima(debajo As Form)
         Dim reloj As New Timer With {.Interval = 100}
         AddHandler reloj.Tick, Sub()
+                                   If debajo.IsDisposed OrElse Not debajo.Visible Then
+                                       reloj.Stop()
+                                       reloj.Dispose()
+                                       Return
+                                   End If
                                    For Each x As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                        If x IsNot debajo AndAlso x.Modal AndAlso x.Visible Then
                                            reloj.Stop()
@@ -404,4 +410,5 @@ Public Class ContratosTests
         Assert.Equal(1, filas)
         p.Ui(Sub() f.Close())
     End Sub
+
 End Class
