@@ -50,9 +50,40 @@ Partial Public Class fFirmaDigital
         PANELCOORDENADAS.Visible = False
     End Sub
 
-    ' Badajoz: "REGISTRO" is cmdFirmaAlicante, "Visado" this one.
+    ' Badajoz: "REGISTRO" is cmdFirmaAlicante, "Visado" this one. Where the Load captions it "CFO",
+    ' the province's own final-work certificate.
     Private Sub cmdVisadoBadajoz_Click(sender As Object, e As EventArgs) Handles cmdVisadoBadajoz.Click
-        Firma_de_BADAJOZ_V2("VISADO")
+        Select Case UCase(G_ProvinciaColegio)
+            Case "BADAJOZ"
+                Firma_de_BADAJOZ_V2("VISADO")
+            Case "CACERES"
+                Firma_de_CACERES("CFO")
+            Case "TENERIFE"
+                TENERIFE_CERTIFICADOS("CFO")
+            Case "CIUDAD REAL"
+                Firma_de_CIUDAD_REAL("CFO")
+            Case "CORDOBA"
+                Firma_de_CORDOBA("CFO")
+        End Select
+        contador_doc_visreg()
+    End Sub
+
+    ' Granada: "Visar", "Registrar" and "C.F.O." stamp and sign the selected files.
+    Private Sub cmdSellar_Click(sender As Object, e As EventArgs) Handles cmdSellar.Click
+        FirmarSeleccionados("VISADO", AddressOf GR_agregarMarcaAgua)
+        rutasellado()
+        contador_doc_visreg()
+    End Sub
+
+    Private Sub CmdRegistar_Click(sender As Object, e As EventArgs) Handles CmdRegistar.Click
+        FirmarSeleccionados("REGISTRADO", AddressOf GR_agregarMarcaAgua)
+        rutasellado()
+        contador_doc_visreg()
+    End Sub
+
+    Private Sub cmdCFO_Click(sender As Object, e As EventArgs) Handles cmdCFO.Click
+        FirmarSeleccionados("CFO", Function(Original, Sellado, Tipo) CACERES_agregarMarcaAguaCFO(Original, Sellado))
+        rutasellado()
         contador_doc_visreg()
     End Sub
 

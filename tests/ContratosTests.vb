@@ -411,4 +411,101 @@ Public Class ContratosTests
         p.Ui(Sub() f.Close())
     End Sub
 
+    ' zalvovel > Cambiar Colegio: the province typed in the first box, the prefix kept.
+    Private Sub CambiarColegio(provincia As String)
+        p.Responder(Sub(b As Form)
+                        b.Controls.OfType(Of TextBox)().First().Text = provincia
+                        Programa.Aceptar(b)
+                    End Sub)
+        p.Responder(AddressOf Programa.Aceptar)
+        p.Ui(Sub() DirectCast(p.Principal, Global.syveZo.fPrincipal).CambiarColegioToolStripMenuItem.PerformClick())
+    End Sub
+
+    ' A one-page PDF made with the program's PDF library.
+    Private Shared Function PdfNuevo() As Byte()
+        Using salida As New IO.MemoryStream()
+            Dim documento As New iTextSharp.text.Document()
+            iTextSharp.text.pdf.PdfWriter.GetInstance(documento, salida)
+            documento.Open()
+            documento.Add(New iTextSharp.text.Paragraph("Memoria del proyecto"))
+            documento.Close()
+            Return salida.ToArray()
+        End Using
+    End Function
+
+    ' FICHEROS opens the signing screen (on its "Firmar" tab) on the contract's folder; a new PDF put
+    ' there ("Actual." lists it) is selected before each click of the step.
+    Private Sub Firmar(f As Global.syveZo.fCONTRATOS, pdf As Byte(), paso As Action(Of Global.syveZo.fFirmaDigital, Action))
+        p.Responder(Sub(b As Form)
+                        Dim d = DirectCast(b, Global.syveZo.fFirmaDigital)
+                        d.TabControl1.SelectedTab = d.tabFirmar
+                        Dim nombre = Guid.NewGuid().ToString("N") & ".pdf"
+                        IO.File.WriteAllBytes(IO.Path.Combine(d.txtRuta.Text, nombre), pdf)
+                        Dim seleccionar = Sub()
+                                              d.cmdLimpiar.PerformClick()
+                                              d.DGridFicheros.ClearSelection()
+                                              d.DGridFicheros.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("Fichero").Value) = nombre).Selected = True
+                                          End Sub
+                        paso(d, seleccionar)
+                        d.Close()
+                    End Sub)
+        p.Ui(Sub() f.cmdFirmaDigital.PerformClick())
+    End Sub
+
+    ' The signings that reached FirmarDocumento and stopped at the certificate (each logs Incidencia-97).
+    Private Function Firmas() As Long
+        Return CLng(p.Valor("SELECT COUNT(*) FROM logs WHERE incidencia='Incidencia-97'"))
+    End Function
+
+    ' A step run with another college (zalvovel > Cambiar Colegio). Signing ends at the licence check
+    ' (dey), which ends the program: with a wrong certificate password, as a user may type it, each
+    ' signing stops at the certificate, just before that check.
+    Private Sub EnColegioConClaveErronea(provincia As String, paso As Action)
+        Dim clave = Global.syveZo.variables.G_pass_Certificado_COAATIE
+        CambiarColegio(provincia)
+        Try
+            Global.syveZo.variables.G_pass_Certificado_COAATIE = "clave errónea"
+            paso()
+        Finally
+            Global.syveZo.variables.G_pass_Certificado_COAATIE = clave
+            CambiarColegio("MADRID")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J29_Granada_visa_registra_y_certifica_el_fin_de_obra_de_los_ficheros_seleccionados()
+        Dim f = Completo()
+        Dim antes = Firmas()
+        EnColegioConClaveErronea("GRANADA", Sub() Firmar(f, PdfNuevo(), Sub(d, seleccionar)
+                                                                           For Each boton In {d.cmdSellar, d.CmdRegistar, d.cmdCFO}
+                                                                               seleccionar()
+                                                                               boton.PerformClick()
+                                                                           Next
+                                                                       End Sub))
+        ' Each button stamped the file and went on to sign it.
+        Assert.Equal(antes + 3, Firmas())
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J29_CFO_de_Caceres_usa_la_firma_de_Caceres()
+        Dim f = Completo()
+        Dim antes = Firmas()
+        Dim avisos = p.Modales.Count
+        Dim sinMetodo As Long
+        EnColegioConClaveErronea("CACERES", Sub() Firmar(f, PdfNuevo(), Sub(d, seleccionar)
+                                                                           seleccionar()
+                                                                           d.cmdVisadoBadajoz.PerformClick()
+                                                                           sinMetodo = Firmas()
+                                                                           f.Cctp.Checked = True
+                                                                           seleccionar()
+                                                                           d.cmdVisadoBadajoz.PerformClick()
+                                                                       End Sub))
+        ' Cáceres's CFO asks first for the contract's method (Badajoz's visa signed without it).
+        Assert.Contains(p.Modales.Skip(avisos), Function(m) m.Contains("No se ha elegido en el contrato el método 4)"))
+        Assert.Equal(antes, sinMetodo)
+        Assert.Equal(antes + 1, Firmas())
+        p.Ui(Sub() f.Close())
+    End Sub
+
 End Class
