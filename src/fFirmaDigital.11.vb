@@ -75,6 +75,48 @@ Partial Public Class fFirmaDigital
             End If
         Next
     End Sub
+
+    ''' <summary>
+    ''' Comprueba las firmas de los ficheros seleccionados contra los certificados públicos de
+    ''' dtgridCer y muestra el resultado en lblMensaje.
+    ''' </summary>
+    Private Sub cmdVerificar_v1_Click(sender As Object, e As EventArgs) Handles cmdVerificar_v1.Click
+        Dim Certificados As New List(Of Org.BouncyCastle.X509.X509Certificate)
+        Dim Resultado As String = ""
+        Dim Validos As Boolean = True
+        Dim fila_Seleccion_Anterior As Integer = -1
+        Try
+            For i As Integer = 0 To RutasCertificadosPublico_Indice - 1
+                Certificados.Add(New Org.BouncyCastle.X509.X509CertificateParser().ReadCertificate(File.ReadAllBytes(RutasCertificadosPublico(i))))
+            Next
+            For iContFila As Integer = 0 To DGridFicheros.SelectedCells.Count - 1
+                Dim fila As Integer = DGridFicheros.SelectedCells(iContFila).RowIndex
+                If fila_Seleccion_Anterior <> fila Then
+                    Dim reader As New PdfReader(CStr(DGridFicheros.Rows(fila).Cells("Ruta").Value))
+                    Dim Estado As String = "SIN FIRMA"
+                    For Each Nombre As String In reader.AcroFields.GetSignatureNames()
+                        Dim Firma As PdfPkcs7 = reader.AcroFields.VerifySignature(Nombre)
+                        Estado = "FIRMA VÁLIDA"
+                        If Not Firma.Verify() OrElse PdfPkcs7.VerifyCertificates(Firma.Certificates, Certificados, Nothing, Firma.SignDate) IsNot Nothing Then
+                            Estado = "FIRMA NO VÁLIDA"
+                            Exit For
+                        End If
+                    Next
+                    reader.Close()
+                    If Estado <> "FIRMA VÁLIDA" Then Validos = False
+                    Resultado &= DGridFicheros.Rows(fila).Cells("Fichero").Value & ": " & Estado & vbCrLf
+                End If
+                fila_Seleccion_Anterior = fila
+            Next
+        Catch ex As Exception
+            Validos = False
+            Resultado &= "¡¡¡ERROR AL VERIFICAR!!!"
+            AlmacenarERROR("Incidencia-98-2", ex.Message, "Firmador-Sellador Verificar", False)
+        End Try
+        lblMensaje.Text = Resultado.TrimEnd()
+        lblMensaje.BackColor = If(Validos, Color.SteelBlue, Color.Red)
+        lblMensaje.Visible = True
+    End Sub
 #End Region
 
 #Region "Firmas por colegio"

@@ -508,4 +508,31 @@ Public Class ContratosTests
         p.Ui(Sub() f.Close())
     End Sub
 
+    <Fact>
+    Public Sub J29_Verificar_la_firma_de_un_fichero_con_los_certificados_publicos()
+        ' A PDF signed with the college's certificate (the one the build makes), whose public part is
+        ' among the certificates the signing screen lists.
+        Dim pfx = IO.Path.Combine(Application.StartupPath, "..", "..", "..", "..", "src", "bin", "Debug", "net48", "datos", "certificados", "colegio.pfx")
+        Dim certificado As New Security.Cryptography.X509Certificates.X509Certificate2(pfx, CStr(p.Valor("SELECT vvalors FROM variables WHERE vnombre='pass_Certificado_COAATIE'")), Security.Cryptography.X509Certificates.X509KeyStorageFlags.Exportable)
+        Dim publico = IO.Path.Combine(Application.StartupPath, "reports", "certificado", "colegio.cer")
+        IO.File.WriteAllBytes(publico, certificado.RawData)
+        Dim firmado As New IO.MemoryStream()
+        Dim stamper = iTextSharp.text.pdf.PdfStamper.CreateSignature(New iTextSharp.text.pdf.PdfReader(PdfNuevo()), firmado, "\"c, Nothing, True)
+        Dim clave = Org.BouncyCastle.Security.DotNetUtilities.GetKeyPair(certificado.PrivateKey).Private
+        iTextSharp.text.pdf.security.MakeSignature.SignDetached(stamper.SignatureAppearance, New iTextSharp.text.pdf.security.PrivateKeySignature(clave, "SHA-256"), {New Org.BouncyCastle.X509.X509CertificateParser().ReadCertificate(certificado.RawData)}, Nothing, Nothing, Nothing, 0, iTextSharp.text.pdf.security.CryptoStandard.CMS)
+        Dim f = Completo()
+        Dim mensaje = ""
+        Try
+            Firmar(f, firmado.ToArray(), Sub(d, seleccionar)
+                                             seleccionar()
+                                             d.TabControl1.SelectedTab = d.tabVerificar
+                                             d.cmdVerificar_v1.PerformClick()
+                                             mensaje = d.lblMensaje.Text
+                                         End Sub)
+        Finally
+            IO.File.Delete(publico)
+        End Try
+        Assert.EndsWith(".pdf: FIRMA VÁLIDA", mensaje)
+        p.Ui(Sub() f.Close())
+    End Sub
 End Class
