@@ -433,12 +433,14 @@ Public Class ContratosTests
         End Using
     End Function
 
-    ' FICHEROS opens the signing screen (on its "Firmar" tab) on the contract's folder; a new PDF put
-    ' there ("Actual." lists it) is selected before each click of the step.
+    ' FICHEROS opens the signing screen on the contract's folder; a new PDF put there ("Actual." lists
+    ' it) is selected before each click of the step. The closed screen is disposed afterwards: left
+    ' undisposed it keeps the message boxes it owned, and Mono fails finalizing them at the end.
     Private Sub Firmar(f As Global.syveZo.fCONTRATOS, pdf As Byte(), paso As Action(Of Global.syveZo.fFirmaDigital, Action))
+        Dim ventana As Form = Nothing
         p.Responder(Sub(b As Form)
                         Dim d = DirectCast(b, Global.syveZo.fFirmaDigital)
-                        d.TabControl1.SelectedTab = d.tabFirmar
+                        ventana = d
                         Dim nombre = Guid.NewGuid().ToString("N") & ".pdf"
                         IO.File.WriteAllBytes(IO.Path.Combine(d.txtRuta.Text, nombre), pdf)
                         Dim seleccionar = Sub()
@@ -449,7 +451,10 @@ Public Class ContratosTests
                         paso(d, seleccionar)
                         d.Close()
                     End Sub)
-        p.Ui(Sub() f.cmdFirmaDigital.PerformClick())
+        p.Ui(Sub()
+                 f.cmdFirmaDigital.PerformClick()
+                 ventana.Dispose()
+             End Sub)
     End Sub
 
     ' The signings that reached FirmarDocumento and stopped at the certificate (each logs Incidencia-97).
