@@ -14,10 +14,16 @@ Public Class ContratosTests
     End Sub
 
     ' A modal window opened above another one (an InputBox above a search) is answered here with OK:
-    ' the shared answers go to the first modal window found, the one below.
+    ' the shared answers go to the first modal window found, the one below. Once that window is closed
+    ' with none above it, no later window is answered.
     Private Shared Sub AceptarEncima(debajo As Form)
         Dim reloj As New Timer With {.Interval = 100}
         AddHandler reloj.Tick, Sub()
+                                   If debajo.IsDisposed OrElse Not debajo.Visible Then
+                                       reloj.Stop()
+                                       reloj.Dispose()
+                                       Return
+                                   End If
                                    For Each x As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                        If x IsNot debajo AndAlso x.Modal AndAlso x.Visible Then
                                            reloj.Stop()
@@ -438,5 +444,135 @@ Public Class ContratosTests
         p.Ui(Sub() web.cmdExportar.PerformClick())
         Assert.Contains(p.Modales.Skip(avisos), Function(m) m.Contains("Proceso COMPLETADO correctamente"))
         p.Ui(Sub() web.Close())
+    End Sub
+
+    ' zalvovel > Cambiar Colegio: the province typed in the first box, the prefix kept.
+    Private Sub CambiarColegio(provincia As String)
+        p.Responder(Sub(b As Form)
+                        b.Controls.OfType(Of TextBox)().First().Text = provincia
+                        Programa.Aceptar(b)
+                    End Sub)
+        p.Responder(AddressOf Programa.Aceptar)
+        p.Ui(Sub() DirectCast(p.Principal, Global.syveZo.fPrincipal).CambiarColegioToolStripMenuItem.PerformClick())
+    End Sub
+
+    ' A one-page PDF made with the program's PDF library.
+    Private Shared Function PdfNuevo() As Byte()
+        Using salida As New IO.MemoryStream()
+            Dim documento As New iTextSharp.text.Document()
+            iTextSharp.text.pdf.PdfWriter.GetInstance(documento, salida)
+            documento.Open()
+            documento.Add(New iTextSharp.text.Paragraph("Memoria del proyecto"))
+            documento.Close()
+            Return salida.ToArray()
+        End Using
+    End Function
+
+    ' FICHEROS opens the signing screen on the contract's folder; a new PDF put there ("Actual." lists
+    ' it) is selected before each click of the step. The closed screen is disposed afterwards: left
+    ' undisposed it keeps the message boxes it owned, and Mono fails finalizing them at the end.
+    Private Sub Firmar(f As Global.syveZo.fCONTRATOS, pdf As Byte(), paso As Action(Of Global.syveZo.fFirmaDigital, Action))
+        Dim ventana As Form = Nothing
+        p.Responder(Sub(b As Form)
+                        Dim d = DirectCast(b, Global.syveZo.fFirmaDigital)
+                        ventana = d
+                        Dim nombre = Guid.NewGuid().ToString("N") & ".pdf"
+                        IO.File.WriteAllBytes(IO.Path.Combine(d.txtRuta.Text, nombre), pdf)
+                        Dim seleccionar = Sub()
+                                              d.cmdLimpiar.PerformClick()
+                                              d.DGridFicheros.ClearSelection()
+                                              d.DGridFicheros.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("Fichero").Value) = nombre).Selected = True
+                                          End Sub
+                        paso(d, seleccionar)
+                        d.Close()
+                    End Sub)
+        p.Ui(Sub()
+                 f.cmdFirmaDigital.PerformClick()
+                 ventana.Dispose()
+             End Sub)
+    End Sub
+
+    ' The signings that reached FirmarDocumento and stopped at the certificate (each logs Incidencia-97).
+    Private Function Firmas() As Long
+        Return CLng(p.Valor("SELECT COUNT(*) FROM logs WHERE incidencia='Incidencia-97'"))
+    End Function
+
+    ' A step run with another college (zalvovel > Cambiar Colegio). Signing ends at the licence check
+    ' (dey), which ends the program: with a wrong certificate password, as a user may type it, each
+    ' signing stops at the certificate, just before that check.
+    Private Sub EnColegioConClaveErronea(provincia As String, paso As Action)
+        Dim clave = Global.syveZo.variables.G_pass_Certificado_COAATIE
+        CambiarColegio(provincia)
+        Try
+            Global.syveZo.variables.G_pass_Certificado_COAATIE = "clave errónea"
+            paso()
+        Finally
+            Global.syveZo.variables.G_pass_Certificado_COAATIE = clave
+            CambiarColegio("MADRID")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J29_Granada_visa_registra_y_certifica_el_fin_de_obra_de_los_ficheros_seleccionados()
+        Dim f = Completo()
+        Dim antes = Firmas()
+        EnColegioConClaveErronea("GRANADA", Sub() Firmar(f, PdfNuevo(), Sub(d, seleccionar)
+                                                                           For Each boton In {d.cmdSellar, d.CmdRegistar, d.cmdCFO}
+                                                                               seleccionar()
+                                                                               boton.PerformClick()
+                                                                           Next
+                                                                       End Sub))
+        ' Each button stamped the file and went on to sign it.
+        Assert.Equal(antes + 3, Firmas())
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J29_CFO_de_Caceres_usa_la_firma_de_Caceres()
+        Dim f = Completo()
+        Dim antes = Firmas()
+        Dim avisos = p.Modales.Count
+        Dim sinMetodo As Long
+        EnColegioConClaveErronea("CACERES", Sub() Firmar(f, PdfNuevo(), Sub(d, seleccionar)
+                                                                           seleccionar()
+                                                                           d.cmdVisadoBadajoz.PerformClick()
+                                                                           sinMetodo = Firmas()
+                                                                           f.Cctp.Checked = True
+                                                                           seleccionar()
+                                                                           d.cmdVisadoBadajoz.PerformClick()
+                                                                       End Sub))
+        ' Cáceres's CFO asks first for the contract's method (Badajoz's visa signed without it).
+        Assert.Contains(p.Modales.Skip(avisos), Function(m) m.Contains("No se ha elegido en el contrato el método 4)"))
+        Assert.Equal(antes, sinMetodo)
+        Assert.Equal(antes + 1, Firmas())
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J29_Verificar_la_firma_de_un_fichero_con_los_certificados_publicos()
+        ' A PDF signed with the college's certificate (the one the build makes), whose public part is
+        ' among the certificates the signing screen lists.
+        Dim pfx = IO.Path.Combine(Application.StartupPath, "..", "..", "..", "..", "src", "bin", "Debug", "net48", "datos", "certificados", "colegio.pfx")
+        Dim certificado As New Security.Cryptography.X509Certificates.X509Certificate2(pfx, CStr(p.Valor("SELECT vvalors FROM variables WHERE vnombre='pass_Certificado_COAATIE'")), Security.Cryptography.X509Certificates.X509KeyStorageFlags.Exportable)
+        Dim publico = IO.Path.Combine(Application.StartupPath, "reports", "certificado", "colegio.cer")
+        IO.File.WriteAllBytes(publico, certificado.RawData)
+        Dim firmado As New IO.MemoryStream()
+        Dim stamper = iTextSharp.text.pdf.PdfStamper.CreateSignature(New iTextSharp.text.pdf.PdfReader(PdfNuevo()), firmado, "\"c, Nothing, True)
+        Dim clave = Org.BouncyCastle.Security.DotNetUtilities.GetKeyPair(certificado.PrivateKey).Private
+        iTextSharp.text.pdf.security.MakeSignature.SignDetached(stamper.SignatureAppearance, New iTextSharp.text.pdf.security.PrivateKeySignature(clave, "SHA-256"), {New Org.BouncyCastle.X509.X509CertificateParser().ReadCertificate(certificado.RawData)}, Nothing, Nothing, Nothing, 0, iTextSharp.text.pdf.security.CryptoStandard.CMS)
+        Dim f = Completo()
+        Dim mensaje = ""
+        Try
+            Firmar(f, firmado.ToArray(), Sub(d, seleccionar)
+                                             seleccionar()
+                                             d.TabControl1.SelectedTab = d.tabVerificar
+                                             d.cmdVerificar_v1.PerformClick()
+                                             mensaje = d.lblMensaje.Text
+                                         End Sub)
+        Finally
+            IO.File.Delete(publico)
+        End Try
+        Assert.EndsWith(".pdf: FIRMA VÁLIDA", mensaje)
+        p.Ui(Sub() f.Close())
     End Sub
 End Class
