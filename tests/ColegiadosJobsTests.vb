@@ -48,17 +48,6 @@ Public Class ColegiadosJobsTests
         reloj.Start()
     End Sub
 
-    ' A click on a control that has no PerformClick (picture, label), raised the way the control raises it.
-    Private Shared Sub Clic(c As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {EventArgs.Empty})
-    End Sub
-
-    Private Shared Function TextoWord(ruta As String) As String
-        Using doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(ruta, False)
-            Return doc.MainDocumentPart.Document.Body.InnerText
-        End Using
-    End Function
-
     <Fact>
     Public Sub J05_Certificado_de_expedientes_en_Excel_y_PDF()
         Dim f = Ficha("PRUEBA UNO")
@@ -132,7 +121,7 @@ Public Class ColegiadosJobsTests
                     End Sub)
         p.Ui(Sub() f.MarcadoresPersonalizablesToolStripMenuItem.PerformClick())
         Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM Aux_Busqueda_Colegiados_Marcadores WHERE descripcion=@p0", "Carta de prueba J07")))
-        Dim texto = TextoWord(p.Nuevo(carpeta, "*.docx", antes))
+        Dim texto = Programa.TextoWord(p.Nuevo(carpeta, "*.docx", antes))
         Assert.Contains("PRUEBA UNO, ANA", texto)
         Assert.Contains("00000001R", texto)
         Assert.Contains("CALLE MAYOR 1", texto)
@@ -155,7 +144,7 @@ Public Class ColegiadosJobsTests
                     End Sub)
         p.Ui(Sub()
                  f.Incom_Activo.Checked = True
-                 Clic(f.cmd_Incom_Activo)
+                 Programa.Clic(f.cmd_Incom_Activo)
              End Sub)
         Assert.Equal("Guardado", mensaje)
         Dim fila = p.Tabla("SELECT incom_activo, incom_f_inicio, incom_f_fin, incom_organismo FROM colegiados WHERE ccolegiado=2").Rows(0)
@@ -174,7 +163,7 @@ Public Class ColegiadosJobsTests
                     End Sub)
         p.Ui(Sub()
                  otra.Incom_Activo.Checked = True
-                 Clic(otra.cmd_Incom_Activo)
+                 Programa.Clic(otra.cmd_Incom_Activo)
              End Sub)
         Assert.Equal("", organismo)
         p.Ui(Sub() otra.Close())
@@ -188,7 +177,7 @@ Public Class ColegiadosJobsTests
         Dim f = Ficha("PRUEBA DOS")
         Dim ventana = p.Ui(Function()
                                Assert.NotNull(f.PicFotoFirma.Image)
-                               Clic(f.PicFotoFirma)
+                               Programa.Clic(f.PicFotoFirma)
                                Return Application.OpenForms.OfType(Of Global.syveZo.Fotos)().Single()
                            End Function)
         p.Ui(Sub()
@@ -313,7 +302,7 @@ Public Class ColegiadosJobsTests
         Dim web = If(Environment.GetEnvironmentVariable("SYVEZO_WEB_OUT"), "/tmp/syveZo-web")
         Dim enviados = p.Ficheros(web, "sms-*.txt")
         p.Ui(Sub()
-                 Clic(f.lblSMS1)
+                 Programa.Clic(f.lblSMS1)
                  Dim sms = Global.syveZo.My.MyProject.Forms.EnvioSMS
                  Assert.Equal("600000001", sms.txtMovil.Text)
                  sms.txtContenido.Text = "Texto del SMS J14"
@@ -332,7 +321,7 @@ Public Class ColegiadosJobsTests
         Dim antes = IO.Directory.GetFiles(buzon, "*.eml")
         Dim correo = p.Ui(Function()
                               f.tweb.Text = "ana.web@localhost"
-                              Clic(f.labelEmail2)
+                              Programa.Clic(f.labelEmail2)
                               Return p.Principal.MdiChildren.OfType(Of Global.syveZo.email)().Single()
                           End Function)
         p.Ui(Sub()
@@ -406,14 +395,6 @@ Public Class ColegiadosJobsTests
         End Try
     End Sub
 
-    ' An answer for an InputBox: writes the text and clicks OK.
-    Private Shared Function Escribir(texto As String) As Action(Of Form)
-        Return Sub(f)
-                   f.Controls.OfType(Of TextBox)().First().Text = texto
-                   Programa.Aceptar(f)
-               End Sub
-    End Function
-
     <Fact>
     Public Sub J17_Contactos_para_Outlook_y_Cede_Datos_de_residentes()
         ' Consent to pass on the address, given on the member's record.
@@ -457,7 +438,7 @@ Public Class ColegiadosJobsTests
         p.Ui(Sub() f.cmdVentanillaUnica.PerformClick())
         p.Ui(Sub() f.Close())
         Dim b = Busqueda()
-        p.Responder(Escribir("01/01/2020"))
+        p.Responder(Programa.Escribir("01/01/2020"))
         p.Ui(Sub() b.BajasDesdeFechaToolStripMenuItem.PerformClick())
         Assert.Equal({"00000003A"}, IO.File.ReadAllLines(Global.syveZo.variables.G_HistoricosDiscos & "Importacion_Activatie_Bajas.csv"))
 

@@ -58,21 +58,11 @@ Public Class ColegiadosTests
         Return f
     End Function
 
-    ' An answer for an InputBox: writes the text and clicks OK.
-    Private Shared Function Escribir(texto As String) As Action(Of Form)
-        Return Sub(f)
-                   f.Controls.OfType(Of TextBox)().First().Text = texto
-                   Programa.Aceptar(f)
-               End Sub
-    End Function
-
     ' The text of the one .docx a step wrote into a folder.
     Private Function TextoWord(carpeta As String, paso As Action) As String
         Dim antes = p.Ficheros(carpeta, "*.docx")
         p.Ui(paso)
-        Using doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(p.Nuevo(carpeta, "*.docx", antes), False)
-            Return doc.MainDocumentPart.Document.Body.InnerText
-        End Using
+        Return Programa.TextoWord(p.Nuevo(carpeta, "*.docx", antes))
     End Function
 
     <Fact>
@@ -133,7 +123,7 @@ Public Class ColegiadosTests
                  Assert.False(b.Visible)
              End Sub)
         ' Colegiado > Nuevo on a record asks for the NIF and does the same.
-        p.Responder(Escribir("55555555k"))
+        p.Responder(Programa.Escribir("55555555k"))
         Dim otra = p.Abiertos(Of Global.syveZo.fcolegiados)(Sub() f.NuevoToolStripMenuItem.PerformClick()).Single()
         p.Ui(Sub()
                  Assert.Equal("55555555K", otra.MDngalvaTordo.Text)
@@ -261,15 +251,15 @@ Public Class ColegiadosTests
         Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
         texto = TextoWord(temporales, Sub() f.CertificadoSRCWordToolStripMenuItem.PerformClick())
         Assert.Contains("CATALANA OCCIDENTE", texto)
-        p.Responder(Escribir("COLEGIO DE VALENCIA"))
-        p.Responder(Escribir("SIN DEUDAS"))
+        p.Responder(Programa.Escribir("COLEGIO DE VALENCIA"))
+        p.Responder(Programa.Escribir("SIN DEUDAS"))
         texto = TextoWord(temporales, Sub() f.CertificadoTrasladoExpedienteWordToolStripMenuItem.PerformClick())
         Assert.Contains("COLEGIO DE VALENCIA", texto)
         Assert.Contains("SIN DEUDAS", texto)
         ' Traslado Expediente PDF: the college and the remarks asked for, then the letter's protected copy.
         Dim pdfs = p.Ficheros(temporales, "*.pdf")
-        p.Responder(Escribir("GRANADA"))
-        p.Responder(Escribir("TRASLADO A PETICION PROPIA"))
+        p.Responder(Programa.Escribir("GRANADA"))
+        p.Responder(Programa.Escribir("TRASLADO A PETICION PROPIA"))
         p.Ui(Sub() f.CertificadoTrasladoExpedienteToolStripMenuItem.PerformClick())
         Dim protegidos = p.Ficheros(temporales, "*.pdf").Except(pdfs).Select(Function(r) New iTextSharp.text.pdf.PdfReader(Programa.Leer(r))).Where(Function(l) l.IsEncrypted()).ToList()
         Assert.True(protegidos.Count = 1, String.Join(" | ", p.Modales))

@@ -8,11 +8,6 @@ Public Class ContratosTests
         p.Preparar()
     End Sub
 
-    ' A click on a control that is not a button (a label used as one).
-    Private Shared Sub Clic(c As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {EventArgs.Empty})
-    End Sub
-
     ' A modal window opened above another one (an InputBox above a search) is answered here with OK:
     ' the shared answers go to the first modal window found, the one below. Once that window is closed
     ' with none above it, no later window is answered.
@@ -53,7 +48,7 @@ Public Class ContratosTests
         Return p.Abiertos(Of Global.syveZo.fCONTRATOS)(Sub()
                                                             b.cbo_busqueda0.Text = "Expediente"
                                                             b.txt_busqueda0.Text = expediente
-                                                            Clic(b.cmd_buscar)
+                                                            Programa.Clic(b.cmd_buscar)
                                                             ' The search finds codes containing the text; the row with this very code is opened.
                                                             Dim fila = b.fxg_busqueda.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = expediente)
                                                             Programa.DobleClic(b.fxg_busqueda, fila.Index)
@@ -63,7 +58,7 @@ Public Class ContratosTests
     ' "nuevo" on the search: a blank contract saved at once with the next file code.
     Private Function Nuevo() As Global.syveZo.fCONTRATOS
         Dim b = Busqueda()
-        Return p.Abiertos(Of Global.syveZo.fCONTRATOS)(Sub() Clic(b.cmdNuevo)).Single()
+        Return p.Abiertos(Of Global.syveZo.fCONTRATOS)(Sub() Programa.Clic(b.cmdNuevo)).Single()
     End Function
 
     Private Function Contrato(f As Global.syveZo.fCONTRATOS) As DataRow
@@ -279,11 +274,11 @@ Public Class ContratosTests
         ' Two books; the older one (second row, newest first) is chosen and deleted (Eliminar asks OK).
         p.Responder(Sub(b As Form)
                         Dim l = DirectCast(b, Global.syveZo.C_LibroOrdenes)
-                        Clic(l.cmdNuevo)
+                        Programa.Clic(l.cmdNuevo)
                         mensaje = l.LblMensajes.Text
-                        Clic(l.cmdNuevo)
+                        Programa.Clic(l.cmdNuevo)
                         l.GridLibroOrdenes.CurrentCell = l.GridLibroOrdenes.Rows(1).Cells("lonumero")
-                        Clic(l.CmdEliminar)
+                        Programa.Clic(l.CmdEliminar)
                         l.Close()
                     End Sub)
         p.Responder(DialogResult.OK)
@@ -296,11 +291,11 @@ Public Class ContratosTests
         Dim antes = p.Ficheros(temporales, "*.pdf")
         p.Responder(Sub(b As Form)
                         Dim l = DirectCast(b, Global.syveZo.C_LibroIncidencias)
-                        Clic(l.cmdGuardar)
-                        Clic(l.cmdGuardar)
+                        Programa.Clic(l.cmdGuardar)
+                        Programa.Clic(l.cmdGuardar)
                         l.GridLibroIncidencias.CurrentCell = l.GridLibroIncidencias.Rows(1).Cells("linumero")
-                        Clic(l.cmdImprimir)
-                        Clic(l.CmdEliminar)
+                        Programa.Clic(l.cmdImprimir)
+                        Programa.Clic(l.CmdEliminar)
                         l.Close()
                     End Sub)
         p.Responder(DialogResult.OK)
@@ -418,7 +413,7 @@ Public Class ContratosTests
         p.Responder(Sub(b As Form)
                         Dim d = DirectCast(b, Global.syveZo.Dorteno)
                         AceptarEncima(d)
-                        Clic(d.cmdNuevo)
+                        Programa.Clic(d.cmdNuevo)
                         filas = d.GridDorteno.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow)
                         d.Close()
                     End Sub)
@@ -438,7 +433,7 @@ Public Class ContratosTests
         Extranet("INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional) VALUES (536, '1', '12')")
         p.Valor("UPDATE variables SET vvalorf='2026-12-01 08:00:00' WHERE vnombre='FechaUltimaMigraciongalvaTorCloud'")
         Dim buscador = Busqueda()
-        p.Ui(Sub() Clic(buscador.cmd_buscar))
+        p.Ui(Sub() Programa.Clic(buscador.cmd_buscar))
         Dim web = Abrir(CStr(p.Valor("SELECT codexpediente FROM contratos WHERE cncontratoexportacion=536")))
         Dim avisos = p.Modales.Count
         p.Ui(Sub() web.cmdExportar.PerformClick())

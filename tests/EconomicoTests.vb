@@ -84,12 +84,6 @@ Public Class EconomicoTests
         p.Responder(Sub(f) Interior().DialogResult = resultado)
     End Sub
 
-    Private Shared Function TextoWord(ruta As String) As String
-        Using doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(ruta, False)
-            Return doc.MainDocumentPart.Document.Body.InnerText
-        End Using
-    End Function
-
     ' fondo "transfers" opens the transfers list.
     Private Function Transferencias() As Global.syveZo.fTransferencias
         Return p.Ui(Function()
@@ -130,7 +124,7 @@ Public Class EconomicoTests
         p.Ui(Sub() Programa.DobleClic(t.DataGridView1, indice))
         Comprobar()
         Assert.Equal("PROVEEDOR J64 SL|PAGO J64|True", cargado)
-        Dim texto = TextoWord(p.Nuevo(carpeta, "*.docx", antes))
+        Dim texto = Programa.TextoWord(p.Nuevo(carpeta, "*.docx", antes))
         Assert.Contains("PROVEEDOR J64 SL", texto)
         Assert.Contains("125,50 €", texto)
         Assert.Contains("Transf. Nº " & clave & " PAGO J64", texto)

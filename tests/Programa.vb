@@ -137,6 +137,14 @@ Public Class Programa
         If ok IsNot Nothing Then ok.PerformClick() Else f.DialogResult = DialogResult.OK
     End Sub
 
+    ''' <summary>An answer for an InputBox: writes the text and clicks OK.</summary>
+    Public Shared Function Escribir(texto As String) As Action(Of Form)
+        Return Sub(f)
+                   f.Controls.OfType(Of TextBox)().First().Text = texto
+                   Aceptar(f)
+               End Sub
+    End Function
+
     ' Ticks on the UI thread, also inside a modal loop. The answer runs as a message of its own, not
     ' inside the tick: a window it opens in turn (a message box, another dialog) is then closed by a
     ' later tick instead of blocking the timer.
@@ -266,6 +274,13 @@ Public Class Programa
             GC.WaitForPendingFinalizers()
             Return IO.File.ReadAllBytes(ruta)
         End Try
+    End Function
+
+    ''' <summary>The text of a .docx the program wrote.</summary>
+    Public Shared Function TextoWord(ruta As String) As String
+        Using doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(ruta, False)
+            Return doc.MainDocumentPart.Document.Body.InnerText
+        End Using
     End Function
 
     ''' <summary>Clicks a control that has no PerformClick (a label used as a button).</summary>
