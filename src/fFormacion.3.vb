@@ -98,7 +98,7 @@ Partial Public Class fFormacion
             ' Rows with neither set are counted only in L6.
             L_Hoja.Cell("C6").Value = L_registros
 
-            L_registros = LanzarSQL_Long("select [PRECIO COLEGIADO] from form_Cursos where cod_curso = " & L_ncurso, "cn")
+            L_registros = LanzarSQL_Double("select [PRECIO COLEGIADO] from form_Cursos where cod_curso = " & L_ncurso)
             L_Hoja.Cell("C7").Value = L_registros
 
             'Asientos pagados de no colegiados
@@ -106,7 +106,7 @@ Partial Public Class fFormacion
 
             L_Hoja.Cell("H6").Value = L_registros
 
-            L_registros = LanzarSQL_Long("select [PRECIO NO COLEGIADO] from form_Cursos where cod_curso = " & L_ncurso, "cn")
+            L_registros = LanzarSQL_Double("select [PRECIO NO COLEGIADO] from form_Cursos where cod_curso = " & L_ncurso)
             L_Hoja.Cell("H7").Value = L_registros
 
             'Asientos pagados de otros
@@ -114,7 +114,7 @@ Partial Public Class fFormacion
 
             L_Hoja.Cell("L6").Value = L_registros
 
-            L_registros = LanzarSQL_Long("select precioOtros from form_Cursos where cod_curso = " & L_ncurso, "cn")
+            L_registros = LanzarSQL_Double("select precioOtros from form_Cursos where cod_curso = " & L_ncurso)
             L_Hoja.Cell("L7").Value = L_registros
 
             ' The report is written to a new temporary file and opened with whatever program is

@@ -505,14 +505,16 @@ Public Class AdministracionTests
         Dim codigo = p.Ui(Function()
                               f.NombreCurso.Text = "CURSO J112 DE PREVENCION"
                               f.Lugar.Text = "Sede colegial"
-                              f.PrecioCol.Text = "80"
+                              f.PrecioCol.Text = "52,50"
+                              f.PrecioNoCol.Text = "80,25"
+                              f.PrecioOtros.Text = "10,75"
                               f.CmdGuardar.PerformClick()
                               Assert.Equal("Guardado Correctamente", f.lblmensajes.Text)
                               Return CInt(f.IDCurso.Text)
                           End Function)
         Dim fila = p.Tabla("SELECT nombre, lugarimparticion, [precio colegiado], estado, codcsv FROM form_cursos WHERE cod_curso=@p0", codigo).Rows(0)
         Assert.Equal("CURSO J112 DE PREVENCION", CStr(fila("nombre")))
-        Assert.Equal(80D, CDec(fila("precio colegiado")))
+        Assert.Equal(52.5D, CDec(fila("precio colegiado")))
         Assert.Equal("EN PROGRAMACIÓN", CStr(fila("estado")))
         ' The search lists it; a double-click opens its record.
         Dim abiertos = p.Abiertos(Of Global.syveZo.fFormacion)(Sub()
@@ -532,7 +534,8 @@ Public Class AdministracionTests
              End Sub)
         Dim hoja = New ClosedXML.Excel.XLWorkbook(p.Nuevo(temporales, "*.xlsx", antes)).Worksheet("Hoja1")
         Assert.Equal("CURSO J112 DE PREVENCION", hoja.Cell("D1").GetString())
-        Assert.Equal(80.0, hoja.Cell("C7").GetDouble())
+        ' The three prices as saved, cents included.
+        Assert.Equal({52.5, 80.25, 10.75}, {hoja.Cell("C7").GetDouble(), hoja.Cell("H7").GetDouble(), hoja.Cell("L7").GetDouble()})
         Assert.Equal("Precio colegiado", hoja.Cell("B7").GetString())
         ' FICHEROS: the course's document folders; a file is listed with its subfolder.
         Dim carpeta = IO.Path.Combine(Global.syveZo.variables.G_PathContabilidad_ruta.Replace("\", "/"), "DOC_CURSO", CStr(codigo))
