@@ -5,6 +5,7 @@ Imports Newtonsoft.Json
 
 Public Class class_Agente_347
     Public encabezado As String
+    Public ejercicio As String
     Public tipoAgente As String
     Public codigo As String
     Public Nombre As String

@@ -65,6 +65,7 @@ Partial Public Class econ_mod347
                         End If
                         agentes = New class_Agente_347
                         agentes.encabezado = REgistro
+                        agentes.ejercicio = Trim(worksheet.Range("B5").Value)
                         agentes.codigo = TIpoRegistro
                         agentes.tipoAgente = TipoAgente
                         agentes.Nombre = worksheet.Range("B" & i).Value
@@ -266,7 +267,7 @@ Partial Public Class econ_mod347
                 texto = "Muy señores nuestros:" & vbCrLf
                 texto = texto & "Comunicamos que cumpliendo la vigente normativa en relacción a la declaración anual de operaciones realizadas con terceros superiores a " & agente.importeMaximo & ". (Mod 347) correspondientes a "
                 texto = texto & agente.VentasMediacion
-                DatosAnexo = " presentaremos ante la Delegación de Hacienda el volumen de operaciones con Vd.(s) durante el ejercicio 2017 y que asciende a la cantidad total de:"
+                DatosAnexo = " presentaremos ante la Delegación de Hacienda el volumen de operaciones con Vd.(s) durante el ejercicio " & agente.ejercicio & " y que asciende a la cantidad total de:"
                 texto = texto & DatosAnexo & agente.Anual & " €."
                 paragrafo = New iTextSharp.text.Paragraph(15, texto, fuentePedeidoCAB_1N)
                 paragrafo.Alignment = iTextSharp.text.Element.ALIGN_LEFT

@@ -383,12 +383,12 @@ Public Class EconomicoTests
 
     <Fact>
     Public Sub J70_Modelo_347_cartas_PDF_desde_el_listado()
-        ' The 347 listing as the form's Excel export lays it out: entity in B4, one party per row.
+        ' The 347 listing as the form's Excel export lays it out: entity in B4, year in B5, one party per row.
         Dim libro = IO.Path.Combine(p.Salida, "listado_347.xlsx")
         IO.Directory.CreateDirectory(p.Salida)
         Using xl As New ClosedXML.Excel.XLWorkbook()
             Dim h = xl.Worksheets.Add("347_VENTAS")
-            h.Cell("B4").Value = "COAAT"
+            h.Cell("B4").Value = "COAAT" : h.Cell("B5").Value = "2023"
             h.Cell("A10").Value = "Nº COL"
             h.Cell("A11").Value = "1001" : h.Cell("B11").Value = "PRUEBA UNO, ANA" : h.Cell("C11").Value = "00000001R" : h.Cell("D11").Value = "28001"
             h.Cell("E11").Value = 3500 : h.Cell("F11").Value = 1000 : h.Cell("G11").Value = 2500 : h.Cell("H11").Value = 0 : h.Cell("I11").Value = 0 : h.Cell("J11").Value = "B"
@@ -412,6 +412,7 @@ Public Class EconomicoTests
         Assert.Contains("CALLE MAYOR 1", texto)
         Assert.Contains("3.005,06", texto)
         Assert.Contains("3500", texto)
+        Assert.Contains("ejercicio 2023", texto)
     End Sub
 
     <Fact>
