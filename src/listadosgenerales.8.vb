@@ -470,11 +470,10 @@ Partial Module listadosgenerales
                         End If
                     Next
 
-                    ' Header VAT is rounded once on the whole ACImporte, while each line's VAT is
-                    ' rounded on its own amount, so the printed line VATs need not add up to the
-                    ' figure shown beside "IVA:".
-                    mIVAimporte = Redondear(vDR.Item("ACImporte") * vDR.Item("ACiva") / 100)
-                    mTotalBase = vDR.Item("ACImporte")
+                    ' ACImporte is stored as the total (VAT added, IRPF taken off), so the footer's
+                    ' base is the fee in ACCantidadHonorarios1. Header VAT is rounded once on it.
+                    mIVAimporte = Redondear(vDR.Item("ACCantidadHonorarios1") * vDR.Item("ACiva") / 100)
+                    mTotalBase = vDR.Item("ACCantidadHonorarios1")
 
                     ' mIVApercent is filled from ACIRPF and is used below as the withholding
                     ' percentage, not as VAT.

@@ -250,7 +250,7 @@ Public Class Contratos2Tests
             Dim antes = p.Ficheros(carpeta, "*.pdf")
             Dim filas As Integer = -1
             ' A settlement of the contract's fees, billed to its owner.
-            p.Valor("INSERT INTO FACTLIQUIDACION2026 (flnumfact, flcodcolegiado, flpropietario, flnumcontrato, flfecha, flconcepto, flhonorarios, flconceptoshonorarios1, flcantidadhonorarios1, fliva, flporcentajeirpf, fltransferenciaelectronica) VALUES (1, 1, 1, 1, @p0, 'LIQUIDACION', 1000, 'HONORARIOS DIRECCION DE OBRA', 1000, 21, 15, 0)", Date.Today)
+            p.Valor("INSERT INTO FACTLIQUIDACION2026 (flnumfact, flcodcolegiado, flpropietario, flnumcontrato, flfecha, flconcepto, flhonorarios, flconceptoshonorarios1, flcantidadhonorarios1, fliva, flporcentajeirpf, fltransferenciaelectronica) VALUES (1, 1, 1, 1, @p0, 'LIQUIDACION', 920, 'HONORARIOS DIRECCION DE OBRA', 920, 21, 15, 0)", Date.Today)
             p.Ui(Sub() f.C_GestionCobro.Checked = True)
             ' Crear facturas propiedad, then the owners' panel's Crear Facturas: the owner's claim letters.
             EnModal(Of Global.syveZo.C_LIQUIDACIONES)(Sub() f.cmdLiquidaciones.PerformClick(),
@@ -267,12 +267,16 @@ Public Class Contratos2Tests
                         c.midatagrid.CurrentCell = c.midatagrid.Rows(0).Cells(1)
                         c.CmdImprimir.PerformClick()
                     End Sub))
-            Assert.Equal({1060D, 1060D, 1060D, 1060D, 1060D}, p.Tabla("SELECT acimporte FROM avisoscartas WHERE acfacturaorigentabla='FACTLIQUIDACION2026' AND acfacturaorigen=1 AND accodpropietario=1 ORDER BY acmodelo").Rows.Cast(Of DataRow)().Select(Function(r) CDec(r(0))).ToArray())
+            Assert.Equal({975.2D, 975.2D, 975.2D, 975.2D, 975.2D}, p.Tabla("SELECT acimporte FROM avisoscartas WHERE acfacturaorigentabla='FACTLIQUIDACION2026' AND acfacturaorigen=1 AND accodpropietario=1 ORDER BY acmodelo").Rows.Cast(Of DataRow)().Select(Function(r) CDec(r(0))).ToArray())
             Assert.Equal(6, filas)
             Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(carpeta, "*.pdf", antes)))
             Dim pagina = Text.Encoding.GetEncoding(1252).GetString(lector.GetPageContent(1))
             lector.Close()
             Assert.Contains("PROMOTORA DE PRUEBA SA", pagina)
+            ' The footer's subtotal, VAT and total are worked out on the fee, not on the stored total.
+            For Each cifra In {"920,00 €", "193,20 €", "1.113,20 €"}
+                Assert.Contains(cifra, pagina)
+            Next
         End Sub)
     End Sub
 
