@@ -5931,7 +5931,7 @@ GO
 INSERT INTO estadistica (encontrato, tipoobra, tipointervencionprofesional, destinoprincipal, clasepromotor, nedificios, nviviendas, supertotal, superdestvivienda, superdestgaraje, superdestotrosusos, edifsobresuperficie, edifbajosuperficie) VALUES (1, 1, 1, 1, 'A', 1, 4, 300, 250, 50, 0, 250, 50)
 GO
 -- A 2025 work of PRUEBA DOS, approved (visar) with an intervention type of the MUSAAT cessation report (11-17).
-INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechacontrato, fechavisado, visar, clasetrabajo, norma, tipo, emplazamiento, municipio, provincia, codpos, presupuesto, superficie, volumen, pemseguridad, anulado, cestadodigital, cestadoexportacion, intercolegial, delegacion, observaciones) VALUES (2, 'C-2025/00901', '2025/0901', '2025-06-02', '2025-06-10', 1, 'DIRECCION DE OBRA', 'N1', 'VISADO', 'AVENIDA CENTRAL 20', 'ALCALA DE HENARES', 'MADRID', '28801', 120000, 150, 450, 2000, 0, 0, 0, 0, '1', '')
+INSERT INTO contratos (ncontrato, codexpediente, codvisado, fechacontrato, fechavisado, visar, clasetrabajo, norma, tipo, cnewdireccion, emplazamiento, municipio, provincia, codpos, presupuesto, superficie, volumen, pemseguridad, anulado, cestadodigital, cestadoexportacion, intercolegial, delegacion, observaciones) VALUES (2, 'C-2025/00901', '2025/0901', '2025-06-02', '2025-06-10', 1, 'DIRECCION DE OBRA', 'N1', 'VISADO', 'AVENIDA CENTRAL 20', 'AVENIDA CENTRAL 20', 'ALCALA DE HENARES', 'MADRID', '28801', 120000, 150, 450, 2000, 0, 0, 0, 0, '1', '')
 GO
 INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage, cantidad, total, primerplazo, irpf, iva, src, coberturamusaat) VALUES (2, 2, 100, 1500, 1815, 0, 15, 21, 0, 0)
 GO
@@ -5954,6 +5954,8 @@ GO
 INSERT INTO tiposintervenciones (idtiposintervenciones, descripcion, clase, clasetrabajo) VALUES (1, 'Dirección de ejecución de obra', 'DEO', 'DIRECCION DE OBRA')
 GO
 INSERT INTO tiposintervenciones (idtiposintervenciones, descripcion, clase, clasetrabajo) VALUES (2, 'Coordinación de seguridad y salud', 'CSS', 'COORDINACION SEGURIDAD')
+GO
+INSERT INTO tiposintervenciones (idtiposintervenciones, descripcion, clase, clasetrabajo) VALUES (12, 'Dirección de ejecución de obra de reforma', 'DEO', 'DIRECCION DE OBRA')
 GO
 INSERT INTO tiposdestino (idtiposdestinos, descripcion, clase) VALUES (1, 'Vivienda', 'DESTINO')
 GO
