@@ -168,6 +168,14 @@ Public Class ContratosTests
         Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contratoscolegiados WHERE cncontrato=@p0 AND cccolegiado=1 AND porcentage=100", n)))
         Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contratadopor WHERE cporcontrato=@p0 AND cporpropietario=1", n)))
         p.Ui(Sub() f.Close())
+        ' The base contract, with the intervention type of its statistics, is edited and saved.
+        f = Abrir("C-2025/00901")
+        p.Ui(Sub()
+                 f.Observaciones.Text = "OBRA BASE EDITADA"
+                 f.cmdGuardar.PerformClick()
+                 Assert.Equal("Guardado Correctamente", f.lblmensajes.Text)
+                 f.Close()
+             End Sub)
     End Sub
 
     ' Runs a statement on the program's web (extranet) database, through its own connection.
