@@ -553,29 +553,41 @@ Public Class ContratosTests
 
     <Fact>
     Public Sub J29_Verificar_la_firma_de_un_fichero_con_los_certificados_publicos()
-        ' A PDF signed with the college's certificate (the one the build makes), whose public part is
-        ' among the certificates the signing screen lists.
+        ' PDFs signed with the college's certificate (the one the build makes, its public part among the
+        ' certificates the signing screen lists) and with another key, one altered after signing, one unsigned.
         Dim pfx = IO.Path.Combine(Application.StartupPath, "..", "..", "..", "..", "src", "bin", "Debug", "net48", "datos", "certificados", "colegio.pfx")
         Dim certificado As New Security.Cryptography.X509Certificates.X509Certificate2(pfx, CStr(p.Valor("SELECT vvalors FROM variables WHERE vnombre='pass_Certificado_COAATIE'")), Security.Cryptography.X509Certificates.X509KeyStorageFlags.Exportable)
-        Dim publico = IO.Path.Combine(Application.StartupPath, "reports", "certificado", "colegio.cer")
-        IO.File.WriteAllBytes(publico, certificado.RawData)
-        Dim firmado As New IO.MemoryStream()
-        Dim stamper = iTextSharp.text.pdf.PdfStamper.CreateSignature(New iTextSharp.text.pdf.PdfReader(PdfNuevo()), firmado, "\"c, Nothing, True)
-        Dim clave = Org.BouncyCastle.Security.DotNetUtilities.GetKeyPair(certificado.PrivateKey).Private
-        iTextSharp.text.pdf.security.MakeSignature.SignDetached(stamper.SignatureAppearance, New iTextSharp.text.pdf.security.PrivateKeySignature(clave, "SHA-256"), {New Org.BouncyCastle.X509.X509CertificateParser().ReadCertificate(certificado.RawData)}, Nothing, Nothing, Nothing, 0, iTextSharp.text.pdf.security.CryptoStandard.CMS)
+        Dim firmado = Function(clave As Org.BouncyCastle.Crypto.AsymmetricKeyParameter, cer As Org.BouncyCastle.X509.X509Certificate)
+                         Dim salida As New IO.MemoryStream()
+                         Dim stamper = iTextSharp.text.pdf.PdfStamper.CreateSignature(New iTextSharp.text.pdf.PdfReader(PdfNuevo()), salida, "\"c, Nothing, True)
+                         iTextSharp.text.pdf.security.MakeSignature.SignDetached(stamper.SignatureAppearance, New iTextSharp.text.pdf.security.PrivateKeySignature(clave, "SHA-256"), {cer}, Nothing, Nothing, Nothing, 0, iTextSharp.text.pdf.security.CryptoStandard.CMS)
+                         Return salida.ToArray()
+                     End Function
+        Dim colegio = firmado(Org.BouncyCastle.Security.DotNetUtilities.GetKeyPair(certificado.PrivateKey).Private, New Org.BouncyCastle.X509.X509CertificateParser().ReadCertificate(certificado.RawData))
+        Dim generador As New Org.BouncyCastle.Crypto.Generators.RsaKeyPairGenerator()
+        generador.Init(New Org.BouncyCastle.Crypto.KeyGenerationParameters(New Org.BouncyCastle.Security.SecureRandom(), 2048))
+        Dim otra = generador.GenerateKeyPair()
+        Dim otroCer As New Org.BouncyCastle.X509.X509V3CertificateGenerator()
+        otroCer.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.One)
+        otroCer.SetIssuerDN(New Org.BouncyCastle.Asn1.X509.X509Name("CN=Otra firma"))
+        otroCer.SetSubjectDN(New Org.BouncyCastle.Asn1.X509.X509Name("CN=Otra firma"))
+        otroCer.SetNotBefore(Date.Today.AddDays(-1)) : otroCer.SetNotAfter(Date.Today.AddYears(1))
+        otroCer.SetPublicKey(otra.Public)
+        Dim otraFirma = firmado(otra.Private, otroCer.Generate(New Org.BouncyCastle.Crypto.Operators.Asn1SignatureFactory("SHA256WITHRSA", otra.Private)))
+        ' The altered one: its header's version changed, within the signed bytes.
+        Dim alterado = CType(colegio.Clone(), Byte())
+        alterado(7) = If(alterado(7) = AscW("4"c), AscW("5"c), AscW("4"c))
         Dim f = Completo()
-        Dim mensaje = ""
-        Try
-            Firmar(f, firmado.ToArray(), Sub(d, seleccionar)
-                                             seleccionar()
-                                             d.TabControl1.SelectedTab = d.tabVerificar
-                                             d.cmdVerificar_v1.PerformClick()
-                                             mensaje = d.lblMensaje.Text
-                                         End Sub)
-        Finally
-            IO.File.Delete(publico)
-        End Try
-        Assert.EndsWith(".pdf: FIRMA VÁLIDA", mensaje)
+        Dim estados As New List(Of String)
+        For Each pdf In {colegio, otraFirma, alterado, PdfNuevo()}
+            Firmar(f, pdf, Sub(d, seleccionar)
+                               seleccionar()
+                               d.TabControl1.SelectedTab = d.tabVerificar
+                               d.cmdVerificar_v1.PerformClick()
+                               estados.Add(d.lblMensaje.Text.Split(":"c).Last().Trim())
+                           End Sub)
+        Next
+        Assert.Equal({"FIRMA VÁLIDA", "FIRMA NO VÁLIDA", "FIRMA NO VÁLIDA", "SIN FIRMA"}, estados)
         p.Ui(Sub() f.Close())
     End Sub
 End Class
