@@ -41,23 +41,6 @@ Public Class ColegiadosTests
                                                          End Sub)
     End Function
 
-    ' A new member saved through its record's Colegiado > Guardar.
-    Private Function NuevoGuardado(nif As String, numero As String, nombre As String) As Global.syveZo.fcolegiados
-        Dim b = Busqueda()
-        Dim fichas = Incluir(b, nif)
-        Assert.True(fichas.Count = 1, "INCLUIR " & nif & " no abrió la ficha: " & p.Ui(Function() b.lbl_Resultados.Text & " / " & b.txtcifnifcorrecto.Text))
-        Dim f = fichas(0)
-        Dim ok = p.Ui(Function()
-                          f.tcolegiado1.Text = numero
-                          f.tcolegiado2.Text = nombre
-                          f.cboAcreditado.Text = "Residente"
-                          f.GuardarToolStripMenuItem.PerformClick()
-                          Return f.label.Text
-                      End Function)
-        Assert.Equal("Guardado Correctamente", ok)
-        Return f
-    End Function
-
     ' The text of the one .docx a step wrote into a folder.
     Private Function TextoWord(carpeta As String, paso As Action) As String
         Dim antes = p.Ficheros(carpeta, "*.docx")
@@ -104,7 +87,7 @@ Public Class ColegiadosTests
     ' Issue 3: what the record's save writes (SqlDataAdapter + SqlCommandBuilder) the search reads back.
     <Fact>
     Public Sub Un_colegiado_guardado_lo_encuentra_la_busqueda()
-        NuevoGuardado("11111111H", "9001", "GUARDADO PRUEBA, MARIA")
+        p.NuevoColegiado("11111111H", "9001", "GUARDADO PRUEBA, MARIA")
         Dim fila = p.Tabla("SELECT ccolegiadooficial, nombre, situacion FROM colegiados WHERE dni=@p0", "11111111H").Rows.Cast(Of DataRow)().Single()
         Assert.Equal("9001", CStr(fila("ccolegiadooficial")))
         Assert.Equal("Alta", CStr(fila("situacion")))
@@ -147,7 +130,7 @@ Public Class ColegiadosTests
 
     <Fact>
     Public Sub J03_Guardar_un_cambio_de_situacion_y_eliminar_el_colegiado()
-        Dim f = NuevoGuardado("33333333P", "9003", "CAMBIO PRUEBA, JUAN")
+        Dim f = p.NuevoColegiado("33333333P", "9003", "CAMBIO PRUEBA, JUAN")
         Dim codigo = CLng(p.Valor("SELECT ccolegiado FROM colegiados WHERE dni=@p0", "33333333P"))
         p.Ui(Sub()
                  f.OSituacion1.Checked = True
@@ -167,7 +150,7 @@ Public Class ColegiadosTests
     ' Closing a record with unsaved changes asks whether to save them; OK saves before closing.
     <Fact>
     Public Sub J03_Cerrar_la_ficha_con_cambios_pregunta_y_guarda()
-        Dim f = NuevoGuardado("66666666Q", "9006", "CIERRE PRUEBA, ANA")
+        Dim f = p.NuevoColegiado("66666666Q", "9006", "CIERRE PRUEBA, ANA")
         Dim avisos = p.Modales.Count
         p.Responder(DialogResult.OK)
         p.Ui(Sub()
@@ -182,7 +165,7 @@ Public Class ColegiadosTests
     ' Colegiado > Duplicar keeps the data on screen as a new member without number and NIF; Guardar adds a row.
     <Fact>
     Public Sub J03_Duplicar_el_colegiado_y_guardarlo_como_uno_nuevo()
-        Dim f = NuevoGuardado("77777777B", "9007", "DUPLICADO PRUEBA, PEDRO")
+        Dim f = p.NuevoColegiado("77777777B", "9007", "DUPLICADO PRUEBA, PEDRO")
         p.Responder(DialogResult.OK)
         p.Ui(Sub()
                  f.DuplicarToolStripMenuItem.PerformClick()

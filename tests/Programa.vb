@@ -225,6 +225,32 @@ Public Class Programa
         Return If(t.Rows.Count = 0, Nothing, t.Rows(0)(0))
     End Function
 
+    ''' <summary>
+    ''' A new member saved the way a user does: the member search's INCLUIR with a tax ID, number, name
+    ''' and whatever rellenar types on the blank record, then Colegiado > Guardar. The record stays open.
+    ''' </summary>
+    Public Function NuevoColegiado(nif As String, numero As String, nombre As String, Optional rellenar As Action(Of Global.syveZo.fcolegiados) = Nothing) As Global.syveZo.fcolegiados
+        Dim b As Global.syveZo.fbusquedacol = Nothing
+        Dim fichas = Abiertos(Of Global.syveZo.fcolegiados)(Sub()
+                                                                Fondo().cmdColegiados.PerformClick()
+                                                                b = Global.syveZo.variables.Public_form_fBusquedasColegiados
+                                                                b.txtAnadir.Text = nif
+                                                                b.Button4.PerformClick()
+                                                            End Sub)
+        Assert.True(fichas.Count = 1, "INCLUIR " & nif & " no abrió la ficha: " & Ui(Function() b.lbl_Resultados.Text & " / " & b.txtcifnifcorrecto.Text))
+        Dim f = fichas(0)
+        Dim ok = Ui(Function()
+                        f.tcolegiado1.Text = numero
+                        f.tcolegiado2.Text = nombre
+                        f.cboAcreditado.Text = "Residente"
+                        If rellenar IsNot Nothing Then rellenar(f)
+                        f.GuardarToolStripMenuItem.PerformClick()
+                        Return f.label.Text
+                    End Function)
+        Assert.Equal("Guardado Correctamente", ok)
+        Return f
+    End Function
+
     ''' <summary>The MDI windows of a type opened by a step.</summary>
     Public Function Abiertos(Of T As Form)(paso As Action) As List(Of T)
         Return Ui(Function()
