@@ -198,8 +198,8 @@ Partial Public Class fcolegiados
 
     ''' <summary>
     ''' Pasa el valor de un control a la columna con el tipo de la columna; un texto vacío (o que
-    ''' no es número o fecha en una columna de ese tipo) se guarda como NULL. Las columnas que la
-    ''' tabla no tiene se saltan.
+    ''' no es número o fecha en una columna de ese tipo) se guarda como NULL, salvo un importe vacío,
+    ''' que se guarda como 0 (la ficha lo muestra 0,00). Las columnas que la tabla no tiene se saltan.
     ''' </summary>
     Private Sub PonerCampo(ByVal Fila As DataRow, ByVal Campo As String, ByVal Valor As Object)
         If Not Fila.Table.Columns.Contains(Campo) Then Exit Sub
@@ -235,6 +235,8 @@ Partial Public Class fcolegiados
                 Fila.Item(Campo) = IIf(Valor, 1, 0)
             ElseIf IsNumeric(Texto) Then
                 Fila.Item(Campo) = CDec(Texto)
+            ElseIf Texto = "" Then
+                Fila.Item(Campo) = 0
             Else
                 Fila.Item(Campo) = DBNull.Value
             End If
