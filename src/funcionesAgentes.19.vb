@@ -230,8 +230,8 @@ Partial Module funcionesAgentes
                 pdfformfields.SetField("Colegiado", UCase(aRow("Acreditado")))
 
                 'FECHA INGRESO COLEGIO
-                If Not IsDBNull(aRow("cPrimeraColegiacion")) Then 'Fecha Colegiacion
-                    pdfformfields.SetField("Fecha Colegiacion", aRow("cPrimeraColegiacion"))
+                If Not IsDBNull(aRow("cFechaPrimeraColegiacion")) Then 'Fecha Colegiacion
+                    pdfformfields.SetField("Fecha Colegiacion", Format(aRow("cFechaPrimeraColegiacion"), "dd/MM/yyyy"))
 
                 End If
 

@@ -187,8 +187,8 @@ Partial Module funcionesAgentes
                         End If
                     End If
 
-                    If Not IsDBNull(vrow("cPrimeraColegiacion")) Then
-                        form.SetField("Fecha Colegiacion", vrow("cPrimeraColegiacion"))
+                    If Not IsDBNull(vrow("cFechaPrimeraColegiacion")) Then
+                        form.SetField("Fecha Colegiacion", Format((vrow("cFechaPrimeraColegiacion")), "dd/MM/yyyy"))
                     End If
 
 
