@@ -99,7 +99,8 @@ Partial Module funcionesAgentes
             Dim writer As PdfWriter = Nothing
 
             'Ruta de preVista PDF.
-            writer = PdfWriter.GetInstance(doc, New FileStream(fichCarta, FileMode.Create, FileAccess.Write, FileShare.None))
+            Dim fsPdf As New FileStream(fichCarta, FileMode.Create, FileAccess.Write, FileShare.None)
+            writer = PdfWriter.GetInstance(doc, fsPdf)
 
             doc.Open()
 
@@ -182,6 +183,7 @@ Partial Module funcionesAgentes
             ' out while it is being written.
             writer.Flush()
             doc.Close()
+            fsPdf.Close()
             writer = Nothing
             doc = Nothing
 
