@@ -48,6 +48,16 @@ Public Class ColegiadosTests
         Return Programa.TextoWord(p.Nuevo(carpeta, "*.docx", antes))
     End Function
 
+    ' The streams of the one PDF a step wrote into a folder, where a filled form's fields are.
+    Private Function TextoPdf(carpeta As String, paso As Action) As String
+        Dim antes = p.Ficheros(carpeta, "*.pdf")
+        p.Ui(paso)
+        Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(carpeta, "*.pdf", antes)))
+        Dim contenido = String.Concat(Enumerable.Range(1, lector.XrefSize - 1).Select(Function(i) lector.GetPdfObject(i)).OfType(Of iTextSharp.text.pdf.PRStream)().Select(Function(s) Text.Encoding.GetEncoding(1252).GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(s))))
+        lector.Close()
+        Return contenido
+    End Function
+
     <Fact>
     Public Sub J01_Buscar_colegiados_y_abrir_la_ficha()
         Dim b = Busqueda()
@@ -248,14 +258,48 @@ Public Class ColegiadosTests
         Assert.True(protegidos.Count = 1, String.Join(" | ", p.Modales))
         Dim pagina = Text.Encoding.GetEncoding(1252).GetString(protegidos(0).GetPageContent(1))
         Assert.Contains("Técnicos de GRANADA como", pagina)
-        ' Acreditación PDF: the form filled with the member (only showing it fails under Mono).
-        Dim previos = p.Ficheros(temporales, "*.pdf")
-        p.Ui(Sub() f.FichaDatosToolStripMenuItem.PerformClick())
-        Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(temporales, "*.pdf", previos)))
-        Dim contenido = String.Concat(Enumerable.Range(1, lector.XrefSize - 1).Select(Function(i) lector.GetPdfObject(i)).OfType(Of iTextSharp.text.pdf.PRStream)().Select(Function(s) Text.Encoding.GetEncoding(1252).GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(s))))
-        lector.Close()
-        Assert.Contains("PRUEBA UNO, ANA", contenido)
         p.Ui(Sub() f.Close())
+        ' Acreditación PDF: the form filled with a new insured member saved with its amount boxes left
+        ' empty (the record shows them as 0,00); only showing the PDF fails under Mono.
+        Dim nueva = p.NuevoColegiado("12121212M", "9010", "ACREDITADA PRUEBA, EVA", Sub(n)
+                                                                                      n.Osexo1.Checked = True
+                                                                                      n.cFechaPrimeraColegiacion.Text = "15/09/2012"
+                                                                                      n.CMusaat.Checked = True
+                                                                                      n.cboPrimaComplementaria.Text = "" : n.tcolegiado29.Text = "" : n.tcolegiado41.Text = "" : n.tcolegiado42.Text = ""
+                                                                                  End Sub)
+        Assert.Contains("ACREDITADA PRUEBA, EVA", TextoPdf(temporales, Sub() nueva.FichaDatosToolStripMenuItem.PerformClick()))
+        p.Ui(Sub() nueva.Close())
+        ' A company's Acreditación PDF, with its date of first membership.
+        Dim sociedad = p.NuevoColegiado("B12345674", "9013", "SOCIEDAD PRUEBA SL", Sub(n)
+                                                                                   n.CSocio.Checked = True
+                                                                                   n.cFechaPrimeraColegiacion.Text = "01/02/2015"
+                                                                               End Sub)
+        Assert.Contains("01/02/2015", TextoPdf(temporales, Sub() sociedad.FichaDatosToolStripMenuItem.PerformClick()))
+        p.Ui(Sub() sociedad.Close())
+        ' The record opened anew in Alicante: Alta de Colegiado PDF with the date of first membership;
+        ' in Granada: Certificado Básico PDF, the letter for the purpose asked for, and its protected copy.
+        Dim abrir = Function()
+                        Buscar(Busqueda(), "ACREDITADA PRUEBA")
+                        Return p.Abiertos(Of Global.syveZo.fcolegiados)(Sub() Programa.DobleClic(b.datagrid_busqueda, 0)).Single()
+                    End Function
+        Dim provincia = Global.syveZo.variables.G_ProvinciaColegio
+        Try
+            Global.syveZo.variables.G_ProvinciaColegio = "ALICANTE"
+            nueva = abrir()
+            Assert.Contains("15/09/2012", TextoPdf(temporales, Sub() nueva.AltaDeColegiadoToolStripMenuItem.PerformClick()))
+            p.Ui(Sub() nueva.Close())
+            Global.syveZo.variables.G_ProvinciaColegio = "GRANADA"
+            nueva = abrir()
+            pdfs = p.Ficheros(temporales, "*.pdf")
+            p.Responder(Programa.Escribir("PRESENTAR EN EL AYUNTAMIENTO"))
+            p.Ui(Sub() nueva.CertificadoEnPdfConFirmaToolStripMenuItem.PerformClick())
+            protegidos = p.Ficheros(temporales, "*.pdf").Except(pdfs).Select(Function(r) New iTextSharp.text.pdf.PdfReader(Programa.Leer(r))).Where(Function(l) l.IsEncrypted()).ToList()
+            Assert.True(protegidos.Count = 1, String.Join(" | ", p.Modales))
+            Assert.Contains("PRESENTAR EN EL AYUNTAMIENTO", Text.Encoding.GetEncoding(1252).GetString(protegidos(0).GetPageContent(1)))
+            p.Ui(Sub() nueva.Close())
+        Finally
+            Global.syveZo.variables.G_ProvinciaColegio = provincia
+        End Try
     End Sub
 
     <Fact>
