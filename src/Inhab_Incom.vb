@@ -79,10 +79,10 @@ Public Class Inhab_Incom
                 txtColegiado.Text = fila1("CColegiadooficial") & " - " & fila1("nombre")
                 ' Both start dates default to the server date before the record's values are read.
                 ' A member with no stored start date therefore shows today, and saving writes that
-                ' date. The other fields are cleared: the window is reused for the next member.
+                ' date. The other fields and the message are cleared: the window is reused per member.
                 txtInc_fecha_inicio.Text = G_FechaServidor_S
                 txtInh_fecha_inicio.Text = G_FechaServidor_S
-                txtInc_fecha_fin.Text = "" : txtInc_organismo.Text = "" : txtInc_descripcion.Text = ""
+                txtInc_fecha_fin.Text = "" : txtInc_organismo.Text = "" : txtInc_descripcion.Text = "" : lblMensajes.Text = ""
                 cmbInh_cod_origen_inhabilitacion.Text = "" : cmbInh_cod_tipo_inhabilitacion.Text = "" : txtInh_fecha_fin.Text = "" : txtInh_descripcion.Text = ""
                 If Not IsDBNull(fila1("Incom_f_inicio")) Then txtInc_fecha_inicio.Text = fila1("Incom_f_inicio")
                 If Not IsDBNull(fila1("Incom_f_fin")) Then Me.txtInc_fecha_fin.Text = (fila1("Incom_f_fin"))

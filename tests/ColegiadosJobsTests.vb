@@ -130,7 +130,7 @@ Public Class ColegiadosJobsTests
 
     <Fact>
     Public Sub J08_Registrar_un_periodo_de_incompatibilidad()
-        Dim f = Ficha("PRUEBA DOS")
+        Dim f = p.NuevoColegiado("13131313S", "9011", "INCOMPATIBLE PRUEBA, RAUL")
         Dim mensaje As String = Nothing
         p.Responder(DialogResult.OK)
         p.Responder(Sub(v)
@@ -147,18 +147,21 @@ Public Class ColegiadosJobsTests
                  Programa.Clic(f.cmd_Incom_Activo)
              End Sub)
         Assert.Equal("Guardado", mensaje)
-        Dim fila = p.Tabla("SELECT incom_activo, incom_f_inicio, incom_f_fin, incom_organismo FROM colegiados WHERE ccolegiado=2").Rows(0)
+        Dim fila = p.Tabla("SELECT incom_activo, incom_f_inicio, incom_f_fin, incom_organismo FROM colegiados WHERE dni=@p0", "13131313S").Rows(0)
         Assert.True(CBool(fila("incom_activo")))
         Assert.Equal(New Date(2026, 3, 1), CDate(fila("incom_f_inicio")))
         Assert.Equal(New Date(2026, 12, 31), CDate(fila("incom_f_fin")))
         Assert.Equal("AYUNTAMIENTO DE PRUEBA", CStr(fila("incom_organismo")))
         p.Ui(Sub() f.Close())
-        ' Opened again for another member, the window shows that member's data, not the last one's.
-        Dim otra = Ficha("PRUEBA UNO")
+        ' Opened again for another new member, the window shows that member's data, not the last one's,
+        ' and not the last one's "Guardado".
+        Dim otra = p.NuevoColegiado("14141414W", "9012", "COMPATIBLE PRUEBA, SARA")
         Dim organismo As String = Nothing
         p.Responder(DialogResult.OK)
         p.Responder(Sub(v)
-                        organismo = DirectCast(v, Global.syveZo.Inhab_Incom).txtInc_organismo.Text
+                        Dim d = DirectCast(v, Global.syveZo.Inhab_Incom)
+                        organismo = d.txtInc_organismo.Text
+                        mensaje = If(d.lblMensajes.Visible, d.lblMensajes.Text, "")
                         v.DialogResult = DialogResult.Cancel
                     End Sub)
         p.Ui(Sub()
@@ -166,6 +169,7 @@ Public Class ColegiadosJobsTests
                  Programa.Clic(otra.cmd_Incom_Activo)
              End Sub)
         Assert.Equal("", organismo)
+        Assert.Equal("", mensaje)
         p.Ui(Sub() otra.Close())
     End Sub
 
