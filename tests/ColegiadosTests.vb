@@ -41,28 +41,21 @@ Public Class ColegiadosTests
                                                          End Sub)
     End Function
 
-    ' A new member saved through its record's Colegiado > Guardar.
-    Private Function NuevoGuardado(nif As String, numero As String, nombre As String) As Global.syveZo.fcolegiados
-        Dim b = Busqueda()
-        Dim fichas = Incluir(b, nif)
-        Assert.True(fichas.Count = 1, "INCLUIR " & nif & " no abrió la ficha: " & p.Ui(Function() b.lbl_Resultados.Text & " / " & b.txtcifnifcorrecto.Text))
-        Dim f = fichas(0)
-        Dim ok = p.Ui(Function()
-                          f.tcolegiado1.Text = numero
-                          f.tcolegiado2.Text = nombre
-                          f.cboAcreditado.Text = "Residente"
-                          f.GuardarToolStripMenuItem.PerformClick()
-                          Return f.label.Text
-                      End Function)
-        Assert.Equal("Guardado Correctamente", ok)
-        Return f
-    End Function
-
     ' The text of the one .docx a step wrote into a folder.
     Private Function TextoWord(carpeta As String, paso As Action) As String
         Dim antes = p.Ficheros(carpeta, "*.docx")
         p.Ui(paso)
         Return Programa.TextoWord(p.Nuevo(carpeta, "*.docx", antes))
+    End Function
+
+    ' The streams of the one PDF a step wrote into a folder, where a filled form's fields are.
+    Private Function TextoPdf(carpeta As String, paso As Action) As String
+        Dim antes = p.Ficheros(carpeta, "*.pdf")
+        p.Ui(paso)
+        Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(carpeta, "*.pdf", antes)))
+        Dim contenido = String.Concat(Enumerable.Range(1, lector.XrefSize - 1).Select(Function(i) lector.GetPdfObject(i)).OfType(Of iTextSharp.text.pdf.PRStream)().Select(Function(s) Text.Encoding.GetEncoding(1252).GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(s))))
+        lector.Close()
+        Return contenido
     End Function
 
     <Fact>
@@ -104,7 +97,7 @@ Public Class ColegiadosTests
     ' Issue 3: what the record's save writes (SqlDataAdapter + SqlCommandBuilder) the search reads back.
     <Fact>
     Public Sub Un_colegiado_guardado_lo_encuentra_la_busqueda()
-        NuevoGuardado("11111111H", "9001", "GUARDADO PRUEBA, MARIA")
+        p.NuevoColegiado("11111111H", "9001", "GUARDADO PRUEBA, MARIA")
         Dim fila = p.Tabla("SELECT ccolegiadooficial, nombre, situacion FROM colegiados WHERE dni=@p0", "11111111H").Rows.Cast(Of DataRow)().Single()
         Assert.Equal("9001", CStr(fila("ccolegiadooficial")))
         Assert.Equal("Alta", CStr(fila("situacion")))
@@ -147,7 +140,7 @@ Public Class ColegiadosTests
 
     <Fact>
     Public Sub J03_Guardar_un_cambio_de_situacion_y_eliminar_el_colegiado()
-        Dim f = NuevoGuardado("33333333P", "9003", "CAMBIO PRUEBA, JUAN")
+        Dim f = p.NuevoColegiado("33333333P", "9003", "CAMBIO PRUEBA, JUAN")
         Dim codigo = CLng(p.Valor("SELECT ccolegiado FROM colegiados WHERE dni=@p0", "33333333P"))
         p.Ui(Sub()
                  f.OSituacion1.Checked = True
@@ -167,7 +160,7 @@ Public Class ColegiadosTests
     ' Closing a record with unsaved changes asks whether to save them; OK saves before closing.
     <Fact>
     Public Sub J03_Cerrar_la_ficha_con_cambios_pregunta_y_guarda()
-        Dim f = NuevoGuardado("66666666Q", "9006", "CIERRE PRUEBA, ANA")
+        Dim f = p.NuevoColegiado("66666666Q", "9006", "CIERRE PRUEBA, ANA")
         Dim avisos = p.Modales.Count
         p.Responder(DialogResult.OK)
         p.Ui(Sub()
@@ -182,7 +175,7 @@ Public Class ColegiadosTests
     ' Colegiado > Duplicar keeps the data on screen as a new member without number and NIF; Guardar adds a row.
     <Fact>
     Public Sub J03_Duplicar_el_colegiado_y_guardarlo_como_uno_nuevo()
-        Dim f = NuevoGuardado("77777777B", "9007", "DUPLICADO PRUEBA, PEDRO")
+        Dim f = p.NuevoColegiado("77777777B", "9007", "DUPLICADO PRUEBA, PEDRO")
         p.Responder(DialogResult.OK)
         p.Ui(Sub()
                  f.DuplicarToolStripMenuItem.PerformClick()
@@ -265,14 +258,48 @@ Public Class ColegiadosTests
         Assert.True(protegidos.Count = 1, String.Join(" | ", p.Modales))
         Dim pagina = Text.Encoding.GetEncoding(1252).GetString(protegidos(0).GetPageContent(1))
         Assert.Contains("Técnicos de GRANADA como", pagina)
-        ' Acreditación PDF: the form filled with the member (only showing it fails under Mono).
-        Dim previos = p.Ficheros(temporales, "*.pdf")
-        p.Ui(Sub() f.FichaDatosToolStripMenuItem.PerformClick())
-        Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(temporales, "*.pdf", previos)))
-        Dim contenido = String.Concat(Enumerable.Range(1, lector.XrefSize - 1).Select(Function(i) lector.GetPdfObject(i)).OfType(Of iTextSharp.text.pdf.PRStream)().Select(Function(s) Text.Encoding.GetEncoding(1252).GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(s))))
-        lector.Close()
-        Assert.Contains("PRUEBA UNO, ANA", contenido)
         p.Ui(Sub() f.Close())
+        ' Acreditación PDF: the form filled with a new insured member saved with its amount boxes left
+        ' empty (the record shows them as 0,00); only showing the PDF fails under Mono.
+        Dim nueva = p.NuevoColegiado("12121212M", "9010", "ACREDITADA PRUEBA, EVA", Sub(n)
+                                                                                      n.Osexo1.Checked = True
+                                                                                      n.cFechaPrimeraColegiacion.Text = "15/09/2012"
+                                                                                      n.CMusaat.Checked = True
+                                                                                      n.cboPrimaComplementaria.Text = "" : n.tcolegiado29.Text = "" : n.tcolegiado41.Text = "" : n.tcolegiado42.Text = ""
+                                                                                  End Sub)
+        Assert.Contains("ACREDITADA PRUEBA, EVA", TextoPdf(temporales, Sub() nueva.FichaDatosToolStripMenuItem.PerformClick()))
+        p.Ui(Sub() nueva.Close())
+        ' A company's Acreditación PDF, with its date of first membership.
+        Dim sociedad = p.NuevoColegiado("B12345674", "9013", "SOCIEDAD PRUEBA SL", Sub(n)
+                                                                                   n.CSocio.Checked = True
+                                                                                   n.cFechaPrimeraColegiacion.Text = "01/02/2015"
+                                                                               End Sub)
+        Assert.Contains("01/02/2015", TextoPdf(temporales, Sub() sociedad.FichaDatosToolStripMenuItem.PerformClick()))
+        p.Ui(Sub() sociedad.Close())
+        ' The record opened anew in Alicante: Alta de Colegiado PDF with the date of first membership;
+        ' in Granada: Certificado Básico PDF, the letter for the purpose asked for, and its protected copy.
+        Dim abrir = Function()
+                        Buscar(Busqueda(), "ACREDITADA PRUEBA")
+                        Return p.Abiertos(Of Global.syveZo.fcolegiados)(Sub() Programa.DobleClic(b.datagrid_busqueda, 0)).Single()
+                    End Function
+        Dim provincia = Global.syveZo.variables.G_ProvinciaColegio
+        Try
+            Global.syveZo.variables.G_ProvinciaColegio = "ALICANTE"
+            nueva = abrir()
+            Assert.Contains("15/09/2012", TextoPdf(temporales, Sub() nueva.AltaDeColegiadoToolStripMenuItem.PerformClick()))
+            p.Ui(Sub() nueva.Close())
+            Global.syveZo.variables.G_ProvinciaColegio = "GRANADA"
+            nueva = abrir()
+            pdfs = p.Ficheros(temporales, "*.pdf")
+            p.Responder(Programa.Escribir("PRESENTAR EN EL AYUNTAMIENTO"))
+            p.Ui(Sub() nueva.CertificadoEnPdfConFirmaToolStripMenuItem.PerformClick())
+            protegidos = p.Ficheros(temporales, "*.pdf").Except(pdfs).Select(Function(r) New iTextSharp.text.pdf.PdfReader(Programa.Leer(r))).Where(Function(l) l.IsEncrypted()).ToList()
+            Assert.True(protegidos.Count = 1, String.Join(" | ", p.Modales))
+            Assert.Contains("PRESENTAR EN EL AYUNTAMIENTO", Text.Encoding.GetEncoding(1252).GetString(protegidos(0).GetPageContent(1)))
+            p.Ui(Sub() nueva.Close())
+        Finally
+            Global.syveZo.variables.G_ProvinciaColegio = provincia
+        End Try
     End Sub
 
     <Fact>
