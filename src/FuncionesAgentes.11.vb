@@ -72,7 +72,7 @@ Partial Module funcionesAgentes
             ReDim ListaErrores(0)
             ListaErrores(0) = "-------------------------ERRORES----------------------------"
 
-            FicheroResumen = carpeta & "VentanillaWS\" & "Resumen_VentanillaUnica.txt"
+            FicheroResumen = carpeta & "VentanillaWS" & IO.Path.DirectorySeparatorChar & "Resumen_VentanillaUnica.txt"
             ' Output mode truncates the summary file, so each run starts it with this header.
             ' All later writes to it append.
             NuevLineaDC(FicheroResumen, ("------------TRASPASO VENTANILLA UNICA " & G_FechaServidor_S & "------------" & vbCrLf), OpenMode.Output)

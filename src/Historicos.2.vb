@@ -34,7 +34,7 @@ Partial Public Class Historicos
         Dim dt_liq As New DataTable
 
         Dim FechaDesde As String, FechaHasta As String
-        Dim carpeta As String = G_HistoricosDiscos & "Fomento\"
+        Dim carpeta As String = G_HistoricosDiscos & "Fomento" & IO.Path.DirectorySeparatorChar
         Dim txt_errores() As String
         Dim txt_fin_obra() As String
         Dim sSQL As String

@@ -34,8 +34,8 @@ Partial Public Class Historicos
 
 
                 ' G_HistoricosDiscos is joined without a separator, so it must end with a
-                ' backslash.
-                Dim DIR_HISTORICOS = G_HistoricosDiscos + "Fomento\"
+                ' separator.
+                Dim DIR_HISTORICOS = G_HistoricosDiscos + "Fomento" + IO.Path.DirectorySeparatorChar
                 Try
                     If Not Directory.Exists(DIR_HISTORICOS) Then
                         Directory.CreateDirectory(DIR_HISTORICOS)

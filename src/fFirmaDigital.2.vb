@@ -198,7 +198,7 @@ Partial Public Class fFirmaDigital
                         Else
                             ' Characters 3 to 6 of the code are the same value sent as anio in
                             ' L_RutaWeb below.
-                            L_RutaVisado = G_PathCarpetasColegiadoExtranet & Mid(L_codExpediente, 3, 4) & "\" & registro("CColegiadoOficial") & "\" & registro("cncontratoexportacion")
+                            L_RutaVisado = G_PathCarpetasColegiadoExtranet & Mid(L_codExpediente, 3, 4) & IO.Path.DirectorySeparatorChar & registro("CColegiadoOficial") & IO.Path.DirectorySeparatorChar & registro("cncontratoexportacion")
                         End If
                         'Carpeta del Visado 
                         L_RutaBase = G_PathCarpetasColegiadoExtranet
@@ -208,9 +208,9 @@ Partial Public Class fFirmaDigital
                         If Not IsDBNull(registro("cRutacarpeta")) Then
                             L_RutaVisado = G_PathExpedientesAntiguosWeb & registro("cRutacarpeta")
                         Else
-                            ' For the code "AB2019-00123" this builds "2019\C_2019_00123"
+                            ' For the code "AB2019-00123" this builds "2019\C_2019_00123" on Windows
                             ' (characters 3 to 6, then 8 to 12).
-                            L_RutaVisado = G_PathExpedientesAntiguosWeb & Mid(L_codExpediente, 3, 4) & "\C_" & Mid(L_codExpediente, 3, 4) & "_" & Mid(L_codExpediente, 8, 5)
+                            L_RutaVisado = G_PathExpedientesAntiguosWeb & Mid(L_codExpediente, 3, 4) & IO.Path.DirectorySeparatorChar & "C_" & Mid(L_codExpediente, 3, 4) & "_" & Mid(L_codExpediente, 8, 5)
                         End If
                         L_RutaBase = G_PathExpedientesAntiguosWeb
 

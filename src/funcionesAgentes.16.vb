@@ -300,7 +300,7 @@ Partial Module funcionesAgentes
                 Dim rutaResumen As String = G_HistoricosDiscos
                 Dim fich As String
                 Try
-                    fich = rutaResumen & "VentanillaWS\Resumen_VentanillaUnica.txt"
+                    fich = rutaResumen & "VentanillaWS" & IO.Path.DirectorySeparatorChar & "Resumen_VentanillaUnica.txt"
 
                     NuevLineaDC(fich, "------------TRASPASO VENTANILLA UNICA " & G_FechaServidor_S & "------------" & vbCrLf, OpenMode.Output)
 

@@ -187,7 +187,7 @@ Partial Module funcionesAgentes
                 errLinea = "paso 8"
                 NuevLineaDC(G_HistoricosDiscos & "VentanillaWS\" & nombrefichero, cierreXML, OpenMode.Append)
                 Dim nombreResumenVU As String
-                nombreResumenVU = G_HistoricosDiscos & "VentanillaWS\" & "Resumen_VentanillaUnica" & ".txt"
+                nombreResumenVU = G_HistoricosDiscos & "VentanillaWS" & IO.Path.DirectorySeparatorChar & "Resumen_VentanillaUnica" & ".txt"
 
                 Try
                     NuevLineaDC(nombreResumenVU, "------------TRASPASO VENTANILLA UNICA " & G_FechaServidor_S & "------------" & vbCrLf, OpenMode.Output)

@@ -284,13 +284,9 @@ Public Class ColegiadosJobsTests
     <Fact>
     Public Sub J13_Carpetas_de_documentos_privados_y_publicos()
         Dim f = Ficha("PRUEBA UNO")
-        p.Ui(Sub()
-                 f.Button3.PerformClick()
-                 f.cmdCarpetaWeb.PerformClick()
-             End Sub)
-        ' Each button creates the member's folder (named by the member number) before showing it.
-        Assert.True(IO.Directory.Exists(Global.syveZo.variables.G_PathColegiados & "1001"))
-        Assert.True(IO.Directory.Exists(Global.syveZo.variables.G_PathColegiadosWEB & "1001"))
+        ' Each button creates the member's folder (named by the member number) and shows it in Explorer.
+        p.AbreEnExplorador(Global.syveZo.variables.G_PathColegiados & "1001", Sub() f.Button3.PerformClick())
+        p.AbreEnExplorador(Global.syveZo.variables.G_PathColegiadosWEB & "1001", Sub() f.cmdCarpetaWeb.PerformClick())
         p.Ui(Sub() f.Close())
     End Sub
 
@@ -461,10 +457,12 @@ Public Class ColegiadosJobsTests
         Dim avisos = p.Modales.Count
         p.Responder(DialogResult.OK)
         Dim abiertos = p.Iniciados("explorer", 2, Sub() b.GenerarXMLVentanillaÚnicaToolStripMenuItem.PerformClick())
-        ' The summary and its folder are opened in Explorer (Mono's argument parser drops the "" of the path).
+        ' The summary and its folder are opened in Explorer.
         Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.Contains("Incidencia"))
-        Assert.Contains(abiertos, Function(a) a.EndsWith("VentanillaWSResumen_VentanillaUnica.txt"))
-        Assert.Contains(abiertos, Function(a) a.EndsWith("VentanillaWS"))
+        Dim carpeta = Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS"
+        Dim fichero = IO.Path.Combine(carpeta, "Resumen_VentanillaUnica.txt")
+        Assert.Equal({carpeta, fichero}, abiertos.OrderBy(Function(a) a.Length))
+        Assert.True(IO.Directory.Exists(carpeta) AndAlso IO.File.Exists(fichero))
         Dim contenido = IO.File.ReadAllText(Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS\VentanillaUnica.xml", Text.Encoding.GetEncoding("ISO-8859-1"))
         Dim doc = System.Xml.Linq.XDocument.Parse(contenido)
         Assert.Equal("fichero_intercambio", doc.Root.Name.LocalName)
@@ -520,10 +518,9 @@ Public Class ColegiadosJobsTests
         Dim avisos = p.Modales.Count
         p.Responder(AddressOf Programa.Aceptar)
         p.Responder(AddressOf Programa.Aceptar)
-        Dim abiertos = p.Iniciados("explorer", 1, Sub() b.CrearFacturasDeCuotaColegialToolStripMenuItem.PerformClick())
         ' The run's report is opened in Explorer once all is saved.
+        p.AbreEnExplorador(Global.syveZo.variables.G_HistoricosDiscos & "Facturas_Cuotas_Colegiales.txt", Sub() b.CrearFacturasDeCuotaColegialToolStripMenuItem.PerformClick())
         Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.Contains("Incidencia"))
-        Assert.EndsWith("Facturas_Cuotas_Colegiales.txt", abiertos.Single())
         Dim factura = p.Tabla("SELECT numfact, concepto, importe, fvcformapago, remesaelectronica FROM RENSARO2026 WHERE codcolegiado=2").Rows.Cast(Of DataRow)().Single()
         Assert.StartsWith("CUOTA COLEGIAL MES DE ", CStr(factura("concepto")))
         Assert.Equal(25.5D, CDec(factura("importe")))

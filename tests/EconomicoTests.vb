@@ -182,6 +182,8 @@ Public Class EconomicoTests
         Assert.True(CBool(remesada("tremesado")))
         Dim fichero = IO.Path.Combine(carpeta, "Trf_" & empresa & "_" & CInt(remesada("tnumremesa")) & ".xml")
         Assert.True(IO.File.Exists(fichero) AndAlso IO.File.GetLastWriteTime(fichero) >= inicio, fichero & ": " & String.Join(" | ", p.Modales))
+        ' The folder button shows the transfer files in Explorer.
+        p.AbreEnExplorador(carpeta, Sub() t.Button5.PerformClick())
         Dim doc = Xml.Linq.XDocument.Load(fichero)
         Dim ns As Xml.Linq.XNamespace = "urn:iso:std:iso:20022:tech:xsd:pain.001.001.03"
         Dim pago = doc.Descendants(ns + "PmtInf").Single()

@@ -532,6 +532,8 @@ Public Class FacturacionTests
                            End Sub)
         Assert.True(banco = "BANCO PRUEBA COLEGIO", banco & " | " & String.Join(" | ", avisos))
         Assert.Equal("Recibos: 2 Importe total: 135,50", resumen)
+        ' Remesas > Histórico de Remesas opens the remittances' folder in Explorer.
+        p.AbreEnExplorador(carpeta, Sub() DirectCast(p.Principal, Global.syveZo.fPrincipal).HistóricoDeRemesasToolStripMenuItem.PerformClick())
         Dim doc = Xml.Linq.XDocument.Load(carpeta & "\Rmsa_COL_" & numero & ".xml")
         Dim ns As Xml.Linq.XNamespace = "urn:iso:std:iso:20022:tech:xsd:pain.008.001.02"
         Dim pago = doc.Descendants(ns + "PmtInf").Single()

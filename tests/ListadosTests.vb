@@ -305,8 +305,8 @@ Public Class ListadosTests
         ' Contract 2: visado 10/06/2025, a new building (intervention 12).
         Dim h = Historico(Function(b) b.EstadísticaMensualFomentoToolStripMenuItem, 6, 2025)
         Dim avisos = p.Modales.Count
-        ' The disk's folder is opened in Explorer once it is written (Mono's argument parser drops the \ of the path).
-        Assert.EndsWith("Fomento", p.Iniciados("explorer", 1, Sub() h.InicioObra.PerformClick()).Single())
+        ' The disk's folder is opened in Explorer once it is written.
+        p.AbreEnExplorador(Global.syveZo.variables.G_HistoricosDiscos & "Fomento", Sub() h.InicioObra.PerformClick())
         Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.Contains("Incidencia"))
         Dim lineas = IO.File.ReadAllLines(Disco("Fomento", "JUNIO_2025_INICIO_OBRAS.txt"))
         Assert.Equal(1, lineas.Length)
@@ -328,6 +328,7 @@ Public Class ListadosTests
             Assert.Equal("1", p.Ui(Function() h.Label10.Text))
             ' "siguiente >" keeps the month's records in the history, shows them and writes the disk.
             Abriendo(Sub() h.Button8.PerformClick())
+            p.AbreEnExplorador(Global.syveZo.variables.G_HistoricosDiscos & "Musaat", Sub() h.documentosMusaat.PerformClick())
             p.Ui(Sub()
                      Assert.Equal({"032017"}, h.DataGridView2.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("M_LIQUID").Value)).ToArray())
                      h.Close()
@@ -348,7 +349,8 @@ Public Class ListadosTests
         p.Valor("INSERT INTO colegiados_dorteno (ccolegiado, ccolegiadooficial) VALUES (9871, '9871')")
         Dim h = Historico(Function(b) b.DemoDORTENOGenerarDiscoToolStripMenuItem, 2, 2017)
         p.Responder(DialogResult.OK)
-        Abriendo(Sub() h.Button12.PerformClick())
+        ' The disks' folder is opened in Explorer once they are written.
+        p.AbreEnExplorador(Global.syveZo.variables.G_HistoricosDiscos & "Catalana", Sub() h.Button12.PerformClick())
         Assert.Contains(p.Modales, Function(m) m.Contains("-Altas: 1") AndAlso m.Contains("-1 Colegiados de Catalana"))
         Assert.Contains("2017/0871", IO.File.ReadAllText(Disco("Catalana", "Disco_Expedientes_022017.txt")))
         Assert.Contains("ASEGURADA CATALANA, ROSA", IO.File.ReadAllText(Disco("Catalana", "Disco_Colegiados_022017.txt")))
@@ -515,8 +517,8 @@ Public Class ListadosTests
                  h.ComboBoxAno.Text = "2025"
              End Sub)
         Dim avisos = p.Modales.Count
-        ' The disk's folder is opened in Explorer once it is written (Mono's argument parser drops the \ of the path).
-        Assert.EndsWith("Fomento", p.Iniciados("explorer", 1, Sub() h.InicioObra.PerformClick()).Single())
+        ' The disk's folder is opened in Explorer once it is written.
+        p.AbreEnExplorador(Global.syveZo.variables.G_HistoricosDiscos & "Fomento", Sub() h.InicioObra.PerformClick())
         Assert.DoesNotContain(p.Modales.Skip(avisos), Function(m) m.Contains("Incidencia"))
         Dim lineas = IO.File.ReadAllLines(Disco("Fomento", "JUNIO_2025_INICIO_OBRAS.txt"))
         Assert.Equal(1, lineas.Length)

@@ -262,6 +262,12 @@ Public Class Programa
         Return lineas().Skip(antes).ToArray()
     End Function
 
+    ''' <summary>Runs a step that opens one folder or file in Explorer: the stand-in got that whole path, and it exists.</summary>
+    Public Sub AbreEnExplorador(ruta As String, paso As Action)
+        Assert.Equal({ruta}, Iniciados("explorer", 1, paso))
+        Assert.True(IO.Directory.Exists(ruta) OrElse IO.File.Exists(ruta), ruta)
+    End Sub
+
     ''' <summary>
     ''' A file's bytes. The PDF library flushes but does not close the program's FileStream (opened
     ''' with FileShare.None), so Mono refuses a second open until that stream is finalized.

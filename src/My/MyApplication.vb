@@ -87,11 +87,12 @@ Namespace My
             G_AT02_1 = S("AT02_1") : G_AT02_2 = S("AT02_2") : G_AT02_3 = S("AT02_3")
             G_PaginaWeb = S("PaginaWeb")
 
-            ' Carpetas y ficheros
+            ' Carpetas y ficheros. Las que llegan a Image.FromFile (GDI+ nativo: no traduce las "\" fuera de
+            ' Windows) o a explorer.exe (Mono quita cada "\" de los argumentos de Process.Start) van con el
+            ' separador de esta máquina.
             G_PathReportsNET = Ruta("PathReportsNET")
             G_PathReportsNET_temporales = Ruta("PathReportsNET_temporales")
-            G_HistoricosDiscos = Ruta("HistoricosDiscos")
-            ' Las fotos las abre Image.FromFile (GDI+ nativo), que no traduce las "\" de la ruta fuera de Windows.
+            G_HistoricosDiscos = Ruta("HistoricosDiscos").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
             G_FotosColegiados = Ruta("FotosColegiados").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
             G_Carpeta_EMAIL_Masivo = Ruta("Carpeta_EMAIL_Masivo")
             G_CarpetaFacturacionMasiva = Ruta("CarpetaFacturacionMasiva")
@@ -100,10 +101,10 @@ Namespace My
             G_PathContabilidadFundacion = Ruta("PathContabilidadFundacion")
             DiscoDiarioObmeVex = Ruta("DiscoDiarioObmeVex")
             G_PathContabilidad_Subcuentas = Ruta("PathContabilidad_Subcuentas")
-            G_PathCarpetasColegiadoExtranet = Ruta("PathCarpetasColegiadoExtranet")
-            G_PathExpedientesAntiguosWeb = Ruta("PathExpedientesAntiguosWeb")
-            G_PathColegiados = Ruta("PathColegiados")
-            G_PathColegiadosWEB = Ruta("PathColegiadosWEB")
+            G_PathCarpetasColegiadoExtranet = Ruta("PathCarpetasColegiadoExtranet").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
+            G_PathExpedientesAntiguosWeb = Ruta("PathExpedientesAntiguosWeb").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
+            G_PathColegiados = Ruta("PathColegiados").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
+            G_PathColegiadosWEB = Ruta("PathColegiadosWEB").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
             G_PathBDDhistorico = Ruta("PathBDDhistorico")
             G_RutaEntradaSalida = Ruta("RutaEntradaSalida")
             G_RutaEscaner = Ruta("RutaEscaner")
