@@ -1644,7 +1644,7 @@ Module funcionesGenerales
         Dim numero As Integer
         Dim FicheroResultado As String
         Dim seguir = False
-        FicheroResultado = G_PathReportsNET_temporales & "\nuevo." & extension
+        FicheroResultado = G_PathReportsNET_temporales & IO.Path.DirectorySeparatorChar & "nuevo." & extension
         numero = 0
         Try
             ' *************** CREAR EL DIRECTORIO SI NO EXISTE
@@ -1660,7 +1660,7 @@ Module funcionesGenerales
             numero = 0
 
             Do While seguir = False
-                FicheroResultado = G_PathReportsNET_temporales & "\" & NombreFichero & numero & "." & extension
+                FicheroResultado = G_PathReportsNET_temporales & IO.Path.DirectorySeparatorChar & NombreFichero & numero & "." & extension
                 If Not FileIO.FileSystem.FileExists(FicheroResultado) Then
                     seguir = True
                 End If

@@ -523,7 +523,7 @@ Public Class ContratosTests
     End Sub
 
     <Fact>
-    Public Sub J29_CFO_de_Caceres_usa_la_firma_de_Caceres()
+    Public Sub J29_CFO_de_Caceres_y_de_Cordoba_con_la_firma_de_su_provincia()
         Dim f = Completo()
         Dim antes = Firmas()
         Dim avisos = p.Modales.Count
@@ -540,6 +540,15 @@ Public Class ContratosTests
         Assert.Contains(p.Modales.Skip(avisos), Function(m) m.Contains("No se ha elegido en el contrato el método 4)"))
         Assert.Equal(antes, sinMetodo)
         Assert.Equal(antes + 1, Firmas())
+        ' Córdoba's CFO makes its stamp image (its shield with the expedient) and signs with it.
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim sellos = p.Ficheros(temporales, "*.png")
+        EnColegioConClaveErronea("CORDOBA", Sub() Firmar(f, PdfNuevo(), Sub(d, seleccionar)
+                                                                           seleccionar()
+                                                                           d.cmdVisadoBadajoz.PerformClick()
+                                                                       End Sub))
+        p.Nuevo(temporales, "*.png", sellos)
+        Assert.Equal(antes + 2, Firmas())
         p.Ui(Sub() f.Close())
     End Sub
 

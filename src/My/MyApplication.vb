@@ -87,11 +87,11 @@ Namespace My
             G_AT02_1 = S("AT02_1") : G_AT02_2 = S("AT02_2") : G_AT02_3 = S("AT02_3")
             G_PaginaWeb = S("PaginaWeb")
 
-            ' Carpetas y ficheros. Las que llegan a Image.FromFile (GDI+ nativo: no traduce las "\" fuera de
-            ' Windows) o a explorer.exe (Mono quita cada "\" de los argumentos de Process.Start) van con el
-            ' separador de esta máquina.
-            G_PathReportsNET = Ruta("PathReportsNET")
-            G_PathReportsNET_temporales = Ruta("PathReportsNET_temporales")
+            ' Carpetas y ficheros. Las que llegan a GDI+ nativo (Image.FromFile, Bitmap.Save: no traduce las "\"
+            ' fuera de Windows) o a explorer.exe (Mono quita cada "\" de los argumentos de Process.Start) van
+            ' con el separador de esta máquina.
+            G_PathReportsNET = Ruta("PathReportsNET").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
+            G_PathReportsNET_temporales = Ruta("PathReportsNET_temporales").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
             G_HistoricosDiscos = Ruta("HistoricosDiscos").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
             G_FotosColegiados = Ruta("FotosColegiados").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
             G_Carpeta_EMAIL_Masivo = Ruta("Carpeta_EMAIL_Masivo")
