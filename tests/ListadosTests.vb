@@ -328,7 +328,8 @@ Public Class ListadosTests
             Assert.Equal("1", p.Ui(Function() h.Label10.Text))
             ' "siguiente >" keeps the month's records in the history, shows them and writes the disk.
             Abriendo(Sub() h.Button8.PerformClick())
-            p.AbreEnExplorador(Global.syveZo.variables.G_HistoricosDiscos & "Musaat", Sub() h.documentosMusaat.PerformClick())
+            ' "Finalizar" opens the disk's folder in Explorer.
+            p.AbreEnExplorador(Global.syveZo.variables.G_HistoricosDiscos & "Musaat", Sub() h.Button10.PerformClick())
             p.Ui(Sub()
                      Assert.Equal({"032017"}, h.DataGridView2.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("M_LIQUID").Value)).ToArray())
                      h.Close()
