@@ -93,26 +93,13 @@ Public Class AdministracionTests
         Return String.Join(" | ", p.Modales.Skip(desde))
     End Function
 
-    ' A new member saved through fondo colegiados > INCLUIR and its record's Guardar.
+    ' A new member saved through fondo colegiados > INCLUIR and its record's Guardar, insured with MUSAAT number nmusaat.
     Private Function NuevoColegiado(nif As String, numero As String, nombre As String, nmusaat As String) As Long
-        Dim f = p.Abiertos(Of Global.syveZo.fcolegiados)(Sub()
-                                                              Fondo().cmdColegiados.PerformClick()
-                                                              Dim b = Global.syveZo.variables.Public_form_fBusquedasColegiados
-                                                              b.txtAnadir.Text = nif
-                                                              b.Button4.PerformClick()
-                                                          End Sub).Single()
-        Dim ok = p.Ui(Function()
-                          f.tcolegiado1.Text = numero
-                          f.tcolegiado2.Text = nombre
-                          f.cboAcreditado.Text = "Residente"
-                          f.tcolegiado32.Text = nmusaat
-                          f.tcolegiado41.Text = "0" : f.tcolegiado42.Text = "0"
-                          f.GuardarToolStripMenuItem.PerformClick()
-                          Dim texto = f.label.Text
-                          f.Close()
-                          Return texto
-                      End Function)
-        Assert.Equal("Guardado Correctamente", ok)
+        Dim f = p.NuevoColegiado(nif, numero, nombre, Sub(n)
+                                                          n.tcolegiado32.Text = nmusaat
+                                                          n.tcolegiado41.Text = "0" : n.tcolegiado42.Text = "0"
+                                                      End Sub)
+        p.Ui(Sub() f.Close())
         Return CLng(p.Valor("SELECT ccolegiado FROM colegiados WHERE dni=@p0", nif))
     End Function
 

@@ -73,6 +73,9 @@ Namespace My
             Dim D = Function(nombre As String) CDbl(If(Valor(nombre, "vvalord"), 0))
             Dim I = Function(nombre As String) CInt(If(Valor(nombre, "vvalori"), 0))
             Dim Ruta = Function(nombre As String) System.IO.Path.Combine(System.Windows.Forms.Application.StartupPath, S(nombre))
+            ' Las carpetas que llegan a GDI+ nativo (Image.FromFile, Bitmap.Save: no traduce las "\" fuera de Windows) o a
+            ' explorer.exe (Mono quita cada "\" de los argumentos de Process.Start) van con el separador de esta máquina.
+            Dim RutaLocal = Function(nombre As String) Ruta(nombre).Replace("\"c, System.IO.Path.DirectorySeparatorChar)
 
             ' Colegio y sus otras dos entidades (agencia y fundación)
             G_NombreColegio = S("NombreColegio") : G_NombreColegio2 = S("NombreColegio2") : G_NombreColegio3 = S("NombreColegio3")
@@ -87,13 +90,11 @@ Namespace My
             G_AT02_1 = S("AT02_1") : G_AT02_2 = S("AT02_2") : G_AT02_3 = S("AT02_3")
             G_PaginaWeb = S("PaginaWeb")
 
-            ' Carpetas y ficheros. Las que llegan a GDI+ nativo (Image.FromFile, Bitmap.Save: no traduce las "\"
-            ' fuera de Windows) o a explorer.exe (Mono quita cada "\" de los argumentos de Process.Start) van
-            ' con el separador de esta máquina.
-            G_PathReportsNET = Ruta("PathReportsNET").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
-            G_PathReportsNET_temporales = Ruta("PathReportsNET_temporales").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
-            G_HistoricosDiscos = Ruta("HistoricosDiscos").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
-            G_FotosColegiados = Ruta("FotosColegiados").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
+            ' Carpetas y ficheros
+            G_PathReportsNET = RutaLocal("PathReportsNET")
+            G_PathReportsNET_temporales = RutaLocal("PathReportsNET_temporales")
+            G_HistoricosDiscos = RutaLocal("HistoricosDiscos")
+            G_FotosColegiados = RutaLocal("FotosColegiados")
             G_Carpeta_EMAIL_Masivo = Ruta("Carpeta_EMAIL_Masivo")
             G_CarpetaFacturacionMasiva = Ruta("CarpetaFacturacionMasiva")
             G_PathContabilidad_ruta = Ruta("PathContabilidad_ruta")
@@ -101,10 +102,10 @@ Namespace My
             G_PathContabilidadFundacion = Ruta("PathContabilidadFundacion")
             DiscoDiarioObmeVex = Ruta("DiscoDiarioObmeVex")
             G_PathContabilidad_Subcuentas = Ruta("PathContabilidad_Subcuentas")
-            G_PathCarpetasColegiadoExtranet = Ruta("PathCarpetasColegiadoExtranet").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
-            G_PathExpedientesAntiguosWeb = Ruta("PathExpedientesAntiguosWeb").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
-            G_PathColegiados = Ruta("PathColegiados").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
-            G_PathColegiadosWEB = Ruta("PathColegiadosWEB").Replace("\"c, System.IO.Path.DirectorySeparatorChar)
+            G_PathCarpetasColegiadoExtranet = RutaLocal("PathCarpetasColegiadoExtranet")
+            G_PathExpedientesAntiguosWeb = RutaLocal("PathExpedientesAntiguosWeb")
+            G_PathColegiados = RutaLocal("PathColegiados")
+            G_PathColegiadosWEB = RutaLocal("PathColegiadosWEB")
             G_PathBDDhistorico = Ruta("PathBDDhistorico")
             G_RutaEntradaSalida = Ruta("RutaEntradaSalida")
             G_RutaEscaner = Ruta("RutaEscaner")
