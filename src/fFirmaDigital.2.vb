@@ -194,7 +194,7 @@ Partial Public Class fFirmaDigital
                     'chequear si el contrato esta en la carpeta de Colegiados 
                     If enc = True Then
                         If Not IsDBNull(registro("cRutacarpetacloud")) Then
-                            L_RutaVisado = G_PathCarpetasColegiadoExtranet & registro("cRutacarpetacloud")
+                            L_RutaVisado = G_PathCarpetasColegiadoExtranet & CStr(registro("cRutacarpetacloud")).Replace("\"c, IO.Path.DirectorySeparatorChar)
                         Else
                             ' Characters 3 to 6 of the code are the same value sent as anio in
                             ' L_RutaWeb below.
@@ -206,7 +206,7 @@ Partial Public Class fFirmaDigital
                     Else
                         'Antiguos
                         If Not IsDBNull(registro("cRutacarpeta")) Then
-                            L_RutaVisado = G_PathExpedientesAntiguosWeb & registro("cRutacarpeta")
+                            L_RutaVisado = G_PathExpedientesAntiguosWeb & CStr(registro("cRutacarpeta")).Replace("\"c, IO.Path.DirectorySeparatorChar)
                         Else
                             ' For the code "AB2019-00123" this builds "2019\C_2019_00123" on Windows
                             ' (characters 3 to 6, then 8 to 12).

@@ -516,6 +516,42 @@ Public Class ContratosTests
     End Sub
 
     <Fact>
+    Public Sub J29_Carpeta_muestra_en_el_explorador_la_carpeta_del_expediente()
+        ' A new contract, saved, and the base contract after a save: each folder stored as yyyy\C_yyyy_nnnnn\.
+        Dim f = Completo()
+        Carpeta(f, p.Ui(Function() f.CodExpediente.Text))
+        p.Ui(Sub() f.Close())
+        f = Abrir("C-2025/00901")
+        p.Ui(Sub() f.cmdGuardar.PerformClick())
+        Carpeta(f, "C-2025/00901")
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    ' FICHEROS, then Carpeta on the signing screen: Explorer gets the whole path of the contract's
+    ' folder, the one whose files the screen lists.
+    Private Sub Carpeta(f As Global.syveZo.fCONTRATOS, expediente As String)
+        Dim ventana As Form = Nothing
+        Dim listado As String = Nothing
+        p.Responder(Sub(b As Form)
+                        Dim d = DirectCast(b, Global.syveZo.fFirmaDigital)
+                        ventana = d
+                        IO.File.WriteAllBytes(IO.Path.Combine(d.txtRuta.Text, "memoria.pdf"), PdfNuevo())
+                        d.cmdLimpiar.PerformClick()
+                        listado = CStr(d.DGridFicheros.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("Fichero").Value) = "memoria.pdf").Cells("Ruta").Value)
+                        d.CmdCarpeta.PerformClick()
+                        d.Close()
+                    End Sub)
+        Dim ruta = p.Iniciados("explorer", 1, Sub()
+                                                  f.cmdFirmaDigital.PerformClick()
+                                                  ventana.Dispose()
+                                              End Sub).Single()
+        Dim carpeta = IO.Path.Combine(Global.syveZo.variables.G_PathExpedientesAntiguosWeb, Mid(expediente, 3, 4), "C_" & Mid(expediente, 3, 4) & "_" & Mid(expediente, 8, 5))
+        Assert.Equal(carpeta, ruta.TrimEnd(IO.Path.DirectorySeparatorChar))
+        Assert.True(IO.Directory.Exists(ruta), ruta)
+        Assert.Equal(IO.Path.Combine(carpeta, "memoria.pdf"), listado)
+    End Sub
+
+    <Fact>
     Public Sub J29_Granada_visa_registra_y_certifica_el_fin_de_obra_de_los_ficheros_seleccionados()
         Dim f = Completo()
         Dim antes = Firmas()
