@@ -474,7 +474,8 @@ Public Class ContratosTests
     ' FICHEROS opens the signing screen on the contract's folder; a new PDF put there ("Actual." lists
     ' it) is selected before each click of the step. The closed screen is disposed afterwards: left
     ' undisposed it keeps the message boxes it owned, and Mono fails finalizing them at the end.
-    Private Sub Firmar(f As Global.syveZo.fCONTRATOS, pdf As Byte(), paso As Action(Of Global.syveZo.fFirmaDigital, Action))
+    ' Returns the Explorer starts of the step, once the number expected have come.
+    Private Function Firmar(f As Global.syveZo.fCONTRATOS, pdf As Byte(), paso As Action(Of Global.syveZo.fFirmaDigital, Action), Optional exploradores As Integer = 0) As String()
         Dim ventana As Form = Nothing
         p.Responder(Sub(b As Form)
                         Dim d = DirectCast(b, Global.syveZo.fFirmaDigital)
@@ -489,11 +490,11 @@ Public Class ContratosTests
                         paso(d, seleccionar)
                         d.Close()
                     End Sub)
-        p.Ui(Sub()
-                 f.cmdFirmaDigital.PerformClick()
-                 ventana.Dispose()
-             End Sub)
-    End Sub
+        Return p.Iniciados("explorer", exploradores, Sub()
+                                                         f.cmdFirmaDigital.PerformClick()
+                                                         ventana.Dispose()
+                                                     End Sub)
+    End Function
 
     ' The signings that reached FirmarDocumento and stopped at the certificate (each logs Incidencia-97).
     Private Function Firmas() As Long
@@ -530,25 +531,16 @@ Public Class ContratosTests
     ' FICHEROS, then Carpeta on the signing screen: Explorer gets the whole path of the contract's
     ' folder, the one whose files the screen lists.
     Private Sub Carpeta(f As Global.syveZo.fCONTRATOS, expediente As String)
-        Dim ventana As Form = Nothing
         Dim listado As String = Nothing
-        p.Responder(Sub(b As Form)
-                        Dim d = DirectCast(b, Global.syveZo.fFirmaDigital)
-                        ventana = d
-                        IO.File.WriteAllBytes(IO.Path.Combine(d.txtRuta.Text, "memoria.pdf"), PdfNuevo())
-                        d.cmdLimpiar.PerformClick()
-                        listado = CStr(d.DGridFicheros.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("Fichero").Value) = "memoria.pdf").Cells("Ruta").Value)
-                        d.CmdCarpeta.PerformClick()
-                        d.Close()
-                    End Sub)
-        Dim ruta = p.Iniciados("explorer", 1, Sub()
-                                                  f.cmdFirmaDigital.PerformClick()
-                                                  ventana.Dispose()
-                                              End Sub).Single()
+        Dim ruta = Firmar(f, PdfNuevo(), Sub(d, seleccionar)
+                                             seleccionar()
+                                             listado = CStr(d.DGridFicheros.SelectedRows(0).Cells("Ruta").Value)
+                                             d.CmdCarpeta.PerformClick()
+                                         End Sub, 1).Single()
         Dim carpeta = IO.Path.Combine(Global.syveZo.variables.G_PathExpedientesAntiguosWeb, Mid(expediente, 3, 4), "C_" & Mid(expediente, 3, 4) & "_" & Mid(expediente, 8, 5))
         Assert.Equal(carpeta, ruta.TrimEnd(IO.Path.DirectorySeparatorChar))
         Assert.True(IO.Directory.Exists(ruta), ruta)
-        Assert.Equal(IO.Path.Combine(carpeta, "memoria.pdf"), listado)
+        Assert.Equal(carpeta, IO.Path.GetDirectoryName(listado))
     End Sub
 
     <Fact>
