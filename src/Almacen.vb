@@ -268,6 +268,7 @@ Public Class Almacen
 
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             AlmacenarERROR("Incidencia-XX", Err.Description, "Almacén - CargarDGExpedientes", False)
         End Try
     End Sub
@@ -418,10 +419,10 @@ Public Class Almacen
 
                     Select Case clave
                         Case 1
-                            sql = "INSERT INTO almacen_visados (avncontrato, avclave) VALUES (@avncontrato, @avclave)"
+                            sql = "DELETE FROM almacen_visados WHERE avncontrato=@avncontrato; INSERT INTO almacen_visados (avncontrato, avclave) VALUES (@avncontrato, @avclave)"
                             sqlIns = New SqlClient.SqlCommand(sql, cn)
-                            ' Cells(0) is the hidden ncontrato column. Nothing here checks whether
-                            ' the file is already linked to a box.
+                            ' Cells(0) is the hidden ncontrato column. Any earlier link of the file
+                            ' to a box is replaced by the link to this box.
                             sqlIns.Parameters.AddWithValue("@avncontrato", CLng(fila.Cells(0).Value))
                             ' TxtClave comes from the combo lookup. If it is empty, CLng throws
                             ' and the Catch logs the error. Rows inserted before that point
@@ -455,9 +456,9 @@ Public Class Almacen
         ' box key.
         Dim clave As Integer = DGContenedor.Rows(DGContenedor.SelectedCells(0).RowIndex).Cells(0).Value
         Dim nombre As String = DGContenedor.Rows(DGContenedor.SelectedCells(0).RowIndex).Cells(1).Value
-        ' The delete matches only AVNCONTRATO, so it removes the file's link to every box, not
-        ' just the one shown.
-        Dim sql As String = "Delete from almacen_visados WHERE AVNCONTRATO=" & clave
+        ' The delete matches AVNCONTRATO and the shown box's clave, so it removes only the link
+        ' to the box shown.
+        Dim sql As String = "Delete from almacen_visados WHERE AVNCONTRATO=" & clave & " AND AVCLAVE=" & Val(TxtClave.Text)
         Dim sqlDel As SqlClient.SqlCommand
         Dim respuesta As Integer = vbOK
 
