@@ -318,9 +318,9 @@ Partial Public Class C_Avisos_Facturas
          " FROM	COLEGIADOS, " & L_TablaMinutas & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO" &
          " WHERE  ncontrato=@ncontrato and CodColegiado=CColegiado   "
 
-        ' UNION without ALL drops rows that are identical in every selected column before the
-        ' totals are summed.
-        CadenaSelect = CadenaSelect & " UNION SELECT  NumFact, 'Cliente' as tipo " &
+        ' UNION ALL keeps rows that are identical in every selected column, so each one is
+        ' summed into the totals.
+        CadenaSelect = CadenaSelect & " UNION ALL SELECT  NumFact, 'Cliente' as tipo " &
          "	  ,CAST(ccliente AS varchar(20))               AS CODIGO,nombre" &
          "       ,[Concepto],    [Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL" &
          "       ,[Fecha]            ,FVCFormaPago,[pagado]         , CodExpediente " &
