@@ -32,6 +32,8 @@ Partial Public Class C_Avisos_Facturas
                     vTarifa = DevolverTarifa_v2("Select tarifavisado From " & TablaNormas & " Where Norma=@Norma", FormContrato.Norma.Text)
                     ' A zero rate only warns the user. The calculation carries on with the zero.
                     If vTarifa = 0 Then MsgBox("No existe Tarifa correcta en el expediente o Tarifa=0")
+                Else
+                    vTarifa = 0
                 End If
 
                 'Redap
@@ -43,10 +45,14 @@ Partial Public Class C_Avisos_Facturas
                 'Compruebo el suplemento de gestiones
                 If FormContrato.C_GestionCobro.Checked = True Then
                     vSuplementoGestionCobro = G_SuplementoGestionCobro
+                Else
+                    vSuplementoGestionCobro = 0
                 End If
 
                 If FormContrato.cchkUrgente.Checked = True Then
                     vSuplementoUrgente = G_GestionesUrgentes
+                Else
+                    vSuplementoUrgente = 0
                 End If
             Catch ex As Exception
                 ' Errors are logged and not rethrown. The fields keep whatever was assigned before
@@ -365,15 +371,20 @@ Partial Public Class C_Avisos_Facturas
         End If
         If vOK = True Then
             Try
+                vSuplementoGestionCobro = 0
+                If FormContrato.C_GestionCobro.Checked = True Then
+                    vSuplementoGestionCobro = G_SuplementoGestionCobro
+                End If
+
                 ' The literal reads the same whether the culture puts day or month first, so it
                 ' converts to the same date.
                 Dim vNorma_a_2017 As Date = "1/1/2017"
                 ' The comparison is strictly after, so a server date of exactly that day still
                 ' takes the older branch below.
                 If G_FechaServidor_S > vNorma_a_2017 Then
-                    If FormContrato.Cctp.Checked = True Then vTarifa = CALCULAR_TARIFA_ALBACETE_2017(FormContrato, TablaNormas)
+                    If FormContrato.Cctp.Checked = True Then vTarifa = CALCULAR_TARIFA_ALBACETE_2017(FormContrato, TablaNormas) Else vTarifa = 0
 
-                    If FormContrato.cchkRedap.Checked = True Then vRedap = G_REDAP
+                    If FormContrato.cchkRedap.Checked = True Then vRedap = G_REDAP Else vRedap = 0
 
                     If FormContrato.EsDigital = False Then
                         vSuplementoDigital = (vSuplementoGestionCobro + vTarifa + vRedap) * G_SuplementoNODigital
@@ -405,13 +416,9 @@ Partial Public Class C_Avisos_Facturas
                     End If
 
                     If FormContrato.EsDigital = False Then
-                        vSuplementoDigital = (vSuplementoGestionCobro + vTarifa + G_REDAP) * G_SuplementoNODigital
+                        vSuplementoDigital = (vSuplementoGestionCobro + vTarifa + If(FormContrato.cchkRedap.Checked, G_REDAP, 0)) * G_SuplementoNODigital
                     End If
 
-                End If
-
-                If FormContrato.C_GestionCobro.Checked = True Then
-                    vSuplementoGestionCobro = G_SuplementoGestionCobro
                 End If
 
             Catch ex As Exception
