@@ -24,7 +24,7 @@ Partial Public Class C_Avisos_Facturas
             lblMensajes.Text = "Falta el colegiado"
         End If
 
-        If datagrid_busqueda.RowCount < 0 Then
+        If datagrid_busqueda.RowCount <= 0 Then
             vFormValidado = False
             lblMensajes.Text = "No hay conceptos"
         End If
@@ -120,8 +120,9 @@ Partial Public Class C_Avisos_Facturas
         Dim cEmpresa As String
         Dim cPathFichero As String
 
-        ' A cell must be selected in GridFActuras. The row comes from the first selected cell, and
-        ' this handler has no Try.
+        ' With no cell selected in GridFActuras nothing is printed. The row comes from the first
+        ' selected cell, and this handler has no Try.
+        If GridFActuras.SelectedCells.Count = 0 Then Exit Sub
         cTablaFacturas = GridFActuras.Rows(GridFActuras.SelectedCells(0).RowIndex).Cells("Texto7").Value
         NumIntger1 = GridFActuras.Rows(GridFActuras.SelectedCells(0).RowIndex).Cells("NumIntger1").Value
 
@@ -147,13 +148,14 @@ Partial Public Class C_Avisos_Facturas
         Try
             If gridAvisos.RowCount > 0 Then
                 Dim NumIntger1 As String
-                ' Any exception in this block is discarded with no message and no log.
+                ' Any exception in this block is shown to the user in a message box.
                 NumIntger1 = gridAvisos.Rows(gridAvisos.SelectedCells(0).RowIndex).Cells("NumIntger1").Value
 
                 ''--------IMPRIME AVISOS---------------------------------------------------------------------------------------
                 imprimir_AVISOS_v1("SELECT * FROM " & L_TablaMinutas & " WHERE NumFact=" & NumIntger1, "Aviso_COAATIE_v1.png", "BELLAREX", "", True)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
@@ -169,6 +171,7 @@ Partial Public Class C_Avisos_Facturas
         Dim cPathFichero As String
         Dim cPlantillaId As String
 
+        If GridFActuras.SelectedCells.Count = 0 Then Exit Sub
         cTablaFacturas = GridFActuras.Rows(GridFActuras.SelectedCells(0).RowIndex).Cells("Texto7").Value
         NumIntger1 = GridFActuras.Rows(GridFActuras.SelectedCells(0).RowIndex).Cells("NumIntger1").Value
         cNombreFichero = GridFActuras.Rows(GridFActuras.SelectedCells(0).RowIndex).Cells("Texto9").Value
@@ -230,6 +233,7 @@ Partial Public Class C_Avisos_Facturas
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -529,14 +533,17 @@ Partial Public Class C_Avisos_Facturas
                     vRedap = 0
                 End If
 
-                ' When an option is unchecked, its supplement keeps whatever value it already had
-                ' from an earlier call.
+                ' When an option is unchecked, its supplement is set to 0.
                 If FormContrato.C_GestionCobro.Checked = True Then
                     vSuplementoGestionCobro = G_SuplementoGestionCobro
+                Else
+                    vSuplementoGestionCobro = 0
                 End If
 
                 If FormContrato.cchkUrgente.Checked = True Then
                     vSuplementoUrgente = G_GestionesUrgentes
+                Else
+                    vSuplementoUrgente = 0
                 End If
 
             Catch ex As Exception
