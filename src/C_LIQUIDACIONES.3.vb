@@ -317,8 +317,8 @@ Partial Public Class C_LIQUIDACIONES
                                     " WHERE  ncontrato=@ncontrato and CodColegiado=CColegiado  and FVCCliente=0 "
 
             ' Set after the first SELECT, so the client SELECT and every later year are prefixed
-            ' with UNION.
-            Union = " UNION "
+            ' with UNION ALL.
+            Union = " UNION ALL "
 
             ordensql = ordensql & Union & "SELECT  NumFact, 'Cliente' as tipo " & _
                                           "	  ,CAST(CCLIENTE AS varchar(20)) AS CODIGO" & _
@@ -328,9 +328,9 @@ Partial Public Class C_LIQUIDACIONES
                                     " WHERE  ncontrato=@ncontrato and FVCCliente=CCliente   "
 
         Next
-        ' NUMFACT DESC keeps all lines of one invoice together, which the grouping loop needs.
+        ' NUMFACT DESC, TABLA and TIPO keep all lines of one invoice together, which the grouping loop needs.
         ' TOTAL DESC puts the largest line first in each group.
-        ordensql = ordensql & "   ORDER BY NUMFACT desc,  TOTAL DESC"
+        ordensql = ordensql & "   ORDER BY NUMFACT desc, TABLA, TIPO,  TOTAL DESC"
 
 
         dset = New DataSet()
@@ -354,6 +354,8 @@ Partial Public Class C_LIQUIDACIONES
 
             ' Datos que vamos a ir pasando a la tabla temporal.
             Dim vnumfact As Int64 = 0
+            Dim vTipo As String = ""
+            Dim vTabla As String = ""
             Dim VImporteTotal As Double = 0
 
             Dim DRLectura As DataRow
@@ -369,13 +371,15 @@ Partial Public Class C_LIQUIDACIONES
             For Each DR_0 As DataRow In dtbl.Rows
 
 
-                ' Rows are grouped by NumFact alone. Consecutive rows with the same number are
-                ' merged even if their tipo or TABLA differ.
-                If vnumfact <> DR_0("NumFact") Then
+                ' Rows are grouped by NumFact, tipo and TABLA. Consecutive rows are merged only
+                ' when all three match.
+                If vnumfact <> DR_0("NumFact") OrElse vTipo <> CStr(DR_0("tipo")) OrElse vTabla <> CStr(DR_0("TABLA")) Then
 
                     '   AGRUPACION
                     DRLectura = dset.Tables("TablaTemporal").Rows.Add
                     vnumfact = CType(DR_0("NumFact"), Int64)
+                    vTipo = CStr(DR_0("tipo"))
+                    vTabla = CStr(DR_0("TABLA"))
 
                     ' The group's first row, its largest line, supplies every descriptive field.
                     ' Later lines only add to the total, e.g. lines of 100 and 50.5 on invoice 12
