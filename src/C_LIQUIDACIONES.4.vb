@@ -488,10 +488,10 @@ Partial Public Class C_LIQUIDACIONES
             'Activar el multgalvatordo
             Datos_Coleg_Facturacion(GridColegiados.Rows(e.RowIndex).Cells("ccolegiado").Value, "COLEGIADO")
 
-            ' This reads the row of the first selected cell, not e.RowIndex.
-            ccolegiadoTEMP.Text = GridColegiados.Rows(GridColegiados.SelectedCells(0).RowIndex).Cells("ccolegiado").Value
+            ' This reads the clicked row, e.RowIndex.
+            ccolegiadoTEMP.Text = GridColegiados.Rows(e.RowIndex).Cells("ccolegiado").Value
 
-            txtPorcentaje.Text = GridColegiados.Rows(GridColegiados.SelectedCells(0).RowIndex).Cells("Porcentage").Value
+            txtPorcentaje.Text = GridColegiados.Rows(e.RowIndex).Cells("Porcentage").Value
         End If
 
     End Sub
