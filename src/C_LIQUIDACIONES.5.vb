@@ -161,14 +161,16 @@ Partial Public Class C_LIQUIDACIONES
 
         If correcto Then
             Try
-                ' Unlike the Badajoz and Huesca routines, an unchecked box here leaves vTarifa or
-                ' vRedap at whatever value it already held.
+                ' As in the Badajoz and Huesca routines, an unchecked box here sets vTarifa or
+                ' vRedap to 0.
                 If FormContrato.Cctp.Checked Then
                     vTarifa = DevolverTarifa_v2("Select tarifavisado From " & TablaNormas & " Where Norma=@Norma", FormContrato.Norma.Text)
 
                     If vTarifa = 0 Then
                         MsgBox("No existe Tarifa correcta en el expediente o Tarifa=0")
                     End If
+                Else
+                    vTarifa = 0
                 End If
 
                 If FormContrato.cchkRedap.Checked Then
@@ -177,16 +179,22 @@ Partial Public Class C_LIQUIDACIONES
                     If vRedap = 0 Then
                         MsgBox("No existe Tarifa correcta en el expediente o Tarifa=0")
                     End If
+                Else
+                    vRedap = 0
                 End If
 
                 If FormContrato.C_GestionCobro.Checked Then
                     vSuplementoGestionCobro = G_SuplementoGestionCobro
+                Else
+                    vSuplementoGestionCobro = 0
                 End If
 
                 If FormContrato.cchkUrgente.Checked Then
                     ' The urgent supplement is set from G_SuplementoGestionCobro, the same global
                     ' used for collection management.
                     vSuplementoUrgente = G_SuplementoGestionCobro
+                Else
+                    vSuplementoUrgente = 0
                 End If
 
             Catch ex As Exception
@@ -542,10 +550,14 @@ Partial Public Class C_LIQUIDACIONES
                         ' CALCULAR_TARIFA_ALBACETE_2017 and the registro is the flat G_REDAP, not
                         ' a table lookup.
                         vTarifa = CALCULAR_TARIFA_ALBACETE_2017(FormContrato, TablaNormas)
+                    Else
+                        vTarifa = 0
                     End If
 
                     If FormContrato.cchkRedap.Checked Then
                         vRedap = G_REDAP
+                    Else
+                        vRedap = 0
                     End If
 
                     If Not FormContrato.EsDigital Then
@@ -578,7 +590,7 @@ Partial Public Class C_LIQUIDACIONES
                     End If
 
                     If Not FormContrato.EsDigital Then
-                        vSuplementoDigital = (vSuplementoGestionCobro + vTarifa + G_REDAP) * G_SuplementoNODigital
+                        vSuplementoDigital = (vSuplementoGestionCobro + vTarifa + If(FormContrato.cchkRedap.Checked, G_REDAP, 0)) * G_SuplementoNODigital
                     End If
 
                 End If
