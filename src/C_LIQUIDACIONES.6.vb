@@ -18,7 +18,7 @@ Partial Public Class C_LIQUIDACIONES
 
         ' Every failing check overwrites lblMensajes, so only the last failing message is shown.
         If IsNumeric(ccolegiadoTEMP.Text) = False Then SeguirOperacion = False : lblMensajes.Text = "Falta el colegiado"
-        If datagrid_busqueda.RowCount < 0 Then SeguirOperacion = False : lblMensajes.Text = "No hay conceptos"
+        If datagrid_busqueda.RowCount < 1 Then SeguirOperacion = False : lblMensajes.Text = "No hay conceptos"
         ' The record has five numbered concept slots, so more than five lines cannot be stored.
         If datagrid_busqueda.RowCount > 5 Then SeguirOperacion = False : lblMensajes.Text = "Demasiados conceptos"
 
@@ -153,13 +153,15 @@ Partial Public Class C_LIQUIDACIONES
                 cmdBusquedaDatatable.Update(Midataset, "NuevoRegistro")
 
             Catch ex As Exception
-                ' The exception is only logged, and the panel still closes below.
+                ' The exception is logged and shown, and the panel stays open.
                 AlmacenarERROR("Incidencia-216", ex.Message, "econ_nuevaFactura - scmdAceptarConcepto", False)
+                MsgBox("Incidencia " & ex.Message)
+                Exit Sub
             End Try
 
         End If
 
-        ' This runs whether validation failed, the save failed or the save succeeded.
+        ' This runs whether validation failed or the save succeeded.
         CERRAR_CREACION_AVISO()
 
     End Sub
@@ -224,6 +226,8 @@ Partial Public Class C_LIQUIDACIONES
 
         Dim PTR_TablaFactura, PTR_CodigoFactura As String
 
+        If GridLiquidacion.SelectedCells.Count = 0 Then Exit Sub
+
         ' Here the table name comes from Texto7, not Texto4 as in the liquidation print.
         PTR_TablaFactura = GridLiquidacion.Rows(GridLiquidacion.SelectedCells(0).RowIndex).Cells("Texto7").Value
         PTR_CodigoFactura = GridLiquidacion.Rows(GridLiquidacion.SelectedCells(0).RowIndex).Cells("NumIntger1").Value
@@ -249,6 +253,7 @@ Partial Public Class C_LIQUIDACIONES
 
         Dim PTR_CodigoAviso As String
 
+        If gridAvisos.SelectedCells.Count = 0 Then Exit Sub
         PTR_CodigoAviso = gridAvisos.Rows(gridAvisos.SelectedCells(0).RowIndex).Cells("NumIntger1").Value
 
         Dim RUTA_PDF As String
@@ -457,6 +462,7 @@ Partial Public Class C_LIQUIDACIONES
 
 
         Dim NOMBRECLIENTE, nifCliente, CodPropietario As String
+        If gridClientes.SelectedCells.Count = 0 Then Exit Sub
         NOMBRECLIENTE = gridClientes.Rows(gridClientes.SelectedCells(0).RowIndex).Cells("Nombre").Value
         nifCliente = gridClientes.Rows(gridClientes.SelectedCells(0).RowIndex).Cells("cif").Value
         ' All three values come from the selected row, so a cell must be selected in gridClientes.
