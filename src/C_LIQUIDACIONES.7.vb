@@ -47,6 +47,8 @@ Partial Public Class C_LIQUIDACIONES
                 For Each miDataRow As DataRow In dTbl.Rows
                     'Rellenamos los datos de los colegiados y propietarios
                     'Propietario
+                    codPropietario = 0
+                    codColegiado = 0
                     esColegiado = Not IsDBNull(miDataRow("cCLIENTE"))
 
                     If esColegiado = True Then
@@ -131,8 +133,8 @@ Partial Public Class C_LIQUIDACIONES
 
                     'Aquí llamamos para rellenar el colegiado y el propietario
                     G_Temp_codCliente = codPropietario
-                    ' These are assigned just before Cargar_Colegiado_cliente. Neither is reset
-                    ' per row, so a row with no code keeps the code of an earlier row.
+                    ' These are assigned just before Cargar_Colegiado_cliente. Both are reset
+                    ' per row, so a row with no code passes 0.
                     G_Temp_codColegiado = codColegiado
                     LlamarFF.Cargar_Colegiado_cliente()
 
