@@ -49,6 +49,8 @@ Partial Public Class C_LIQUIDACIONES
                 strirpf = Replace(dblirpf, ",", ".")
                 If IsNumeric(NFpro_honorarios.Text) Then
                     strimporte = NFpro_honorarios.Text
+                Else
+                    strimporte = "0"
                 End If
                 Hono = Replace(strimporte, ",", ".")
                 StrHoco1 = Hono
