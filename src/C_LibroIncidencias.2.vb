@@ -94,8 +94,8 @@ Partial Public Class C_LibroIncidencias
             ' Only this year's books count, so numbering starts over each year.
             strSQL = "select max(linumero) as numlibro from LibroIncidencias where lifecha between @desde and @hasta"
             cmd = New SqlCommand(strSQL, cn)
-            cmd.Parameters.AddWithValue("@desde", "01/01/" & vAnio)
-            cmd.Parameters.AddWithValue("@hasta", "31/12/" & vAnio)
+            cmd.Parameters.AddWithValue("@desde", New Date(CInt(vAnio), 1, 1))
+            cmd.Parameters.AddWithValue("@hasta", New Date(CInt(vAnio), 12, 31))
             dt = New DataTable
             dt.Load(cmd.ExecuteReader)
             dt.TableName = "TABLALECTURA"

@@ -94,10 +94,9 @@ Partial Public Class C_LibroIncidencias
                           " WHERE lifecha between @desde and @hasta"
 
             cmdS = New SqlClient.SqlCommand(consulta, cn)
-            ' The year bounds are sent as day/month/year text built from vAnio, so vAnio must hold
-            ' just the year for them to form whole dates.
-            cmdS.Parameters.AddWithValue("@desde", "01/01/" & vAnio)
-            cmdS.Parameters.AddWithValue("@hasta", "31/12/" & vAnio)
+            ' The year bounds are sent as dates built from vAnio, which must hold just the year.
+            cmdS.Parameters.AddWithValue("@desde", New Date(CInt(vAnio), 1, 1))
+            cmdS.Parameters.AddWithValue("@hasta", New Date(CInt(vAnio), 12, 31))
             tLectura = New DataTable
             tLectura.Load(cmdS.ExecuteReader)
             tLectura.TableName = "TABLALECTURA"
