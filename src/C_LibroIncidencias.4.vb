@@ -26,6 +26,7 @@ Partial Public Class C_LibroIncidencias
         ' With no rows nothing is generated and nothing is reported. Any exception from here on
         ' ends in the Catch below.
         If GridLibroIncidencias.RowCount > 0 Then
+            Dim FsPdf As FileStream = Nothing
             Try
 
                 Dim Fila As Long 'Fila seleccionada del GRID
@@ -69,7 +70,8 @@ Partial Public Class C_LibroIncidencias
                 Dim Doc As New Document(iTextSharp.text.PageSize.A4, 36, 36, 36, 36)
                 ' FileShare.None means a copy of this PDF still open in a viewer makes this line
                 ' throw. Nothing is written or opened then, and only the Catch runs.
-                Dim Writer As PdfWriter = PdfWriter.GetInstance(Doc, New FileStream(RutaFichero, FileMode.Create, FileAccess.Write, FileShare.None))
+                FsPdf = New FileStream(RutaFichero, FileMode.Create, FileAccess.Write, FileShare.None)
+                Dim Writer As PdfWriter = PdfWriter.GetInstance(Doc, FsPdf)
 
 
                 'ABRIR DOCUMENTO
@@ -427,6 +429,7 @@ Partial Public Class C_LibroIncidencias
                 System.Diagnostics.Process.Start(RutaFichero)
 
             Catch ex As Exception
+                If FsPdf IsNot Nothing Then FsPdf.Dispose()
 
                 ' A failure at any step is only passed to AlmacenarERROR. If it happens after the
                 ' FileStream opened, a partial file may remain at RutaFichero.
