@@ -63,7 +63,7 @@ Partial Public Class C_LibroIncidencias
             emailNombre = "DEPARTAMENTO DE VISADO.    "
 
             Dim applicationWord = CreateObject("Word.Application")
-            Dim documentWord = CreateObject("Word.Document")
+            Dim documentWord As Object = Nothing
 
 
             documentWord = applicationWord.Documents.open(newFileDOC)
@@ -138,7 +138,7 @@ Partial Public Class C_LibroIncidencias
             emailNombre = "DEPARTAMENTO DE VISADO.    "
 
             Dim applicationWord = CreateObject("Word.Application")
-            Dim documentWord = CreateObject("Word.Document")
+            Dim documentWord As Object = Nothing
 
 
             documentWord = applicationWord.Documents.open(newFileDOC)
