@@ -88,7 +88,7 @@ Partial Public Class C_LibroIncidencias
 
                 ' Es el la letra que vamos a imprimir por lo que tiene la página y su tamaño
                 ' Debe estar ubicado en la carpeta Aplication Folder/Fuentes/
-                fuentePequeña = New iTextSharp.text.Font(Me.fuente_arial, 9, Me.Font.Italic + iTextSharp.text.Font.NORMAL, Me.ColorNegro)
+                fuentePequeña = New iTextSharp.text.Font(Me.fuente_arial, 9, iTextSharp.text.Font.ITALIC + iTextSharp.text.Font.NORMAL, Me.ColorNegro)
                 fuenteGrande = New iTextSharp.text.Font(Me.fuente_arial, 9, iTextSharp.text.Font.BOLD, Me.ColorNegro)
                 filltablaFont = New iTextSharp.text.Font(Me.fuente_arial, 8, iTextSharp.text.Font.BOLD, Me.ColorNegro)
 
@@ -301,6 +301,7 @@ Partial Public Class C_LibroIncidencias
 
             ' Modal: this call returns only when the dialog is closed.
             FORM.ShowDialog()
+            FORM.Dispose()
         Catch ex As Exception
             AlmacenarERROR("Incidencia-426", ex.Message, "SOLICITAR_LIBRO_LIE", False)
         End Try
