@@ -98,11 +98,13 @@ Public Class C_LibroOrdenes
             Dim comando As SqlCommand
 
             'GENERAMOS EL NÚMERO DE LIBRO DE ORDENES
-            strSQL = "select max(lonumero) as numlibro from LibroOrdenes where lofecha between '01/01/" & vAnio & "' and '31/12/" & vAnio & "'"
+            strSQL = "select max(lonumero) as numlibro from LibroOrdenes where lofecha between @desde and @hasta"
             ' This shows the number the next book would get: the year's maximum plus one. When no
             ' book exists yet that year, TxtNumLibro keeps whatever text it had. The year bounds
-            ' are written day first, the same dd/MM/yyyy form used for lofecha on insert.
+            ' are passed as dates, so the server's date format does not matter.
             comando = New SqlCommand(strSQL, cn)
+            comando.Parameters.AddWithValue("@desde", New Date(CInt(vAnio), 1, 1))
+            comando.Parameters.AddWithValue("@hasta", New Date(CInt(vAnio), 12, 31))
             dt = New DataTable
             dt.Load(comando.ExecuteReader)
             dt.TableName = "TABLALECTURA"
@@ -238,11 +240,13 @@ Public Class C_LibroOrdenes
             FechaI = Format(Date.Today, "dd/MM/yyyy")
 
             'AÑO
-            strSQL = "SELECT MAX(lonumero) as NUMLIBRO FROM LibroOrdenes WHERE lofecha between '01/01/" + vAnio + "' and '31/12/" + vAnio + "'"
+            strSQL = "SELECT MAX(lonumero) as NUMLIBRO FROM LibroOrdenes WHERE lofecha between @desde and @hasta"
             ' The next book number is the highest lonumero dated in vAnio plus one. When the year
             ' has no books, MAX gives NULL and NumLibro stays at 1; a maximum of 12 gives 13. This
             ' number is computed again here, independently of the one shown in TxtNumLibro.
             comando = New SqlCommand(strSQL, cn)
+            comando.Parameters.AddWithValue("@desde", New Date(CInt(vAnio), 1, 1))
+            comando.Parameters.AddWithValue("@hasta", New Date(CInt(vAnio), 12, 31))
             dt = New DataTable
             dt.Load(comando.ExecuteReader)
             dt.TableName = "TABLALECTURA"
@@ -343,6 +347,7 @@ Public Class C_LibroOrdenes
             CargarFormulario()
             Exit Sub
         Catch ex As Exception
+            LblMensajes.Visible = True
             LblMensajes.Text = "ERROR AL CREAR EL LIBRO"
             AlmacenarERROR("Incidencia-XX", ex.Message, "C_LibroOrdenes", False)
             Exit Sub
@@ -471,6 +476,7 @@ Public Class C_LibroOrdenes
     Private Sub LibroOrdenesPDF()
         'Esta rutina genera el libro de ordenes
         If GridLibroOrdenes.RowCount > 0 Then
+            Dim fs As FileStream = Nothing
             Try
                 Dim Text12, Text13, Text14, Text15, Text16, Text17, Text18, Text19, Text20, Text21, Text22, Text23, Text24, Text25, Text26, Text27, Text28, Text29, Text30, Text31, Text33, Text34, Text35, Text40, Text41, Text42, FechaComienzo As String
                 Dim ficheroPDF As String
@@ -479,7 +485,8 @@ Public Class C_LibroOrdenes
 
                 ' Page size is A4 with 36-point margins on every side.
                 Dim document As New Document(PageSize.A4, 36, 36, 36, 36)
-                Dim writer As PdfWriter = PdfWriter.GetInstance(document, New FileStream(ficheroPDF, FileMode.Create, FileAccess.Write, FileShare.None))
+                fs = New FileStream(ficheroPDF, FileMode.Create, FileAccess.Write, FileShare.None)
+                Dim writer As PdfWriter = PdfWriter.GetInstance(document, fs)
                 document.Open()
 
                 Dim index As Long
@@ -492,7 +499,7 @@ Public Class C_LibroOrdenes
                 ' EXCEPCION ALBACETE Y TENERIFE
                 Select Case G_ProvinciaColegio_Prefijo
                     ' For these prefixes the start date is printed empty.
-                    Case "TE", "AL"
+                    Case "TE", "AB"
                         FechaComienzo = ""
                 End Select
 
@@ -697,6 +704,7 @@ Public Class C_LibroOrdenes
                 Process.Start(ficheroPDF)
 
             Catch ex As Exception
+                If fs IsNot Nothing Then fs.Close()
                 AlmacenarERROR("Incidencia-XX", ex.Message, "C_LibroOrdenes - LibroOrdenesPDF", False)
             End Try
 
