@@ -763,7 +763,7 @@ Public Class Certificados_Contratos
                         linea_Cabecera = linea_Cabecera + vbNewLine
 
                         If Not IsDBNull(row("presupuesto")) Then
-                            linea_Cabecera = linea_Cabecera + "Presupuesto: " + Format(row("presupuesto"), "##,##0.00 €")
+                            linea_Cabecera = linea_Cabecera + "Presupuesto: " + Format(row("presupuesto"), "##,##0.00")
                         End If
 
                         ' PTS/€
@@ -1237,6 +1237,7 @@ Public Class Certificados_Contratos
 
         SQLEstado = ""
         cadenaTMP = ""
+        k = 0
         If TxtTipoObra.Text <> "" Then
 
             SentenciaCriterioTO = TxtTipoObra.Text
@@ -1374,6 +1375,7 @@ Public Class Certificados_Contratos
         If dt.Rows.Count <> 0 Then
             doc = New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 36, 36, 36, 36)
             writer = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, New FileStream(pathplantilla, FileMode.Create, FileAccess.Write, FileShare.None))
+            Try
 
             'Creamos el evento
             event_pie = New itsEvents()
@@ -1677,6 +1679,8 @@ Public Class Certificados_Contratos
                         End If
 
 
+                        linea_Encargo = ""
+                        linea_Emplazamiento = ""
                         If Not IsDBNull(row("clasetrabajo")) Then
                             linea_Encargo = "ENCARGO: " + Trim(row("clasetrabajo"))
                         End If
@@ -1738,6 +1742,8 @@ Public Class Certificados_Contratos
                         idx_DataTable = idx_DataTable - 10
                         If Not IsDBNull(row("cif")) Then
                             linea_Emplazamiento = "PROPIETARIO(S): (" + Trim(row("cif")) + ") "
+                        Else
+                            linea_Emplazamiento = "PROPIETARIO(S): "
                         End If
                         If Not IsDBNull(row("nombre")) Then
                             linea_Emplazamiento = linea_Emplazamiento + Trim(row("nombre"))
@@ -1766,6 +1772,10 @@ Public Class Certificados_Contratos
             writer.Flush()
             doc.Close()
             writer.Close()
+            Catch
+                If doc.IsOpen() Then doc.Close()
+                Throw
+            End Try
 
             writer = Nothing
             doc = Nothing
@@ -1987,7 +1997,7 @@ Public Class Certificados_Contratos
 
                         End If
 
-                        If Not IsDBNull(row("FechaCertificado")) Then
+                        If Not IsDBNull(row("FechaFin")) Then
                             misheets.Cells(x, 19) = row("FechaFin")
 
                         End If
@@ -2026,7 +2036,9 @@ Public Class Certificados_Contratos
 
                     Else
                         If Not IsDBNull(row("nombre")) Then
-                            misheets.Cells(x, 10) = cadenaNombre + cadenaApellidos + Trim(row("nombre"))
+                            cadenaNombre = cadenaNombre + cadenaApellidos + Trim(row("nombre"))
+                            cadenaApellidos = " y "
+                            misheets.Cells(x, 10) = cadenaNombre
 
                         End If
                     End If
@@ -2037,10 +2049,16 @@ Public Class Certificados_Contratos
 
 
             Else
+                miexcel.DisplayAlerts = False
+                miexcel.Quit()
                 MsgBox("No se han encontrado certificados de obra con estos criterios, del colegiado " + F_nombreColegiado, MsgBoxStyle.Information, "Certificados Obra")
 
             End If
         Catch ex As Exception
+            If miexcel IsNot Nothing Then
+                miexcel.DisplayAlerts = False
+                miexcel.Quit()
+            End If
             AlmacenarERROR("Incidencia-203", ex.Message, "fbusquedacon - imprimir_PunteoVisados", False)
         End Try
 
