@@ -138,7 +138,7 @@ Public Class Colg_Historico
                 ' ALTA, FECHABAJA is then set to a default end date: 31 December of the server
                 ' year when the prefix is "CO", otherwise the entered date plus 30 days (15/03
                 ' gives 14/04).
-                If UCase(row("ACREDITADO")) = UCase("ACREDITADO") Then
+                If UCase(row("ACREDITADO").ToString()) = UCase("ACREDITADO") Then
                     If auxActiva Then
                         Dim fechaBaja As Date = CDate(fecha.Text)
                         Dim ProvinciaColegio = G_ProvinciaColegio_Prefijo
