@@ -156,7 +156,7 @@ Partial Public Class Colg_VentanillaUnica
             lectura = False
         End If
         If Not lectura Then
-            label.Text = "Debe indicar primero una Provincia"
+            label.Text = "Debe indicar primero una Población"
             label.Visible = True
         End If
     End Sub

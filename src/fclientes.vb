@@ -412,7 +412,7 @@ Public Class fclientes
             RES = False
         End If
         If RES = False Then
-            label.Text = "Debe indicar primero una Provincia"
+            label.Text = "Debe indicar primero una Población"
             label.Visible = True
         End If
     End Sub

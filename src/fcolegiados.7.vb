@@ -146,7 +146,7 @@ Partial Public Class fcolegiados
             tratarenblanco = False
         End If
         If tratarenblanco = False Then
-            Me.label.Text = "Debe indicar primero una Provincia"
+            Me.label.Text = "Debe indicar primero una Población"
             Me.label.Visible = True
         End If
     End Sub
