@@ -29,6 +29,19 @@ Partial Public Class Colg_VentanillaUnica
                 ' The row value is converted implicitly to Boolean. A NULL here raises an
                 ' exception, which the Catch below handles, so nothing after this line is filled.
                 Sociedad = row("Sociedad")
+                vuSociedadVolcarDatos.Checked = False
+                vuFormaJuridica.Text = ""
+                vuNumRegMercantil.Text = ""
+                vuFechaEscritura.Text = ""
+                vuReseniaEscritura.Text = ""
+                vuOrdenProtocolo.Text = ""
+                vuNotarioAutorizante.Text = ""
+                vuDuracionSociedad.Text = ""
+                vuActividad.Text = ""
+                vuAdministrador1.Text = ""
+                vuAdministrador1DNI.Text = ""
+                vuAdministrador2.Text = ""
+                vuAdministrador2DNI.Text = ""
                 If Sociedad = True Then
                     ' Firm layout puts the buttons 125 pixels from the right edge (1200 - 1075)
                     ' and the company panel at x = 650, to the right of the member fields.
@@ -40,9 +53,8 @@ Partial Public Class Colg_VentanillaUnica
                     panelSociedad.Visible = True
                     panelSociedad.Top = 0
                     panelSociedad.Left = 650
-                    ' In this block a NULL column leaves the control as it was. A second call for
-                    ' another firm can therefore still show values from the previous member where
-                    ' the new row has NULLs.
+                    ' In this block a NULL column leaves the control as cleared above, so nothing
+                    ' carries over from the previous member.
                     If Not IsDBNull(row("vuSociedadVolcarDatos")) Then vuSociedadVolcarDatos.Checked = row("vuSociedadVolcarDatos")
 
                     If Not IsDBNull(row("vuFormaJuridica")) Then
@@ -84,8 +96,7 @@ Partial Public Class Colg_VentanillaUnica
                     End If
                 Else
                     ' Non-firm layout puts the buttons 120 pixels from the right edge (800 - 680).
-                    ' The company fields are only hidden, not cleared, so their old text stays in
-                    ' the controls.
+                    ' The company fields, already cleared above, are only hidden.
                     Me.Width = 800
                     cmdGuardar.Left = 680
                     cmdGuardar.Top = 10
@@ -95,8 +106,29 @@ Partial Public Class Colg_VentanillaUnica
                 End If
 
                 ' From here on, fields are filled for both firms and individuals. Like the company
-                ' fields, each one is written only when its column is not NULL, and is otherwise
-                ' left unchanged.
+                ' fields, each one is cleared first and written only when its column is not NULL.
+                lblNombreColegiado.Text = ""
+                conActivatie.Checked = False
+                OvuAparejador.Checked = False
+                OvuArquitectoTecnico.Checked = False
+                OvuIngenieroEdificacion.Checked = False
+                OvuOtro.Checked = False
+                OvuOtraTitulacion.Text = ""
+                cfechaFinTitulacion0.Text = ""
+                cfechaFinTitulacion1.Text = ""
+                cfechaFinTitulacion2.Text = ""
+                cfechaFinTitulacion3.Text = ""
+                vuNombre.Text = ""
+                vuApellidos.Text = ""
+                vuDomicilio.Text = ""
+                vuPoblacion.Text = ""
+                vuProvincia.Text = ""
+                vuCP.Text = ""
+                vuTelefono1.Text = ""
+                vuTelefono2.Text = ""
+                vuFax.Text = ""
+                vuEmail.Text = ""
+                vuWeb.Text = ""
                 If Not IsDBNull(row("Nombre")) Then
                     lblNombreColegiado.Text = row("Nombre")
                 End If
