@@ -267,7 +267,7 @@ Partial Public Class Colg_VentanillaUnica
                     ' vuApellidos stays empty. A NULL or False Sociedad falls through to splitting
                     ' Nombre.
                     If Not IsDBNull(dr.Item("Sociedad")) Then
-                        If CBool(dr.Item("Sociedad")) = True Then
+                        If CBool(dr.Item("Sociedad")) = True AndAlso Not IsDBNull(dr.Item("Nombre")) Then
                             vuNombre.Text = dr.Item("Nombre")
                         End If
                     End If
@@ -312,6 +312,7 @@ Partial Public Class Colg_VentanillaUnica
         Dim f As New Colg_titulo
         f.Mostrar(Sub_ccolegiado)
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub Panel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
