@@ -423,17 +423,17 @@ Public Class Dorteno
                             If Not IsDBNull(reg.Item("SuperTotal")) Then numerodecimal = Math.Round(reg.Item("SuperTotal"), 2)
                             presupuestoFinalTXT = Format(numerodecimal, "####0.00")
                             NuevaFila("OBR_ST") = presupuestoFinalTXT
-                            If IsNumeric(reg.Item("SuperDestVivienda")) Then numerodecimal = Math.Round(reg.Item("SuperDestVivienda"), 2)
+                            If IsNumeric(reg.Item("SuperDestVivienda")) Then numerodecimal = Math.Round(reg.Item("SuperDestVivienda"), 2) Else numerodecimal = 0
                             presupuestoFinalTXT = Format(numerodecimal, "####0.00")
                             NuevaFila("OBR_SH") = presupuestoFinalTXT
-                            If IsNumeric(reg.Item("SuperDestGaraje")) Then numerodecimal = Math.Round(reg.Item("SuperDestGaraje"), 2)
+                            If IsNumeric(reg.Item("SuperDestGaraje")) Then numerodecimal = Math.Round(reg.Item("SuperDestGaraje"), 2) Else numerodecimal = 0
                             presupuestoFinalTXT = Format(numerodecimal, "####0.00")
                             NuevaFila("OBR_SG") = presupuestoFinalTXT
-                            If IsNumeric(reg.Item("SuperDestOtrosUsos")) Then numerodecimal = Math.Round(reg.Item("SuperDestOtrosUsos"), 2)
+                            If IsNumeric(reg.Item("SuperDestOtrosUsos")) Then numerodecimal = Math.Round(reg.Item("SuperDestOtrosUsos"), 2) Else numerodecimal = 0
                             presupuestoFinalTXT = Format(numerodecimal, "####0.00")
                             NuevaFila("OBR_SA") = presupuestoFinalTXT
                             If IsNumeric(reg.Item("EdifSobreNPlantas")) Then NuevaFila("OBR_PSR") = reg.Item("EdifSobreNPlantas")
-                            If IsNumeric(reg.Item("EdifSobreSuperficie")) Then numerodecimal = Math.Round(reg.Item("EdifSobreSuperficie"), 2)
+                            If IsNumeric(reg.Item("EdifSobreSuperficie")) Then numerodecimal = Math.Round(reg.Item("EdifSobreSuperficie"), 2) Else numerodecimal = 0
                             presupuestoFinalTXT = Format(numerodecimal, "####0.00")
                             NuevaFila("OBR_SSR") = presupuestoFinalTXT
                             ' The count of floors below grade must be numeric and below 999.
@@ -441,12 +441,12 @@ Public Class Dorteno
                             If IsNumeric(reg.Item("EdifBajoNPlantas")) AndAlso reg.Item("EdifBajoNPlantas") < 999 Then
                                 NuevaFila("OBR_PBR") = reg.Item("EdifBajoNPlantas")
                             Else
-                                MsgBox("Número de plantas bajo rasante demasiado grande, máximo (999): " & presupuestoFinalTXT, MsgBoxStyle.Critical)
+                                MsgBox("Número de plantas bajo rasante no válido o demasiado grande, máximo (999): " & reg.Item("EdifBajoNPlantas"), MsgBoxStyle.Critical)
                             End If
-                            If IsNumeric(reg.Item("EdifBajoSuperficie")) Then numerodecimal = Math.Round(reg.Item("EdifBajoSuperficie"), 2)
+                            If IsNumeric(reg.Item("EdifBajoSuperficie")) Then numerodecimal = Math.Round(reg.Item("EdifBajoSuperficie"), 2) Else numerodecimal = 0
                             presupuestoFinalTXT = Format(numerodecimal, "####0.00")
                             NuevaFila("OBR_SBR") = presupuestoFinalTXT
-                            If IsNumeric(reg.Item("EdifSobreAltura")) Then numerodecimal = Math.Round(reg.Item("EdifSobreAltura"), 2)
+                            If IsNumeric(reg.Item("EdifSobreAltura")) Then numerodecimal = Math.Round(reg.Item("EdifSobreAltura"), 2) Else numerodecimal = 0
                             presupuestoFinalTXT = Format(numerodecimal, "####0.00")
                             ' The height text may be at most 6 characters. For example, 123.45
                             ' passes, while 1234.5 becomes "1234.50" and is rejected with a
@@ -569,6 +569,7 @@ Public Class Dorteno
                             If message <> "" Then
                                 MsgBox("Error encontrados, No se grabó el registro" & vbNewLine & message, MsgBoxStyle.Critical)
                                 message = ""
+                                NuevaFila.Delete()
                             Else
                                 ' Update writes the dataset's pending changes to DORTENO_REGISTROS
                                 ' through the adapter's InsertCommand.
