@@ -305,22 +305,22 @@ Partial Public Class ESTADISTICA
 
                             ' Each data column is written and also added to the area subtotal.
                             ' Column L, the record count, is written per row only.
-                            nTiposIntervencion = nTiposIntervencion + fila("sup_sobre_rasante")
+                            nTiposIntervencion = nTiposIntervencion + If(IsDBNull(fila("sup_sobre_rasante")), 0, fila("sup_sobre_rasante"))
 
                             hoja.Range("G" & nFilaActual).VALUE = fila("sup_bajo_rasante")
 
-                            nTiposObra = nTiposObra + fila("sup_bajo_rasante")
+                            nTiposObra = nTiposObra + If(IsDBNull(fila("sup_bajo_rasante")), 0, fila("sup_bajo_rasante"))
                             hoja.Range("H" & nFilaActual).VALUE = fila("Super_Total")
 
-                            nSUPER_SOBRE_RASANTE = nSUPER_SOBRE_RASANTE + fila("Super_Total")
+                            nSUPER_SOBRE_RASANTE = nSUPER_SOBRE_RASANTE + If(IsDBNull(fila("Super_Total")), 0, fila("Super_Total"))
                             hoja.Range("I" & nFilaActual).VALUE = fila("Edificios")
 
-                            nSUPER_BAJO_RASANTE = nSUPER_BAJO_RASANTE + fila("Edificios")
+                            nSUPER_BAJO_RASANTE = nSUPER_BAJO_RASANTE + If(IsDBNull(fila("Edificios")), 0, fila("Edificios"))
                             hoja.Range("J" & nFilaActual).VALUE = fila("numviviendas")
 
-                            nSUPER_TOTAL = nSUPER_TOTAL + fila("numviviendas")
+                            nSUPER_TOTAL = nSUPER_TOTAL + If(IsDBNull(fila("numviviendas")), 0, fila("numviviendas"))
                             hoja.Range("K" & nFilaActual).VALUE = fila("presupuestoTotal")
-                            nEDIFICACIONES = nEDIFICACIONES + fila("presupuestoTotal")
+                            nEDIFICACIONES = nEDIFICACIONES + If(IsDBNull(fila("presupuestoTotal")), 0, fila("presupuestoTotal"))
 
                             hoja.Range("L" & nFilaActual).VALUE = fila("totalregistros")
 
@@ -386,6 +386,16 @@ Partial Public Class ESTADISTICA
         Catch ex As Exception
             ' Any SQL, COM or conversion error ends the report here and is logged.
             funcionesGenerales.AlmacenarERROR("Incidencia-xxx", ex.Message, "Estadistica - Resumen_Tipo_Intervencion_Y_Tipo_Obra", True)
+            If excel IsNot Nothing Then
+                Try
+                    excel.DisplayAlerts = False
+                    excel.Quit()
+                Catch
+                End Try
+                hoja = Nothing
+                libro = Nothing
+                excel = Nothing
+            End If
         End Try
 
 
