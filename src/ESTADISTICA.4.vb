@@ -103,6 +103,7 @@ Partial Public Class ESTADISTICA
 
         Dim dt As New DataTable
         Dim validar As Boolean
+        Dim h As Object = Nothing
 
 
         Dim ultimo_id As Long
@@ -149,7 +150,6 @@ Partial Public Class ESTADISTICA
                 If System.IO.File.Exists(_PathFinal) Then
 
 
-                    Dim h As Object
                     Dim s As Object
                     Dim wb As Object
 
@@ -197,6 +197,15 @@ Partial Public Class ESTADISTICA
             End If
 
         Catch ex As Exception
+            If h IsNot Nothing Then
+                Try
+                    h.DisplayAlerts = False
+                    h.Quit()
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(h)
+                Catch
+                End Try
+                h = Nothing
+            End If
             ' Any failure, such as a missing ESTADISTICA sheet or a closed connection, is only
             ' logged under this code; the user sees no message.
             funcionesGenerales.AlmacenarERROR("Incidencia-412", ex.Message, "Estadistica", False)
