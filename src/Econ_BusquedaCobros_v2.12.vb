@@ -33,12 +33,15 @@ Partial Public Class econ_BusquedaCobros_v2
             ' Each copy is inserted straight away, but the originals are only marked as cancelled
             ' by the Update after the loop. If that Update throws, the copies stay while their
             ' originals still read as pending returns.
-            LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row("rclavefactura") & ",'" & Texto_SQL(Row("rtipoorigen")) & "'," & Row("rorigen") & ",'" & Texto_SQL(Row("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row("rimporte"), ",", ".") & ",'" & Texto_SQL(Row("rconcepto1")) & "-bis'," & Row("rcliente") &
-                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & Row("rnum_vencimiento") & ",0,0,0,0,'COLEGIO2'" & ")", "cn")
+                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento")) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                Row.RejectChanges()
+                nport -= 1
+            End If
         Next
         adprecibANUL.Update(dtsremesa, "ACTUALIZO")
 
@@ -67,12 +70,15 @@ Partial Public Class econ_BusquedaCobros_v2
             End If
             nport += 1
             ' This insert does not write Rlinea, so copies made in this pass have no line text.
-            LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row2("rclavefactura") & ",'" & Texto_SQL(Row2("rtipoorigen")) & "'," & Row2("rorigen") & ",'" & Texto_SQL(Row2("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row2("rimporte"), ",", ".") & ",'" & Texto_SQL(Row2("rconcepto1")) & "-bis'," & Row2("rcliente") &
-                      ",0,'Cargo Cuenta Bancaria',1," & NUMvenc & ",0,0,0,0,'COLEGIO2'" & ")", "cn")
+                      ",0,'Cargo Cuenta Bancaria',1," & NUMvenc & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                Row2.RejectChanges()
+                nport -= 1
+            End If
         Next
         adprecib2.Update(dt2, "ACTUALIZO")
 
@@ -104,12 +110,15 @@ Partial Public Class econ_BusquedaCobros_v2
             Row("anulado") = 1
             Row("rpendiente") = 1
             nport += 1
-            LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row("rclavefactura") & ",'COBRO'," & Row("rorigen") & ",'" & Texto_SQL(Row("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row("rimporte"), ",", ".") & ",'" & Texto_SQL(Row("rconcepto1")) & "-bis'," & Row("rcliente") &
-                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & (Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn")
+                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                Row.RejectChanges()
+                nport -= 1
+            End If
         Next
         adprecibANUL.Update(dtsremesa, "ACTUALIZO")
 
@@ -124,9 +133,9 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim dtsremesa As New DataSet
         Dim sqlremesa As String
         Dim comrem As SqlClient.SqlCommandBuilder
-        ' Unlike the sibling handlers, this Select has no RCuentaSalida filter. The copy is still
+        ' Like the sibling handlers, this Select filters on RCuentaSalida. The copy is
         ' inserted with the account 'COLEGIO2'.
-        sqlremesa = "Select * from Remesas where RDevolucionPendiente  = 1 AND (anulado IS NULL OR anulado = 0) and rpendiente=1  and RTIPOORIGEN='COBRO' AND RLINEA  like '%MUSAATAS%'"
+        sqlremesa = "Select * from Remesas where RDevolucionPendiente  = 1 AND (anulado IS NULL OR anulado = 0) and rpendiente=1  and RTIPOORIGEN='COBRO' AND RCuentaSalida='COLEGIO2' AND RLINEA  like '%MUSAATAS%'"
         Dim adprecibANUL As New SqlClient.SqlDataAdapter(sqlremesa, cn)
 
         adprecibANUL.Fill(dtsremesa, "ACTUALIZO")
@@ -140,12 +149,15 @@ Partial Public Class econ_BusquedaCobros_v2
             Row("rpendiente") = 1
             nport += 1
 
-            LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row("rclavefactura") & ",'COBRO'," & Row("rorigen") & ",'" & Texto_SQL(Row("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row("rimporte"), ",", ".") & ",'" & Texto_SQL(Row("rconcepto1")) & "-bis'," & Row("rcliente") &
-                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & (Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn")
+                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                Row.RejectChanges()
+                nport -= 1
+            End If
         Next
         adprecibANUL.Update(dtsremesa, "ACTUALIZO")
 
@@ -176,12 +188,15 @@ Partial Public Class econ_BusquedaCobros_v2
             Row("rpendiente") = 1
             nport += 1
 
-            LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row("rclavefactura") & ",'COBRO'," & Row("rorigen") & ",'" & Texto_SQL(Row("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row("rimporte"), ",", ".") & ",'" & Texto_SQL(Row("rconcepto1")) & "-bis'," & Row("rcliente") &
-                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & (Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn")
+                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                Row.RejectChanges()
+                nport -= 1
+            End If
         Next
         adprecibANUL.Update(dtsremesa, "ACTUALIZO")
 
@@ -207,12 +222,15 @@ Partial Public Class econ_BusquedaCobros_v2
             Row("anulado") = 1
             Row("rpendiente") = 1
             nport += 1
-            LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row("rclavefactura") & ",'COBRO'," & Row("rorigen") & ",'" & Texto_SQL(Row("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row("rimporte"), ",", ".") & ",'" & Texto_SQL(Row("rconcepto1")) & "-bis'," & Row("rcliente") &
-                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & (Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn")
+                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                Row.RejectChanges()
+                nport -= 1
+            End If
         Next
         adprecibANUL.Update(dtsremesa, "ACTUALIZO")
 
