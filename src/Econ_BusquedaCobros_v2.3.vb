@@ -469,6 +469,7 @@ Partial Public Class econ_BusquedaCobros_v2
             Mensaje = "Incidencia: " & Err.Number & " " & Err.Description
             MsgBox(Mensaje, MsgBoxStyle.Critical, "GESCOAAT")
             funcionesGenerales.AlmacenarERROR("Incidencia-86", Mensaje, "FALLO FUNCION BUSQUEDA EN econCobros", False)
+            Throw
         End Try
 
     End Sub
@@ -496,6 +497,7 @@ Partial Public Class econ_BusquedaCobros_v2
 
             End If
             CifraDefinitiva = CifraEntera & decimales
+            If CifraEntera = 0 And Trim(nOriginal).StartsWith("-") Then CifraDefinitiva = "-" & CifraDefinitiva
         Else
             CifraDefinitiva = 0
         End If

@@ -199,6 +199,7 @@ Partial Public Class fbusquedacon
                 nTrans = "." & nTrans
             End If
 
+            If nAux = 0 AndAlso Trim(nOriginal).StartsWith("-") Then Return "-" & nAux & nTrans
             nOriginal = nAux & nTrans
 
             Return nOriginal

@@ -283,6 +283,7 @@ Partial Public Class fbusquedaconInterno
                 vDecimales = "." & vDecimales
             End If
             cadenavuelta = vEntero & vDecimales
+            If vEntero = 0 AndAlso Trim(nOriginal).StartsWith("-") Then cadenavuelta = "-" & cadenavuelta
         Else
             ' The number 0 is converted implicitly to the string "0".
             cadenavuelta = 0

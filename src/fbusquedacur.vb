@@ -277,6 +277,7 @@ Public Class fbusquedacur
                 punto = "." & punto
             End If
             CambiarComaxPunto = e & punto
+            If e = 0 AndAlso Trim(nOriginal).StartsWith("-") Then CambiarComaxPunto = "-" & CambiarComaxPunto
         Else
             CambiarComaxPunto = 0
         End If
