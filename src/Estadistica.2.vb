@@ -41,6 +41,7 @@ Partial Public Class ESTADISTICA
         Dim Campo3 As String
         Dim ayto_g As String
         Dim Add_Sql As String = ""
+        Dim xlapp As Object = Nothing
         Try
 
 
@@ -134,7 +135,7 @@ Partial Public Class ESTADISTICA
                 ' If the template copy does not exist, nothing is written and no message is shown.
                 If IO.File.Exists(pathfEXCEL) Then
                     Dim tiposDestino As String
-                    Dim xlapp As Object = CreateObject("Excel.Application")
+                    xlapp = CreateObject("Excel.Application")
                     Dim hojast As Object = xlapp.Workbooks.open(pathfEXCEL)
                     Dim Hoja As Object = xlapp.Worksheets("ESTADISTICA")
                     Hoja.Range("A1").VALUE = "ESTADÍSTICAS PERIODO " & F_1 & " - " & F_2
@@ -207,20 +208,20 @@ Partial Public Class ESTADISTICA
                             Hoja.Range("B" & fila).VALUE = totalregistros
                             Hoja.Range("C" & fila).VALUE = tiposDestino
                             Hoja.Range("D" & fila).VALUE = Registro_3("sup_sobre_rasante")
-                            me_edi = me_edi + Registro_3("sup_sobre_rasante")
+                            me_edi = me_edi + If(IsDBNull(Registro_3("sup_sobre_rasante")), 0, Registro_3("sup_sobre_rasante"))
                             Hoja.Range("E" & fila).VALUE = Registro_3("sup_bajo_rasante")
-                            me_edib = me_edib + Registro_3("sup_bajo_rasante")
+                            me_edib = me_edib + If(IsDBNull(Registro_3("sup_bajo_rasante")), 0, Registro_3("sup_bajo_rasante"))
                             Hoja.Range("F" & fila).VALUE = Registro_3("Super_Total")
-                            me_super = me_super + Registro_3("Super_Total")
+                            me_super = me_super + If(IsDBNull(Registro_3("Super_Total")), 0, Registro_3("Super_Total"))
 
                             Hoja.Range("G" & fila).VALUE = Registro_3("Edificios")
-                            me_edificios = me_edificios + Registro_3("Edificios")
+                            me_edificios = me_edificios + If(IsDBNull(Registro_3("Edificios")), 0, Registro_3("Edificios"))
 
                             Hoja.Range("H" & fila).VALUE = Registro_3("numviviendas")
-                            me_numV = me_numV + Registro_3("numviviendas")
+                            me_numV = me_numV + If(IsDBNull(Registro_3("numviviendas")), 0, Registro_3("numviviendas"))
 
                             Hoja.Range("I" & fila).VALUE = Registro_3("presupuestoTotal")
-                            me_presu = me_presu + Registro_3("presupuestoTotal")
+                            me_presu = me_presu + If(IsDBNull(Registro_3("presupuestoTotal")), 0, Registro_3("presupuestoTotal"))
 
                             ' Column J holds the number of records in the group. It is not
                             ' included in subtotals.
@@ -274,6 +275,11 @@ Partial Public Class ESTADISTICA
         Catch ex As Exception
 
             AlmacenarERROR("Incidencia-408", ex.Message, "Estadistica", True)
+            If xlapp IsNot Nothing Then
+                xlapp.DisplayAlerts = False
+                xlapp.Quit()
+                xlapp = Nothing
+            End If
 
         End Try
 
