@@ -176,10 +176,10 @@ Public Class FAnulacionContrato
                         Dim Cm As New SqlCommand
                         Cm.Connection = cn
                         Cm.CommandText = CFinal
-                        Cm.Parameters.AddWithValue("@FechaAnulado", TextBox2.Text)
+                        Cm.Parameters.AddWithValue("@FechaAnulado", CDate(TextBox2.Text))
                         ' The refund date parameter is added only when its placeholder is in the
                         ' UPDATE text, so the two must stay in step.
-                        If FechaEx <> "NULL" Then Cm.Parameters.AddWithValue("@FechaExtorno", TextBox1.Text)
+                        If FechaEx <> "NULL" Then Cm.Parameters.AddWithValue("@FechaExtorno", CDate(TextBox1.Text))
                         Cm.ExecuteNonQuery()
 
                         Dim SQLm As String = "insert into Contrato_Movimientos (mov_ncontrato,mov_denominacion,mov_descripcion) VALUES (" & NContrato
@@ -342,6 +342,7 @@ Public Class FAnulacionContrato
             cmd = Nothing
         Catch ex As Exception
             AlmacenarERROR("Incidencia-281", ex.Message, "LlenarGrid", False)
+            Throw
         End Try
     End Sub
 
