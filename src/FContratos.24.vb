@@ -197,11 +197,11 @@ Partial Public Class fCONTRATOS
                     End If
                     ' DataRow column names are case-insensitive, so this matches ccolegiadooficial
                     ' from the select. The two line breaks that separate technicians are added
-                    ' only here, so a technician without an official number runs straight into the
-                    ' next one.
+                    ' after each one, with or without an official number.
                     If Not IsDBNull(row("CColegiadoOficial")) Then
-                        L_Datos_Colegiado = L_Datos_Colegiado & "   " & "Se encuentra Colegiado en este Colegio, con el nº " & row("CColegiadoOficial") & " y plenamente habilitado para el ejercicio profesional." & vbCrLf & vbCrLf
+                        L_Datos_Colegiado = L_Datos_Colegiado & "   " & "Se encuentra Colegiado en este Colegio, con el nº " & row("CColegiadoOficial") & " y plenamente habilitado para el ejercicio profesional."
                     End If
+                    L_Datos_Colegiado = L_Datos_Colegiado & vbCrLf & vbCrLf
 
                 Next
 
@@ -268,8 +268,10 @@ Partial Public Class fCONTRATOS
             ' FileMode.Create overwrites any letter already saved for the case. FileShare.None
             ' locks the file until the writer closes, so a copy still open in a viewer makes this
             ' throw, and the error goes to the Catch below.
-            pdfWrite1 = PdfWriter.GetInstance(pdfDoc1, New FileStream(T_NombreFichero, FileMode.Create, FileAccess.Write, FileShare.None))
+            Dim fsPdf As FileStream = New FileStream(T_NombreFichero, FileMode.Create, FileAccess.Write, FileShare.None)
+            pdfWrite1 = PdfWriter.GetInstance(pdfDoc1, fsPdf)
 
+            Try
             pdfDoc1.Open()
 
             Dim cb1 As PdfContentByte
@@ -414,6 +416,10 @@ Partial Public Class fCONTRATOS
             ' viewer must receive a complete file that this process no longer holds.
             pdfDoc1.Close()
             pdfWrite1.Close()
+            Catch
+                fsPdf.Dispose()
+                Throw
+            End Try
             pdfWrite1 = Nothing
             pdfDoc1 = Nothing
 
@@ -424,6 +430,7 @@ Partial Public Class fCONTRATOS
             ' Any failure, including a locked file, a missing logo or font, or a query error, is
             ' logged under this code. In that case no file is opened.
             AlmacenarERROR("Incidencia-151", ex.Message, "FContratos_Confirmación", False)
+            Me.Cursor = Cursors.Default
         End Try
 
     End Sub
