@@ -73,7 +73,7 @@ Public Class fpropietarios
         Dim RegistrosAfectados As Long
         Respuesta = MsgBox("¿Quiere borrar realmente?", MsgBoxStyle.YesNo)
         If Respuesta = MsgBoxResult.Yes Then
-            sql = "Delete from Propietarios where codpropietario=" & Me.TColegiado0.Text
+            sql = "Delete from Propietarios where codpropietario='" & Replace(Me.TColegiado0.Text, "'", "''") & "'"
             RegistrosAfectados = FuncionesGenerales.LanzarSQL(sql, "cn")
             If RegistrosAfectados > 0 Then
                 Me.Close()
@@ -110,7 +110,7 @@ Public Class fpropietarios
                 Sql = "SELECT * FROM PROPIETARIOS"
                 Nuevo_nAsiento = FuncionesGenerales.LanzarSQL_Long("Select Max(codPropietario) from Propietarios", "cn") + 1
             Else
-                Sql = "SELECT * FROM PROPIETARIOS where codpropietario=" & Me.TColegiado0.Text
+                Sql = "SELECT * FROM PROPIETARIOS where codpropietario='" & Replace(Me.TColegiado0.Text, "'", "''") & "'"
 
             End If
 
@@ -246,7 +246,7 @@ Public Class fpropietarios
             sin_errores = False
         End If
         If sin_errores = False Then
-            Me.label.Text = "Debe indicar primero una Provincia"
+            Me.label.Text = "Debe indicar primero una Población"
             Me.label.Visible = True
         End If
     End Sub
