@@ -20,7 +20,7 @@ Public Class Facturacion_Anterior
         End If
     End Sub
     Public Sub CSD_facturas_emitidas(ByVal FASE As String)
-        Dim SQL As String = "SELECT id_persona as colegiado,n_fact,fecha,n_col,csi_facturas_emitidas.nif,pagado,base_imp,iva,total,asunto,id_liquidacion   Nombre,apellidos,colegiados.nif   FROM csi_facturas_emitidas, colegiados  WHERE id_persona=id_colegiado AND id_minuta= @FASE Order by fecha DESC "
+        Dim SQL As String = "SELECT id_persona as colegiado,n_fact,fecha,n_col,csi_facturas_emitidas.nif,pagado,base_imp,iva,total,asunto,id_liquidacion,   Nombre,apellidos,colegiados.nif   FROM csi_facturas_emitidas, colegiados  WHERE id_persona=id_colegiado AND id_minuta= @FASE Order by fecha DESC "
         Try
 
             Dim DT As DataTable = New DataTable
