@@ -69,6 +69,8 @@ Public Class FrmEmail_Masivo
                     fichero = Mid$(fileInfo.Name, 2, 8)
                     fichero = funcionesGenerales.CadenaSinCerosIzquierda(fichero)
                     vSQL = "SELECT ccliente as codigo, nombre, [e-mail] as email  FROM Clientes WHERE CCliente=@codigo"
+                Else
+                    Continue For
                 End If
 
                 ' cargar tablas temporales
@@ -133,11 +135,11 @@ Public Class FrmEmail_Masivo
             PrintLine(5, "Hora Inicio: " & System.DateTime.Now.ToShortTimeString)
             FileClose(5)
 
-            ' A row is sent only if its Enviar cell equals 1. Unchecked rows are skipped without
+            ' A row is sent only if its Enviar cell is checked. Unchecked rows are skipped without
             ' being counted as sent or failed.
             For Each row As DataGridViewRow In DGEmailMasivo.Rows
                 Try
-                    If row.Cells("enviar").Value = 1 Then
+                    If CBool(row.Cells("enviar").Value) Then
                         ' errors and vSinCorreo are declared outside the loop, so they are reset
                         ' for each row.
                         errors = False
@@ -184,7 +186,9 @@ Public Class FrmEmail_Masivo
                         End If
 
                         ' Respuestas al usuario
-                        mymessage.ReplyTo = New MailAddress(G_Usuario_Mail)
+                        If G_Usuario_Mail <> "" Then
+                            mymessage.ReplyTo = New MailAddress(G_Usuario_Mail)
+                        End If
 
                         '-- Asunto
                         mymessage.Subject = TxtAsunto.Text
@@ -206,6 +210,7 @@ Public Class FrmEmail_Masivo
 
                         '-- Send
                         mySmtpClient.Send(mymessage)
+                        mymessage.Dispose()
                         ' This line is reached only after Send returns, so errors = True here
                         ' means "sent", not "failed". The block below relies on that.
                         errors = True
@@ -242,6 +247,7 @@ Public Class FrmEmail_Masivo
                     MailLOG(vNombreFichero, vMensaje & vExceptionError)
 
                     ' Restaurar el estado original del envio
+                    mymessage.Dispose()
                     EliminarFichero(G_Carpeta_EMAIL_Masivo & "enviados\" & row.Cells("fichero").Value)
 
                     AlmacenarERROR("Incidencia-XX", ex.Message, "CmdEnviar_Click - Email_MasivoNoEnviado", False)
