@@ -101,7 +101,7 @@ Public Class FrmInformes
                     LanzarListado = False
                 End If
 
-                SQLinsertar = Ant & valor_SQLinsertar & Post
+                SQLinsertar = Ant & valor_SQLinsertar.Replace("'", "''") & Post
                 col = col + 1
             Loop
         Catch ex As Exception
