@@ -46,6 +46,14 @@ Partial Module funcionesAgentes
         Dim RutaEnDisco As String
         Dim i As Integer = 0
 
+        ' Cancelling leaves the previous XML and summary untouched.
+        If MsgBox("¿Seguro que desea generar el disco VentanillaUnica.xml?" & vbCrLf & "Este proceso puede tardar uno minutos", MsgBoxStyle.OkCancel, "ADVERTENCIA") = MsgBoxResult.Ok Then
+            SustituirFichero = True
+        End If
+        If SustituirFichero = False Then
+            Exit Sub
+        End If
+
         'Capturar ruta almacenamiento Discos
         carpeta = G_HistoricosDiscos
 
@@ -63,6 +71,7 @@ Partial Module funcionesAgentes
             End If
         Catch ex As Exception
             MsgBox("NO SE PUEDE SOBREESCRIBIR EL FICHERO: " & RutaEnDisco & " CIERRELO SI LO TIENE ABIERTO")
+            Exit Sub
         End Try
 
         Try
@@ -81,11 +90,6 @@ Partial Module funcionesAgentes
             MsgBox("NO SE PUEDE SOBREESCRIBIR EL FICHERO: " & FicheroResumen & " CIERRELO SI LO TIENE ABIERTO")
         End Try
 
-        ' Cancelling leaves the summary with only its header, and the old XML has already been
-        ' deleted.
-        If MsgBox("¿Seguro que desea generar el disco VentanillaUnica.xml?" & vbCrLf & "Este proceso puede tardar uno minutos", MsgBoxStyle.OkCancel, "ADVERTENCIA") = MsgBoxResult.Ok Then
-            SustituirFichero = True
-        End If
         'Respuesta para el administrador de la aplicacion
         'Bucle que recorre todos los ficheros pendiente de enviar para generar
         Try
@@ -179,7 +183,7 @@ Partial Module funcionesAgentes
                 ResumenWebserviceMaquetacionCorreo = "- " & NumRegColegiadosResidentesAlta & " Colegiados Residentes de Alta" & vbCrLf & "- " & NumRegColegiadosResidentesBaja & " Colegiados Residentes de Baja" & vbCrLf & "- " & NumRegSociedades & " Sociedades"
                 ' The line for firms that left is added only when there is at least one.
                 If NumRegSociedadesBaja > 0 Then
-                    ResumenWebserviceMaquetacionCorreo = ResumenWebserviceMaquetacionCorreo & vbCrLf & "- " & NumRegSociedadesBaja & " Sociedades"
+                    ResumenWebserviceMaquetacionCorreo = ResumenWebserviceMaquetacionCorreo & vbCrLf & "- " & NumRegSociedadesBaja & " Sociedades de Baja"
                 End If
                 NuevLineaDC(FicheroResumen, "-------------------------RESUMEN----------------------------", OpenMode.Append)
                 NuevLineaDC(FicheroResumen, ResumenWebserviceMaquetacionCorreo, OpenMode.Append)
