@@ -98,7 +98,7 @@ Partial Public Class Historicos
                     Select Case UCase(G_ProvinciaColegio)
 
                         Case "BADAJOZ"
-                            If CBool(rVisado.Item("cgmusaat")) Then
+                            If Not IsDBNull(rVisado.Item("cgmusaat")) AndAlso CBool(rVisado.Item("cgmusaat")) Then
                                 bCorrecto = False
                                 ReDim Preserve vAvisos(UBound(vAvisos) + 1)
                                 vAvisos(UBound(vAvisos)) = "AVISO: El contrato " & rVisado.Item("CodExpediente") & ", está marcado como NO comunicar."
@@ -197,7 +197,7 @@ Partial Public Class Historicos
                     Select Case UCase(G_ProvinciaColegio)
 
                         Case "BADAJOZ"
-                            If CBool(rVisado.Item("cgmusaat")) Then
+                            If Not IsDBNull(rVisado.Item("cgmusaat")) AndAlso CBool(rVisado.Item("cgmusaat")) Then
                                 bCorrecto = False
                                 ReDim Preserve vAvisos(UBound(vAvisos) + 1)
                                 vAvisos(UBound(vAvisos)) = "AVISO: El contrato " & rVisado.Item("CodExpediente") & ", está marcado como NO comunicar."
@@ -214,9 +214,9 @@ Partial Public Class Historicos
                     If CBool(IIf(Not IsDBNull(rVisado.Item("Intercolegial")) AndAlso CBool(rVisado.Item("Intercolegial")), True, False)) Then
 
 
-                        ' Unlike the approval pass, this comparison is case-sensitive, and it
+                        ' Like the approval pass, this comparison ignores case, but it
                         ' excludes the contract without adding a warning.
-                        If Not IsDBNull(rVisado.Item("Provincia")) AndAlso rVisado.Item("Provincia") <> G_ProvinciaColegio Then
+                        If Not IsDBNull(rVisado.Item("Provincia")) AndAlso UCase(rVisado.Item("Provincia")) <> UCase(G_ProvinciaColegio) Then
                             bCorrecto = False
                         End If
 
