@@ -97,7 +97,7 @@ Partial Public Class Historicos
                             ' this check.
                             Select Case UCase(G_ProvinciaColegio)
                                 Case "BADAJOZ"
-                                    If rwObra("cgmusaat") Then
+                                    If (Not IsDBNull(rwObra("cgmusaat"))) AndAlso (rwObra("cgmusaat")) Then
                                         valido = False
                                         ' vAvisos must be an array, not Nothing, on entry, because
                                         ' UBound fails otherwise. Each warning grows it by one
@@ -219,7 +219,7 @@ Partial Public Class Historicos
 
                             Select Case UCase(G_ProvinciaColegio)
                                 Case "BADAJOZ"
-                                    If rwObra("cgmusaat") Then
+                                    If (Not IsDBNull(rwObra("cgmusaat"))) AndAlso (rwObra("cgmusaat")) Then
                                         valido = False
                                         ReDim Preserve vAvisos(UBound(vAvisos) + 1)
                                         vAvisos(UBound(vAvisos)) = "AVISO: El contrato " & rwObra("CodExpediente") & ", está marcado como NO comunicar."
@@ -316,7 +316,7 @@ Partial Public Class Historicos
                         ' the positive-percentage filter used by the other two blocks.
                         Select Case UCase(G_ProvinciaColegio)
                             Case "BADAJOZ"
-                                If rwObra("cgmusaat") Then
+                                If (Not IsDBNull(rwObra("cgmusaat"))) AndAlso (rwObra("cgmusaat")) Then
                                     valido = False
                                     ReDim Preserve vAvisos(UBound(vAvisos) + 1)
                                     vAvisos(UBound(vAvisos)) = "AVISO: El contrato " & rwObra("CodExpediente") & ", está marcado como NO comunicar."
