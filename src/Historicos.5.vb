@@ -24,8 +24,8 @@ Partial Public Class Historicos
         ' Branches below compare this upper-cased copy. The flag Select near the end compares
         ' registroMusaat(0) exactly as given.
         Dim accion As String = UCase(registroMusaat(0))
-        ' posiciones is declared outside the contract-row loop, so member slots keep accumulating
-        ' over every row the contract query returns. Slot 0 of sCColegiado holds the contract
+        ' posiciones is declared outside the contract-row loop and reset at the start of each row,
+        ' so member slots start again for every row the contract query returns. Slot 0 of sCColegiado holds the contract
         ' label, and members start at slot 1.
         Dim galvaTordo(10) As Ocolegiado
         Dim sCColegiado(10) As String
@@ -94,6 +94,7 @@ Partial Public Class Historicos
             Dim posiciones As Integer
 
             For Each dr_Contrato In Contrato_h.Rows
+                posiciones = 0
 
 
                 '###########################################
@@ -293,7 +294,7 @@ Partial Public Class Historicos
                         If dr_Contrato.Item("EdifSobreSuperficie") > 99999 Then lvEdifSobreSuperficie = "99999"
                         lvEdifSobreSuperficie = PonerrellenocadIzq(lvEdifSobreSuperficie, 5, "0")
                     Else
-                        lvEdifSobreSuperficie = "000"
+                        lvEdifSobreSuperficie = "00000"
                     End If
 
                     If IsNumeric(dr_Contrato.Item("EdifBajoNPlantas")) Then
@@ -309,7 +310,7 @@ Partial Public Class Historicos
                         If dr_Contrato.Item("EdifBajoSuperficie") > 99999 Then lvEdifBajoSuperficie = "99999"
                         lvEdifBajoSuperficie = PonerrellenocadIzq(lvEdifBajoSuperficie, 5, "0")
                     Else
-                        lvEdifBajoSuperficie = "000"
+                        lvEdifBajoSuperficie = "00000"
                     End If
 
                     lvTipoConstruccion = Space(2)
@@ -503,7 +504,7 @@ Partial Public Class Historicos
                                 End If
 
 
-                                sCColegiado(posiciones) += " Porc.: " & Double.Parse(registroMusaat(5))
+                                sCColegiado(posiciones) += " Porc.: " & If(registroMusaat(5) <> "", Double.Parse(registroMusaat(5)), 100)
                                 galvaTordo(posiciones).Prima_T = Replace(galvaTordo(posiciones).Prima_T, ",", ".")
                                 galvaTordo(posiciones).Prima_D += prima
                             Else
@@ -774,7 +775,7 @@ Partial Public Class Historicos
                         Dim porc As String = galvaTordo(cont).porcenT
 
                         If registroMusaat(5) = "" Then
-                            porc = Double.Parse(registroMusaat(5))
+                            porc = Double.Parse(porc, System.Globalization.CultureInfo.InvariantCulture)
                             porc = PonerrellenocadIzq(Format(porc, "####0.00"), 7, "0")
                             porc = Replace(porc, ",", ".")
                         End If
