@@ -221,6 +221,7 @@ Partial Public Class Historicos
             tablaProvincias = Nothing
         Catch ex As Exception
             Cadena = ex.Message
+            AlmacenarERROR("Incidencia-271-0", Cadena, "Procesar disco fomento Inicio Obra", False)
 
         End Try
         N_Visado = rdo
@@ -255,7 +256,7 @@ Partial Public Class Historicos
             End If
 
         Catch ex As Exception
-
+            AlmacenarERROR("Incidencia-271-0", ex.Message, "Procesar disco fomento Inicio Obra", False)
         End Try
 
         N_Visado_borrar = rdo
