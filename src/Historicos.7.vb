@@ -87,8 +87,8 @@ Partial Public Class Historicos
 
             For Each FilaCargos As DataRow In DtHistoricoDiscos.Rows
 
-                ' After a write fails, the next row shows the error and stops the loop. Files
-                ' still get the lines written before the failure.
+                ' After a write fails, the next row stops the loop and the error is shown after
+                ' it. Files still get the lines written before the failure.
                 If GrabacionCorrecta = True Then
                     ' Each row goes to one file only. The ElseIf order decides this: new or
                     ' modified rows first, then CFO, invoice and cancellation. Rows with none of
@@ -129,10 +129,12 @@ Partial Public Class Historicos
 
                     End If
                 Else
-                    MsgBox("ERROR DE LECTURA EN DISCO, ALGUNAS LINEAS NO HAN SIDO GRABADAS CORRECTAMENTE" & vbCrLf & "VUELVA A INTENTARLO O CONTACTE CON SOPORTE INFORMÁTICO PARA SOLUCIONAR EL PROBLEMA", vbCritical)
                     Exit For
                 End If
             Next
+            If GrabacionCorrecta = False Then
+                MsgBox("ERROR DE LECTURA EN DISCO, ALGUNAS LINEAS NO HAN SIDO GRABADAS CORRECTAMENTE" & vbCrLf & "VUELVA A INTENTARLO O CONTACTE CON SOPORTE INFORMÁTICO PARA SOLUCIONAR EL PROBLEMA", vbCritical)
+            End If
             ' Lines are built in a temporary file and copied at the end. The output file appears
             ' only after the loop finishes.
             If ExisteRegMusaat = True Then
