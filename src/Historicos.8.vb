@@ -625,8 +625,8 @@ Partial Public Class Historicos
                 NuevLineaDC(carpetaDestino & "Disco_Expedientes_" & fechaFichero & ".txt", linea, OpenMode.Append)
             Next
 
-            ' These resets and the cursor restore run only when every row was written without an
-            ' error.
+            ' These resets run only when every row was written without an error. The cursor is
+            ' also restored after an error.
             tabla = Nothing
             cmd = Nothing
             Cursor = Cursors.Default
@@ -634,6 +634,7 @@ Partial Public Class Historicos
             ' Errors are logged and not rethrown, so the caller carries on. After a failure, the
             ' file holds only the lines appended before the error, and the counters include only
             ' those rows.
+            Cursor = Cursors.Default
             AlmacenarERROR("Incidencia-148-4", ex.Message, "fContratos - AcreditacionCFO", False)
 
         End Try
