@@ -180,7 +180,7 @@ Partial Public Class Historicos
                                 ' lookup.
                                 If MunicipioColegio = "000" Then
                                     ReDim Preserve Errores(UBound(Errores) + 1)
-                                    Errores(UBound(Errores)) = " El contrato " & dr.Item("CodExpediente") & ", le falta código de municipio: " & dr.Item("CodPos") & " - " & Trim(dr.Item("Municipio"))
+                                    Errores(UBound(Errores)) = " El contrato " & dr.Item("CodExpediente") & ", le falta código de municipio: " & dr.Item("CodPos") & " - " & Trim(dr.Item("Municipio").ToString)
                                     I_ERRORES = True
                                 End If
 
@@ -214,6 +214,12 @@ Partial Public Class Historicos
                                         End If
 
                                     Next
+                                    If dt_IniObra.Rows.Count = 0 Then
+                                        CodvisadoOrigen = Space(9)
+                                        ReDim Preserve Errores(UBound(Errores) + 1)
+                                        Errores(UBound(Errores)) = "Al contrato con " & dr.Item("CodExpediente") & ",le falta codigo de visado de origen(campo obligatorio)"
+                                        I_ERRORES = True
+                                    End If
                                 Else
                                     CodvisadoOrigen = Space(9)
                                 End If
