@@ -68,6 +68,8 @@ Public Class Inhab_Incom
                 "      FROM [COLEGIADOS] " &
                 " where CCOLEGIADO=" & L_ccolegiado
 
+        ' The window is reused, so saving is enabled again before each load.
+        btn_guardar.Enabled = True
         Try
             cmd = New SqlClient.SqlCommand(lsel, cn)
             tabla1.TableName = "Tabla"
@@ -97,9 +99,10 @@ Public Class Inhab_Incom
 
             Next fila1
         Catch ex As Exception
-            ' A failed load is only logged; the form stays open with the defaults, and saving
-            ' still overwrites the record.
+            ' A failed load is logged; the form stays open with the defaults, and saving is
+            ' disabled so the record is not overwritten.
             AlmacenarERROR("Incidencia-234", ex.Message, "MostrarDatos-INCOMPAT-INHABILIT", False)
+            btn_guardar.Enabled = False
         End Try
 
 
