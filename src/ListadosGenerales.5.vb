@@ -32,6 +32,7 @@ Partial Module listadosgenerales
         Dim bfBold As BaseFont
         Dim bf As BaseFont
         Dim writer As PdfWriter
+        Dim fsFactura As FileStream = Nothing
         Dim dTemp As Double
         Dim dDiferenciaaabonar As Double
         Dim AlmColegiados() As String
@@ -73,7 +74,8 @@ Partial Module listadosgenerales
                 doc = New Document(PageSize.LETTER, 72, 72, 72, 72)
                 ' FileShare.None keeps the file locked until the writer closes. It is opened for
                 ' viewing only after that.
-                writer = PdfWriter.GetInstance(doc, New FileStream(Fichero, FileMode.Create, FileAccess.Write, FileShare.None))
+                fsFactura = New FileStream(Fichero, FileMode.Create, FileAccess.Write, FileShare.None)
+                writer = PdfWriter.GetInstance(doc, fsFactura)
                 doc.Open()
 
                 ' G_PathReportsNET is joined without a separator, so it must already end with one.
@@ -222,6 +224,7 @@ Partial Module listadosgenerales
                         vCodigo = drFactLiq.Item("ccliente")
                     End If
 
+                    tabladatosaux = New DataTable
                     tabladatosaux.TableName = "tablalecturatemp"
                     cm1 = New SqlCommand(vSQL, variables.cn)
                     ' The code is sent as a parameter, so its value never becomes part of the SQL
@@ -468,12 +471,9 @@ Partial Module listadosgenerales
                             End If
                         End If
 
-                        ' The net fees (fees + VAT - withholding), rounded to cents, go under
+                        ' The net fees (fees + VAT - withholding), rounded to cents, are added to
                         ' TOTAL ABONOS. They are also the minuend of the final balance.
-                        ImporteTotalLiquidacion = Math.Round(drFactLiq.Item("FLhonorarios") + dTemp - cNumeroAux, 2)
-
-                        Direccion = Format(ImporteTotalLiquidacion, "##,#0.00 €")
-                        pdfContByte.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, Direccion, 555, 205, 0)
+                        ImporteTotalLiquidacion = Math.Round(ImporteTotalLiquidacion + drFactLiq.Item("FLhonorarios") + dTemp - cNumeroAux, 2)
                     End If
 
                     ' nActual is the 20-point step between charge lines. nActual1 is the offset
@@ -576,6 +576,9 @@ Partial Module listadosgenerales
                 Next
 
 
+                Direccion = Format(ImporteTotalLiquidacion, "##,#0.00 €")
+                pdfContByte.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, Direccion, 555, 205, 0)
+
                 ' TOTAL CARGOS is summed across every row the loop read.
                 Direccion = Format(nCantidadTotal, "##,#0.00 €")
                 pdfContByte.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, Direccion, 555, 190, 0)
@@ -602,7 +605,8 @@ Partial Module listadosgenerales
                 MsgBox("No se han encontrado facturas con esa clave", vbCritical, "Facturas Liquidación")
             End If
         Catch ex As Exception
-            lOk = True
+            lOk = False
+            If fsFactura IsNot Nothing Then fsFactura.Close()
             ' Errors are logged under their own code without stopping the caller.
             funcionesGenerales.AlmacenarERROR("Incidencia-84", ex.Message, "Imprimir_factliquidacion_v1", False)
         End Try
