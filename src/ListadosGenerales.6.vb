@@ -57,6 +57,7 @@ Partial Module listadosgenerales
         Dim MostrarHonorarios As Boolean
         Dim desplazamiento, incremento, npropietario As Integer
         Dim ValorCodigo As Object
+        Dim fsDestino As FileStream = Nothing
 
         Try
 
@@ -79,7 +80,8 @@ Partial Module listadosgenerales
                 ' content; everything drawn through cb uses absolute coordinates.
                 Dim doc As Document = New Document(PageSize.LETTER, 72, 72, 72, 72)
                 ' FileMode.Create truncates any existing file at FicheroDestino.
-                Dim escrib1 As PdfWriter = PdfWriter.GetInstance(doc, New FileStream(FicheroDestino, FileMode.Create, FileAccess.Write, FileShare.None))
+                fsDestino = New FileStream(FicheroDestino, FileMode.Create, FileAccess.Write, FileShare.None)
+                Dim escrib1 As PdfWriter = PdfWriter.GetInstance(doc, fsDestino)
                 doc.Open()
 
                 ' página 1
@@ -198,6 +200,7 @@ Partial Module listadosgenerales
                         ValorCodigo = filaFactura("ccliente")
                     End If
 
+                    DTLectura2 = New DataTable
                     DTLectura2.TableName = "tablalecturatemp"
                     cmd1 = New SqlCommand(vSQL, cn)
                     ' The code is passed as a parameter, not concatenated into the SQL.
@@ -270,7 +273,7 @@ Partial Module listadosgenerales
                         cb.SetTextMatrix(450, 548)
                         importe1 = "Cod Expediente: " & filaContrato("CodExpediente")
                         cb.ShowText(importe1)
-                        importe1 = CStr(filaContrato("ClaseTrabajo"))
+                        If Not IsDBNull(filaContrato("ClaseTrabajo")) Then importe1 = CStr(filaContrato("ClaseTrabajo")) Else importe1 = ""
                         ' Only the last contract row's ClaseTrabajo survives. It is drawn
                         ' after the loop as the observations block.
                         LineasObservacionesFactura = importe1
@@ -335,6 +338,7 @@ Partial Module listadosgenerales
                     Next
 
                     SumaIVA_Concepto4 = 0
+                    SumaIVA_Concepto5 = 0
                     MostrarHonorarios = False
                     ConceptoFactura = ""
                     If Not IsDBNull(filaFactura("FLConcepto")) Then
@@ -418,7 +422,7 @@ Partial Module listadosgenerales
                         cb.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, importe1, 480, linea2 - 20, 0)
                         ' The withholding column is printed with the fee line even when
                         ' FLPorcentajeIRPF is zero or null. In that case SumaIVA_Concepto5 is
-                        ' not recalculated for this row.
+                        ' zero for this row.
                         importe1 = Format(SumaIVA_Concepto5, "##,#0.00 €") & " (" & filaFactura("FLPorcentajeIRPF") & " %)"
                         cb.ShowTextAligned(PdfContentByte.ALIGN_RIGHT, importe1, 555, linea2 - 20, 0)
                     End If
@@ -562,12 +566,14 @@ Partial Module listadosgenerales
                 cb = Nothing
             Else
                 MsgBox("No se han encontrado facturas con esa clave", MsgBoxStyle.Critical, "Facturas Liquidación")
+                Imprimir = False
             End If
 
         Catch ex As Exception
             ' Any failure in building the document clears Imprimir, so no attempt is made to
             ' open the file. The error is logged under "Incidencia-84-2".
             Imprimir = False
+            If fsDestino IsNot Nothing Then fsDestino.Close()
             AlmacenarERROR("Incidencia-84-2", ex.Message, "Imprimir_factliquidacion_v1", True)
         End Try
 
