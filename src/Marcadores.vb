@@ -19,6 +19,7 @@ Partial Public Class Marcadores
         Dim archivoNuevo As String = NuevoFicheroTemporal("docx")
         Dim cmddr1 As New SqlClient.SqlCommand
         Dim dadr1 As New DataTable
+        Dim objword1 As Object = Nothing
         Try
 
             ' Only the copy is opened and saved, so the template file stays unchanged for the next
@@ -30,8 +31,8 @@ Partial Public Class Marcadores
             ' resolved at run time and the file must compile with Option Strict Off. On a machine
             ' without Word this line fails into the catch block. An automated Word instance starts
             ' hidden.
-            Dim objword1 As Object = CreateObject("Word.Application")
-            Dim objdoc1 As Object = CreateObject("Word.Document")
+            objword1 = CreateObject("Word.Application")
+            Dim objdoc1 As Object = Nothing
             ' objdoc1 now refers to the document opened from the temporary copy, and every
             ' bookmark write below goes to that document.
             objdoc1 = objword1.Documents.open(archivoNuevo)
@@ -659,6 +660,12 @@ Partial Public Class Marcadores
             ' name and then shown to the user. Nothing is thrown to the caller.
             AlmacenarERROR("Incidencia-260", ex.Message, "fcolegiados-Marcadores", False)
             MsgBox(ex.Message)
+            If objword1 IsNot Nothing Then
+                Try
+                    objword1.Quit(False)
+                Catch
+                End Try
+            End If
         End Try
 
 

@@ -699,7 +699,6 @@ Public Class econ_CobroSinFactura_v2
 
             ' Word is driven by late binding, so Word must be installed on the machine.
             wordApp = CreateObject("Word.Application")
-            Doc = CreateObject("Word.Document")
             ' The agency template is used only when the company is AGENCIA and the prefix is CO.
             If UCase(cmbEmpresa.Text) = "AGENCIA" And G_ProvinciaColegio_Prefijo = "CO" Then
                 Doc = wordApp.Documents.Add(variables.G_PathReportsNET & "cobro_sin_factura_Agencia.docx")

@@ -27,7 +27,6 @@ Partial Public Class fCONTRATOS
 			End Select
 
 			wApp = CreateObject("Word.Application")
-			wDOC = CreateObject("Word.Document")
 
 			wDOC = wApp.Documents.open(rutafichero)
 

@@ -54,7 +54,6 @@ Partial Public Class fCONTRATOS
 
             'Abre el documento en Word
             oWord = CreateObject("Word.Application")
-            oDoc = CreateObject("Word.Document")
 
             ' The document actually filled is the one opened from rutafichero.
             oDoc = oWord.Documents.open(rutafichero)

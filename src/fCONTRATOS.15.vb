@@ -39,7 +39,6 @@ Partial Public Class fCONTRATOS
 
         Try
             F_DOC = CreateObject("Word.Application")
-            F_DOC_Datos = CreateObject("Word.Document")
 
             F_DOC_Datos = F_DOC.Documents.open(rutafichero)
 
@@ -144,7 +143,6 @@ Partial Public Class fCONTRATOS
 
         Try
             F_DOC = CreateObject("Word.Application")
-            F_DOC_Datos = CreateObject("Word.Document")
 
             F_DOC_Datos = F_DOC.Documents.open(rutafichero)
 

@@ -16,7 +16,6 @@ Partial Public Class fCONTRATOS
             ' Word is late-bound through COM, so a missing Word installation or a missing bookmark
             ' only fails at run time and lands in the catch.
             wApp = CreateObject("Word.Application")
-            wDoc = CreateObject("Word.Document")
             wDoc = wApp.Documents.open(rutafichero)
             ' Each named bookmark in the template is replaced by its text.
             wDoc.Bookmarks.Item("colegio").Range.Text = G_NombreColegio

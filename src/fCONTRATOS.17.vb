@@ -12,7 +12,6 @@ Partial Public Class fCONTRATOS
 
         Try
             aplicacionWord = CreateObject("Word.Application")
-            mrDoc = CreateObject("Word.Document")
             mrDoc = aplicacionWord.Documents.open(rutafichero)
 
             Dim Letrado As String = ""
@@ -104,7 +103,6 @@ Partial Public Class fCONTRATOS
 
         Try
             aplicacionWord = CreateObject("Word.Application")
-            mrDoc = CreateObject("Word.Document")
             mrDoc = aplicacionWord.Documents.open(rutafichero)
 
             With mrDoc

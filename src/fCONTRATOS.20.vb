@@ -22,7 +22,6 @@ Partial Public Class fCONTRATOS
             Dim appWord, docWord
             appWord = CreateObject("Word.Application")
 
-            docWord = CreateObject("Word.Document")
             docWord = appWord.Documents.open(vRutaFichero)
 
             Dim vNombres As String = ""

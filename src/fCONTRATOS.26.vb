@@ -21,7 +21,6 @@ Partial Public Class fCONTRATOS
             Dim Doc1 As Object
             Dim App As Object
             App = CreateObject("Word.Application")
-            Doc1 = CreateObject("Word.Document")
 
             Doc1 = App.Documents.Open(rutafichero)
 

@@ -52,7 +52,6 @@ Partial Public Class fCONTRATOS
             Dim doc As Object
 
             apli = CreateObject("Word.Application")
-            doc = CreateObject("Word.Document")
 
             doc = apli.Documents.Open(rutafichero)
 

@@ -46,7 +46,6 @@ Partial Public Class fCONTRATOS
             Dim appWord As Object
             Dim Word As Object
             appWord = CreateObject("Word.Application")
-            Word = CreateObject("Word.Document")
 
             Word = appWord.Documents.open(rutafichero)
 
@@ -199,7 +198,6 @@ Partial Public Class fCONTRATOS
             Dim appWord As Object
             Dim Word As Object
             appWord = CreateObject("Word.Application")
-            Word = CreateObject("Word.Document")
 
             Word = appWord.Documents.open(rutafichero)
 

@@ -36,7 +36,6 @@ Partial Public Class fCONTRATOS
             colegiados = ""
 
             wrdApp = CreateObject("Word.Application")
-            wrdDoc = CreateObject("Word.Document")
             wrdDoc = wrdApp.Documents.open(rutafichero)
 
             ' introducimos los datos al final del existente

@@ -55,7 +55,6 @@ Partial Public Class fCONTRATOS
         Try
             'Creamos el objeto newExcel
             newExcel = CreateObject("Word.Application")
-            NewBook = CreateObject("Word.Document")
 
             'Añadimos el documento
             NewBook = newExcel.Documents.open(rutafichero)

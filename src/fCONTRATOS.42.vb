@@ -145,8 +145,6 @@ Partial Public Class fCONTRATOS
 
             'crear u objeto word
             ObjWord = CreateObject("Word.Application")
-            ObjDoc = CreateObject("Word.Document")
-            ' Replaces the object from the line above with the opened copy.
             ObjDoc = ObjWord.Documents.open(rutafichero)
 
             'Localidad del Ayto.

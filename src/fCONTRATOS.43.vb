@@ -36,7 +36,6 @@ Partial Public Class fCONTRATOS
             Dim oDoc As Object
 
             oWord = CreateObject("Word.Application")
-            oDoc = CreateObject("Word.Document")
 
             oDoc = oWord.Documents.open(rutafichero)
             ' For the "CC" college prefix the promoter address bookmark is not written.

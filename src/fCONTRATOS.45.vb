@@ -33,9 +33,7 @@ Partial Public Class fCONTRATOS
 
             Dim W_APP, W_DOC As Object
             W_APP = CreateObject("Word.Application")
-            W_DOC = CreateObject("Word.Document")
-            ' W_DOC is replaced by the opened copy, so every bookmark write below goes into that
-            ' copy.
+            ' W_DOC is the opened copy, so every bookmark write below goes into that copy.
             W_DOC = W_APP.Documents.open(rutafichero)
 
             sqlwt = "SELECT direccion,CP,poblacion,provincia,sexo,sociedad FROM colegiados where ccolegiado=@ccolegiado"

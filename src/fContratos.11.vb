@@ -160,7 +160,6 @@ Partial Public Class fCONTRATOS
             ' Word is driven through late-bound COM automation, so Word must be installed. Every
             ' bookmark named below must exist in the document, or the step throws into the Catch.
             miPalabra = CreateObject("Word.Application")
-            miDoc = CreateObject("Word.Document")
 
             'Abre el fichero       
             miDoc = miPalabra.Documents.open(rutafichero)

@@ -321,7 +321,6 @@ Partial Public Class fCONTRATOS
             vSeparador = ""
 
             word = CreateObject("Word.Application")
-            doc = CreateObject("Word.Document")
             doc = word.Documents.open(vRutaFichero)
             CnewDireccion2 = CnewVia.Text & " " & CnewDireccion.Text & ", " & CnewNumero.Text & " " & CnewPiso.Text & "-" & CnewPuerta.Text & " " & CnewPortal.Text & " " & CnewEscalera.Text
             vDireccionMunicipio = " de " & Municipio.Text & " (" & CodPos.Text & ") - " & Provincia.Text

@@ -38,7 +38,7 @@ Partial Public Class fCONTRATOS
         Try
 
             Dim appWord As Object = CreateObject("Word.Application")
-            Dim appdoc As Object = CreateObject("Word.Document")
+            Dim appdoc As Object
 
 
             ' The copy is opened, not the template in G_PathReportsNET, so the bookmark writes

@@ -84,7 +84,6 @@ Partial Public Class fCONTRATOS
             despedida = vbNewLine & vbNewLine & "Reciba un cordial saludo."
             texto = texto & cuerpo & despedida
             wrdApp = CreateObject("Word.Application")
-            wrdDoc = CreateObject("Word.Document")
 
             wrdDoc = wrdApp.Documents.open(nuevoFichero)
             ' The template must contain the bookmarks Titulo, Subtitulo, Texto and Pie. A missing

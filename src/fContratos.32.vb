@@ -127,7 +127,6 @@ Partial Public Class fCONTRATOS
             param2 = ""
             Aparejador = False
             appWord = CreateObject("Word.Application")
-            appWordDoc = CreateObject("Word.Document")
             appWordDoc = appWord.Documents.open(rutafichero)
             If GridColegiados.Rows.Count > 0 Then
                 For i = 1 To GridColegiados.Rows.Count

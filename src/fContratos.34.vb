@@ -42,7 +42,6 @@ Partial Public Class fCONTRATOS
 
             wdApp = CreateObject("Word.Application")
 
-            wdDoc = CreateObject("Word.Document")
 
             wdDoc = wdApp.Documents.open(rutafichero)
 

@@ -32,7 +32,6 @@ Partial Public Class fCONTRATOS
         Try
 
             appWord = CreateObject("Word.Application")
-            wrdDoc = CreateObject("Word.Document")
             wrdDoc = appWord.Documents.open(rutafichero)
 
             wrdDoc.Bookmarks.Item("direccionpromotor").Range.Text = vDireccionPro
@@ -183,7 +182,6 @@ Partial Public Class fCONTRATOS
         Try
 
             appWord = CreateObject("Word.Application")
-            wrdDoc = CreateObject("Word.Document")
             wrdDoc = appWord.Documents.open(rutafichero)
 
             wrdDoc.Bookmarks.Item("direccionpromotor").Range.Text = vDireccionPro

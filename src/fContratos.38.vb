@@ -30,7 +30,6 @@ Partial Public Class fCONTRATOS
         Try
 
             objWord = CreateObject("Word.Application") ' Instanciamos el objeto
-            objDoc = CreateObject("Word.Document")
             objDoc = objWord.Documents.open(rutafichero)
 
             SQL = "SELECT direccion,CP,poblacion,provincia,sexo FROM colegiados where ccolegiado=@ccolegiado"
@@ -132,7 +131,6 @@ Partial Public Class fCONTRATOS
         Try
 
             objWord = CreateObject("Word.Application") ' Instanciamos el objeto
-            objDoc = CreateObject("Word.Document")
             objDoc = objWord.Documents.open(rutafichero)
             objDoc.Bookmarks.Item("direccionayto").Range.Text = "Ayuntamiento de " + Municipio.Text + vbCrLf + CodPos.Text + " " + Municipio.Text + ", " + Provincia.Text
             If Me.GridColegiados.Rows.Count > 0 Then

@@ -53,7 +53,6 @@ Partial Public Class fCONTRATOS
             Dim wDoc As Object
 
             wApp = CreateObject("Word.Application")
-            wDoc = CreateObject("Word.Document")
 
             '--Abro el fichero de word, donde se nos crea la copia del original
             wDoc = wApp.Documents.Open(docVT)

@@ -39,7 +39,7 @@ Partial Public Class fCONTRATOS
 
             'prueba de abrir documento
             Dim wA As Object = CreateObject("Word.Application")
-            Dim wDoc As Object = CreateObject("Word.Document")
+            Dim wDoc As Object
 
             wDoc = wA.Documents.open(rutafichero)
 

@@ -54,7 +54,6 @@ Partial Public Class fCONTRATOS
             Dim k As Integer
 
             objetoWord = CreateObject("Word.Application")
-            ObjetoDoc = CreateObject("Word.Document")
             ObjetoDoc = objetoWord.Documents.Open(vRutaFichero)
 
             sqlN = "SELECT direccion,CP,poblacion,provincia,sociedad FROM colegiados where ccolegiado=@ccolegiado"

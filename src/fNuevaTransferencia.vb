@@ -401,7 +401,6 @@ Public Class fNuevaTransferencia
                 Dim appWord As Object
                 Dim DocWord As Object
                 appWord = CreateObject("Word.Application")
-                DocWord = CreateObject("Word.Document")
 
 
                 DocWord = appWord.Documents.Add(NombreArchivoWord)

@@ -35,7 +35,6 @@ Partial Public Class fcolegiados
             Dim DP_Texto_firma As String = ""
             Dim DP_Texto_modalidad As String = ""
             app = CreateObject("Word.Application")
-            doc = CreateObject("Word.Document")
             ' Documents.Add opens a new document based on the template, so the template file on
             ' disk is not changed.
             doc = app.Documents.Add(G_PathReportsNET & "certificadoDorteno.docx")

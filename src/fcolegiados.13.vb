@@ -51,7 +51,6 @@ Partial Public Class fcolegiados
             ' Word is driven through late binding, so the member names used below are resolved
             ' only at run time and need Option Strict Off.
             WordApp1 = CreateObject("Word.Application")
-            WordDoc1 = CreateObject("Word.Document")
 
             ' Documents.Add makes a new unsaved document based on certificados.docx, so the
             ' template file itself is never changed.

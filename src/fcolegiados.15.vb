@@ -41,7 +41,6 @@ Partial Public Class fcolegiados
             app = CreateObject("Word.Application")
             '   CREAMOS EL OBJETO DOCUMENTO 
             '   EL PARAMETRO ES LA RUTA Y FORMATO DE DOCUMENTO A CREAR
-            wBD = CreateObject("Word.Document")
             ' Documents.Add makes a new document from the template, so the .docx on disk is never
             ' changed. G_PathReportsNET is joined with no separator, so it must end with one.
             wBD = app.Documents.Add(G_PathReportsNET & "certificado_colegiacion.docx")
@@ -101,7 +100,6 @@ Partial Public Class fcolegiados
             app = CreateObject("Word.Application")
             '   CREAMOS EL OBJETO DOCUMENTO 
             '   EL PARAMETRO ES LA RUTA Y FORMATO DE DOCUMENTO A CREAR
-            wBD = CreateObject("Word.Document")
             wBD = app.Documents.Add(G_PathReportsNET & "certificados.docx")
 
             Titulo = ""

@@ -29,7 +29,6 @@ Partial Public Class fcolegiados
 
             ' Inicializamos WORD
             wrdAplicacion = CreateObject("Word.Application")
-            wrdDocumento = CreateObject("Word.Document")
             wrdDocumento = wrdAplicacion.Documents.open(sFicheroRemesa)
 
             ' Name and surnames are filled only from this field; any bookmark left unwritten keeps

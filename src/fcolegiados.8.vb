@@ -244,7 +244,6 @@ Partial Public Class fcolegiados
 
                         WordApp = CreateObject("Word.Application")
 
-                        Doc = CreateObject("Word.Document")
                         Doc = WordApp.Documents.Add(fichero_plantilla)
 
                         Doc.Bookmarks("ccolegiadooficial").Range.Text = tcolegiado1.Text

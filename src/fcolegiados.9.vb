@@ -36,7 +36,6 @@ Partial Public Class fcolegiados
                         Dim fichero As String
 
                         Xaplication = CreateObject("Word.Application")
-                        Xapdocument = CreateObject("Word.Document")
 
                         ' Only prefix "AL" with tipo "INFORME" selects the certificado_v1_2
                         ' template. Every other combination uses certificado_v1.

@@ -211,7 +211,6 @@ Partial Public Class fCONTRATOS
                 ' therefore needs no Office interop reference, but Word must be installed at run
                 ' time.
                 app = CreateObject("Word.Application")
-                doc = CreateObject("Word.Document")
                 doc = app.Documents.open(rutaPLANTILLA)
 
                 'TITULO

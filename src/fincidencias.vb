@@ -443,7 +443,6 @@ Public Class fincidencias
             numpendientes = 0
             'cargar Word
             appWord = CreateObject("Word.Application")
-            wrdDoc = CreateObject("Word.Document")
             'Load document 
             wrdDoc = appWord.Documents.Add(cadena)
 
@@ -644,7 +643,6 @@ Public Class fincidencias
             Dim wrdDoc As Object
 
             appWord = CreateObject("Word.Application")
-            wrdDoc = CreateObject("Word.Document")
             'Load document 
             wrdDoc = appWord.Documents.open(vRutaFichero)
 
