@@ -89,33 +89,35 @@ Public Class Sociedad
                     If Not IsDBNull(row.Item("cPorcentaje4")) Then ColPorcentajes(4) = row.Item("cPorcentaje4")
                     If Not IsDBNull(row.Item("cPorcentaje5")) Then ColPorcentajes(5) = row.Item("cPorcentaje5")
 
-                    ' Non-null member columns fill slots in order and nulls are skipped, so
-                    ' ColegiadosNum ends as the number of members found, from 0 to 5.
+                    ' Each non-null member column fills its own slot and nulls leave their slot
+                    ' empty, so ColegiadosNum ends as the highest member column found, from 0 to 5.
                     If Not IsDBNull(row.Item("ccolegiado1")) Then
-                        ColegiadosNum += 1
-                        Colegiados(ColegiadosNum) = row.Item("ccolegiado1")
+                        ColegiadosNum = 1
+                        Colegiados(1) = row.Item("ccolegiado1")
                     End If
                     If Not IsDBNull(row.Item("ccolegiado2")) Then
-                        ColegiadosNum += 1
-                        Colegiados(ColegiadosNum) = row.Item("ccolegiado2")
+                        ColegiadosNum = 2
+                        Colegiados(2) = row.Item("ccolegiado2")
                     End If
                     If Not IsDBNull(row.Item("ccolegiado3")) Then
-                        ColegiadosNum += 1
-                        Colegiados(ColegiadosNum) = row.Item("ccolegiado3")
+                        ColegiadosNum = 3
+                        Colegiados(3) = row.Item("ccolegiado3")
                     End If
                     If Not IsDBNull(row.Item("ccolegiado4")) Then
-                        ColegiadosNum += 1
-                        Colegiados(ColegiadosNum) = row.Item("ccolegiado4")
+                        ColegiadosNum = 4
+                        Colegiados(4) = row.Item("ccolegiado4")
                     End If
                     If Not IsDBNull(row.Item("ccolegiado5")) Then
-                        ColegiadosNum += 1
-                        Colegiados(ColegiadosNum) = row.Item("ccolegiado5")
+                        ColegiadosNum = 5
+                        Colegiados(5) = row.Item("ccolegiado5")
                     End If
 
                     For i As Integer = 1 To ColegiadosNum
-                        MatrizClaveColegiado(i) = Colegiados(i)
-                        MatrizColegiados(i).Text = DevolverDato_Colegiado(Colegiados(i))
-                        MatrizPorcentaje(i).Text = ColPorcentajes(i)
+                        If Colegiados(i) <> 0 Then
+                            MatrizClaveColegiado(i) = Colegiados(i)
+                            MatrizColegiados(i).Text = DevolverDato_Colegiado(Colegiados(i))
+                            MatrizPorcentaje(i).Text = ColPorcentajes(i)
+                        End If
                     Next
                     ' This must run after the contract slots are filled, because it skips any key
                     ' already in MatrizClaveColegiado and only fills slots above ColegiadosNum.
