@@ -23,9 +23,10 @@ Public Class Colg_OtrosGalvator
         'Exportación del registro del colegiado
         sql = "Select * from colegiados where ccolegiadooficial='" + Replace(Sub_ccolegiado, "'", "''") + "'"
         If exportar_colegiados(sql) = True Then
-            Call Almacenar()
-            LABEL.Text = "Exportación Completada"
-            LABEL.Visible = True
+            If Almacenar() Then
+                LABEL.Text = "Exportación Completada"
+                LABEL.Visible = True
+            End If
         Else
             LABEL.Text = "Exportación con incidencias"
             LABEL.Visible = True
