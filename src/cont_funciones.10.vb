@@ -62,6 +62,7 @@ Partial Module cont_funciones
         Dim doc As Document
         Dim bfa As BaseFont
         Dim wI As PdfWriter
+        Dim fs As FileStream = Nothing
         Dim color As BaseColor
         Dim texto As Font
         Dim texto_N As Font
@@ -310,11 +311,11 @@ Partial Module cont_funciones
                     If Not (IsDBNull(dRow.Item("CP"))) Then
                         sCodPropi = sCodPropi & vbNewLine & Trim(dRow.Item("CP"))
                     End If
-                    If Not (IsDBNull(dRow.Item("provincia"))) Then
-                        sCodPropi = sCodPropi & " - " & Trim(dRow.Item("provincia"))
-                    End If
                     If Not (IsDBNull(dRow.Item("poblacion"))) Then
-                        sCodPropi = sCodPropi & vbNewLine & Trim(dRow.Item("poblacion"))
+                        sCodPropi = sCodPropi & " - " & Trim(dRow.Item("poblacion"))
+                    End If
+                    If Not (IsDBNull(dRow.Item("provincia"))) Then
+                        sCodPropi = sCodPropi & vbNewLine & Trim(dRow.Item("provincia"))
 
                     End If
                 Next
@@ -519,7 +520,8 @@ Partial Module cont_funciones
 
             ' FileMode.Create overwrites an earlier letter with the same name. FileShare.None
             ' makes this throw if that file is open elsewhere, which ends in the "" return.
-            wI = PdfWriter.GetInstance(doc, New FileStream(vRutaFichero, FileMode.Create, FileAccess.Write, FileShare.None))
+            fs = New FileStream(vRutaFichero, FileMode.Create, FileAccess.Write, FileShare.None)
+            wI = PdfWriter.GetInstance(doc, fs)
 
             doc.Open()
             ' The letterhead is placed at the page origin at 24 % scale. Absolutely positioned
@@ -664,6 +666,7 @@ Partial Module cont_funciones
             ' thrown. Callers must treat "" as failure, and a partly written file may remain at
             ' the path.
             MsgBox(ex.Message)
+            If fs IsNot Nothing Then fs.Close()
             vRutaFichero = ""
         End Try
 
