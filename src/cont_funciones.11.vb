@@ -60,6 +60,7 @@ Partial Module cont_funciones
 
         Dim pie As String = "REC"
         Dim destino As String = ""
+        Dim fs As System.IO.FileStream = Nothing
 
         ts1 = New DataTable
         ts2 = New DataTable
@@ -143,8 +144,8 @@ Partial Module cont_funciones
 
                     If Not IsDBNull(rowaux("direccion")) Then DirFactura = DirFactura & vbCrLf & Trim(rowaux("direccion"))
                     If Not IsDBNull(rowaux("CP")) Then DirFactura = DirFactura & vbCrLf & Trim(rowaux("CP"))
-                    If Not IsDBNull(rowaux("provincia")) Then DirFactura = DirFactura & " - " & Trim(rowaux("provincia"))
-                    If Not IsDBNull(rowaux("poblacion")) Then DirFactura = DirFactura & vbCrLf & Trim(rowaux("poblacion"))
+                    If Not IsDBNull(rowaux("poblacion")) Then DirFactura = DirFactura & " - " & Trim(rowaux("poblacion"))
+                    If Not IsDBNull(rowaux("provincia")) Then DirFactura = DirFactura & vbCrLf & Trim(rowaux("provincia"))
 
 
                 Next
@@ -310,7 +311,8 @@ Partial Module cont_funciones
 
             ' Create overwrites an existing file. FileShare.None makes the open fail if the file
             ' is held elsewhere, which also ends in the catch.
-            Dim wri As PdfWriter = PdfWriter.GetInstance(doc, New System.IO.FileStream(destino, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None))
+            fs = New System.IO.FileStream(destino, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None)
+            Dim wri As PdfWriter = PdfWriter.GetInstance(doc, fs)
 
             doc.Open()
 
@@ -412,6 +414,7 @@ Partial Module cont_funciones
         Catch ex As Exception
             ' Every error, whether from the database, a missing image or the file, ends here with
             ' a message box and an empty result.
+            If fs IsNot Nothing Then fs.Close()
             MsgBox(ex.Message)
 
             destino = ""
