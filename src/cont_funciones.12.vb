@@ -38,6 +38,8 @@ Partial Module cont_funciones
         Dim txtTop, txtTexto3, txtTexto4, txtTexto5, txtTexto6 As String
         Dim txtIntermedio, txtRemarcado, txtFinal As String
         Dim clasecontrato As String
+        Dim docPdf As Document = Nothing
+        Dim fsPdf As FileStream = Nothing
 
         G_Tipo = "REC"
         G_Letra = ""
@@ -114,8 +116,8 @@ Partial Module cont_funciones
                     If Not IsDBNull(dr1.Item("ccolegiadooficial")) Then
                         Ncolegiado = dr1.Item("ccolegiadooficial")
                     End If
-                    ' Reset to the member's name for each row. Unlike the owner block, the
-                    ' province goes on the postcode line and the town on the next line.
+                    ' Reset to the member's name for each row. As in the owner block, the
+                    ' town goes on the postcode line and the province on the next line.
                     direccion1 = NombreColegiado
                     If Not IsDBNull(dr1.Item("direccion")) Then
                         direccion1 = direccion1 & vbNewLine & Trim(dr1.Item("direccion").ToString)
@@ -123,11 +125,11 @@ Partial Module cont_funciones
                     If Not IsDBNull(dr1.Item("CP")) Then
                         direccion1 = direccion1 & vbNewLine & Trim(dr1.Item("CP").ToString)
                     End If
-                    If Not IsDBNull(dr1.Item("provincia")) Then
-                        direccion1 = direccion1 & " - " & Trim(dr1.Item("provincia").ToString)
-                    End If
                     If Not IsDBNull(dr1.Item("poblacion")) Then
-                        direccion1 = direccion1 & vbNewLine & Trim(dr1.Item("poblacion").ToString)
+                        direccion1 = direccion1 & " - " & Trim(dr1.Item("poblacion").ToString)
+                    End If
+                    If Not IsDBNull(dr1.Item("provincia")) Then
+                        direccion1 = direccion1 & vbNewLine & Trim(dr1.Item("provincia").ToString)
                     End If
                 Next
                 dt1 = Nothing
@@ -282,14 +284,14 @@ Partial Module cont_funciones
                                 Case 1
                                     ''Si es la segunda carta
                                     switchCont = 1
-                                    txtTexto3 = "Con fecha " & Fecha & ", le solicitábamos el abono de la cantidad de: *" & Importe & "* euros con el fin de proceder al visado de la documentación de referencia."
+                                    txtTexto3 = "Con fecha " & Fecha & ", le solicitábamos el abono de la cantidad de: *" & Importe & "* con el fin de proceder al visado de la documentación de referencia."
                                     txtTexto4 = "Le recordamos que la cantidad indicada deberá satisfacerla antes de iniciar las obras, siendo de su responsabilidad las acciones que puedan derivarse de las anomalías originadas por el incumplimiento  de la Normativa Legal aplicable, hasta el momento en que se regularice esta situación."
                                     txtTexto5 = ""
 
                                 Case 2
                                     ''Tercera carta
                                     switchCont = 2
-                                    txtTexto3 = "Reiteradamente le hemos solicitado el abono de  la cantidad de: *" & Importe & "* euros, preceptivas para proceder al visado de la documentación de referencia."
+                                    txtTexto3 = "Reiteradamente le hemos solicitado el abono de  la cantidad de: *" & Importe & "*, preceptivas para proceder al visado de la documentación de referencia."
                                     txtTexto4 = "Teniendo en cuenta que no ha cumplido con nuestros anteriores requerimientos, nos vemos en la necesidad de recordarle que será de su responsabilidad cualquier incidencia que pudiera producirse por el incumplimiento de la requerida formalidad, especialmente en el caso de que las obras hayan dado comienzo."
                                     txtTexto5 = ""
 
@@ -309,7 +311,7 @@ Partial Module cont_funciones
                                     txtTexto3 = "Estimado compañero: Respecto a la documentación referenciada, cursada a nombre de " & _
                                                 destinatario1 & _
                                                 " por un importe de *" & Importe & _
-                                                "* euros, que fue remitida en su día al interesado y cuyo importe ha sido reclamado en gestión ordinaria de  cobro, sin resultados positivos hasta la fecha, por lo que de acuerdo con la Normativa de cobro de honorarios profesionales nos obliga a dirigirte esta carta para que señales el modo de proceder en este asunto."
+                                                "*, que fue remitida en su día al interesado y cuyo importe ha sido reclamado en gestión ordinaria de  cobro, sin resultados positivos hasta la fecha, por lo que de acuerdo con la Normativa de cobro de honorarios profesionales nos obliga a dirigirte esta carta para que señales el modo de proceder en este asunto."
 
                                     ' txtTexto5 is printed in the bold font right after this
                                     ' paragraph, so "DIEZ DIAS." reads as the end of this
@@ -339,10 +341,12 @@ Partial Module cont_funciones
 
             ''Imprimimos los datos
             Dim doc As New Document(PageSize.A4, 60, 35, 36, 36)
+            docPdf = doc
             Dim writerpdf As PdfWriter
             ' FileMode.Create overwrites an earlier letter for the same notice. FileShare.None
             ' makes the open fail if the file is held elsewhere, and the catch then returns "".
-            writerpdf = PdfWriter.GetInstance(doc, New FileStream(G_Letra, FileMode.Create, FileAccess.Write, FileShare.None))
+            fsPdf = New FileStream(G_Letra, FileMode.Create, FileAccess.Write, FileShare.None)
+            writerpdf = PdfWriter.GetInstance(doc, fsPdf)
             Dim paragraph As Paragraph
             doc.Open()
 
@@ -495,6 +499,19 @@ Partial Module cont_funciones
         Catch ex As Exception
             ' Any error, including missing data rows, fonts or images, ends here, and the empty
             ' path tells the caller no letter was made.
+            If docPdf IsNot Nothing AndAlso docPdf.IsOpen() Then
+                Try
+                    docPdf.Close()
+                Catch
+                End Try
+            End If
+            If fsPdf IsNot Nothing Then
+                Try
+                    fsPdf.Close()
+                    File.Delete(G_Letra)
+                Catch
+                End Try
+            End If
             MsgBox(ex.Message)
             G_Letra = ""
         End Try
