@@ -62,6 +62,7 @@ Partial Module cont_funciones
         GenerarReclamacionesLE = ""
         Dim document As iTextSharp.text.Document
         Dim writer As iTextSharp.text.pdf.PdfWriter
+        Dim flujo As FileStream = Nothing
         Dim parrafo As iTextSharp.text.Paragraph
 
         ' Arial is loaded from the Windows fonts folder with Cp1252 and embedding on, so accents,
@@ -157,12 +158,12 @@ Partial Module cont_funciones
                         Colegiado = Colegiado + Chr(13) + Chr(10) + Trim(RgAux.Item("CP"))
                     End If
 
-                    If IsDBNull(RgAux.Item("provincia")) = False Then
-                        Colegiado = Colegiado + " - " + Trim(RgAux.Item("provincia"))
-                    End If
                     If IsDBNull(RgAux.Item("poblacion")) = False Then
+                        Colegiado = Colegiado + " - " + Trim(RgAux.Item("poblacion"))
+                    End If
+                    If IsDBNull(RgAux.Item("provincia")) = False Then
 
-                        Colegiado = Colegiado + Chr(13) + Chr(10) + Trim(RgAux.Item("poblacion"))
+                        Colegiado = Colegiado + Chr(13) + Chr(10) + Trim(RgAux.Item("provincia"))
                     End If
 
                 Next
@@ -307,7 +308,7 @@ Partial Module cont_funciones
                             ModelosImpresos = 2
                             DatosLetra = Cliente
                             Texto1 = ""
-                            Cuerpo = "Esta Asociación Profesional Ejemplo, le ha requerido en dos ocasiones el pago de la cantidad de " + TotalMinuta + " euros, correspondiente a los honorarios devengados por " + Titulo + " por su intervención profesional en el encargo:"
+                            Cuerpo = "Esta Asociación Profesional Ejemplo, le ha requerido en dos ocasiones el pago de la cantidad de " + TotalMinuta + ", correspondiente a los honorarios devengados por " + Titulo + " por su intervención profesional en el encargo:"
                             CabezaAux = "EXPEDIENTE Nº: " & Expediente + vbNewLine + ClaseTrabajo + vbNewLine + Direccion
                             CuerpoAux = ""
                             texto = "A la vista de la demora que se ha producido, sin que hayamos recibido ningún tipo de respuesta a nuestros anteriores requerimientos, nos vemos en la necesidad de informarle que si transcurrido un plazo improrrogable de 30 días a partir de la fecha de la presente comunicación, no ha satisfecho la referida contidad, procederemos al traslado de su expediente a la Asesoría Jurídica de este Colegio para que actúe en consecuencia."
@@ -325,7 +326,7 @@ Partial Module cont_funciones
                             If IsDate(FechaBien) Then
                                 FechaMenos20Dias = Fecha & " y " & FechaBienMenos20Dias.ToString("dd \de MMMM \de yyyy", System.Globalization.CultureInfo.CreateSpecificCulture("es-ES"))
                             End If
-                            Cuerpo = "Hasta la fecha se han cursado tres requerimientos a " + ClienteNombre + " por que efectue el abono de la cantidad de " + TotalMinuta + " euros, correspondientes a los honorarios por tu intervención profesional en los trabajos:"
+                            Cuerpo = "Hasta la fecha se han cursado tres requerimientos a " + ClienteNombre + " por que efectue el abono de la cantidad de " + TotalMinuta + ", correspondientes a los honorarios por tu intervención profesional en los trabajos:"
 
                             CabezaAux = "EXPEDIENTE Nº: " & Expediente + vbNewLine + ClaseTrabajo + vbNewLine + Direccion
 
@@ -348,7 +349,8 @@ Partial Module cont_funciones
             ' FileMode.Create replaces an earlier PDF with the same name. FileShare.None makes the
             ' call fail when the file is already open elsewhere, and that failure ends in the
             ' Catch.
-            writer = PdfWriter.GetInstance(document, New FileStream(GenerarReclamacionesLE, FileMode.Create, FileAccess.Write, FileShare.None))
+            flujo = New FileStream(GenerarReclamacionesLE, FileMode.Create, FileAccess.Write, FileShare.None)
+            writer = PdfWriter.GetInstance(document, flujo)
 
             document.Open()
             ' The letterhead is drawn at a fixed point near the top of the A4 page (842 points
@@ -435,6 +437,7 @@ Partial Module cont_funciones
         Catch ex As Exception
             ' The message box blocks until it is dismissed. Callers tell failure apart by the
             ' empty return.
+            If flujo IsNot Nothing Then flujo.Close()
             MsgBox(ex.Message)
             GenerarReclamacionesLE = ""
         End Try
