@@ -78,6 +78,7 @@ Partial Module cont_funciones
 
         dt = New DataTable
         dt2 = New DataTable
+        Dim fsLegal As FileStream = Nothing
         'comprobamos los datos que van en el encabezado
         Try
 
@@ -161,8 +162,8 @@ Partial Module cont_funciones
                     vDireccion = ACNombre
                     If Not IsDBNull(dr2.Item("direccion")) Then vDireccion += vbCrLf & Trim(CStr(dr2.Item("direccion")))
                     If Not IsDBNull(dr2.Item("CP")) Then vDireccion += vbCrLf & Trim(CStr(dr2.Item("CP")))
-                    If Not IsDBNull(dr2.Item("provincia")) Then vDireccion += " - " & Trim(CStr(dr2.Item("provincia")))
-                    If Not IsDBNull(dr2.Item("poblacion")) Then vDireccion += vbCrLf & Trim(CStr(dr2.Item("poblacion")))
+                    If Not IsDBNull(dr2.Item("poblacion")) Then vDireccion += " - " & Trim(CStr(dr2.Item("poblacion")))
+                    If Not IsDBNull(dr2.Item("provincia")) Then vDireccion += vbCrLf & Trim(CStr(dr2.Item("provincia")))
 
                 Next
 
@@ -348,7 +349,8 @@ Partial Module cont_funciones
             ' FileMode.Create overwrites an earlier letter with the same name. FileShare.None
             ' makes the call throw if that file is open elsewhere, and the handler below then
             ' returns "".
-            Dim PdfWriter As PdfWriter = PdfWriter.GetInstance(doc, New FileStream(NombreArchivoLEgal, FileMode.Create, FileAccess.Write, FileShare.None))
+            fsLegal = New FileStream(NombreArchivoLEgal, FileMode.Create, FileAccess.Write, FileShare.None)
+            Dim PdfWriter As PdfWriter = PdfWriter.GetInstance(doc, fsLegal)
 
             'se abre el documento
             doc.Open()
@@ -443,6 +445,7 @@ Partial Module cont_funciones
 
         Catch ex As Exception
 
+            If fsLegal IsNot Nothing Then fsLegal.Close()
             MsgBox(ex.Message)
             NombreArchivoLEgal = ""
 
