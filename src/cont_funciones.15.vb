@@ -329,7 +329,7 @@ Partial Module cont_funciones
                 ' row whose TO equals the contract's work type also fills the _TO values, which
                 ' take priority.
                 If vTipoObra <> "" And vTipoObra <> "0" And vTipoObra <> "00" Then
-                    If vTipoObra = row("TO") Then
+                    If Not IsDBNull(row("TO")) AndAlso vTipoObra = row("TO") Then
                         If Not IsDBNull(row("Tabla")) Then vTipoTarifa_TO = CStr(row("Tabla"))
                         If Not IsDBNull(row("Tarifa")) Then vCoeficiente_TO = CDbl(row("Tarifa"))
                         If Not IsDBNull(row("Minimo")) Then vMinimo_TO = CDbl(row("Minimo"))
