@@ -25,11 +25,11 @@ Partial Module cont_funciones
                 If tipoO = "91" Or tipoO = "92" Or tipoO = "93" Then TI = "125"
             End If
 
-            q = "Select * from " & aniotabla & "  WHERE norma=@norma"
+            q = "Select * from " & aniotabla & "  WHERE norma=@norma ORDER BY pem"
             com = New SqlClient.SqlCommand(q, cn)
             com.Parameters.AddWithValue("@norma", TI)
             ds.Load(com.ExecuteReader)
-            ' The query has no ORDER BY, so the bracket walk assumes the rows come back in
+            ' The query orders by pem, so the bracket walk sees the rows in
             ' ascending pem order.
             For Each dr In ds.Rows
                 imp = dr("pem")
