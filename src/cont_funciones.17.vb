@@ -43,6 +43,7 @@ Partial Module cont_funciones
         Dim dr_aux As DataRow
         Dim paraf As iTextSharp.text.Paragraph
         Dim G_pw As iTextSharp.text.pdf.PdfWriter
+        Dim fs_pdf As System.IO.FileStream = Nothing
         Dim dtimp As DataTable
         Dim dtr As DataRow
         Dim rwtimp As DataRow
@@ -137,7 +138,7 @@ Partial Module cont_funciones
                 dir_arq = ""
 
                 ' dir_arq is the member's address block, and only model "4" prints it. Here the
-                ' order is postcode " - " province, with the town on a separate line after it. The
+                ' order is postcode " - " town, with the province on a separate line after it. The
                 ' name is the SacarNombre result, a space, then the SacarApellidos result.
                 For Each dtr_aux As DataRow In dt_aux2.Rows
                     If Not IsDBNull(dtr_aux("nombre")) Then
@@ -155,11 +156,11 @@ Partial Module cont_funciones
                     If Not IsDBNull(dtr_aux("CP")) Then
                         dir_arq = dir_arq + vbNewLine + Trim(dtr_aux("CP"))
                     End If
-                    If Not IsDBNull(dtr_aux("provincia")) Then
-                        dir_arq = dir_arq + " - " & Trim(dtr_aux("provincia"))
-                    End If
                     If Not IsDBNull(dtr_aux("poblacion")) Then
-                        dir_arq = dir_arq + vbNewLine + Trim(dtr_aux("poblacion"))
+                        dir_arq = dir_arq + " - " & Trim(dtr_aux("poblacion"))
+                    End If
+                    If Not IsDBNull(dtr_aux("provincia")) Then
+                        dir_arq = dir_arq + vbNewLine + Trim(dtr_aux("provincia"))
                     End If
 
                 Next
@@ -340,7 +341,8 @@ Partial Module cont_funciones
 
             ' FileShare.None asks for exclusive access. If the file is already open elsewhere,
             ' opening it fails, and the Catch shows the message and returns "".
-            G_pw = iTextSharp.text.pdf.PdfWriter.GetInstance(G_pdf, New System.IO.FileStream(p_ruta_file, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None))
+            fs_pdf = New System.IO.FileStream(p_ruta_file, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
+            G_pw = iTextSharp.text.pdf.PdfWriter.GetInstance(G_pdf, fs_pdf)
 
             G_pdf.Open()
 
@@ -599,6 +601,7 @@ Partial Module cont_funciones
             G_pw = Nothing
             G_pdf = Nothing
         Catch ex As Exception
+            If fs_pdf IsNot Nothing Then fs_pdf.Close()
             MsgBox(ex.Message)
             p_ruta_file = ""
         End Try
