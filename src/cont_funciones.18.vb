@@ -21,14 +21,17 @@ Partial Module cont_funciones
         Dim cn1 As SqlClient.SqlCommand
         Dim dt As DataTable
         Dim temp As String
+        Dim reader As PdfReader = Nothing
+        Dim fs As FileStream = Nothing
         Try
 
             ficheroEntrada = G_PathReportsNET & "plantilla_ayto.pdf"
             ficheroSalida = RutaDestino
             temp = ficheroSalida
 
-            Dim reader As PdfReader = New PdfReader(ficheroEntrada)
-            Dim stamper As PdfStamper = New PdfStamper(reader, New FileStream(temp, FileMode.Create))
+            reader = New PdfReader(ficheroEntrada)
+            fs = New FileStream(temp, FileMode.Create)
+            Dim stamper As PdfStamper = New PdfStamper(reader, fs)
             Dim form As AcroFields = stamper.AcroFields
 
             Dim strql = "select * from contratos where ncontrato=" & coddoc
@@ -127,15 +130,15 @@ Partial Module cont_funciones
                 If Not IsDBNull(row("Sociedad")) Then
                     If Contador <= 3 Then
                         If CBool(row("Sociedad")) Then
-                            form.SetField("soc" & Contador, row("Nombre"))
-                            form.SetField("nsoc" & Contador, row("CColegiadoOficial"))
-                            form.SetField("nifsoc" & Contador, row("DNI"))
+                            If Not IsDBNull(row("Nombre")) Then form.SetField("soc" & Contador, row("Nombre"))
+                            If Not IsDBNull(row("CColegiadoOficial")) Then form.SetField("nsoc" & Contador, row("CColegiadoOficial"))
+                            If Not IsDBNull(row("DNI")) Then form.SetField("nifsoc" & Contador, row("DNI"))
                         Else
-                            form.SetField("col" & Contador, row("Nombre"))
-                            form.SetField("ncol" & Contador, row("CColegiadoOficial"))
-                            form.SetField("nifcol" & Contador, row("DNI"))
+                            If Not IsDBNull(row("Nombre")) Then form.SetField("col" & Contador, row("Nombre"))
+                            If Not IsDBNull(row("CColegiadoOficial")) Then form.SetField("ncol" & Contador, row("CColegiadoOficial"))
+                            If Not IsDBNull(row("DNI")) Then form.SetField("nifcol" & Contador, row("DNI"))
                             ' Only members get a percentage field.
-                            form.SetField("por" & Contador, row("Porcentage"))
+                            If Not IsDBNull(row("Porcentage")) Then form.SetField("por" & Contador, row("Porcentage"))
                         End If
                         Contador = Contador + 1
                     End If
@@ -149,6 +152,9 @@ Partial Module cont_funciones
             Process.Start(ficheroSalida)
         Catch ex As Exception
             MessageBox.Show("no funciona: " & ex.Message)
+        Finally
+            If fs IsNot Nothing Then fs.Close()
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
     End Sub
