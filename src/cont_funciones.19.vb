@@ -28,7 +28,6 @@ Partial Module cont_funciones
         Try
             ' ** Creamos una instancia de Word y abrimos el modelo
             oApp = CreateObject("Word.Application")
-            oHoja = CreateObject("Word.Document")
 
             oHoja = oApp.Documents.open(RutaFichero)
 
@@ -140,6 +139,7 @@ Partial Module cont_funciones
 
             MsgBox("Ocurrió incidencia: " & ex.Message)
             AlmacenarERROR("Incidencia-323-2", ex.Message, "LO_imprimir CAT - contFunciones", False)
+            If oApp IsNot Nothing Then oApp.Quit(False)
 
         End Try
     End Sub
@@ -267,8 +267,13 @@ Partial Module cont_funciones
 
         ' These steps run after the Try block, so the PDF is still closed even when drawing the
         ' list failed.
-        pdfWrite.Flush()
-        document.Close()
+        Try
+            If pdfWrite IsNot Nothing Then pdfWrite.Flush()
+            document.Close()
+        Catch ex As Exception
+            AlmacenarERROR("Incidencia-215", ex.Message, "fContratos - OficioAytoPDF", False)
+            Return
+        End Try
 
         pdfWrite = Nothing
         document = Nothing
