@@ -27,7 +27,8 @@ Partial Module cont_funciones
         Dim campo As String
         Dim plantillaPDF As String
         Dim ficheroPDF As iTextSharp.text.pdf.PdfStamper
-        Dim lector As iTextSharp.text.pdf.PdfReader
+        Dim lector As iTextSharp.text.pdf.PdfReader = Nothing
+        Dim salida As FileStream = Nothing
         Dim formPDF As iTextSharp.text.pdf.AcroFields
 
         Try
@@ -36,7 +37,8 @@ Partial Module cont_funciones
             campo = nombreFichero
             lector = New iTextSharp.text.pdf.PdfReader(plantillaPDF)
             ' The output goes to a new temporary file, and the template itself is only read.
-            ficheroPDF = New iTextSharp.text.pdf.PdfStamper(lector, New FileStream(campo, FileMode.Create))
+            salida = New FileStream(campo, FileMode.Create)
+            ficheroPDF = New iTextSharp.text.pdf.PdfStamper(lector, salida)
             formPDF = ficheroPDF.AcroFields
 
             Dim IVA As Double = 0.21
@@ -90,7 +92,7 @@ Partial Module cont_funciones
 
                 If Not IsDBNull(fila.Item("Representante")) Then
                     formPDF.SetField("Representante", fila.Item("Representante"))
-                    formPDF.SetField("DNIRepre", fila.Item("Representante_CIF"))
+                    If Not IsDBNull(fila.Item("Representante_CIF")) Then formPDF.SetField("DNIRepre", fila.Item("Representante_CIF"))
                 End If
 
                 If Not IsDBNull(fila.Item("ClaseTrabajo")) Then
@@ -310,6 +312,9 @@ Partial Module cont_funciones
             Process.Start(nombreFichero)
         Catch ex As Exception
             MessageBox.Show("no funciona: " + ex.Message)
+        Finally
+            If salida IsNot Nothing Then salida.Close()
+            If lector IsNot Nothing Then lector.Close()
         End Try
 
 
