@@ -9,6 +9,9 @@ Module cont_funciones
     ''' </summary>
     Public Sub imprimirNotaEncargoBU(ByVal ncontrato As Long)
 
+        Dim reader As iTextSharp.text.pdf.PdfReader = Nothing
+        Dim salida As IO.FileStream = Nothing
+
         Try
             ' defino las variables
             Dim _SqlCadena As String
@@ -20,7 +23,6 @@ Module cont_funciones
             Dim _Fila3 As DataRow
 
             Dim _ficheroTemporal As String
-            Dim reader As iTextSharp.text.pdf.PdfReader
             Dim stamper As iTextSharp.text.pdf.PdfStamper
 
             ' apunto a la plantilla
@@ -36,7 +38,8 @@ Module cont_funciones
             reader = New iTextSharp.text.pdf.PdfReader(ficheroplantilla)
             ' The output file is created or truncated here. The stamper writes into it when it is
             ' closed.
-            stamper = New iTextSharp.text.pdf.PdfStamper(reader, New IO.FileStream(ficherofinal, IO.FileMode.Create))
+            salida = New IO.FileStream(ficherofinal, IO.FileMode.Create)
+            stamper = New iTextSharp.text.pdf.PdfStamper(reader, salida)
 
             ' apunto al formulario en el stamper
             Dim form As iTextSharp.text.pdf.AcroFields
@@ -121,7 +124,9 @@ Module cont_funciones
                     If Not IsDBNull(_Fila("Representante")) Then
                         form.SetField("Representante", _Fila("Representante"))
                         ' The CIF is written only together with a non-null representative.
-                        form.SetField("DNIRepre", _Fila("Representante_CIF"))
+                        If Not IsDBNull(_Fila("Representante_CIF")) Then
+                            form.SetField("DNIRepre", _Fila("Representante_CIF"))
+                        End If
                     End If
 
                     ' DATOS DE LA OBRA
@@ -497,6 +502,8 @@ Module cont_funciones
                                     form.SetField("RC" & contadorColegiados, _Fila3("musaatPlus"))
                                 End If
 
+                                contadorColegiados = contadorColegiados + 1
+
                             Else
 
                                 Dim concatenarSociedad As String = ""
@@ -519,8 +526,6 @@ Module cont_funciones
                             End If
                         End If
                     End If
-
-                    contadorColegiados = contadorColegiados + 1
 
                 End With
             Next
@@ -550,6 +555,8 @@ Module cont_funciones
             Process.Start(_ficheroTemporal)
 
         Catch ex As Exception
+            If salida IsNot Nothing Then salida.Close()
+            If reader IsNot Nothing Then reader.Close()
             MessageBox.Show("no funciona: " & ex.Message)
         End Try
 
