@@ -27,6 +27,7 @@ Partial Module cont_funciones
         Dim f As iTextSharp.text.pdf.AcroFields
         Dim lectorPdf As iTextSharp.text.pdf.PdfReader
         Dim stamperPdf As iTextSharp.text.pdf.PdfStamper
+        Dim fsDestino As FileStream = Nothing
         Dim fich_pdfOrigen As String
         Dim fich_pdfDestino As String
         Dim ncol As String
@@ -46,8 +47,9 @@ Partial Module cont_funciones
             fich_pdfDestino = ficheroDestino
             lectorPdf = New iTextSharp.text.pdf.PdfReader(fich_pdfOrigen)
             ' FileMode.Create overwrites an existing file at ficheroDestino. The stream stays open
-            ' until stamperPdf.Close.
-            stamperPdf = New iTextSharp.text.pdf.PdfStamper(lectorPdf, New FileStream(fich_pdfDestino, FileMode.Create))
+            ' until stamperPdf.Close, or until the Catch block if an error occurs.
+            fsDestino = New FileStream(fich_pdfDestino, FileMode.Create)
+            stamperPdf = New iTextSharp.text.pdf.PdfStamper(lectorPdf, fsDestino)
             f = stamperPdf.AcroFields
             ' This is an inner join on ncontrato = encontrato. A contract with no estadistica row
             ' returns no rows, so the loop below never runs and the saved form carries no contract
@@ -69,7 +71,7 @@ Partial Module cont_funciones
                 End If
                 If Not IsDBNull(row.Item("Representante")) Then
                     f.SetField("Apellidos y nombre (Encargo)", row.Item("Representante"))
-                    f.SetField("Autor", row.Item("Representante_CIF"))
+                    If Not IsDBNull(row.Item("Representante_CIF")) Then f.SetField("Autor", row.Item("Representante_CIF"))
                 End If
                 If Not IsDBNull(row.Item("ClaseTrabajo")) Then
                     f.SetField("Tipo de intervención profesional", row.Item("ClaseTrabajo"))
@@ -113,7 +115,7 @@ Partial Module cont_funciones
                     f.SetField("Titulación", row.Item("RefAutor"))
                 End If
                 'datos honorarios
-                f.SetField("P.E.M", ncol)
+                If Not IsDBNull(row.Item("Presupuesto")) Then f.SetField("P.E.M", ncol)
                 f.SetField("V/R", G_ProvinciaColegio)
                 If Not IsDBNull(row.Item("CRegistroEntrada")) Then
                     f.SetField("NReg", row.Item("CRegistroEntrada"))
@@ -399,6 +401,8 @@ Partial Module cont_funciones
             ' This opens the saved file with the application Windows associates with PDF.
             System.Diagnostics.Process.Start(ficheroDestino)
         Catch ex As Exception
+            If fsDestino IsNot Nothing Then fsDestino.Dispose()
+            If lectorPdf IsNot Nothing Then lectorPdf.Close()
             ' The error is only shown to the user and not rethrown, so callers cannot tell the
             ' fill failed.
             MessageBox.Show("no funciona: " & ex.Message)
