@@ -34,7 +34,8 @@ Partial Module cont_funciones
         ' These steps, and the first query below, run before the Try, so an exception here reaches
         ' the caller instead of the message box.
         Dim lector As New iTextSharp.text.pdf.PdfReader(ifile)
-        Dim stamper = New iTextSharp.text.pdf.PdfStamper(lector, New FileStream(PathFile, FileMode.Create))
+        Dim salida As New FileStream(PathFile, FileMode.Create)
+        Dim stamper = New iTextSharp.text.pdf.PdfStamper(lector, salida)
         Dim fields = stamper.AcroFields
 
         'datos de la obra
@@ -42,7 +43,13 @@ Partial Module cont_funciones
         Dim cmd1 As New SqlCommand(pstrsql, cn)
         Dim tablalectura1 As New DataTable
         tablalectura1.TableName = "tablalectura"
-        tablalectura1.Load(cmd1.ExecuteReader())
+        Try
+            tablalectura1.Load(cmd1.ExecuteReader())
+        Catch
+            salida.Dispose()
+            lector.Close()
+            Throw
+        End Try
 
         Dim sql As String = ""
         Try
@@ -74,7 +81,7 @@ Partial Module cont_funciones
                 End If
                 If Not IsDBNull(columna.Item("Representante")) Then
                     fields.SetField("NombreR1", columna.Item("Representante"))
-                    fields.SetField("DniR1", columna.Item("Representante_CIF"))
+                    If Not IsDBNull(columna.Item("Representante_CIF")) Then fields.SetField("DniR1", columna.Item("Representante_CIF"))
                 End If
                 If Not IsDBNull(columna.Item("ClaseTrabajo")) Then
                     fields.SetField("DescripcionObra", columna.Item("ClaseTrabajo"))
@@ -374,7 +381,9 @@ Partial Module cont_funciones
             ' owners i stays 1, and Double division by zero yields Infinity rather than an
             ' exception.
             Dim parti As Double = 100 / (i - 1)
-            fields.SetField("Participacion", Format(parti, "##,##0.00"))
+            If i > 1 Then
+                fields.SetField("Participacion", Format(parti, "##,##0.00"))
+            End If
 
             tablalectura1 = Nothing
             tablalectura1 = New DataTable
@@ -445,6 +454,8 @@ Partial Module cont_funciones
             ' This opens the temporary file with whatever program the system associates with PDF.
             Process.Start(tmpFile)
         Catch ex As Exception
+            salida.Dispose()
+            lector.Close()
             MessageBox.Show("no funciona: " & ex.Message)
         End Try
 
