@@ -64,8 +64,10 @@ Partial Module cont_funciones
                 If Not IsDBNull(miRegistro("Representante")) Then
                     form.SetField("nombrere", miRegistro("Representante"))
                     ' The CIF is only written when a representative name exists. A null CIF
-                    ' alongside a name is passed as DBNull.
-                    form.SetField("nifre", miRegistro("Representante_CIF"))
+                    ' alongside a name leaves the field blank.
+                    If Not IsDBNull(miRegistro("Representante_CIF")) Then
+                        form.SetField("nifre", miRegistro("Representante_CIF"))
+                    End If
                 End If
                 If Not IsDBNull(miRegistro("ClaseTrabajo")) Then
                     form.SetField("trabajo", miRegistro("ClaseTrabajo"))
