@@ -45,6 +45,7 @@ Partial Module cont_funciones
         Dim ComandoAux As SqlClient.SqlCommand
 
         Dim Texto As String
+        Dim flujo As FileStream = Nothing
 
         Try
             Texto = "SELECT * FROM AvisosCartas WHERE id=@id"
@@ -113,13 +114,13 @@ Partial Module cont_funciones
                     If Not IsDBNull(row3("CP")) Then
                         Solicitante = Solicitante & vbCrLf & Trim(row3("CP"))
                     End If
-                    If Not IsDBNull(row3("provincia")) Then
-                        ' Here the province goes on the postcode line and the town on the next
-                        ' line, the reverse of the client address above.
-                        Solicitante = Solicitante & " - " & Trim(row3("provincia"))
-                    End If
                     If Not IsDBNull(row3("poblacion")) Then
-                        Solicitante = Solicitante & vbCrLf & Trim(row3("poblacion"))
+                        ' As in the client address above, the town goes on the postcode line and
+                        ' the province on the next line.
+                        Solicitante = Solicitante & " - " & Trim(row3("poblacion"))
+                    End If
+                    If Not IsDBNull(row3("provincia")) Then
+                        Solicitante = Solicitante & vbCrLf & Trim(row3("provincia"))
                     End If
                 Next
                 TablaLecturaAux = Nothing
@@ -251,7 +252,8 @@ Partial Module cont_funciones
             ' FileMode.Create overwrites an earlier letter with the same name, and FileShare.None
             ' makes the call fail while that file is open elsewhere; the failure is caught and the
             ' function returns "".
-            Dim escritor As PdfWriter = PdfWriter.GetInstance(Documento, New FileStream(Ficherosalida, FileMode.Create, FileAccess.Write, FileShare.None))
+            flujo = New FileStream(Ficherosalida, FileMode.Create, FileAccess.Write, FileShare.None)
+            Dim escritor As PdfWriter = PdfWriter.GetInstance(Documento, flujo)
             Documento.Open()
             Dim img As iTextSharp.text.Image
             img = iTextSharp.text.Image.GetInstance(G_PathReportsNET & "EncabezadoGeneralColegio_v1.jpg")
@@ -327,6 +329,7 @@ Partial Module cont_funciones
         Catch ex As Exception
             ' Errors are shown to the user and the empty return value tells the caller that no
             ' file was produced.
+            If flujo IsNot Nothing Then flujo.Dispose()
             MsgBox(ex.Message)
             Ficherosalida = ""
         End Try
