@@ -62,6 +62,7 @@ Partial Module cont_funciones
 
         Dim oDoc As Document
         Dim ogev As iTextSharp.text.pdf.PdfWriter
+        Dim fsPdf As FileStream = Nothing
         Dim a As Paragraph
         Dim imagencapitulo As iTextSharp.text.Image
         Dim vContador As Integer
@@ -145,8 +146,8 @@ Partial Module cont_funciones
                     colausu = sNombreColegiado
                     If Not IsDBNull(dr2("direccion")) Then colausu = colausu & vbCrLf & Trim(dr2("direccion"))
                     If Not IsDBNull(dr2("CP")) Then colausu = colausu & vbCrLf & Trim(dr2("CP"))
-                    If Not IsDBNull(dr2("provincia")) Then colausu = colausu & " - " & Trim(dr2("provincia"))
-                    If Not IsDBNull(dr2("poblacion")) Then colausu = colausu & vbCrLf & Trim(dr2("poblacion"))
+                    If Not IsDBNull(dr2("poblacion")) Then colausu = colausu & " - " & Trim(dr2("poblacion"))
+                    If Not IsDBNull(dr2("provincia")) Then colausu = colausu & vbCrLf & Trim(dr2("provincia"))
                 Next
                 TABLA2 = Nothing
                 cm2 = Nothing
@@ -261,7 +262,7 @@ Partial Module cont_funciones
                             vModo = 2
                             vDestinatarioM = vNombreFacturado
                             vTratamiento = ""
-                            vNotificacion = "Esta Entidad Profesional de Ejemplo, le ha requerido en dos ocasiones el pago de la cantidad de " & vImporteMinuta & " euros, correspondiente a los honorarios devengados por " & sNombreColegiado & " por su intervención profesional en el encargo:"
+                            vNotificacion = "Esta Entidad Profesional de Ejemplo, le ha requerido en dos ocasiones el pago de la cantidad de " & vImporteMinuta & ", correspondiente a los honorarios devengados por " & sNombreColegiado & " por su intervención profesional en el encargo:"
                             vFraseAdic1 = "EXPEDIENTE Nº: " & vNumExpediente & vbCrLf & vUbicacion & vbCrLf & vSujeto
                             vFraseAdic2 = "DETALLE DE LA MINUTA" & vbCrLf & "HONORARIOS: " & vHonorarios & vbCrLf & vIva & vIRPF & vbCrLf & "TOTAL MINUTA A PAGAR: " & vImporteMinuta
                             vFinal = "A la vista de la demora que se ha producido, sin que hayamos recibido ningún tipo de respuesta a nuestros anteriores requerimientos, nos vemos en la necesidad de informarle, que damos traslado de su expediente a la Asesoría Jurídica de este Colegio para que actue en consecuencia."
@@ -278,7 +279,7 @@ Partial Module cont_funciones
                             ' This keeps the gendered greeting set from the member query, since
                             ' this letter goes to the member.
                             vTratamiento = vTratamiento
-                            If IsDate(vFecha) Then
+                            If Not IsDBNull(dr1.Item("ACFechaAnterior")) Then
                                 ' This lists ACFechaAnterior first, then the date 20 days earlier.
                                 ' With ACFechaAnterior null, vFechaReclamacionAux stays unset and
                                 ' the sentence starts with no date.
@@ -286,7 +287,7 @@ Partial Module cont_funciones
                             End If
 
 
-                            vNotificacion = "Con fecha " & vFechaReclamacionAux & " hemos remitido a tu cliente " & vNombrecliente & " detalle de las facturas por importe " & vImporteMinuta & " euros, correspondientes al encargo profesional siguiente sin que hasta el día de hoy se haya recibido en el Colegio importe citado."
+                            vNotificacion = "Con fecha " & vFechaReclamacionAux & " hemos remitido a tu cliente " & vNombrecliente & " detalle de las facturas por importe " & vImporteMinuta & ", correspondientes al encargo profesional siguiente sin que hasta el día de hoy se haya recibido en el Colegio importe citado."
                             vFraseAdic1 = "EXPEDIENTE Nº: " & vNumExpediente & vbCrLf & vUbicacion & vbCrLf & vSujeto
                             vFinal = "Hoy mismo, damos trasladado del expediente a la Asesoría Jurídica del Colegio, la cual enviará un último escrito a tu cliente, reclamandole por via extrajudicial el abono de la mencionada minuta y al mismo tiempo te comunicará las actuaciones realizadas o a realizar en caso de impago."
                             vFormasPago = ""
@@ -304,7 +305,8 @@ Partial Module cont_funciones
                 ' The page is A4, with 60 pt left margin, 35 right, and 36 top and bottom.
                 oDoc = New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 60, 35, 36, 36)
 
-                ogev = PdfWriter.GetInstance(oDoc, New FileStream(cadena, FileMode.Create, FileAccess.Write, FileShare.None))
+                fsPdf = New FileStream(cadena, FileMode.Create, FileAccess.Write, FileShare.None)
+                ogev = PdfWriter.GetInstance(oDoc, fsPdf)
                 oDoc.Open()
 
                 imagencapitulo = iTextSharp.text.Image.GetInstance(G_PathReportsNET & "EncabezadoGeneralColegio_v1.jpg")
@@ -425,6 +427,10 @@ Partial Module cont_funciones
             ' Any failure, whether in queries, fonts, images or file creation, shows the message
             ' and returns an empty path. Callers must treat "" as no letter.
             MsgBox(ex.Message)
+            If fsPdf IsNot Nothing Then
+                fsPdf.Close()
+                File.Delete(cadena)
+            End If
             cadena = ""
 
         End Try
