@@ -8,8 +8,9 @@ Partial Module cont_funciones
         MsgBox("PENDIENTE")
     End Sub
     Public Sub imprimirNotaEncargoAL(ByVal ncontrato As Long)
+        Dim pdfReadera As PdfReader = Nothing
+        Dim fsDestino As FileStream = Nothing
         Try
-            Dim pdfReadera As PdfReader
             Dim strNombreTemporal As String
             Dim AcroFields As AcroFields
             Dim stamper As PdfStamper
@@ -27,7 +28,8 @@ Partial Module cont_funciones
             pdfReadera = New PdfReader(templateRoute)
             ' The stamper writes into this stream, and the PDF is only complete once stamper.Close
             ' runs at the end.
-            stamper = New PdfStamper(pdfReadera, New FileStream(rutadest, FileMode.Create))
+            fsDestino = New FileStream(rutadest, FileMode.Create)
+            stamper = New PdfStamper(pdfReadera, fsDestino)
             AcroFields = stamper.AcroFields
             Dim fecha As Date
             ' DATOS DE OBRA
@@ -45,7 +47,7 @@ Partial Module cont_funciones
             For Each row In tabla.Rows
                 If Not IsDBNull(row("Representante")) Then
                     AcroFields.SetField("Representante", row("Representante"))
-                    AcroFields.SetField("DNIrepre", row("Representante_CIF"))
+                    If Not IsDBNull(row("Representante_CIF")) Then AcroFields.SetField("DNIrepre", row("Representante_CIF"))
                 End If
                 If Not IsDBNull(row("ClaseTrabajo")) Then AcroFields.SetField("TipoIntervencion", row("ClaseTrabajo"))
                 If Not IsDBNull(row("Presupuesto")) Then
@@ -111,7 +113,7 @@ Partial Module cont_funciones
 
                 If Not IsDBNull(row("E_EdificiosColindantes")) Then
                     If row("E_EdificiosColindantes") = False Then
-                        AcroFields.SetField("ChkColindantes", "SI")
+                        AcroFields.SetField("ChkColindantes", "NO")
                     Else
                         AcroFields.SetField("ChkColindantes", "SI")
                     End If
@@ -157,7 +159,7 @@ Partial Module cont_funciones
 
                 If Not IsDBNull(row("E_EdificiosColindantes")) Then
                     If row("E_EdificiosColindantes") = 0 Then
-                        AcroFields.SetField("ChkColindantes", "SI")
+                        AcroFields.SetField("ChkColindantes", "NO")
                     Else
                         AcroFields.SetField("ChkColindantes", "SI")
                     End If
@@ -282,6 +284,8 @@ Partial Module cont_funciones
             System.Diagnostics.Process.Start(strNombreTemporal)
 
         Catch ex As Exception
+            If fsDestino IsNot Nothing Then fsDestino.Close()
+            If pdfReadera IsNot Nothing Then pdfReadera.Close()
             ' On any failure the user only sees this message. The temporary file may already exist
             ' but be incomplete, and nothing is opened.
             MessageBox.Show("no funciona: " & ex.Message)
