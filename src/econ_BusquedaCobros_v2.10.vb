@@ -1,6 +1,8 @@
 Partial Public Class econ_BusquedaCobros_v2
     Inherits System.Windows.Forms.Form
 
+    Private transRemesa As SqlClient.SqlTransaction
+
     ''' <summary>
     ''' Moves the returned receipts of this series back to pending remittance in two passes, first
     ''' by an RLINEA substring and then by exact rtipoorigen. It reports one count combined from
@@ -27,9 +29,15 @@ Partial Public Class econ_BusquedaCobros_v2
         daOrdenesPago.InsertCommand = cb.GetInsertCommand
         daOrdenesPago.UpdateCommand = cb.GetUpdateCommand
 
+        Dim cerrarConexion As Boolean = (cn.State <> ConnectionState.Open)
+        If cerrarConexion Then cn.Open()
+        transRemesa = cn.BeginTransaction()
+        daOrdenesPago.SelectCommand.Transaction = transRemesa
+        daOrdenesPago.UpdateCommand.Transaction = transRemesa
+        Try
         nr = 0
-        ' Each returned receipt is marked cancelled and no longer pending, so neither select picks
-        ' it again on a later run.
+        ' Each returned receipt whose copy is inserted is marked cancelled and no longer pending, so
+        ' neither select picks it again on a later run.
         For Each r As DataRow In OrdenesPago.Tables("ACTUALIZO").Rows
             r("anulado") = 1
             r("rdevolucionpendiente") = 0
@@ -42,6 +50,8 @@ Partial Public Class econ_BusquedaCobros_v2
             ' RNumRemesa 0, electronic remittance 1 and the other status flags at 0.
             If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,0,@p8,'Cargo Cuenta Bancaria',1,@p9,0,0,0,0,'COLEGIO1')", r("rclavefactura"), r("rtipoorigen"), r("rorigen"), r("rorigenoficial"), G_FechaServidor_S, r("rimporte"), r("rconcepto1") & "-bis", r("rcliente"), r("rlinea"), r("rnum_vencimiento")) < 0 Then
 
+                r.RejectChanges()
+                nr = nr - 1
             End If
 
         Next
@@ -50,6 +60,14 @@ Partial Public Class econ_BusquedaCobros_v2
         ' has been inserted row by row. The generated update command needs the Remesas select to
         ' return a primary key.
         daOrdenesPago.Update(OrdenesPago, "ACTUALIZO")
+            transRemesa.Commit()
+        Catch
+            If transRemesa.Connection IsNot Nothing Then transRemesa.Rollback()
+            Throw
+        Finally
+            transRemesa = Nothing
+            If cerrarConexion Then cn.Close()
+        End Try
 
 
         SQL = "Select * from Remesas where RDevolucionPendiente  = 1 AND (anulado IS NULL OR anulado = 0) and rpendiente=1 AND RCuentaSalida='COLEGIO1' AND rtipoorigen='FACTVARIOSCUOTA'"
@@ -78,13 +96,15 @@ Partial Public Class econ_BusquedaCobros_v2
             nr = nr + 1
 
             If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,0,'Cargo Cuenta Bancaria',1,@p8,0,0,0,0,'COLEGIO1')", r("rclavefactura"), r("rtipoorigen"), r("rorigen"), r("rorigenoficial"), G_FechaServidor_S, r("rimporte"), r("rconcepto1") & "-bis", r("rcliente"), NumVen) < 0 Then
+                r.RejectChanges()
+                nr = nr - 1
             End If
         Next
 
         daOrdenesPago2.Update(OrdenesPago2, "ACTUALIZO")
 
 
-        ' nr sums the rows of both passes, so zero means neither select found a returned receipt.
+        ' nr sums the copies made by both passes, so zero means no returned receipt was moved.
         If nr > 0 Then
             MsgBox("Se pasarón " & nr & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else
@@ -126,6 +146,8 @@ Partial Public Class econ_BusquedaCobros_v2
 
             If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,0,@p8,'Cargo Cuenta Bancaria',1,@p9,0,0,0,0,'COLEGIO1')", r("rclavefactura"), r("rtipoorigen"), r("rorigen"), r("rorigenoficial"), G_FechaServidor_S, r("rimporte"), r("rconcepto1") & "-bis", r("rcliente"), r("rlinea"), r("rnum_vencimiento")) < 0 Then
 
+                r.RejectChanges()
+                nr = nr - 1
             End If
         Next
 
@@ -154,6 +176,8 @@ Partial Public Class econ_BusquedaCobros_v2
             nr = nr + 1
 
             If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,0,'Cargo Cuenta Bancaria',1,@p8,0,0,0,0,'COLEGIO1')", r("rclavefactura"), r("rtipoorigen"), r("rorigen"), r("rorigenoficial"), G_FechaServidor_S, r("rimporte"), r("rconcepto1") & "-bis", r("rcliente"), NumVen) < 0 Then
+                r.RejectChanges()
+                nr = nr - 1
             End If
         Next
 
@@ -201,6 +225,8 @@ Partial Public Class econ_BusquedaCobros_v2
 
             If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,0,@p8,'Cargo Cuenta Bancaria',1,@p9,0,0,0,0,'COLEGIO1')", r("rclavefactura"), r("rtipoorigen"), r("rorigen"), r("rorigenoficial"), G_FechaServidor_S, r("rimporte"), r("rconcepto1") & "-bis", r("rcliente"), r("rlinea"), r("rnum_vencimiento")) < 0 Then
 
+                r.RejectChanges()
+                nr = nr - 1
             End If
         Next
 
@@ -229,6 +255,8 @@ Partial Public Class econ_BusquedaCobros_v2
             nr = nr + 1
 
             If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,0,'Cargo Cuenta Bancaria',1,@p8,0,0,0,0,'COLEGIO1')", r("rclavefactura"), r("rtipoorigen"), r("rorigen"), r("rorigenoficial"), G_FechaServidor_S, r("rimporte"), r("rconcepto1") & "-bis", r("rcliente"), NumVen) < 0 Then
+                r.RejectChanges()
+                nr = nr - 1
             End If
         Next
 
@@ -248,6 +276,7 @@ Partial Public Class econ_BusquedaCobros_v2
     ''' </summary>
     Private Function EjecutarInsercionRemesa(ByVal sentencia As String, ByVal ParamArray valores() As Object) As Integer
         Using cmd As New SqlClient.SqlCommand(sentencia, cn)
+            cmd.Transaction = transRemesa
             For i As Integer = 0 To valores.Length - 1
                 ' Values are matched to placeholders by position. In the first insert @p8 is
                 ' rlinea and @p9 the vencimiento, while the second insert has no Rlinea and ends
