@@ -18,8 +18,8 @@ Partial Public Class econ_BusquedaCobros_v2
 
     ''' <summary>
     ''' Pass 1 for account COLEGIO1: each returned COBRO receipt is cancelled and copied as a new
-    ''' receipt with due-date number plus one. The count counts rows processed, so zero means the
-    ''' query matched nothing.
+    ''' receipt with due-date number plus one. The count counts receipts copied, so zero means
+    ''' none was moved.
     ''' </summary>
     Private Sub CargarRecibosDevueltosNORRAVIASerieRecibosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CargarRecibosDevueltosNORRAVIASerieRecibosToolStripMenuItem.Click
         Dim ds As New DataSet
@@ -71,10 +71,12 @@ Partial Public Class econ_BusquedaCobros_v2
                         & "'Cargo Cuenta Bancaria'" _
                         & "," _
                         & "1," _
-                        & r("rnum_vencimiento") + 1 _
+                        & If(IsDBNull(r("rnum_vencimiento")), 1, r("rnum_vencimiento") + 1) _
                         & "," _
                         & "0,0,0,0,'COLEGIO1'" _
                         & ")", "cn") < 0) Then
+                r.RejectChanges()
+                y = y - 1
             End If
         Next
         ' Rows are first changed in memory and then written back here in one batch. The copies
@@ -143,9 +145,11 @@ Partial Public Class econ_BusquedaCobros_v2
                         & "'Cargo Cuenta Bancaria'" _
                         & "," _
                         & "1," _
-                        & r("rnum_vencimiento") _
+                        & If(IsDBNull(r("rnum_vencimiento")), 1, r("rnum_vencimiento")) _
                         & ",0,0,0,0,'COLEGIO2'" _
                         & ")", "cn") < 0) Then
+                r.RejectChanges()
+                n = n - 1
             End If
         Next
         ' This must run before the second query is filled. Otherwise rows matched by both RLINEA
@@ -211,6 +215,8 @@ Partial Public Class econ_BusquedaCobros_v2
                         & Rnum_vencimiento _
                         & ",0,0,0,0,'COLEGIO2'" _
                         & ")", "cn") < 0) Then
+                row.RejectChanges()
+                n = n - 1
             End If
 
         Next
@@ -273,9 +279,11 @@ Partial Public Class econ_BusquedaCobros_v2
                         & "'Cargo Cuenta Bancaria'" _
                         & "," _
                         & "1," _
-                        & r("rnum_vencimiento") _
+                        & If(IsDBNull(r("rnum_vencimiento")), 1, r("rnum_vencimiento")) _
                         & ",0,0,0,0,'COLEGIO2'" _
                         & ")", "cn") < 0) Then
+                r.RejectChanges()
+                n = n - 1
             End If
         Next
         ' Must be written before the second query for the same reason as in the FACTMUSAAT action:
@@ -336,6 +344,8 @@ Partial Public Class econ_BusquedaCobros_v2
                         & Rnum_vencimiento _
                         & ",0,0,0,0,'COLEGIO2'" _
                         & ")", "cn") < 0) Then
+                row.RejectChanges()
+                n = n - 1
             End If
         Next
         da2.Update(ds2, "ACTUALIZO")
