@@ -44,7 +44,9 @@ Partial Public Class econ_BusquedaCobros_v2
             ' The copy has RNumRemesa 0 and the server date, so the batch assignment can pick it
             ' up later. The instalment number moves on, e.g. 2 becomes 3. A decimal comma in the
             ' amount becomes a dot for the SQL literal, e.g. 125,50 becomes 125.50.
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & fila("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                fila.RejectChanges()
+                i -= 1
 
 
             End If
@@ -93,7 +95,9 @@ Partial Public Class econ_BusquedaCobros_v2
             fila("RPENDIENTE") = 0
             i += 1
 
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'" & TextoLiteralSQL(fila("rtipoorigen")) & "'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & fila("rnum_vencimiento") & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'" & TextoLiteralSQL(fila("rtipoorigen")) & "'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento")) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                fila.RejectChanges()
+                i -= 1
             End If
         Next
 
@@ -136,6 +140,8 @@ Partial Public Class econ_BusquedaCobros_v2
             i += 1
 
             If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'" & TextoLiteralSQL(fila("rtipoorigen")) & "'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'Cargo Cuenta Bancaria',1," & vencimiento & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                fila.RejectChanges()
+                i -= 1
 
             End If
         Next
@@ -200,7 +206,9 @@ Partial Public Class econ_BusquedaCobros_v2
             i += 1
 
             ' The copy moves to the next instalment and is tied to account COLEGIO1.
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & fila("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+                fila.RejectChanges()
+                i -= 1
 
             End If
         Next
@@ -245,7 +253,9 @@ Partial Public Class econ_BusquedaCobros_v2
             fila("RPENDIENTE") = 0
             i += 1
 
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'" & TextoLiteralSQL(fila("rtipoorigen")) & "'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & fila("rnum_vencimiento") & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'" & TextoLiteralSQL(fila("rtipoorigen")) & "'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento")) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+                fila.RejectChanges()
+                i -= 1
 
 
             End If
