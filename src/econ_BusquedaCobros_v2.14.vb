@@ -9,13 +9,12 @@ Partial Public Class econ_BusquedaCobros_v2
     ''' </summary>
     Private Sub cmdImprimirPDF_Click(sender As System.Object, e As System.EventArgs) Handles cmdImprimirPDF.Click
 
-        Dim objWord As Object
+        Dim objWord As Object = Nothing
         Dim objDoc As Object
 
         Try
             If DGridRemesas.Item("Pagado", DGridRemesas.CurrentRow.Index).Value = True Then
                 objWord = CreateObject("Word.Application")
-                objDoc = CreateObject("Word.Document")
                 objDoc = objWord.Documents.Add(variables.G_PathReportsNET & "cobro_sin_factura.docx")
                 ' Bookmarks are filled from grid columns by position: 9 date, 2 name, 3 concept, 6
                 ' amount. Reordering grid columns changes what is printed.
@@ -32,6 +31,12 @@ Partial Public Class econ_BusquedaCobros_v2
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & variables.G_PathReportsNET & "cobro_sin_factura.docx")
             AlmacenarERROR("Incidencia-cobro1", ex.Message, "econ_cobrosinfactura - Imprimir Cobro sin factura", False)
+            If objWord IsNot Nothing Then
+                Try
+                    objWord.Quit(False)
+                Catch
+                End Try
+            End If
         End Try
     End Sub
 
@@ -69,13 +74,15 @@ Partial Public Class econ_BusquedaCobros_v2
             fila("anulado") = 1
             fila("rdevolucionpendiente") = 0
             fila("RPENDIENTE") = 0
-            ' Counts every row handled, whatever the insert returns.
+            ' Counts every row handled; a row whose insert fails is taken back off below.
             i = i + 1
             ' The copy keeps invoice, origin, customer, line and amount. It gets server date,
             ' "-bis" on the concept, next due number (2 becomes 3), remittance 0 and bank-debit
             ' payment. RNumRemesa 0 lets the numbering menus pick it up. Commas in the amount
             ' become dots, so "12,50" is sent as 12.50. Quotes in text fields are doubled.
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & fila("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO3'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO3'" & ")", "cn") < 0 Then
+                fila.RejectChanges()
+                i = i - 1
             End If
         Next
         ' Originals are written only after every copy is inserted. If the loop throws partway,
@@ -111,7 +118,9 @@ Partial Public Class econ_BusquedaCobros_v2
             ' and sets RPENDIENTE to 1.
             fila("rpendiente") = 1
             i = i + 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & fila("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO3'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO3'" & ")", "cn") < 0 Then
+                fila.RejectChanges()
+                i = i - 1
             End If
         Next
         COBROdataAdapter.Update(dataset2, "ACTUALIZO")
@@ -162,7 +171,9 @@ Partial Public Class econ_BusquedaCobros_v2
             fila("rdevolucionpendiente") = 0
             fila("RPENDIENTE") = 0
             i = i + 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & fila("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO3'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO3'" & ")", "cn") < 0 Then
+                fila.RejectChanges()
+                i = i - 1
             End If
         Next
         COBROdataAdapter.Update(dataset2, "ACTUALIZO")
