@@ -37,8 +37,9 @@ Partial Public Class econ_BusquedaCobros_v2
             cadSQL = "insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (@p0,'COBRO',@p1,@p2,@p3,@p4,@p5,@p6,0,@p7,'Cargo Cuenta Bancaria',1,@p8,0,0,0,0,'COLEGIO1')"
             ' The copy takes the next due number, so a receipt with due number 2 is re-queued as
             ' 3.
-            If LanzarSQLConParametros(da2.SelectCommand.Connection, cadSQL, dr2("rclavefactura"), dr2("rorigen"), dr2("rorigenoficial").ToString(), G_FechaServidor_S, dr2("rimporte"), dr2("rconcepto1") & "-bis", dr2("rcliente"), dr2("rlinea").ToString(), (dr2("rnum_vencimiento") + 1)) < 0 Then
-
+            If LanzarSQLConParametros(da2.SelectCommand.Connection, cadSQL, dr2("rclavefactura"), dr2("rorigen"), dr2("rorigenoficial").ToString(), G_FechaServidor_S, dr2("rimporte"), dr2("rconcepto1") & "-bis", dr2("rcliente"), dr2("rlinea").ToString(), If(IsDBNull(dr2("rnum_vencimiento")), DBNull.Value, dr2("rnum_vencimiento") + 1)) < 0 Then
+                dr2.RejectChanges()
+                iContador -= 1
             End If
 
         Next
@@ -74,7 +75,8 @@ Partial Public Class econ_BusquedaCobros_v2
             iContador += 1
             cadSQL = "insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,0,@p8,'Cargo Cuenta Bancaria',1,@p9,0,0,0,0,'COLEGIO1')"
             If LanzarSQLConParametros(da2.SelectCommand.Connection, cadSQL, dr2("rclavefactura"), dr2("rtipoorigen").ToString(), dr2("rorigen"), dr2("rorigenoficial").ToString(), G_FechaServidor_S, dr2("rimporte"), dr2("rconcepto1") & "-bis", dr2("rcliente"), dr2("rlinea").ToString(), dr2("rnum_vencimiento")) < 0 Then
-
+                dr2.RejectChanges()
+                iContador -= 1
             End If
 
         Next
@@ -105,7 +107,8 @@ Partial Public Class econ_BusquedaCobros_v2
             iContador += 1
             cadSQL = "insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,0,'Cargo Cuenta Bancaria',1,@p8,0,0,0,0,'COLEGIO1')"
             If LanzarSQLConParametros(da3.SelectCommand.Connection, cadSQL, dr2("rclavefactura"), dr2("rtipoorigen").ToString(), dr2("rorigen"), dr2("rorigenoficial").ToString(), G_FechaServidor_S, dr2("rimporte"), dr2("rconcepto1") & "-bis", dr2("rcliente"), num_Vencimiento) < 0 Then
-
+                dr2.RejectChanges()
+                iContador -= 1
             End If
 
         Next
@@ -191,6 +194,11 @@ Partial Public Class econ_BusquedaCobros_v2
             Catch ex As Exception
                 ' Errors are logged and not rethrown. The cursor is still reset below.
                 AlmacenarERROR("Incidencia-196", ex.Message, "ListadoLibroIncidencias - VolcarExcel", False)
+                If xlsActual IsNot Nothing Then
+                    xlsActual.DisplayAlerts = False
+                    xlsActual.Quit()
+                    xlsActual = Nothing
+                End If
             End Try
         Else
             MsgBox("No hay resultados")
@@ -242,8 +250,9 @@ Partial Public Class econ_BusquedaCobros_v2
             dr2("RPENDIENTE") = 0
             iContador += 1
             cadSQL = "insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (@p0,'COBRO',@p1,@p2,@p3,@p4,@p5,@p6,0,@p7,'Cargo Cuenta Bancaria',1,@p8,0,0,0,0,'COLEGIO1')"
-            If LanzarSQLConParametros(da2.SelectCommand.Connection, cadSQL, dr2("rclavefactura"), dr2("rorigen"), dr2("rorigenoficial").ToString(), G_FechaServidor_S, dr2("rimporte"), dr2("rconcepto1") & "-bis", dr2("rcliente"), dr2("rlinea").ToString(), (dr2("rnum_vencimiento") + 1)) < 0 Then
-
+            If LanzarSQLConParametros(da2.SelectCommand.Connection, cadSQL, dr2("rclavefactura"), dr2("rorigen"), dr2("rorigenoficial").ToString(), G_FechaServidor_S, dr2("rimporte"), dr2("rconcepto1") & "-bis", dr2("rcliente"), dr2("rlinea").ToString(), If(IsDBNull(dr2("rnum_vencimiento")), DBNull.Value, dr2("rnum_vencimiento") + 1)) < 0 Then
+                dr2.RejectChanges()
+                iContador -= 1
             End If
 
         Next
