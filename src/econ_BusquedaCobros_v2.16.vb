@@ -58,14 +58,15 @@ Partial Public Class econ_BusquedaCobros_v2
                                                                "'" & Replace(row("rlinea").ToString(), "'", "''") & "'," & _
                                                                "'Cargo Cuenta Bancaria'," & _
                                                                "1," & _
-                                                               row("rnum_vencimiento") + 1 & "," & _
+                                                               If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & "," & _
                                                                "0," & _
                                                                "0," & _
                                                                "0," & _
                                                                "0," & _
                                                                "'COLEGIO1'" & _
                                                                ")", "cn") < 0 Then
-
+                row.RejectChanges()
+                i -= 1
             End If
         Next
 
