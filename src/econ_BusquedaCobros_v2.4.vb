@@ -131,6 +131,8 @@ Partial Public Class econ_BusquedaCobros_v2
                 rsaux1.Load(sqlcmdaux.ExecuteReader)
                 rsaux1.TableName = "TABLALECTURAAUX"
                 Dim poliza_col As String = ""
+                cvictima = ""
+                nombrevictima = ""
                 For Each rad1 As DataRow In rsaux1.Rows
                     cvictima = rad1.Item("COD")
                     nombrevictima = rad1.Item("Nombre")
@@ -256,7 +258,7 @@ Partial Public Class econ_BusquedaCobros_v2
                 If IsDBNull(rad.Item("anulado")) = False Then
                     isanulado = rad.Item("anulado")
                 End If
-                Dim rpendiente As Object
+                Dim rpendiente As Object = Nothing
                 If IsDBNull(rad.Item("rpendiente")) = False Then
                     rpendiente = rad.Item("rpendiente")
                 End If
@@ -272,6 +274,8 @@ Partial Public Class econ_BusquedaCobros_v2
 
                 If String.IsNullOrEmpty(fcontabilizado) = False Then
                     xfechacontabilizado = fcontabilizado
+                Else
+                    xfechacontabilizado = "01/01/0001"
                 End If
                 If String.IsNullOrEmpty(fpendiente) = False Then
                     xfechapendiente = fpendiente
@@ -437,7 +441,7 @@ Partial Public Class econ_BusquedaCobros_v2
             If respuesta = Windows.Forms.DialogResult.Yes Then
                 Dim selectedrowindex As Integer
                 Dim cadena As String
-                selectedrowindex = DGridRemesas.CurrentRow.Index
+                selectedrowindex = e.Row.Index
                 Dim cadena_delete As String
                 Dim registro_delete As Long
                 Dim claveborrar As Long
