@@ -54,6 +54,7 @@ Partial Public Class econ_BusquedaCobros_v2
             f.Mostrar(consulta, codCliente, nomUsuario, linea)
             f.ShowDialog()
         End If
+        f.Dispose()
 
     End Sub
 
@@ -77,7 +78,7 @@ Partial Public Class econ_BusquedaCobros_v2
     Private Sub DGridRemesas_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGridRemesas.CellClick
 
 
-        If e.ColumnIndex > 0 Then
+        If e.ColumnIndex > 0 And e.RowIndex >= 0 Then
             Dim indice As Integer
             Dim columna As Integer
             indice = DGridRemesas.CurrentRow.Index
@@ -126,7 +127,7 @@ Partial Public Class econ_BusquedaCobros_v2
                     MsgBox("No procede seleccionar banco")
                     DGridRemesas.Rows(indice).Cells.Item(5).ReadOnly = True
                     DGridRemesas.Rows(indice).Cells.Item(5).Value = "-"
-                Else
+                ElseIf Not CBool(encontrado) Then
                     DGridRemesas.Rows(indice).Cells.Item(5).ReadOnly = False
                 End If
             End If
