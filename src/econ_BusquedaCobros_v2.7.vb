@@ -50,6 +50,8 @@ Partial Public Class econ_BusquedaCobros_v2
         End Try
         If NumRegistros > 0 Then
             Return strMensaje & " (" & NumRemesa & ")" & vbNewLine & "Cobros procesados " & NumRegistros
+        ElseIf strMensaje.StartsWith("Incidencia-C3") Then
+            Return strMensaje
         Else
             Return " Ningún COBRO pendiente"
         End If
@@ -102,6 +104,8 @@ Partial Public Class econ_BusquedaCobros_v2
             If hayBajas = True Then
                 MensajeFinal = strMensaje & " (" & NumRemesa & ")" & vbNewLine & "Cobros procesados " & NumRegistros & " - HAY COLEGIADOS DE BAJA/SIN REMESAR QUE NO SE REMESARÁ"
             End If
+        ElseIf strMensaje.StartsWith("Incidencia-C3") Then
+            MensajeFinal = strMensaje
         Else
             MensajeFinal = " Ningún COBRO pendiente"
         End If
