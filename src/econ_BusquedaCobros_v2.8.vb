@@ -36,8 +36,8 @@ Partial Public Class econ_BusquedaCobros_v2
             DrDet("anulado") = 1
             DrDet("rdevolucionpendiente") = 0
             DrDet("RPENDIENTE") = 0
-            ' Counts every selected row whatever LanzarSQL returns, so the message reports rows
-            ' processed.
+            ' Counts the row; the count is taken back below if LanzarSQL reports a failure, so the
+            ' message reports rows moved.
             INSERTADOS = INSERTADOS + 1
             ' Text values have each single quote doubled so they fit inside the SQL literals. The
             ' amount becomes text in the current culture, so a comma decimal separator is swapped
@@ -48,14 +48,16 @@ Partial Public Class econ_BusquedaCobros_v2
             If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & DrDet("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
 
+                DrDet.RejectChanges()
+                INSERTADOS = INSERTADOS - 1
             End If
         Next
-        ' Writes the voiding of every original in one call, after all the follow-ups have been
-        ' inserted.
+        ' Writes, in one call, the voiding of every original whose follow-up was inserted, after
+        ' the loop has run.
         DACT.Update(DS, "ACTUALIZO")
-        ' Zero means the query found no rows, so nothing was voided or inserted.
+        ' Zero means no row was moved, so nothing was voided or inserted.
         If INSERTADOS > 0 Then
             MsgBox("Se pasarón " & INSERTADOS & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else
@@ -90,8 +92,10 @@ Partial Public Class econ_BusquedaCobros_v2
             If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & DrDet("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
 
+                DrDet.RejectChanges()
+                INSERTADOS = INSERTADOS - 1
             End If
         Next
         DACT.Update(DS, "ACTUALIZO")
@@ -128,8 +132,10 @@ Partial Public Class econ_BusquedaCobros_v2
             If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & DrDet("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
 
+                DrDet.RejectChanges()
+                INSERTADOS = INSERTADOS - 1
             End If
         Next
         DACT.Update(DS, "ACTUALIZO")
@@ -166,8 +172,10 @@ Partial Public Class econ_BusquedaCobros_v2
             If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & DrDet("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
 
+                DrDet.RejectChanges()
+                INSERTADOS = INSERTADOS - 1
             End If
         Next
         DACT.Update(DS, "ACTUALIZO")
@@ -204,8 +212,10 @@ Partial Public Class econ_BusquedaCobros_v2
             If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & DrDet("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
 
+                DrDet.RejectChanges()
+                INSERTADOS = INSERTADOS - 1
             End If
         Next
         DACT.Update(DS, "ACTUALIZO")
@@ -242,8 +252,10 @@ Partial Public Class econ_BusquedaCobros_v2
             If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & DrDet("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
 
+                DrDet.RejectChanges()
+                INSERTADOS = INSERTADOS - 1
             End If
         Next
         DACT.Update(DS, "ACTUALIZO")

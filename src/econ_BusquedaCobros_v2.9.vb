@@ -27,21 +27,23 @@ Partial Public Class econ_BusquedaCobros_v2
             row("rdevolucionpendiente") = 0
             row("RPENDIENTE") = 0
 
-            ' This counts every selected row, whatever LanzarSQL returns.
+            ' Counts the row; a failed insert takes it back off below.
             cont += 1
             ' The amount is written with the local decimal comma swapped for a dot, so 125,50
             ' becomes 125.50. Quotes in text fields are doubled, so it's becomes 'it''s'. The
             ' clave, origen and cliente values go in unquoted, so they must be numeric and not
             ' null. The copy keeps client and amount, takes the next instalment (3 becomes 4) and
             ' adds "-bis" to the concept.
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & row("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                row.RejectChanges()
+                cont -= 1
             End If
         Next row
         ' The new receipts are already inserted one by one above. The originals only drop out of
         ' the query's filter once this update saves them, so running again before it succeeds
         ' selects them again.
         da.Update(ds, "ACTUALIZO")
-        ' This stays zero when the query finds no returned receipts.
+        ' This stays zero when no returned receipt was moved.
         If cont > 0 Then
             MsgBox("Se pasarón " & cont & " recibos devueltos a pendientes de remesar.", vbInformation, "Remesa")
         Else
@@ -68,7 +70,9 @@ Partial Public Class econ_BusquedaCobros_v2
             row("RPENDIENTE") = 0
 
             cont += 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & row("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                row.RejectChanges()
+                cont -= 1
             End If
         Next row
         ' As above, the originals leave the filter only once this update is saved.
@@ -101,7 +105,9 @@ Partial Public Class econ_BusquedaCobros_v2
             row("RPENDIENTE") = 0
 
             cont += 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & row("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                row.RejectChanges()
+                cont -= 1
             End If
         Next row
         ' As above, the originals leave the filter only once this update is saved.
@@ -133,7 +139,9 @@ Partial Public Class econ_BusquedaCobros_v2
             row("RPENDIENTE") = 0
 
             cont += 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & row("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                row.RejectChanges()
+                cont -= 1
             End If
         Next row
         ' As above, the originals leave the filter only once this update is saved.
@@ -164,7 +172,9 @@ Partial Public Class econ_BusquedaCobros_v2
             row("RPENDIENTE") = 0
 
             cont += 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & row("rnum_vencimiento") + 1 & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                row.RejectChanges()
+                cont -= 1
             End If
         Next row
         ' As above, the originals leave the filter only once this update is saved.
