@@ -45,7 +45,8 @@ Public Class econ_Cobros
       Dim vSQL6 As String
       Dim Campos_Tabla_Remesa As String = " remesas.*"
       If BuscarSoloPendientes.Checked = True Then
-        vSQL = "Select * from Remesas WHERE RPendiente='True'"
+        vSQL = "Select " & Campos_Tabla_Remesa & " from Remesas"
+        vSQL3 = " WHERE RPendiente='True' "
         vSQL6 = "Select * from Remesas WHERE RPendiente='True'"
       Else
         vSQL = "Select " & Campos_Tabla_Remesa & " from Remesas"
@@ -226,6 +227,7 @@ Public Class econ_Cobros
         nValor1 = "." & nValor1
       End If
       nValor = CStr(pepe) & nValor1
+      If pepe = 0 AndAlso Trim(nOriginal).StartsWith("-") Then nValor = "-" & nValor
     Else
       nValor = 0
     End If
@@ -414,7 +416,7 @@ Public Class econ_Cobros
 
     Try
       Remesa = LanzarSQL_Long("Select max(RNumRemesa) from remesas", "cn")
-      If Remesa > 0 Then
+      If Remesa >= 0 Then
         Remesa = Remesa + 1
       End If
       dsMovimientos = New DataSet
@@ -434,6 +436,7 @@ Public Class econ_Cobros
     Catch ex As Exception
       AlmacenarERROR("Incidencia-C3", ex.Message, "econ_COBROS", False)
       Datos = "Incidencia-C3 al generar Remesa: "
+      Return (Datos & ex.Message)
     End Try
 
 
