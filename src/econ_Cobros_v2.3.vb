@@ -16,6 +16,7 @@ Partial Public Class econ_Cobros_v2
         lblfalta.ForeColor = Color.Black
         Dim i As Integer = 0
         btn_guardar.Enabled = True
+        btn_guardar.Visible = True
         gridcobros.Enabled = True
         F_Cliente_Nombre = nombre
         F_Cliente_Codigo = codigo
@@ -184,8 +185,14 @@ Partial Public Class econ_Cobros_v2
             CMD0 = Nothing
         Catch ex As Exception
             AlmacenarERROR("Incidencia-76", query & " " & Err.Description, "Cobros-Mostrar", False)
+            ' Load runs after Mostrar and enables the save button again, so it is hidden.
+            btn_guardar.Visible = False
+            gridcobros.Enabled = False
+            lblMensajes.Text = "Error al cargar la factura"
+            lblMensajes.Visible = True
+            Exit Sub
         End Try
-        ' Recalcular runs outside the Try, so it still runs when the query fails, and it runs
+        ' Recalcular runs outside the Try, only after the query has loaded, and it runs
         ' before MostrarConceptos hides unused rows. Empty rows count as zero.
         Recalcular()
 
@@ -223,7 +230,7 @@ Partial Public Class econ_Cobros_v2
         ' The invoice total is taken as an absolute value, so a negative total such as -50.00 is
         ' compared as 50.00. Example: total 106.00 and collected 60.00 leave 46.00 owed, shown in
         ' red because it is above zero.
-        Dim T_falta As Object = (Math.Abs(TEXTTOTAL.Text / 1)) - total_cobrados
+        Dim T_falta As Object = Math.Round((Math.Abs(TEXTTOTAL.Text / 1)) - total_cobrados, 2)
 
         If T_falta > 0 Then
             txtfalta.ForeColor = Color.Red
@@ -321,6 +328,8 @@ Partial Public Class econ_Cobros_v2
             valorIVA = Replace(columnaiva.Text, ".", ",")
             valorIRPF = Replace(columnairpf.Text, ".", ",")
             cuentaCont = 0
+            iva = 0
+            irpf = 0
             If columnaImporte.Text <> "" Then
                 cuentaCont = (columnaCuentaContable)
             End If
