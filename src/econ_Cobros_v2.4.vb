@@ -213,7 +213,9 @@ Partial Public Class econ_Cobros_v2
                             contador_vencimiento = contador_vencimiento + 1
 
                         Else
-                            newRow("RFechaCreacion") = Row.Cells(6).Value
+                            If newRow IsNot Nothing Then
+                                newRow("RFechaCreacion") = Row.Cells(6).Value
+                            End If
                         End If
                         ' Each grid row is written by its own Update, so rows processed before an
                         ' exception stay stored.
