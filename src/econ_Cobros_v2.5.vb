@@ -19,10 +19,11 @@ Partial Public Class econ_Cobros_v2
             If Campo_cabecera.Equals("Importe") Then
                 Dim ColumnIndex As Integer = gridcobros.CurrentCell.ColumnIndex
                 Dim RowIndex As Integer = gridcobros.CurrentRow.Index
-                ' A typed point is turned into a comma so the value is read with a comma decimal
-                ' separator. For example, 12.50 becomes 12,50. The converted text is written back
-                ' to the cell.
-                Dim F_COBROS_Coste_Producto As Object = Replace(gridcobros.Rows(RowIndex).Cells(ColumnIndex).Value, ".", ",")
+                ' When the text has no comma, a typed point is turned into a comma so the value is
+                ' read with a comma decimal separator. For example, 12.50 becomes 12,50. The
+                ' converted text is written back to the cell.
+                Dim F_COBROS_Coste_Producto As Object = gridcobros.Rows(RowIndex).Cells(ColumnIndex).Value
+                If InStr(Convert.ToString(F_COBROS_Coste_Producto), ",") = 0 Then F_COBROS_Coste_Producto = Replace(F_COBROS_Coste_Producto, ".", ",")
                 gridcobros.Rows(RowIndex).Cells(ColumnIndex).Value = F_COBROS_Coste_Producto
                 If IsNumeric(F_COBROS_Coste_Producto) = False Then
                     MsgBox("Importe erróneo " & F_COBROS_Coste_Producto)
@@ -32,7 +33,7 @@ Partial Public Class econ_Cobros_v2
                     Dim r As DataGridViewRow
                     For Each r In gridcobros.Rows
                         ' Rows whose column 15 is True are left out of the paid total.
-                        If Not r.Cells(15).Value = True Then
+                        If IsDBNull(r.Cells(15).Value) OrElse Not r.Cells(15).Value = True Then
 
                             T_Total = T_Total + r.Cells(5).Value
                         End If
@@ -42,7 +43,7 @@ Partial Public Class econ_Cobros_v2
 
                     Next
                     ' This only warns; the amount that was entered is kept.
-                    If FormatNumber(TEXTTOTAL.Text, 2) < T_Total Then
+                    If FormatNumber(Math.Abs((TEXTTOTAL.Text / 1)), 2) < T_Total Then
                         MsgBox("La suma de los vencimientos es mayor que el total de la factura")
                     End If
                     txttotalcobros.Text = T_Total & " €"
@@ -130,7 +131,7 @@ Partial Public Class econ_Cobros_v2
 
                     ' A row can only be marked paid once column 8 holds a collection date.
                     If pagado Then
-                        If Not gridcobros.Rows(RowIndex).Cells(8).Value.ToString = "" Then
+                        If Not Convert.ToString(gridcobros.Rows(RowIndex).Cells(8).Value) = "" Then
                         Else
                             MsgBox("Falta fecha de cobro")
                             gridcobros.Rows(RowIndex).Cells(ColumnIndex).Value = False
@@ -364,8 +365,8 @@ Partial Public Class econ_Cobros_v2
 
             Dim rest As DialogResult = MessageBox.Show("¿Deseas borrar el cobro seleccionado?", "Borrar Línea", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
             If rest = Windows.Forms.DialogResult.Yes Then
-                ' Holds the current row's index.
-                Dim ColumnIndex As Integer = gridcobros.CurrentRow.Index
+                ' Holds the index of the row being deleted.
+                Dim ColumnIndex As Integer = e.Row.Index
                 Dim clave As String = gridcobros.Rows(ColumnIndex).Cells(0).Value.ToString
                 estado_contabilidad = gridcobros.Rows(ColumnIndex).Cells(9).Value
 
