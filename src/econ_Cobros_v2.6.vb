@@ -52,7 +52,7 @@ Partial Public Class econ_Cobros_v2
         Dim mensajeFUNDACION$ = ""
         vsql$ = "SELECT rclave, RNUMREMESA,RPENDIENTE FROM REMESAS WHERE RFECHACREACION<=@fecha AND RtipoOrigen='COBRO' AND RNUMREMESA=0 AND RCuentaSalida='COLEGIO3' and anulado<>1"
         mensajeFUNDACION$ = "FUNDACION: " & Cambia_Numero_remesa_de_COBROS(vsql$, CStr(G_FechaServidor_S))
-        MsgBox(mensaje$ & vbCrLf & vbCrLf & mensaje2$, MsgBoxStyle.Information)
+        MsgBox(mensaje$ & vbCrLf & vbCrLf & mensaje2$ & vbCrLf & vbCrLf & mensajeFUNDACION$, MsgBoxStyle.Information)
     End Sub
     ''' <summary>
     ''' Gives every pending charge returned by vsql one shared new remittance number, marks it
@@ -68,9 +68,9 @@ Partial Public Class econ_Cobros_v2
             ' Conexion con la base de datos
 
             Numeroderemesa = funcionesGenerales.LanzarSQL_Long("Select max(RNumRemesa) from remesas", "cn")
-            ' The next number is the highest existing one plus one, but only when some remittance
-            ' already exists.
-            If Numeroderemesa > 0 Then
+            ' The next number is the highest existing one plus one, starting at 1 when no
+            ' remittance exists yet.
+            If Numeroderemesa >= 0 Then
                 Numeroderemesa = Numeroderemesa + 1
             End If
 
@@ -110,8 +110,10 @@ Partial Public Class econ_Cobros_v2
         If NumRegistro > 0 Then
             '''''*******Fin Actualización base de datos *************
             Return mensaje$ + " (" & Numeroderemesa & ")" & vbCrLf & "Cobros procesados " & NumRegistro
+        ElseIf mensaje$.StartsWith("Incidencia-C3") Then
+            ' An error occurred before any row was read.
+            Return mensaje$
         Else
-            ' Also returned when an error occurs before any row is read.
             Return " Ningún COBRO pendiente"
 
         End If
