@@ -1,6 +1,8 @@
 Partial Public Class econ_Contabilidad_v2
     Inherits System.Windows.Forms.Form
 
+    Private priv_EjercicioIniciado As Boolean = False
+
     Private Sub econ_Contabilidad_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         If G_ProvinciaColegio_Prefijo = "TE" Then
@@ -48,9 +50,12 @@ Partial Public Class econ_Contabilidad_v2
     End Sub
 
     Private Sub econ_Contabilidad_Activate(sender As Object, e As EventArgs) Handles Me.Activated
-        ' Activated fires every time the form regains focus, so the year is reset to the server
-        ' year and the fill below runs again each time.
-        priv_Ejercicio = Year(G_FechaServidor_S)
+        ' Activated fires every time the form regains focus. The year is set to the server year
+        ' only on the first activation, and the fill below runs again each time.
+        If Not priv_EjercicioIniciado Then
+            priv_EjercicioIniciado = True
+            priv_Ejercicio = Year(G_FechaServidor_S)
+        End If
         cmbEmpresa.Text = priv_Empresa
         ' Setting Text to a value that matches an item can select it and raise
         ' cmbEjercicio_SelectedIndexChanged.
@@ -108,9 +113,11 @@ Partial Public Class econ_Contabilidad_v2
     Private Sub cboLineaFacturacion_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboLineaFacturacion.SelectedIndexChanged
         ' If several rows match, the last one wins. If none match, the priv_ values keep those of
         ' the previous selection.
-        Dim Sql As String = "Select * from _adm_facturaciontablas where tablafacturasmostrar=@tablafacturasmostrar"
+        Dim Sql As String = "Select * from _adm_facturaciontablas where tablafacturasmostrar=@tablafacturasmostrar and ejercicio=@ejercicio and empresa=@empresa"
         Dim cmd2 As New SqlClient.SqlCommand(Sql, cn)
         cmd2.Parameters.AddWithValue("@tablafacturasmostrar", cboLineaFacturacion.Text)
+        cmd2.Parameters.AddWithValue("@ejercicio", priv_Ejercicio)
+        cmd2.Parameters.AddWithValue("@empresa", priv_Empresa)
         Dim dt As New DataTable
         Dim dr As DataRow
         Try
