@@ -105,9 +105,9 @@ Partial Public Class econ_Contabilidad_v2
 
                         'BALEARES
                         vCodigoConta = row.Item("CuentaContableDeudor")
-                        ' This matches on three digits, so "43000001" becomes "55100001". Every
-                        ' "430" in the code is replaced, including ones past the prefix.
-                        vCodigoConta = Replace(vCodigoConta, "430", "551")
+                        ' This matches on three digits, so "43000001" becomes "55100001". Only a
+                        ' leading "430" is replaced; digits past the prefix are kept as they are.
+                        If vCodigoConta.StartsWith("430") Then vCodigoConta = "551" & vCodigoConta.Substring(3)
 
                         myRow = myDatasetGENERICO.Tables("TablaTemporal").Rows.Add
                         myRow.Item("campo1") = vCodigoConta
@@ -336,9 +336,9 @@ Partial Public Class econ_Contabilidad_v2
                 If GenerarCSV(41, txt_PathSubcuentas.Text) Then
 
 
-                    ' The table is cleared only after a successful write. If GenerarCSV returns
-                    ' False or an exception occurs, the rows stay in TablaTemporal and are added
-                    ' to the next export from this dataset.
+                    ' The table is cleared after a successful write. If GenerarCSV returns
+                    ' False or an exception occurs, the Finally block below clears it, so the
+                    ' rows are not added to the next export from this dataset.
                     myDatasetGENERICO.Tables("TablaTemporal").Clear()
                     lblMensajes.Text = lblMensajes.Text & vbNewLine & "- " & concepto & " " & numeroRegistros
                     lblMensajes.Visible = True
@@ -352,6 +352,10 @@ Partial Public Class econ_Contabilidad_v2
             ' Any failure is logged here and not rethrown, so the caller cannot tell an error from
             ' a run that found no records.
             AlmacenarERROR("Incidencia-51", ex.Message, "econ_Contabilidad - Fichero_Subcuentas_Colegiados", False)
+        Finally
+            If myDatasetGENERICO IsNot Nothing AndAlso myDatasetGENERICO.Tables.Contains("TablaTemporal") Then
+                myDatasetGENERICO.Tables("TablaTemporal").Clear()
+            End If
         End Try
 
     End Sub
