@@ -53,6 +53,7 @@ Partial Public Class econ_Contabilidad_v2
             FileClose(1)
             Return True
         Catch ex As Exception
+            FileClose(1)
             AlmacenarERROR("Incidencia-52", ex.Message, "econ_Contabilidad - GenerarCSV ", False)
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             Return False
