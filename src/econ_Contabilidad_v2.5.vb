@@ -105,6 +105,9 @@ Partial Public Class econ_Contabilidad_v2
                     consultafacturas = "Select * from remesas where RtipoOrigen='COBRO2' and Rcobrocontabilizado=0 and rpagado=1 and rfechapago<='" & Now.Date & "' AND rcuentasalida='COLEGIO1'  and year(rfechapago)=" & priv_Ejercicio & " union Select * from remesas where RtipoOrigen='COBRO3' and Rcobrocontabilizado=0 and rpagado=1 and rfechapago<='" & Now.Date & "' AND rcuentasalida='COLEGIO1'  and year(rfechapago)=" & priv_Ejercicio
                     If finicio.Text <> "" And ffin.Text <> "" Then
                         consultafacturas = "Select * from remesas where RtipoOrigen='COBRO2' and rpagado=1 and rfechapago>='" & fechainicio & "' AND rfechapago<='" & fechafin & "' AND rcuentasalida='COLEGIO1' union Select * from remesas where RtipoOrigen='COBRO3' and rpagado=1 and rfechapago>='" & fechainicio & "' AND rfechapago<='" & fechafin & "' AND rcuentasalida='COLEGIO1'"
+                        If chkpendientes.Checked = True Then
+                            consultafacturas = "Select * from remesas where RtipoOrigen='COBRO2' and rpagado=1 and Rcobrocontabilizado=0 and rfechapago>='" & fechainicio & "' AND rfechapago<='" & fechafin & "' AND rcuentasalida='COLEGIO1' union Select * from remesas where RtipoOrigen='COBRO3' and rpagado=1 and Rcobrocontabilizado=0 and rfechapago>='" & fechainicio & "' AND rfechapago<='" & fechafin & "' AND rcuentasalida='COLEGIO1'"
+                        End If
                     End If
                 End If
                 If priv_Empresa = "AGENCIA" Then
