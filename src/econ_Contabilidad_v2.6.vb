@@ -65,11 +65,11 @@ Partial Public Class econ_Contabilidad_v2
                 End If
 
                 ' Takes the last five characters of numcol, so "0012345" gives "12345". A numcol
-                ' shorter than five characters throws here, and so does the empty string used for
-                ' a DBNull numcol. The Catch below then ends the whole run with no CSV. Two
+                ' shorter than five characters is taken whole, and the empty string used for
+                ' a DBNull numcol adds nothing. Two
                 ' numcols in the same colegio that end in the same five characters produce the
                 ' same account codes.
-                vproxCuenta = vnumcol.Substring(vnumcol.Length - 5, 5)
+                vproxCuenta = Microsoft.VisualBasic.Strings.Right(vnumcol, 5)
                 ' Example: colegio "28" with suffix "12345" gives "4302812345", and "4182812345"
                 ' on the next line. The code grows or shrinks with the length of colegio.
                 CUENTA_430 = "430" & vcolegio & vproxCuenta
@@ -618,8 +618,8 @@ Partial Public Class econ_Contabilidad_v2
                 ' 106 matches the highest campo index set in this method. G_HistoricosDiscos is
                 ' joined to the file name with no separator, so it must end in one.
                 If GenerarCSV(106, G_HistoricosDiscos & "apertura.csv") Then
-                    ' The table is emptied only when GenerarCSV returns True. Otherwise the rows
-                    ' added by this run remain in TablaTemporal, and the label stays hidden.
+                    ' The label is shown only when GenerarCSV returns True. The table is emptied
+                    ' in every case, so rows added by this run never reach a later run.
                     myDatasetGENERICO.Tables("TablaTemporal").Clear()
                     ' contador counts source rows, not ledger lines: 3 rows produce 2 × 3 + 1 = 7
                     ' lines.
@@ -638,9 +638,13 @@ Partial Public Class econ_Contabilidad_v2
             MsgBox(ex.Message)
             ' CUENTA_430 holds the last account built before the failure. If the query itself
             ' failed it is still Nothing, which joins as empty and leaves just "Incidencia-M1". If
-            ' the first row failed at its Substring it is "430". If a later row failed at its
-            ' Substring it is the previous member's account.
+            ' the first row failed before its account was built it is "430". If a later row failed
+            ' there it is the previous member's account.
             AlmacenarERROR("Incidencia-M1" & CUENTA_430, ex.Message, "econ_Contabilidad - cmd_apertura_Click", False)
+        Finally
+            If myDatasetGENERICO IsNot Nothing AndAlso myDatasetGENERICO.Tables("TablaTemporal") IsNot Nothing Then
+                myDatasetGENERICO.Tables("TablaTemporal").Clear()
+            End If
         End Try
 
     End Sub
