@@ -71,7 +71,7 @@ Public Class econ_DevolucionesManuales
             ' The variable cole is still "NULL" when the member box was empty or the lookup found
             ' no member. Either case blocks the row.
             If cole <> "NULL" And cbobancos.Text <> "" And txtimporte.Text <> "" And DateTimePicker1.Text <> "" And txtcolegiado.Text <> "" And txtrecibo.Text <> "" And txtremesa.Text <> "" Then
-                tabla.Rows.Add(txtcolegiado.Text, txtrecibo.Text, txtimporte.Text)
+                tabla.Rows(tabla.Rows.Add(txtcolegiado.Text, txtrecibo.Text, txtimporte.Text)).Tag = False
                 txtcolegiado.Text = ""
                 txtimporte.Text = ""
                 txtrecibo.Text = ""
@@ -89,7 +89,7 @@ Public Class econ_DevolucionesManuales
                 codcole = LanzarSQL_Long("select rclave from remesas where rclave=" & Val(txtrecibo.Text), "cn")
                 ' A zero result is taken to mean that no receipt has that rclave.
                 If codcole <> 0 Then
-                    tabla.Rows.Add(LanzarSQL_String("select rorigenoficial from remesas where rclave=" & Val(txtrecibo.Text), "cn"), txtrecibo.Text, LanzarSQL_String("select rimporte from remesas where rclave=" & Val(txtrecibo.Text), "cn"))
+                    tabla.Rows(tabla.Rows.Add(LanzarSQL_String("select rorigenoficial from remesas where rclave=" & Val(txtrecibo.Text), "cn"), txtrecibo.Text, LanzarSQL_String("select rimporte from remesas where rclave=" & Val(txtrecibo.Text), "cn"))).Tag = True
                     txtcolegiado.Text = ""
                     txtimporte.Text = ""
                     txtrecibo.Text = ""
@@ -139,15 +139,16 @@ Public Class econ_DevolucionesManuales
             Dim fila As DataGridViewRow
 
             contador = 0
-            ' The batch number is the one shown since the last initialisation. It is not read
-            ' again here.
+            ' The batch number is read again from the database below, so the shown number is
+            ' only a starting value.
             numremesa = txtremesa.Text
             fecha = DateTimePicker1.Text
             comspater = LanzarSQL_Long("select top 1 rnumremesadevolucion from remesas order by rnumremesadevolucion desc", "cn") + 1
+            numremesa = comspater
             For Each fila In Me.tabla.Rows
-                ' The checkbox state at save time picks the path for every row, whatever mode each
-                ' row was added in.
-                If rgalvator.Checked = False Then
+                ' The mode each row was added in picks its path. Rows without a recorded mode
+                ' follow the checkbox state at save time.
+                If CBool(If(fila.Tag, rgalvator.Checked)) = False Then
                     cole = fila.Cells("ncolegiado").Value
                     codcole = LanzarSQL_Long("select ccolegiado from colegiados where ccolegiadooficial='" & Replace(cole, "'", "''") & "'", "cn")
                     'Insertar Normal
