@@ -57,7 +57,7 @@ Partial Public Class econ_ModificarFactura
                             & "irpf=" + cambiarIrpf + "   WHERE fvcclave=" + lblClave.Text
                         End If
                         If LanzarSQL(SQL, "cn") > 0 Then
-                            lblMensajes.Text = "Guardado Correctamente"
+                            If lblMensajes.Text = "" Then lblMensajes.Text = "Guardado Correctamente"
                         Else
                             lblMensajes.Text = "Error al guardar"
                         End If
@@ -77,7 +77,7 @@ Partial Public Class econ_ModificarFactura
         'pagada'----
         SQL = "UPDATE " + F_Tabla_Factura + " SET pagado=" + pagado.ToString + "   WHERE numfact=" + F_Factura_Numero
         If LanzarSQL(SQL, "cn") > 0 Then
-            lblMensajes.Text = "Guardado Correctamente"
+            If lblMensajes.Text = "" Then lblMensajes.Text = "Guardado Correctamente"
         Else
             lblMensajes.Text = "Error al guardar"
         End If
@@ -86,14 +86,14 @@ Partial Public Class econ_ModificarFactura
         If txtDelegacion.Text <> "" Then
             SQL = "UPDATE " + F_Tabla_Factura + " SET departamento='" + Replace(txtDelegacion.Text, "'", "''") + "'   WHERE numfact=" + F_Factura_Numero
             If LanzarSQL(SQL, "cn") > 0 Then
-                lblMensajes.Text = "Guardado Correctamente"
+                If lblMensajes.Text = "" Then lblMensajes.Text = "Guardado Correctamente"
             Else
                 lblMensajes.Text = "Error al guardar"
             End If
         Else
             SQL = "UPDATE " + F_Tabla_Factura + " SET departamento='0'   WHERE numfact=" + F_Factura_Numero
             If LanzarSQL(SQL, "cn") > 0 Then
-                lblMensajes.Text = "Guardado Correctamente"
+                If lblMensajes.Text = "" Then lblMensajes.Text = "Guardado Correctamente"
             Else
                 lblMensajes.Text = "Error al guardar"
             End If
@@ -111,7 +111,7 @@ Partial Public Class econ_ModificarFactura
             'actualizamos en la factura 
             SQL = "UPDATE " + F_Tabla_Factura + " SET fvccontabilizada=" + contabilizar.ToString + "   WHERE numfact=" + F_Factura_Numero
             If LanzarSQL(SQL, "cn") > 0 Then
-                lblMensajes.Text = "Guardado Correctamente"
+                If lblMensajes.Text = "" Then lblMensajes.Text = "Guardado Correctamente"
             Else
                 lblMensajes.Text = "Error al guardar"
             End If
@@ -211,8 +211,7 @@ Partial Public Class econ_ModificarFactura
         Select Case UCase(cmbNuevaFormaPago.Text)
             Case "CARGO EN CUENTA"
                 If F_RECEPTOR_CCC = "NULL" Then
-                    F_RECEPTOR_CCC = "!Forma de pago inválida¡ No dispone de cuenta cargo"
-                    lblCargoCuenta.Text = cmbNuevaFormaPago.Text + ": " + F_RECEPTOR_CCC
+                    lblCargoCuenta.Text = cmbNuevaFormaPago.Text + ": " + "!Forma de pago inválida¡ No dispone de cuenta cargo"
                     lblCargoCuenta.Visible = True
                     lblCargoCuenta.ForeColor = Color.Red
                     F_Modificado_FormaPago = ""
