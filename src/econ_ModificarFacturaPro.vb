@@ -119,6 +119,8 @@ Public Class econ_ModificarFacturaPro
                 Else
                     LBLCONTABILIZADA.Text = "NO Contabilizada"
                 End If
+                iva.Text = row("IVA")
+                irpf.Text = row("IRPF")
                 ' PARA N CONCEPTOS
                 'Muestro concepto 1 y la cantidad 1 (que sumaremos al total general)
                 If Not IsDBNull(row("flcantidadhonorarios1")) Then
@@ -127,8 +129,6 @@ Public Class econ_ModificarFacturaPro
                     tc1_1.Text = row("flconceptoshonorarios1")
                     tc1_2.Text = ""
                     tc1_3.Text = row("flcantidadhonorarios1")
-                    iva.Text = row("IVA")
-                    irpf.Text = row("IRPF")
                     NumFila = NumFila + 1
                 Else
                     tc1_1.Text = ""
@@ -286,8 +286,13 @@ Public Class econ_ModificarFacturaPro
             IVA1 = Replace(iva.Text, ".", ",")
             IRPF1 = Replace(irpf.Text, ".", ",")
 
-            ' Empty or "0" boxes add nothing. Any other text that CDbl cannot read throws.
+            ' Empty or "0" boxes add nothing. Any other text that cannot be read as a number stops
+            ' the calculation and disables saving.
             If cajaimporte.Text <> "" And cajaimporte.Text <> "0" Then
+                If Not IsNumeric(Importe1) Then
+                    btn_guardar.Enabled = False
+                    Exit Sub
+                End If
                 importe = CDbl(Importe1) + importe
             End If
             ' The rates are the same on every pass. If a rate box is empty, its rate stays 0.
@@ -444,6 +449,7 @@ Public Class econ_ModificarFacturaPro
             End If
 
         Catch ex As Exception
+            lblMensajes.Text = "Error al guardar"
             AlmacenarERROR("Incidencia-76", Err.Description, "MODIFICARFACTURApRO-Mostrar", False)
         End Try
         ' The message is shown even after an exception. Recalcular then refreshes the totals from
