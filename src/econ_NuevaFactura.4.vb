@@ -52,10 +52,10 @@ Partial Public Class econ_NuevaFactura
         ' FilterIndex is 1-based, so 3 selects the CSV filter.
         OpenFileDialog1.FilterIndex = 3
         OpenFileDialog1.RestoreDirectory = True
-        OpenFileDialog1.ShowDialog()
-        ' The dialog result is ignored. On cancel, FileName keeps its previous value and that
-        ' value is written back.
-        txt_Pathexcel.Text = OpenFileDialog1.FileName
+        ' FileName is copied into the box only when the dialog is accepted.
+        If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            txt_Pathexcel.Text = OpenFileDialog1.FileName
+        End If
 
     End Sub
 
@@ -101,6 +101,7 @@ Partial Public Class econ_NuevaFactura
         Dim LcCentros As String
         Dim lnumfact As Integer = 0
         Dim lnumFactAnterior As Integer = 0
+        Dim lTotalFacturas As Integer = 0
         Dim lRetencion As Double = 0
         Dim LBaseTotal As Double = 0
         Dim dbBaseTotal As Double = 0
@@ -189,10 +190,6 @@ Partial Public Class econ_NuevaFactura
                             TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & lnumfact & " Error en la misma factura distintos titulares"
                             LineaError = True
                         End If
-                        If LineaFacturacionANTERIOR <> filaDivision("Linea") Then
-                            TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & lnumfact & " Error todas las facturas han de ir a la misma Linea de Facturación"
-                            LineaError = True
-                        End If
                     Else
                         ' The previous invoice's summary is written only when a new number starts.
                         ' On the first row LineaAnterior is Nothing, which VB compares equal to
@@ -202,6 +199,12 @@ Partial Public Class econ_NuevaFactura
                         End If
                         dbBaseTotal = 0
                         Digito = 0
+                        lprimerregistro = 0
+                        lTotalFacturas = lTotalFacturas + 1
+                    End If
+                    If LineaFacturacionANTERIOR <> "" AndAlso LineaFacturacionANTERIOR <> filaDivision("Linea") Then
+                        TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & lnumfact & " Error todas las facturas han de ir a la misma Linea de Facturación"
+                        LineaError = True
                     End If
 
                     lnumFactAnterior = lnumfact
@@ -344,8 +347,8 @@ Partial Public Class econ_NuevaFactura
                         lprimerregistro = 1
                     Else '-----------forma de pago erronea
                         ' lprimerregistro is set to 1 by any row that has a payment method and is
-                        ' never reset. So only rows before the first row with FormaPago are
-                        ' reported; later invoices may leave FormaPago empty.
+                        ' reset when a new invoice starts. So rows of an invoice before its first
+                        ' row with FormaPago are reported.
                         If lprimerregistro <> 1 Then 'No se ha informado la forma de pago en la primera línea del pago
                             TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & lnumfact & " Error en forma pago inválida"
                             LineaError = True
@@ -353,7 +356,7 @@ Partial Public Class econ_NuevaFactura
                     End If
                     'facturación tablas
                     sql = "Select * from [_adm_facturaciontablas] WHERE linea=@Linea"
-                    ' This is updated before the lookup, so the next row of the same invoice is
+                    ' This is updated before the lookup, so the next row is
                     ' compared against this row's Linea.
                     LineaFacturacionANTERIOR = filaDivision("Linea")
                     myCom = New SqlCommand(sql, cn)
@@ -388,6 +391,10 @@ Partial Public Class econ_NuevaFactura
                             End If
                         End If
                     Next
+                    If LfVCFormaPago = "Transferencia" Then
+                        lRemesaElectronica = LabonoS
+                        miFila("RemesaElectronica") = lRemesaElectronica
+                    End If
 
 
                     D_FACTURACIONTABLAS = Nothing
@@ -492,14 +499,13 @@ Partial Public Class econ_NuevaFactura
                 End If
             Next
             ' The last invoice's summary was never flushed inside the loop, so it is appended
-            ' here. "Total de facturas" shows the last invoice number read, which matches the
-            ' count only when numbers run 1..n.
+            ' here. "Total de facturas" shows the number of invoices read.
             If Not LineaError Then
 
 
                 TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & LineaAnterior
                 TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "------------"
-                TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "Total de facturas " & lnumFactAnterior & " Importe Base total de " & LBaseTotal
+                TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "Total de facturas " & lTotalFacturas & " Importe Base total de " & LBaseTotal
                 TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "PROCESADAS " & i & " LINEAS"
                 cmdImportarExcel.Enabled = True
                 cmdImportarExcel.BackColor = G_colorBotonesNormal

@@ -43,6 +43,7 @@ Partial Public Class econ_NuevaFactura_v2
         Dim codigoformapago_nombre As String
 
         Dim cp_numfactAnterior As Integer = 0
+        Dim contFacturas As Integer = 0
         Dim existeformapago As Integer = 0
         Dim totalConceptogeneral As Integer = 0
 
@@ -122,8 +123,8 @@ Partial Public Class econ_NuevaFactura_v2
                     End If
 
                     ' Only consecutive rows with the same invoice number count as one invoice.
-                    ' They must share holder and billing line with the row before. A repeated
-                    ' number that is not adjacent starts a new invoice.
+                    ' They must share holder with the row before, and every row the billing line.
+                    ' A repeated number that is not adjacent starts a new invoice.
                     If cp_numfactAnterior = C_Total_Fact Then
                         If cp_codigoColegiado <> cp_codigoColegiadoAnterior Then
                             TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & C_Total_Fact & " Error en la misma factura distintos titulares"
@@ -131,11 +132,6 @@ Partial Public Class econ_NuevaFactura_v2
                         End If
                         If cp_codCliente <> cp_codClienteAnterior Then
                             TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & C_Total_Fact & " Error en la misma factura distintos titulares"
-                            iserror = True
-                        End If
-
-                        If cp_line <> row.Item("Linea") Then
-                            TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & C_Total_Fact & " Error todas las facturas han de ir a la misma Linea de Facturación"
                             iserror = True
                         End If
                     Else
@@ -147,6 +143,12 @@ Partial Public Class econ_NuevaFactura_v2
                         End If
                         totalLinea = 0
                         totalConceptogeneral = 0
+                        existeformapago = 0
+                        contFacturas = contFacturas + 1
+                    End If
+                    If cp_line <> "" AndAlso cp_line <> row.Item("Linea") Then
+                        TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & C_Total_Fact & " Error todas las facturas han de ir a la misma Linea de Facturación"
+                        iserror = True
                     End If
                     cp_numfactAnterior = C_Total_Fact
                     cp_codigoColegiadoAnterior = cp_codigoColegiado
@@ -260,8 +262,8 @@ Partial Public Class econ_NuevaFactura_v2
                                     nuevaFila.Item("rcuentacontablebanco") = cta_bacaria
                                     nuevaFila.Item("rbanco") = bancoAfecto
                                     codigoformapago = "Transferencia"
-                                    ' esabono still holds the value from the last billing-line
-                                    ' lookup, which for this row runs further down.
+                                    ' esabono still holds the previous row's value here; the
+                                    ' flag is set again after this row's lookup further down.
                                     If esabono Then
 
                                         remesaelectronica = True
@@ -310,8 +312,8 @@ Partial Public Class econ_NuevaFactura_v2
                         existeformapago = 1
 
                     Else
-                        ' existeformapago is never reset, so an empty FormaPago is only reported
-                        ' while no earlier row has had one.
+                        ' existeformapago is reset when a new invoice starts, so an empty FormaPago
+                        ' is reported while no earlier row of the invoice has had one.
                         If existeformapago <> 1 Then
                             TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & C_Total_Fact & " Error en forma pago inválida"
                             iserror = True
@@ -366,6 +368,10 @@ Partial Public Class econ_NuevaFactura_v2
                             Exit Sub
                         End If
                     Next row1
+                    If codigoformapago = "Transferencia" Then
+                        remesaelectronica = esabono
+                        nuevaFila.Item("RemesaElectronica") = remesaelectronica
+                    End If
                     tabla = Nothing
                     cmd = Nothing
 
@@ -489,7 +495,7 @@ Partial Public Class econ_NuevaFactura_v2
                 TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & cp_line_Total
                 TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "------------"
 
-                TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "Total de facturas " & cp_numfactAnterior & " Importe Base total de " & ImporteBaseTotal
+                TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "Total de facturas " & contFacturas & " Importe Base total de " & ImporteBaseTotal
 
                 TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "PROCESADAS " & contLineas & " LINEAS"
 
