@@ -42,6 +42,7 @@ Partial Public Class econ_NuevaFactura
         Dim RemElect As Boolean
         Dim FormaPagoDesc As String
         Dim tablaF As String = ""
+        Dim numfac_total As Integer = 0
 
         Seguir = False
         numlinea = 0
@@ -133,8 +134,8 @@ Partial Public Class econ_NuevaFactura
 
                 paso = "- " & "Comprobando  "
                 ' Consecutive rows with the same Factura value form one invoice, and each must
-                ' share holder and Linea with the row before it. A number that reappears after a
-                ' different one starts a new invoice.
+                ' share holder with the row before it. Every row must share Linea with the row
+                ' before it. A number that reappears after a different one starts a new invoice.
                 If numfac = numfac_act Then
                     If CodigoColegiado_act <> CodigoColegiado Then
                         TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & numfac & "Error en la misma factura distintos titulares"
@@ -142,10 +143,6 @@ Partial Public Class econ_NuevaFactura
                     End If
                     If cod_cliente_act <> cod_cliente Then
                         TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & numfac & "Error en la misma factura distintos titulares"
-                        Seguir = True
-                    End If
-                    If Linea <> Rw_Ex.Item("Linea") Then
-                        TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & numfac & "Error todas las facturas han de ir a la misma Linea de Facturación"
                         Seguir = True
                     End If
 
@@ -157,6 +154,11 @@ Partial Public Class econ_NuevaFactura
 
                     End If
                     base = 0
+                    numfac_total = numfac_total + 1
+                End If
+                If Linea <> "" AndAlso Linea <> Rw_Ex.Item("Linea") Then
+                    TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & " * factura  " & numfac & "Error todas las facturas han de ir a la misma Linea de Facturación"
+                    Seguir = True
                 End If
 
                 paso = "- " & "Comprobandoy recupero codigo colegiado"
@@ -269,8 +271,7 @@ Partial Public Class econ_NuevaFactura
                 End If
 
                 sqlss = "Select * from [_adm_facturaciontablas] WHERE linea=@linea"
-                ' Linea is updated here, so the next row of the same invoice is compared against
-                ' this row's value.
+                ' Linea is updated here, so the next row is compared against this row's value.
                 Linea = Rw_Ex.Item("Linea")
 
                 Dim SqlCommand3 As SqlCommand = New SqlCommand(sqlss, cn)
@@ -345,9 +346,7 @@ siguienteex:
             If Seguir = False Then
                 TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & mensaje
                 TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "------------"
-                ' numfac_act holds the Factura value of the last numeric row, not a count of
-                ' invoices.
-                TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "Total de facturas " & numfac_act & " Importe Base total de " & Baseant
+                TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "Total de facturas " & numfac_total & " Importe Base total de " & Baseant
                 TXTMENSAJES.Text = TXTMENSAJES.Text & vbNewLine & "PROCESADAS " & numlinea & " LINEAS"
                 ' The import button is enabled only after an error-free pass.
                 cmdImportarExcel.Enabled = True
