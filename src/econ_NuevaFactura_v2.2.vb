@@ -100,7 +100,9 @@ Partial Public Class econ_NuevaFactura_v2
         dt2 = Nothing
         cmd2 = Nothing
       Catch ex As Exception
-        ' Errors are logged without a message to the user, and the label keeps its previous text.
+        ' Errors are logged and shown to the user, and the label is cleared.
+        lblColegiado.Text = ""
+        MsgBox("No se pudo completar la acción. Incidencia-45")
         Call funcionesGenerales.AlmacenarERROR("Incidencia-45", ex.Message, "econ_NuevaFactura_Activated", False)
       End Try
     End If
