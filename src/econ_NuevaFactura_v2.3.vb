@@ -395,7 +395,9 @@ Partial Public Class econ_NuevaFactura_v2
                 ' -----------------------------------------------------------------------------------------
                 ' Cargamos los datos ya tenemos cargarda la tabla en memoria y simulamos un registro actual
                 ' ------------------------------------------------------------------------------------------
+                num_contrato = "No se ha encontrado ningún contrato"
                 For Each dr As DataRow In dt.Rows
+                    num_contrato = ""
                     priv_codContrato = dr.Item("ncontrato")
                     ' From here on, num_contrato holds the text shown in lblExpediente rather than
                     ' the search condition.

@@ -292,7 +292,9 @@ Partial Public Class econ_NuevaFactura
             Dim dt As New DataTable()
             Try
                 dt.Load(cmd.ExecuteReader())
+                cadena = "No se ha encontrado ningún contrato"
                 For Each row As DataRow In dt.Rows
+                    cadena = ""
                     ' Expedient and visa are combined with OR, so several contracts can match. The
                     ' last row read sets priv_codContrato and priv_Norma.
                     priv_codContrato = row("ncontrato")
