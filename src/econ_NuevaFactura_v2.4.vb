@@ -64,7 +64,9 @@ Partial Public Class econ_NuevaFactura_v2
                     Else
                         anorectificadafact = txtFactRectificada.Text
                         saldoAvon = anorectificada.Text
-                        If saldoAvon > Year(G_FechaServidor_S) Then
+                        If Not IsNumeric(saldoAvon) Then
+                            existeCliente = True
+                        ElseIf saldoAvon > Year(G_FechaServidor_S) Then
                             existeCliente = True
                         End If
                         If Not Len(saldoAvon) = 4 Then
@@ -157,12 +159,13 @@ Partial Public Class econ_NuevaFactura_v2
 
         If Not totalvencimientos = 0 Then
             ' Absolute values are compared so a negative total can match positive instalments. A
-            ' mismatch only shows a message and does not clear salir. A schedule summing to zero
+            ' mismatch shows a message and clears salir. A schedule summing to zero
             ' skips the check.
             If Not System.Math.Abs(FormatNumber(lblTotalFactura.Text, 2) / 1) = System.Math.Abs(FormatNumber(totalvencimientos, 2) / 1) Then
                 Mensajes = "La suma de los vencimientos no coincide con el total de la factura"
                 lblMensajes.Text = Mensajes
                 lblMensajes.Visible = True
+                salir = False
             End If
         End If
 
@@ -557,9 +560,10 @@ Partial Public Class econ_NuevaFactura_v2
         ' FilterIndex counts from 1, so 3 preselects the CSV filter.
         OpenFileDialog1.FilterIndex = 3
         OpenFileDialog1.RestoreDirectory = True
-        OpenFileDialog1.ShowDialog()
-        ' FileName is copied into the box whatever the dialog result is.
-        Me.txt_Pathexcel.Text = OpenFileDialog1.FileName
+        ' FileName is copied into the box only when the dialog is accepted.
+        If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            Me.txt_Pathexcel.Text = OpenFileDialog1.FileName
+        End If
     End Sub
 
     Private Sub cmdValidarExcel_Click(sender As System.Object, e As System.EventArgs) Handles cmdValidarExcel.Click
