@@ -244,9 +244,9 @@ Partial Public Class econ_NuevaFactura_v2
                 NewRow = CF.Tables("TABLA1").Rows.Add()
 
 
-                ' This test runs before NumFact and Nregistro are updated for this row, so it also
-                ' adds a row for later lines of an invoice.
-                If row.Item("importe") <> 0 And row.Item("FVCFORMAPAGO") <> "Pendiente" Then
+                ' This test runs before NumFact and Nregistro are updated for this row, so it checks
+                ' for the first line of an invoice itself.
+                If (Nregistro = 1 Or NumFact_anterior <> row.Item("NumFact")) And row.Item("importe") <> 0 And row.Item("FVCFORMAPAGO") <> "Pendiente" Then
                     ' añadiendo cabecera
                     NewRow_cabecera = DS_CABECERA.Tables("TABLA1co").Rows.Add()
                 End If
