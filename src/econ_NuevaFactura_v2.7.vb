@@ -43,7 +43,7 @@ Partial Public Class econ_NuevaFactura_v2
                 reg = MitablaFACTURAS.Tables("TABLA1").Rows.Add()
 
 
-                If fila.Item("importe") <> 0 Then regco = miTABLAcobro.Tables("TABLA1co").Rows.Add()
+
 
 
                 If AnteriorFactura <> fila.Item("NumFact") Then
@@ -71,6 +71,7 @@ Partial Public Class econ_NuevaFactura_v2
                 Next
 
                 If columnas = 1 And fila.Item("importe") <> 0 Then
+                    regco = miTABLAcobro.Tables("TABLA1co").Rows.Add()
                     regco("rlinea") = F_TablaFacturas
                     regco("rclavefactura") = ultimaFactura
                     regco("rimporte") = Math.Abs(fila.Item("rimporte"))
@@ -256,7 +257,8 @@ Partial Public Class econ_NuevaFactura_v2
                 End If
 
 
-                Dim num_vencimientos As Integer = CInt(txttotalvenci.Text)
+                Dim num_vencimientos As Integer
+                If Not Integer.TryParse(txttotalvenci.Text, num_vencimientos) Then Exit Sub
                 Dim cont As Object
 
                 Dim importevencimiento As Double
