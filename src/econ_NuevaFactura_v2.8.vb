@@ -115,7 +115,7 @@ Partial Public Class econ_NuevaFactura_v2
             End If
 
             bancovalor = dr.Cells(4).Value()
-            If dr.Cells(3).Value() = "Transferencia" And bancovalor = "" Then
+            If dr.Cells(3).Value() = "Transferencia" And (bancovalor = "" OrElse bancovalor = "-") Then
                 ' This is shown once per row with a missing bank, in addition to the summary
                 ' message below.
                 MsgBox("Falta seleccionar banco")
@@ -293,8 +293,9 @@ Partial Public Class econ_NuevaFactura_v2
         Catch ex As Exception
 
 
-            ' The error is logged and swallowed, so the fee form is not shown.
-            AlmacenarERROR("Incidencia-148-8", ex.Message, "fContratos - AcreditacionCFO")
+            ' The error is logged and reported to the user, and the fee form is not shown.
+            AlmacenarERROR("Incidencia-148-8", ex.Message, "econ_NuevaFactura_v2 - ProcesoFactMusaat")
+            MsgBox(ex.Message)
 
         End Try
 
@@ -316,7 +317,8 @@ Partial Public Class econ_NuevaFactura_v2
 
         Me.Cursor = Cursors.WaitCursor
 
-        LlenarExcel(Busqueda_Colegiados_SQL("Traspaso Cuota Colegial"), "syveZo")
+        Dim SQL As String = Busqueda_Colegiados_SQL("Traspaso Cuota Colegial")
+        If SQL IsNot Nothing Then LlenarExcel(SQL, "syveZo")
 
         Me.Cursor = Cursors.Default
 
@@ -397,9 +399,10 @@ Partial Public Class econ_NuevaFactura_v2
 
         Try
 
-            ' The query is built before asking the user, so a failed lookup still shows the
-            ' prompts.
+            ' The query is built before asking the user; a failed lookup ends here without
+            ' prompting.
             Dim SQL = Busqueda_Colegiados_SQL("Traspaso SRC1")
+            If SQL Is Nothing Then Exit Sub
             concepto = InputBox("Traspasar SRC. Elija el concepto", "GESCOAAT", "SRC1 Semestral")
 
             ' A cancelled or empty concept bills nothing. The billing also needs an OK on the
@@ -432,6 +435,7 @@ Partial Public Class econ_NuevaFactura_v2
         Try
 
             Dim SQL = Busqueda_Colegiados_SQL("Traspaso SRC2")
+            If SQL Is Nothing Then Exit Sub
             concepto = InputBox("Traspasar SRC. Elija el concepto", "GESCOAAT", "SRC2 Semestral")
 
 
