@@ -115,6 +115,7 @@ Partial Public Class econ_NuevaFactura_v2
                 ' A fresh adapter and dataset are built per invoice, so each remittance row is
                 ' inserted on its own.
                 If vCargarCuenta = True Then
+                    Rfactura("RemesaElectronica") = True
                     myDataAdapterRemesa = New SqlDataAdapter
                     myDataRemesa = New DataSet
                     myDataAdapterRemesa = New SqlDataAdapter("Select * from remesas where 1<0", cn)
@@ -175,14 +176,16 @@ Partial Public Class econ_NuevaFactura_v2
     Private Sub Button4_Click_2(sender As Object, e As EventArgs) Handles Button4.Click
         Cursor = Cursors.WaitCursor
         ' Exports the "Traspaso SRC1" member search to a spreadsheet.
-        funcionesGenerales.LlenarExcel(Busqueda_Colegiados_SQL("Traspaso SRC1"), "syveZo")
+        Dim SQL As String = Busqueda_Colegiados_SQL("Traspaso SRC1")
+        If SQL IsNot Nothing Then funcionesGenerales.LlenarExcel(SQL, "syveZo")
         Cursor = Cursors.Default
     End Sub
 
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         Cursor = Cursors.WaitCursor
         ' Exports the "Traspaso SRC2" member search to a spreadsheet.
-        funcionesGenerales.LlenarExcel(Busqueda_Colegiados_SQL("Traspaso SRC2"), "syveZo")
+        Dim SQL As String = Busqueda_Colegiados_SQL("Traspaso SRC2")
+        If SQL IsNot Nothing Then funcionesGenerales.LlenarExcel(SQL, "syveZo")
         Cursor = Cursors.Default
     End Sub
 
@@ -255,7 +258,8 @@ Partial Public Class econ_NuevaFactura_v2
 
         Cursor = Cursors.WaitCursor
         ' Exports the "Traspaso Seguro de Vida" member search to a spreadsheet.
-        funcionesGenerales.LlenarExcel(Busqueda_Colegiados_SQL("Traspaso Seguro de Vida"), "syveZo")
+        Dim SQL As String = Busqueda_Colegiados_SQL("Traspaso Seguro de Vida")
+        If SQL IsNot Nothing Then funcionesGenerales.LlenarExcel(SQL, "syveZo")
         Cursor = Cursors.Default
 
     End Sub
