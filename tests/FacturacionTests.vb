@@ -129,6 +129,36 @@ Public Class FacturacionTests
         Assert.Contains("FACTURA Nº " & numero, texto)
     End Sub
 
+    <Fact>
+    Public Sub J51_Vencimientos_que_no_suman_el_total_no_se_guardan()
+        Dim numero = CLng(p.Valor("SELECT MAX(numfact) FROM FACTVARIOSCUOTA2026")) + 1
+        Dim mensaje As String = Nothing
+        Modal(Sub() Fondo().cmdFactS.PerformClick(),
+              Sub(f)
+                  Dim n = DirectCast(f, Global.syveZo.econ_NuevaFactura_v2)
+                  Elegir(n.cboLineaFacturacion, "Facturas Varias 2026")
+                  n.cmdNuevoCliente.PerformClick()
+                  n.cmdMasConceptos.PerformClick()
+                  Elegir(n.cmbConcepto, "Certificado colegial")
+                  n.cmdAceptarConcepto.PerformClick()
+                  n.TabControl1.SelectedTab = n.TabFormaPago
+                  n.txttotalvenci.Text = "1"
+                  ' The one instalment is lowered below the invoice total (18,15).
+                  n.gridvencimientos.Rows(0).Cells(2).Value = "10"
+                  n.cmdGuardarFactura.PerformClick()
+                  mensaje = n.lblMensajes.Text
+              End Sub,
+              Sub(b)
+                  Dim c = DirectCast(b, Global.syveZo.fbusquedacli)
+                  c.cbo_busqueda0.Text = "Nombre"
+                  c.txt_busqueda0.Text = "CLIENTE DE PRUEBA"
+                  c.Button1.PerformClick()
+                  Programa.DobleClic(c.datagrid_busqueda, 0)
+              End Sub)
+        Assert.Equal("La suma de los vencimientos no coincide con el total de la factura", mensaje)
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM FACTVARIOSCUOTA2026 WHERE numfact=@p0", numero)))
+    End Sub
+
     ' fondo "Listado Fact" (COAAT): the invoice list, searched on one series with no criterion.
     Private Function ListadoFacturas(serie As String) As Global.syveZo.fbusquedafactura_v2
         Return p.Ui(Function()
@@ -496,6 +526,27 @@ Public Class FacturacionTests
         Assert.Equal(0L, CLng(cobro("rnumremesa")))
         Assert.Equal("COLEGIO2", CStr(cobro("rcuentasalida")))
         Assert.Equal("M(2026)-" & numero & "/1 SRC1 Primer semestre", CStr(cobro("rconcepto1")))
+    End Sub
+
+    <Fact>
+    Public Sub J53_Una_cuota_SRC1_cargada_en_cuenta_queda_pendiente_de_remesar()
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, noremesar, sociedad, conmusat, src1, src2, cccargos) VALUES (55, '1055', 'ASEGURADO SRC, LUIS', '00000055X', 'Alta', 0, 0, 1, 90, 0, 'ES9121000418450200051355')")
+        Dim numero = CLng(p.Valor("SELECT ISNULL(MAX(numfact), 0) FROM FACTMUSAAT2026")) + 1
+        Try
+            Modal(Sub() Fondo().cmdFactS.PerformClick(),
+                  Sub(f)
+                      Dim n = DirectCast(f, Global.syveZo.econ_NuevaFactura_v2)
+                      n.TabControl1.SelectedTab = n.TabPage1
+                      n.Button3.PerformClick()
+                  End Sub,
+                  Escribir("SRC1 Segundo semestre"), Boton(DialogResult.OK), Boton(DialogResult.OK))
+        Finally
+            ' The member leaves the SRC1 billing, which the other J53 case counts.
+            p.Valor("UPDATE colegiados SET conmusat=0 WHERE ccolegiado=55")
+        End Try
+        ' The invoice charged to the member's account waits for the next remittance.
+        Dim fila = p.Tabla("SELECT remesaelectronica FROM FACTMUSAAT2026 WHERE numfact>=@p0 AND codcolegiado=55", numero).Rows.Cast(Of DataRow)().Single()
+        Assert.True(CBool(fila("remesaelectronica")))
     End Sub
 
     <Fact>
