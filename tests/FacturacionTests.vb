@@ -503,6 +503,26 @@ Public Class FacturacionTests
     End Sub
 
     <Fact>
+    Public Sub J61_Un_recibo_agregado_por_su_numero_se_devuelve_aunque_luego_cambie_el_modo()
+        Dim clave = Recibo("COAATIBB2026", "BB26/61/2", 40.25D, Date.Today.AddDays(-20))
+        Dim antes = CLng(p.Valor("SELECT COUNT(*) FROM remesas"))
+        ' The receipt is added by its number; the mode box is cleared before the batch is saved.
+        Modal(Sub() Fondo().cmdCobros.PerformClick(),
+              Sub(f)
+                  DirectCast(f, Global.syveZo.econ_BusquedaCobros_v2).AgregarNuevaRemesaToolStripMenuItem.PerformClick()
+                  Dim m = Application.OpenForms.OfType(Of Global.syveZo.econ_DevolucionesManuales)().Single()
+                  m.rgalvator.Checked = True
+                  m.txtrecibo.Text = CStr(clave)
+                  m.cmd_agregar.PerformClick()
+                  m.rgalvator.Checked = False
+                  m.cmd_volcar.PerformClick()
+                  m.Close()
+              End Sub)
+        Assert.True(CBool(p.Valor("SELECT rdevolucionpendiente FROM remesas WHERE rclave=@p0", clave)))
+        Assert.Equal(antes, CLng(p.Valor("SELECT COUNT(*) FROM remesas")))
+    End Sub
+
+    <Fact>
     Public Sub J53_Facturar_las_cuotas_SRC1_de_los_asegurados()
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, noremesar, sociedad, conmusat, src1, src2, cccargos) VALUES (53, '1053', 'ASEGURADO SRC, PEPE', '00000053X', 'Alta', 0, 0, 1, 180.5, 0, 'ES9121000418450200051332')")
         Dim numero = CLng(p.Valor("SELECT ISNULL(MAX(numfact), 0) FROM FACTMUSAAT2026")) + 1
