@@ -494,6 +494,20 @@ Public Class ColegiadosJobsTests
         Assert.Contains("ERROR en el sevidor: -3, Faltan los datos: apellidos", resumen)
     End Sub
 
+    ' Cancelling the confirmation leaves the XML of the run before as it was.
+    <Fact>
+    Public Sub J19_Ventanilla_Unica_cancelar_conserva_el_XML_anterior()
+        Dim carpeta = Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS"
+        IO.Directory.CreateDirectory(carpeta)
+        Dim xml = IO.Path.Combine(carpeta, "VentanillaUnica.xml")
+        IO.File.WriteAllText(xml, "<fichero_intercambio></fichero_intercambio>")
+        Dim b = Busqueda()
+        p.Responder(DialogResult.Cancel)
+        p.Ui(Sub() b.GenerarXMLVentanillaÚnicaToolStripMenuItem.PerformClick())
+        Assert.True(IO.File.Exists(xml))
+        Assert.Equal("<fichero_intercambio></fichero_intercambio>", IO.File.ReadAllText(xml))
+    End Sub
+
     <Fact>
     Public Sub J20_Importar_la_sabana_PREMAAT_abre_syveZo_v2()
         ' fbusquedacol PREMAAT > Importar Sábana PREMAAT, and the same item of the main menu (Agencia).

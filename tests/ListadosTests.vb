@@ -563,4 +563,22 @@ Public Class ListadosTests
         Assert.Contains("OK -->PRUEBA UNO, ANA - ana@localhost", IO.File.ReadAllText(log))
         IO.File.Delete(carpeta & "C00001001.pdf")
     End Sub
+
+    ' A row whose Enviar box the user unchecks and checks again is sent like the others.
+    <Fact>
+    Public Sub J95_Envio_masivo_envia_la_fila_marcada_de_nuevo()
+        Dim carpeta = Global.syveZo.variables.G_Carpeta_EMAIL_Masivo.Replace("\", "/")
+        IO.Directory.CreateDirectory(carpeta)
+        IO.File.WriteAllText(carpeta & "C00001001.pdf", "%PDF-1.4 carta")
+        Dim f = Nuevas(Of Global.syveZo.FrmEmail_Masivo)(Sub() Menu().EnvioEmailsMasivosToolStripMenuItem.PerformClick()).Single()
+        p.Ui(Sub()
+                 Dim fila = f.DGEmailMasivo.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "C00001001.pdf")
+                 fila.Cells(0).Value = False
+                 fila.Cells(0).Value = True
+                 f.CmdEnviar.PerformClick()
+                 Assert.Contains("OK -->PRUEBA UNO, ANA - ana@localhost", f.TxtInfoEmail.Text)
+                 f.Close()
+             End Sub)
+        IO.File.Delete(carpeta & "C00001001.pdf")
+    End Sub
 End Class
