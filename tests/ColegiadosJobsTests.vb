@@ -227,6 +227,26 @@ Public Class ColegiadosJobsTests
     End Sub
 
     <Fact>
+    Public Sub J10_Cambio_de_situacion_de_un_colegiado_sin_acreditacion()
+        Dim f = p.NuevoColegiado("15151515N", "9014", "SIN ACREDITACION PRUEBA, LUCIA")
+        Dim codigo = CLng(p.Valor("SELECT ccolegiado FROM colegiados WHERE ccolegiadooficial='9014'"))
+        p.Valor("UPDATE colegiados SET acreditado=NULL WHERE ccolegiado=@p0", codigo)
+        Dim mensaje As String = Nothing
+        p.Responder(Sub(v)
+                        Dim h = DirectCast(v, Global.syveZo.Colg_Historico)
+                        h.fecha.Text = "01/04/2026"
+                        h.cmb2.Text = "Jubilado"
+                        h.btn_guardar.PerformClick()
+                        mensaje = h.lblMensajes.Text
+                        h.DialogResult = DialogResult.Cancel
+                    End Sub)
+        p.Ui(Sub() f.cmdColegiados_movColegiados.PerformClick())
+        Assert.Equal("Se guardó correctamente", mensaje)
+        Assert.Equal("Jubilado", CStr(p.Valor("SELECT csituacion FROM colegiados WHERE ccolegiado=@p0", codigo)))
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
     Public Sub J11_Ventanilla_Unica_importa_los_datos_de_la_ficha_y_los_guarda()
         Dim f = Ficha("PRUEBA UNO")
         Dim mensaje As String = Nothing
