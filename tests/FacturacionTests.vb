@@ -395,6 +395,30 @@ Public Class FacturacionTests
         Assert.Equal(48.4D, CDec(p.Valor("SELECT rimporte FROM remesas WHERE rconcepto1='SS26/51/1-bis'")))
     End Sub
 
+    <Fact>
+    Public Sub J59_Recibo_devuelto_sin_numero_de_vencimiento()
+        Dim clave = Devuelto("FACTURASVARIAS2026", "FV26/52/1", False)
+        p.Valor("UPDATE remesas SET rnum_vencimiento=NULL WHERE rclave=@p0", clave)
+        Dim avisos = Modal(Sub() Fondo().cmdCobros.PerformClick(),
+                           Sub(f) DirectCast(f, Global.syveZo.econ_BusquedaCobros_v2).ToolStripMenuItem22.PerformClick())
+        Assert.Contains("Se pasarón 1 recibos devueltos a pendientes de remesar.", String.Join(" | ", avisos))
+        Assert.True(CBool(p.Valor("SELECT anulado FROM remesas WHERE rclave=@p0", clave)))
+        Assert.Equal(1L, CLng(p.Valor("SELECT rnum_vencimiento FROM remesas WHERE rconcepto1='FV26/52/1-bis'")))
+    End Sub
+
+    <Fact>
+    Public Sub J59_Recibo_devuelto_cuya_copia_falla_sigue_pendiente()
+        ' A receipt with no client: its copy's INSERT cannot be written.
+        Dim clave = Devuelto("COAATICC2026", "CC26/53/1", False)
+        p.Valor("UPDATE remesas SET rcliente=NULL WHERE rclave=@p0", clave)
+        Dim avisos = Modal(Sub() Fondo().cmdCobros.PerformClick(),
+                           Sub(f) DirectCast(f, Global.syveZo.econ_BusquedaCobros_v2).ToolStripMenuItem4.PerformClick())
+        Assert.Contains("No existen recibos devueltos a pendientes de remesar.", String.Join(" | ", avisos))
+        Dim r = p.Tabla("SELECT anulado, rdevolucionpendiente FROM remesas WHERE rclave=@p0", clave).Rows(0)
+        Assert.False(CBool(r("anulado")))
+        Assert.True(CBool(r("rdevolucionpendiente")))
+    End Sub
+
     Private Shared Function Controles(f As Control) As List(Of Control)
         Dim todos As New List(Of Control)
         Dim pila As New Stack(Of Control)(f.Controls.Cast(Of Control)())
