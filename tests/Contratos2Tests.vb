@@ -218,6 +218,28 @@ Public Class Contratos2Tests
     End Sub
 
     <Fact>
+    Public Sub J41_Aviso_con_dos_lineas_iguales_muestra_la_suma_de_las_dos()
+        ConContrato("C-2026/00001", Sub(f)
+            Dim aviso As Object = Nothing, importe As Object = Nothing
+            EnModal(Of Global.syveZo.C_Avisos_Facturas)(Sub() f.cmdCalcular.PerformClick(),
+                Sub(m)
+                    m.cmdNuevoAvisoFactura.PerformClick()
+                    Celda(m.GridColegiados, "OnCellClick", 0)
+                    For i = 1 To 2
+                        m.cmdMasConceptos.PerformClick()
+                        m.cmbConcepto.SelectedIndex = m.cmbConcepto.Items.IndexOf("Seguro RC profesional")
+                        m.cmdAceptarConcepto.PerformClick()
+                    Next
+                    m.cmdGuardarFactura.PerformClick()
+                    aviso = m.gridAvisos.Rows(0).Cells("NumIntger1").Value
+                    importe = m.gridAvisos.Rows(0).Cells("Numerico1").Value
+                End Sub)
+            Assert.Equal(2L, CLng(p.Valor("SELECT COUNT(*) FROM AVISOS2015 WHERE numfact=@p0", aviso)))
+            Assert.Equal(CDbl(p.Valor("SELECT SUM(importe + importe * iva / 100 - importe * irpf / 100) FROM AVISOS2015 WHERE numfact=@p0", aviso)), CDbl(importe), 2)
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub J42_Liquidacion_del_contrato_guarda_un_aviso_de_honorarios()
         Dim desde = CLng(p.Valor("SELECT ISNULL(MAX(id), 0) FROM logs"))
         ConContrato("C-2026/00001", Sub(f)
@@ -344,6 +366,29 @@ Public Class Contratos2Tests
             Dim fila = p.Tabla("SELECT ub_pasillo, ub_celda FROM almacen WHERE num_contenedor=@p0", numero).Rows(0)
             Assert.Equal("P3", CStr(fila("ub_pasillo")))
             Assert.Equal("C7", CStr(fila("ub_celda")))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J46_Almacen_un_expediente_pasado_a_otro_contenedor_queda_solo_en_este()
+        ConContrato("C-2026/00001", Sub(f)
+            Dim numeros As New List(Of String)
+            EnModal(Of Global.syveZo.Almacen)(Sub() f.AlmacenToolStripMenuItem.PerformClick(),
+                Sub(m)
+                    m.DTPdesde.Value = #1/1/2025#
+                    ' Stored in one new container, then in a second one.
+                    For i = 1 To 2
+                        Programa.Clic(m.CmdNuevo)
+                        numeros.Add(m.CmbContenedor.Text)
+                        Programa.Clic(m.CmdBuscar)
+                        For Each expediente As DataGridViewRow In m.DGExpedientes.Rows
+                            If CStr(expediente.Cells("Expediente").Value) = "C-2026/00001" Then expediente.Cells("almacenar").Value = True
+                        Next
+                        Programa.Clic(m.LblAgregar)
+                    Next
+                End Sub)
+            Dim contenedores = p.Tabla("SELECT num_contenedor FROM almacen_visados, almacen WHERE avclave=clave AND avncontrato=1").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray()
+            Assert.Equal({numeros(1)}, contenedores)
         End Sub)
     End Sub
 
