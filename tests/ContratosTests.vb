@@ -274,6 +274,26 @@ Public Class ContratosTests
         Assert.Contains("(" & cod & ")", TextoPdf(pdf))
         p.Ui(Sub() f.Close())
     End Sub
+
+    <Fact>
+    Public Sub J33_Hoja_de_encargo_de_Badajoz_con_representante_sin_CIF()
+        Dim f = Completo()
+        ' A representative kept without a tax ID, as a contract imported from the web keeps it.
+        p.Valor("UPDATE contratos SET representante='REPRESENTANTE SIN CIF', representante_cif=NULL WHERE codexpediente=@p0", p.Ui(Function() f.CodExpediente.Text))
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim antes = p.Ficheros(temporales, "*.pdf")
+        CambiarColegio("BADAJOZ")
+        Try
+            p.Ui(Sub() f.HojaDeEncargoToolStripMenuItem.PerformClick())
+        Finally
+            CambiarColegio("MADRID")
+        End Try
+        ' The note goes on past the representative: the kind of work is filled too.
+        Dim texto = TextoPdf(p.Nuevo(temporales, "*.pdf", antes))
+        Assert.Contains("REPRESENTANTE SIN CIF", texto)
+        Assert.Contains("DIRECCION DE OBRA", texto)
+        p.Ui(Sub() f.Close())
+    End Sub
     <Fact>
     Public Sub J37_Libros_de_ordenes_y_de_incidencias_crear_imprimir_y_eliminar()
         Dim f = Completo()
