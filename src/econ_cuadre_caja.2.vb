@@ -14,6 +14,7 @@ Partial Public Class econ_cuadre_caja
     Private Sub imprimirlistado()
         Me.Cursor = Windows.Forms.Cursors.WaitCursor
         Dim lcxlsx As String = funcionesGenerales.CopiaPlantilla(variables.G_PathReportsNET & "cuadre_caja.xls", "xls")
+        Dim xapp As Object = Nothing
 
         Try
 
@@ -33,7 +34,7 @@ Partial Public Class econ_cuadre_caja
             sumarimpAbonosCardex = 0.0
             totalsaldocaja = 0.0
 
-            Dim xapp As Object = CreateObject("Excel.Application")
+            xapp = CreateObject("Excel.Application")
             Dim libro As Object
             libro = xapp.Workbooks.add(lcxlsx)
             Dim hoja As Object
@@ -882,6 +883,14 @@ Partial Public Class econ_cuadre_caja
         Catch ex As Exception
             ' Parse, query and Excel errors all end here, with the same message to the user and
             ' the exception text logged.
+            Me.Cursor = Windows.Forms.Cursors.Default
+            If xapp IsNot Nothing Then
+                Try
+                    xapp.DisplayAlerts = False
+                    xapp.Quit()
+                Catch
+                End Try
+            End If
             MsgBox("No puede abrirse el fichero: " & lcxlsx)
             funcionesGenerales.AlmacenarERROR("Incidencia-cc1", ex.Message, "econ_cuadre_Caja - CmdImprimir_Click", False)
         End Try
