@@ -13,11 +13,16 @@ Public Class econ_fiscal
         End If
     End Sub
 
+    Private fechasIniciadas As Boolean = False
+
     Private Sub econ_Contabilidad_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        ' Activated fires each time the form regains focus, so both boxes are reset and any range
-        ' picked earlier is overwritten.
-        finicio.Text = G_FechaServidor_S
-        ffin.Text = G_FechaServidor_S
+        ' Activated fires each time the form regains focus, so both boxes are set only the first
+        ' time and any range picked later is kept.
+        If Not fechasIniciadas Then
+            finicio.Text = G_FechaServidor_S
+            ffin.Text = G_FechaServidor_S
+            fechasIniciadas = True
+        End If
 
     End Sub
 
@@ -230,6 +235,11 @@ Public Class econ_fiscal
             Me.Cursor = Cursors.Default
             ' Failures in parsing, queries or Excel all land here with this same message. The
             ' details go only to the stored error.
+            If app IsNot Nothing Then
+                app.DisplayAlerts = False
+                app.Quit()
+                app = Nothing
+            End If
             MsgBox("No puede abrirse el fichero: " & plantilla)
             AlmacenarERROR("Incidencia-cc1", ex.Message, "econ_fiscal - CmdImprimir_Click", False)
         End Try
