@@ -231,20 +231,20 @@ Public Class econ_informe_cuotas_TE
             End If
 
             If remesa_b.Text <> "" Then
-                SQL_SCB = "select  sum(remesas.rimporte) from remesas, COAATIBB" & ano.Text & " where rclavefactura=numfact and " & remesasSeparadasB_Filter & "  and   rlinea='COAATIBB" & ano.Text & "' and REMESAS.rCONCEPTO1 not LIKE '%bis%' group by RNUMREMESA "
+                SQL_SCB = "select  sum(remesas.rimporte) from remesas, COAATIBB" & ano.Text & " where rclavefactura=numfact and " & remesasSeparadasB_Filter & "  and   rlinea='COAATIBB" & ano.Text & "' and REMESAS.rCONCEPTO1 not LIKE '%bis%' "
                 oSheet.Cells(11, 6) = funcionesGenerales.LanzarSQL_Double(SQL_SCB)
 
                 'AÑADIENDO IMPORTE BIS
-                SQL_SCB = "select  sum(remesas.rimporte) from remesas, COAATIBB" & ano.Text & " where rclavefactura=numfact and " & remesasSeparadasB_Filter & "   and   rlinea='COAATIBB" & ano.Text & "' and   REMESAS.rCONCEPTO1 LIKE '%bis%' group by RNUMREMESA"
-                totImporteRemesa = "select sum(remesas.rimporte)  from remesas, COAATIBB2017 where rclavefactura=numfact and " & remesasSeparadasB_Filter & " and rlinea='COAATIBB2017'   group by departamento ORDER BY departamento"
+                SQL_SCB = "select  sum(remesas.rimporte) from remesas, COAATIBB" & ano.Text & " where rclavefactura=numfact and " & remesasSeparadasB_Filter & "   and   rlinea='COAATIBB" & ano.Text & "' and   REMESAS.rCONCEPTO1 LIKE '%bis%'"
+                totImporteRemesa = "select sum(remesas.rimporte)  from remesas, COAATIBB2017 where rclavefactura=numfact and " & remesasSeparadasB_Filter & " and rlinea='COAATIBB2017'"
 
                 oSheet.Cells(12, 6) = funcionesGenerales.LanzarSQL_Double(SQL_SCB) + funcionesGenerales.LanzarSQL_Double(totImporteRemesa)
 
             End If
 
             If remesa_c.Text <> "" Then
-                oBooks.worksheets.add(After:=oExcel.Worksheets(oExcel.Worksheets.Count)).name = "Remesa N. " & remesa_c.Text
-                oSheet2 = oExcel.Worksheets("Remesa N. " & remesa_c.Text)
+                oSheet2 = oBooks.worksheets.add(After:=oExcel.Worksheets(oExcel.Worksheets.Count))
+                NombrarHoja(oSheet2, "Remesa N. " & remesa_c.Text)
                 oSheet2.Cells(1, 1) = "Remesa N. " & remesa_c.Text
                 cadena_sql = "select  numfact, CONCEPTO, rorigenoficial as COD_COLEGIADO, importe as IMPORTE, fvccuentacontable as CUENTA_CONTABLE, COAATICC" & ano.Text & ".departamento AS DELEGACIÓN from remesas, COAATICC" & ano.Text & " where rclavefactura=numfact and rlinea= 'COAATICC" & ano.Text & "' and importe<>0 and " & remesasSeparadasC_Filter
                 cadena_sql = cadena_sql & " UNION select  numfact, CONCEPTO, rorigenoficial as COD_COLEGIADO, importe as IMPORTE, fvccuentacontable as CUENTA_CONTABLE, COAATICC2017.departamento AS DELEGACIÓN from remesas, COAATICC2017 where rclavefactura=numfact and rlinea='COAATICC2017' and importe<>0 and " & remesasSeparadasC_Filter
@@ -279,8 +279,8 @@ Public Class econ_informe_cuotas_TE
                 oSheet2.Cells.EntireColumn.AutoFit()
             End If
             If remesa_b.Text <> "" Then
-                oBooks.worksheets.add(After:=oExcel.Worksheets(oExcel.Worksheets.Count)).name = "Remesa N. " & remesa_b.Text
-                oSheet3 = oExcel.Worksheets("Remesa N. " & remesa_b.Text)
+                oSheet3 = oBooks.worksheets.add(After:=oExcel.Worksheets(oExcel.Worksheets.Count))
+                NombrarHoja(oSheet3, "Remesa N. " & remesa_b.Text)
                 oSheet3.Cells(1, 1) = "Remesa N. " & remesa_b.Text
                 cadena_sql2 = "select NUMFACT, CONCEPTO, rorigenoficial as COD_COLEGIADO, rimporte as IMPORTE, fvccuentacontable as CUENTA_CONTABLE, COAATIBB" & ano.Text & ".departamento AS DELEGACIÓN from remesas, COAATIBB" & ano.Text & " where rclavefactura=numfact and rlinea= 'COAATIBB" & ano.Text & "' and importe<>0 and " & remesasSeparadasB_Filter
                 cadena_sql2 = cadena_sql2 & " UNION select  NUMFACT,CONCEPTO, rorigenoficial as COD_COLEGIADO, rimporte as IMPORTE, fvccuentacontable as CUENTA_CONTABLE, COAATIBB2017.departamento AS DELEGACIÓN from remesas, COAATIBB2017 where rclavefactura=numfact and rlinea='COAATIBB2017' and importe<>0 and " & remesasSeparadasB_Filter
@@ -316,8 +316,8 @@ Public Class econ_informe_cuotas_TE
             End If
 
             If remesa_r.Text <> "" Then
-                oBooks.worksheets.add(After:=oExcel.Worksheets(oExcel.Worksheets.Count)).name = "Remesa N. " & remesa_r.Text
-                oSheet2 = oExcel.Worksheets("Remesa N. " & remesa_r.Text)
+                oSheet2 = oBooks.worksheets.add(After:=oExcel.Worksheets(oExcel.Worksheets.Count))
+                NombrarHoja(oSheet2, "Remesa N. " & remesa_r.Text)
                 oSheet2.Cells(1, 1) = "Remesa N. " & remesa_r.Text
                 cadena_sql3 = "select  rconcepto1 as concepto, rorigenoficial as COD_COLEGIADO, rimporte as IMPORTE, colegiados.delegacion from remesas, colegiados where rorigen=ccolegiado AND " & remesasSeparadasR_Filter
 
@@ -450,8 +450,20 @@ Public Class econ_informe_cuotas_TE
             Me.Cursor = Cursors.Default
             MsgBox("No puede abrirse el fichero: " & pathPlantilla & ex.Message)
             funcionesGenerales.AlmacenarERROR("Incidencia-cc1", CStr(ex.Message), "econ_cuadre_Caja - CmdImprimir_Click", False)
+            If oExcel IsNot Nothing Then
+                oExcel.DisplayAlerts = False
+                oExcel.Quit()
+            End If
         End Try
 
+    End Sub
+
+    Private Sub NombrarHoja(hoja As Object, nombre As String)
+        Try
+            hoja.Name = Mid(nombre, 1, 31)
+        Catch
+            ' se conserva el nombre asignado por Excel
+        End Try
     End Sub
 
 #End Region
