@@ -222,11 +222,15 @@ Partial Public Class econ_libro_facturas_emitidas
         End If
     End Sub
 
+    Private valoresIniciales As Boolean = False
+
     ''' <summary>
-    ''' Activated fires each time the form regains focus, so the entity and both dates go back to
-    ''' COAAT and the server date, replacing any calendar choice.
+    ''' Activated fires each time the form regains focus; only on the first activation do the entity
+    ''' and both dates take COAAT and the server date, so later calendar choices are kept.
     ''' </summary>
     Private Sub econ_Contabilidad_Activate(sender As Object, e As EventArgs) Handles MyBase.Activated
+        If valoresIniciales Then Return
+        valoresIniciales = True
         cmbEmpresa.Text = "COAAT"
         finicio.Text = G_FechaServidor_S
         ffin.Text = G_FechaServidor_S
