@@ -23,12 +23,13 @@ Partial Public Class econ_migrar_conta
                 Next
                 PrintLine(1, lineaRECORRIDO)
             Next
-            FileClose(1)
             Return True
         Catch ex As Exception
             AlmacenarERROR("Incidencia-conta-sica", ex.Message, "econ_migar_conta_sica- GenerarCSV ", False)
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             Return False
+        Finally
+            FileClose(1)
         End Try
     End Function
 #End Region
