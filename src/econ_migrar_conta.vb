@@ -353,11 +353,14 @@ Partial Public Class econ_migrar_conta
             ' example, data in rows 2 to 11 leaves vcelda at 12 and reports 10 lines.
             MsgBox("Se van a extraer " & vcelda - 2 & " líneas. " & "Pulse crear CSV para generar fichero de traspaso a contaplus.")
             cmdValidarExcel.Visible = True
+            cmdValidarExcel.Enabled = True
             '-----------------------
             oBooks.Close()
             oExcel.Quit()
         Catch ex As Exception
             Cursor = Cursors.Default
+            If oBooks IsNot Nothing Then oBooks.Close(False)
+            If oExcel IsNot Nothing Then oExcel.Quit()
             cmdValidarExcel.Enabled = False
             MsgBox("El fichero de excel a exportar no tiene la estructura correcta. " & ex.Message.ToString, vbExclamation)
         End Try
