@@ -4,9 +4,11 @@ Public Class econ_mod190
     Private Sub econ_Contabilidad_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         'DEVOLVEMOS VALOR A CMBEMPRESA
         cmbEmpresa.Text = "BELLAREX"
-        ' Activated fires every time the form regains focus, so a year typed here is reset to the
-        ' server year minus one whenever the user comes back to the form.
-        finicio.Text = Year(G_FechaServidor_S) - 1
+        ' Activated fires every time the form regains focus, so the year is only set to the
+        ' server year minus one while the field is empty.
+        If finicio.Text = "" Then
+            finicio.Text = Year(G_FechaServidor_S) - 1
+        End If
     End Sub
 
 
@@ -125,6 +127,7 @@ Public Class econ_mod190
 
             Cursor = Cursors.Default
         Catch ex As Exception
+            Cursor = Cursors.Default
             MsgBox("No puede abrirse el fichero: " & archivoexcel)
             AlmacenarERROR("Incidencia-cc1", ex.Message, "econ_mod182 - CmdImprimir_Click", False)
 
@@ -202,7 +205,7 @@ Public Class econ_mod190
             lineatiporenta2 = "G"
             lineablancos2 = "     "
             lineasituacion21 = ""
-            tindiprincipal = ""
+            tindiprincipal = Space(9)
             lineanevpercep1 = ""
             lineasituacion22 = ""
             lineanevretencion1 = ""
@@ -218,8 +221,8 @@ Public Class econ_mod190
             valorintegro = 0
             valorretenciones = 0
 
-            ' Only ALAVA fills tindiprincipal. For any other province it stays empty and adds
-            ' nothing to the header.
+            ' Only ALAVA fills tindiprincipal. For any other province it stays as nine blanks in
+            ' the header.
             Select Case UCase(G_ProvinciaColegio)
                 Case "ALAVA"
                     'telefono
@@ -246,9 +249,10 @@ Public Class econ_mod190
                     importe = registro.Item("importe")
                     importe = Math.Round(importe, 2, MidpointRounding.ToEven)
                     cuotairpf = registro.Item("SUMAIRPF")
-                    ' Withholding is added here without rounding each row, so only the final total
-                    ' is rounded, when it is formatted below.
+                    cuotairpf = Math.Round(cuotairpf, 2, MidpointRounding.ToEven)
+                    ' Withholding is rounded on each row, as on the detail lines, before it is added.
                     sumacuotairpf = sumacuotairpf + cuotairpf
+                    sumacuotairpf = Math.Round(sumacuotairpf, 2, MidpointRounding.ToEven)
 
                     sumaimporte = sumaimporte + importe
                     sumaimporte = Math.Round(sumaimporte, 2, MidpointRounding.ToEven)
@@ -333,6 +337,8 @@ Public Class econ_mod190
             Process.Start(G_HistoricosDiscos & "modelo190.txt")
             Cursor = Cursors.Default
         Catch ex As Exception
+            FileSystem.FileClose(10)
+            Cursor = Cursors.Default
             MsgBox("No puede abrirse el fichero: " & ex.Message)
             AlmacenarERROR("Incidencia-cc1", ex.Message, "econ_mod182 - CmdImprimir_Click", False)
         End Try
