@@ -84,9 +84,10 @@ Partial Public Class fCONTRATOS
         Dim cc_clave As Long = 0
         Dim StrSql As String
 
-        If Me.GridColegiados.Rows.Count > 0 Then
+        If Me.GridColegiados.Rows.Count > 0 AndAlso Me.GridColegiados.SelectedCells.Count > 0 Then
             ' The key comes from the row of the first selected cell. A key of 0 opens nothing.
-            cc_clave = Me.GridColegiados.Rows.Item(Me.GridColegiados.SelectedCells(0).RowIndex).Cells("cc_clave").Value
+            Dim valorClave As Object = Me.GridColegiados.Rows.Item(Me.GridColegiados.SelectedCells(0).RowIndex).Cells("cc_clave").Value
+            If IsNumeric(valorClave) Then cc_clave = valorClave
             If cc_clave > 0 Then
                 StrSql = "SELECT cc_clave, NOMBRE, CCOLEGIADOOFICIAL, conmusat, musaatplus, importecobertura,ctipopoliza, SOCIEDAD,  CNContrato, CCColegiado, Porcentage,  cColegiado1, cPorcentaje1, cColegiado2, cPorcentaje2, cColegiado3, cPorcentaje3, cColegiado4, cPorcentaje4, cColegiado5, cPorcentaje5 FROM            CONTRATOSCOLEGIADOS   LEFT JOIN COLEGIADOS ON CCCOLEGIADO=CCOLEGIADO  WHERE CC_CLAVE = " & cc_clave
                 Dim frm As New Sociedad
@@ -117,7 +118,7 @@ Partial Public Class fCONTRATOS
 
             End If
         Catch ex As Exception
-            MsgBox("El colegiado seleccionado no tiene mutua", MsgBoxStyle.Information, "Mutua")
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Mutua")
 
         End Try
     End Sub
@@ -133,7 +134,7 @@ Partial Public Class fCONTRATOS
             Fmovs.lblTitulo.Text = "Expediente " & Me.CodExpediente.Text
             Fmovs.ShowDialog()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -441,7 +442,7 @@ Partial Public Class fCONTRATOS
                     If Not Directory.Exists(strRutaArchivo & "\otros") Then
                         Directory.CreateDirectory(strRutaArchivo & "\otros")
                     End If
-                    strRutaArchivo = strRutaArchivo & "otros\OficioAyto.doc"
+                    strRutaArchivo = strRutaArchivo & "\otros\OficioAyto.doc"
                 End If
 
             End If
