@@ -80,11 +80,13 @@ Partial Public Class fCONTRATOS
         ' A4 page with margins of 36 points, half an inch, on each side.
         Dim Document1 As Document = New Document(PageSize.A4, 36, 36, 36, 36)
         Dim Writer1 As PdfWriter = Nothing
+        Dim Stream1 As FileStream = Nothing
 
 
         Try
 
-            Writer1 = PdfWriter.GetInstance(Document1, New FileStream(rutafichero, FileMode.Create, FileAccess.Write, FileShare.None))
+            Stream1 = New FileStream(rutafichero, FileMode.Create, FileAccess.Write, FileShare.None)
+            Writer1 = PdfWriter.GetInstance(Document1, Stream1)
 
             Document1.Open()
 
@@ -199,7 +201,7 @@ Partial Public Class fCONTRATOS
             Document1.Add(Expediente)
             Document1.Add(Chunk.NEWLINE)
 
-            Dim Situacion As New Paragraph(15, ubicacion & CnewVia.Text & " " & CnewDireccion.Text & " " & CnewNumero.Text & " " & CnewPortal.Text & " " & CnewEscalera.Text & " " & CnewPiso.Text & " " & CnewPuerta.Text & CodPos.Text & " (" & Municipio.Text & ") " & Provincia.Text)
+            Dim Situacion As New Paragraph(15, ubicacion & CnewVia.Text & " " & CnewDireccion.Text & " " & CnewNumero.Text & " " & CnewPortal.Text & " " & CnewEscalera.Text & " " & CnewPiso.Text & " " & CnewPuerta.Text & " " & CodPos.Text & " (" & Municipio.Text & ") " & Provincia.Text)
             Situacion.Alignment = Element.ALIGN_JUSTIFIED
             Situacion.IndentationLeft = 10
             Document1.Add(Situacion)
@@ -243,8 +245,14 @@ Partial Public Class fCONTRATOS
 
         ' Runs after the Try, so the document is closed even after a caught error. Closing writes
         ' the PDF and closes its file stream.
-        Writer1.Flush()
-        Document1.Close()
+        Try
+            If Writer1 IsNot Nothing Then Writer1.Flush()
+            Document1.Close()
+        Catch ex As Exception
+            AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - OficioAytoPDF", False)
+        Finally
+            If Stream1 IsNot Nothing Then Stream1.Close()
+        End Try
 
         Writer1 = Nothing
         Document1 = Nothing
