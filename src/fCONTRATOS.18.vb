@@ -21,6 +21,7 @@ Partial Public Class fCONTRATOS
     ''' </summary>
     Private Sub AcreditacionCFO_GR_PDF(ByVal rutafichero As String)
         Dim escritorPdf As PdfWriter
+        Dim flujo As FileStream = Nothing
         Dim jpg As Image
 
         Dim firmajpg As Image
@@ -83,7 +84,8 @@ Partial Public Class fCONTRATOS
         EmpleadoDoc = "Fdo.: Andrés Ruiz Ejemplar"
 
         Try
-            escritorPdf = PdfWriter.GetInstance(myDocument, New FileStream(rutafichero, FileMode.Create, FileAccess.Write, FileShare.None))
+            flujo = New FileStream(rutafichero, FileMode.Create, FileAccess.Write, FileShare.None)
+            escritorPdf = PdfWriter.GetInstance(myDocument, flujo)
 
             myDocument.Open()
 
@@ -221,9 +223,14 @@ Partial Public Class fCONTRATOS
         End Try
 
         '... and close the document
-        If escritorPdf IsNot Nothing Then escritorPdf.Flush()
         ' Close runs outside the Try so the file is closed even when adding content failed.
-        myDocument.Close()
+        Try
+            If escritorPdf IsNot Nothing Then escritorPdf.Flush()
+            myDocument.Close()
+        Catch exCierre As Exception
+            AlmacenarERROR("Incidencia-215", exCierre.Message, "fContratos - OficioAytoPDF", False)
+            If flujo IsNot Nothing Then flujo.Close()
+        End Try
         escritorPdf = Nothing
         myDocument = Nothing
 
@@ -298,12 +305,12 @@ Partial Public Class fCONTRATOS
 
                 If vTramite = "VISADO" Then
                     Coeficiente = VisadoSinRedac
-                    If L_TipoIntervencion = "11" Or L_TipoIntervencion = "12" And L_TipoIntervencion = "15" Then
+                    If L_TipoIntervencion = "11" Or L_TipoIntervencion = "12" Or L_TipoIntervencion = "15" Then
                         Coeficiente = VisadoRedac
                     End If
                 Else
                     Coeficiente = RegistroRedac
-                    If L_TipoIntervencion = "11" Or L_TipoIntervencion = "12" And L_TipoIntervencion = "15" Then
+                    If L_TipoIntervencion = "11" Or L_TipoIntervencion = "12" Or L_TipoIntervencion = "15" Then
                         Coeficiente = SinRegistroRedacc
                     End If
                 End If
