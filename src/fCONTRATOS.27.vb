@@ -11,6 +11,8 @@ Partial Public Class fCONTRATOS
     ''' </summary>
     Private Function oficio_ayto_CORDOBA_PDF(ByVal nombrearchivo As String, ByVal vProp As String, ByVal indice As Integer) As Boolean
 
+        Dim fsCert As FileStream = Nothing
+
         Try
             Dim resultadoAccion As Boolean = True
             Dim Cadena As String
@@ -112,7 +114,7 @@ Partial Public Class fCONTRATOS
             Dim codig As Long
             Dim titulacion As String
             Dim consolaSql As String
-            Dim sqlws As Boolean
+            Dim sqlws As String
             Dim numColegiado As String
             Dim colegiadoParticipacion As String
             Dim sociedadnomcol As String
@@ -131,7 +133,8 @@ Partial Public Class fCONTRATOS
 
             ' The writer must be attached before Open so that everything added afterwards is
             ' written to this file.
-            Dim writer As PdfWriter = PdfWriter.GetInstance(documentCert, New FileStream(nombrearchivo, FileMode.Create, FileAccess.Write, FileShare.None))
+            fsCert = New FileStream(nombrearchivo, FileMode.Create, FileAccess.Write, FileShare.None)
+            Dim writer As PdfWriter = PdfWriter.GetInstance(documentCert, fsCert)
 
             documentCert.Open()
 
@@ -214,12 +217,12 @@ Partial Public Class fCONTRATOS
                 For contador As Integer = 1 To GridColegiados.Rows.Count
 
                     ' A True result sends the row down the company branch, which lists every
-                    ' member of that company with their own share. Otherwise the row is printed as
-                    ' a single member. Quotes in the official number are doubled before it goes
-                    ' into the literal.
+                    ' member of that company with their own share. Otherwise, or on "NULL" (a null
+                    ' value or no row), the row is printed as a single member. Quotes in the
+                    ' official number are doubled before it goes into the literal.
                     sqlws = funcionesGenerales.LanzarSQL_String("SELECT Sociedad FROM COLEGIADOS WHERE ccolegiadooficial='" & Replace(Convert.ToString(GridColegiados.Rows(contador - 1).Cells(1).Value), "'", "''") & "'", "cn")
 
-                    If sqlws = True Then
+                    If sqlws <> "NULL" AndAlso sqlws = True Then
 
                         Try
 
@@ -235,7 +238,7 @@ Partial Public Class fCONTRATOS
                                 numColegiado = funcionesAgentes.Don_Colegiado(" where ccolegiado=" & codig, False)
                                 titulacion = funcionesAgentes.TitulacionColegiado(drapellnom("codcolegiado"))
 
-                                cadenaCole = cadenaCole & cadenaCole1 & "- " & numColegiado & " (" & titulacion & ")" & drapellnom("participacion") & "% DE PARTICIPACION"
+                                cadenaCole = cadenaCole & cadenaCole1 & "- " & numColegiado & " (" & titulacion & ") " & drapellnom("participacion") & "% DE PARTICIPACION"
                                 ' Separator that starts empty and becomes a newline after the
                                 ' first entry, so members are joined one per line with no leading
                                 ' blank line. Both branches share it.
@@ -388,6 +391,8 @@ Partial Public Class fCONTRATOS
 
         Catch ex As Exception
             funcionesGenerales.AlmacenarERROR("Incidencia-314", ex.Message, "oficio ayuntamiento PDF", False)
+            Me.Cursor = Cursors.Default
+            If fsCert IsNot Nothing Then fsCert.Dispose()
         End Try
 
     End Function
