@@ -36,7 +36,7 @@ Partial Public Class fCONTRATOS
 
             ' Several directors are joined by a line break plus 15 spaces to align them under the
             ' first; the last gets no separator. Rows "A","B" give "A", CRLF, 15 spaces, "B". An
-            ' empty grid fails at Rows(0).
+            ' empty grid leaves the text blank.
             If Me.GridColegiados.RowCount > 1 Then
                 For i = 0 To Me.GridColegiados.RowCount - 1
                     If i = Me.GridColegiados.RowCount - 1 Then
@@ -46,7 +46,7 @@ Partial Public Class fCONTRATOS
                     End If
                 Next
 
-            Else
+            ElseIf Me.GridColegiados.RowCount = 1 Then
                 direccion = GridColegiados.Rows(0).Cells("NOMBRE").Value
             End If
 
@@ -61,7 +61,7 @@ Partial Public Class fCONTRATOS
                     End If
                 Next
 
-            Else
+            ElseIf Me.GridColegiados.RowCount = 1 Then
                 colegiado = GridColegiados.Rows(0).Cells(0).Value
             End If
 
@@ -95,6 +95,7 @@ Partial Public Class fCONTRATOS
             AlmacenarERROR("Incidencia-357-2", ex.Message, "certificado_documentacion", False)
             MsgBox("No puede abrirse el fichero: " + rutaFichero)
             WDoc.close()
+            If WDApp IsNot Nothing Then WDApp.Quit(False)
         End Try
     End Sub
 
