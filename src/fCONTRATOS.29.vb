@@ -53,6 +53,7 @@ Partial Public Class fCONTRATOS
         '
         Dim cAgente As String = ""
         Dim L_Constructor As String = ""
+        Dim fsPDF As FileStream = Nothing
         '
         Try
             '---------------------------------------------------------------------------------------------------
@@ -107,7 +108,8 @@ Partial Public Class fCONTRATOS
             ' FileMode.Create overwrites any earlier certificate at this path. FileShare.None
             ' makes this throw if the file is still open in a viewer, and that error is only
             ' logged in the Catch.
-            Dim writer As PdfWriter = iTextSharp.text.pdf.PdfWriter.GetInstance(documento, New FileStream(rutaPDF, FileMode.Create, FileAccess.Write, FileShare.None))
+            fsPDF = New FileStream(rutaPDF, FileMode.Create, FileAccess.Write, FileShare.None)
+            Dim writer As PdfWriter = iTextSharp.text.pdf.PdfWriter.GetInstance(documento, fsPDF)
 
             documento.Open()
 
@@ -391,6 +393,8 @@ Partial Public Class fCONTRATOS
             ' Any failure here, such as a missing header image or font, a locked file or a path
             ' error, is logged, and no PDF is opened.
             AlmacenarERROR("Incidencia-314", ex.Message, "oficio ayuntamiento PDF", False)
+            Me.Cursor = Cursors.Default
+            If fsPDF IsNot Nothing Then fsPDF.Dispose()
         End Try
     End Sub
 
