@@ -93,9 +93,10 @@ Partial Public Class fCONTRATOS
                            Else
                                ' Runs only for digital contracts with no stored code. It needs
                                ' the year of the contract date shown above. If FechaContrato was
-                               ' null, that text is empty and CDate throws. The outer Catch then
-                               ' abandons the rest of this row.
-                               cncontratoexportacion.Text = ConvertirCodigo("DIGITAL", row("cncontratoexportacion"), Year(CDate(FechaContrato.Text)))
+                               ' null, that text is empty and the code is left blank.
+                               If IsDate(FechaContrato.Text) Then
+                                   cncontratoexportacion.Text = ConvertirCodigo("DIGITAL", row("cncontratoexportacion"), Year(CDate(FechaContrato.Text)))
+                               End If
                            End If
                            L_cncontratoexportacion = row("cncontratoexportacion")
                        End If
