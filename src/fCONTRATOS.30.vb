@@ -18,12 +18,14 @@ Partial Public Class fCONTRATOS
         Dim iColumna As Integer = 0
         Dim pdfDoc As Document
         Dim wri As PdfWriter
+        Dim fs As FileStream = Nothing
         Dim cb As iTextSharp.text.pdf.PdfContentByte
 
         Try
             ' The page margins are zero because every position comes from the column bounds below.
             pdfDoc = New Document(PageSize.A4, 0, 0, 0, 0)
-            wri = PdfWriter.GetInstance(pdfDoc, New FileStream(ficheroPDF, FileMode.Create, FileAccess.Write, FileShare.None))
+            fs = New FileStream(ficheroPDF, FileMode.Create, FileAccess.Write, FileShare.None)
+            wri = PdfWriter.GetInstance(pdfDoc, fs)
             pdfDoc.Open()
             cb = wri.DirectContent
             Dim ct As ColumnText
@@ -98,6 +100,8 @@ Partial Public Class fCONTRATOS
             pdfDoc.Close()
         Catch ex As Exception
             AlmacenarERROR("Incidencia-96", ex.Message, "Imprimir Etiquetas", True)
+            If fs IsNot Nothing Then fs.Dispose()
+            Exit Sub
         End Try
 
         cb = Nothing
