@@ -16,6 +16,7 @@ Partial Public Class fCONTRATOS
                                              ByVal indice As Integer, Optional ByVal documento As String = "RENUNCIA") As Boolean
 
         ImprimirRenunciaColegiado = True
+        Dim appWord As Object = Nothing
 
         Try
             Select Case UCase(documento)
@@ -43,7 +44,6 @@ Partial Public Class fCONTRATOS
 
             'ABRO MS
 
-            Dim appWord As Object
             Dim Word As Object
             appWord = CreateObject("Word.Application")
 
@@ -147,9 +147,8 @@ Partial Public Class fCONTRATOS
                         Word.Bookmarks.Item("porcentaje").Range.Text = demarcacion & "%"
                     End If
                 Case "BZ"
-                    ' This comparison is case-sensitive, unlike the UCase choice of template
-                    ' above. Only "PARALIZACION" written exactly gets this footer.
-                    If documento = "PARALIZACION" Then
+                    ' Like the choice of template above, this comparison ignores case.
+                    If UCase(documento) = "PARALIZACION" Then
                         pie = variables.G_PoblacionColegio3 & ", " & variables.G_FechaServidor_S_larga & vbCrLf & "LA SECRETARIA" & vbCrLf & vbCrLf & vbCrLf & "Fdo.: Ana Vidal Ruiz"
                         Word.Bookmarks.Item("pie").Range.Text = pie
                     End If
@@ -165,6 +164,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaColegiado.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaColegiado", False)
+            If appWord IsNot Nothing Then appWord.quit(False)
             Return False
         End Try
 
@@ -178,6 +178,7 @@ Partial Public Class fCONTRATOS
     Private Function ImprimirRenunciaColegioArquitectos(ByVal rutafichero As String) As Boolean
 
         ImprimirRenunciaColegioArquitectos = True
+        Dim appWord As Object = Nothing
 
         Try
             rutafichero = rutafichero & "RenunciaColegioArquitectos.docx"
@@ -195,7 +196,6 @@ Partial Public Class fCONTRATOS
 
             'ABRO MS
 
-            Dim appWord As Object
             Dim Word As Object
             appWord = CreateObject("Word.Application")
 
@@ -211,6 +211,9 @@ Partial Public Class fCONTRATOS
                     Tconstruccion = New System.Data.DataTable
                     Tconstruccion.Load(SqlTconstruccion.ExecuteReader())
                     Tconstruccion.TableName = "TABLALECTURA"
+
+                    ' entidadcolegio is empty for the first member and " y " afterwards.
+                    direccioncolegiado = direccioncolegiado & entidadcolegio
 
                     ' Only the first true qualification is used, in this order: Aparejador, then
                     ' Arquitecto Técnico, then Ingeniero de Edificación.
@@ -241,10 +244,9 @@ Partial Public Class fCONTRATOS
                             End If
                         End If
 
-                        ' entidadcolegio is empty for the first member and " y " afterwards.
                         ' cargosel is reset so the next member's qualification is chosen afresh.
                         If cargosel = True Then
-                            direccioncolegiado = direccioncolegiado & entidadcolegio & cargocolegiado
+                            direccioncolegiado = direccioncolegiado & cargocolegiado
                             cargosel = False
                         End If
 
@@ -299,6 +301,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaAyto.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaAyto", False)
+            If appWord IsNot Nothing Then appWord.quit(False)
             Return False
         End Try
 
