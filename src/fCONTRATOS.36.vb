@@ -8,10 +8,10 @@ Partial Public Class fCONTRATOS
     ''' </summary>
     Private Function ImprimirRenunciaAyto(ByVal rutafichero As String, Optional ByVal documento As String = "RENUNCIA") As Boolean
         ImprimirRenunciaAyto = True
+        Dim wrdApp As Object = Nothing
 
         Try
-            ' UCase makes this choice case-insensitive, but the BZ footer check below compares
-            ' documento case-sensitively.
+            ' UCase makes this choice case-insensitive, like the BZ footer check below.
             Select Case UCase(documento)
                 Case "RENUNCIA"
                     rutafichero = rutafichero & "RenunciaAyto.docx"
@@ -23,7 +23,7 @@ Partial Public Class fCONTRATOS
 
             Dim tbColegiado = New DataTable, Sqldtcolegiados As SqlClient.SqlCommand
             Dim direccayto As String
-            Dim wrdApp, wrdDoc
+            Dim wrdDoc
             Dim presentado As String, contador As Integer, colegiados As String, firma As String, nombreColegiado As String,
                 presentadopor As String, vez As Boolean, preg As String
             Dim direccExp As String, dataDirexp As String
@@ -58,6 +58,8 @@ Partial Public Class fCONTRATOS
                     tbColegiado = New DataTable
                     tbColegiado.Load(Sqldtcolegiados.ExecuteReader)
                     tbColegiado.TableName = "TABLALECTURA"
+                    ' The " y " separator goes before each surveyor after the first.
+                    nombreColegiado = nombreColegiado & colegiados
                     For Each rwColegiado As DataRow In tbColegiado.Rows
                         ' Only one title is used, in this order: Aparejador, then Arquitecto
                         ' Técnico, then Ingeniero de Edificación.
@@ -83,10 +85,9 @@ Partial Public Class fCONTRATOS
                                 End If
                             End If
                         End If
-                        ' The " y " separator is added only together with a title. Resetting vez
-                        ' makes each row start with no title.
+                        ' Resetting vez makes each row start with no title.
                         If vez Then
-                            nombreColegiado = nombreColegiado & colegiados & presentado
+                            nombreColegiado = nombreColegiado & presentado
                             vez = False
                         End If
                         ' Any sexo other than HOMBRE gets Dña. A null sexo gets no honorific.
@@ -134,7 +135,7 @@ Partial Public Class fCONTRATOS
             ' keeps the template's text.
             Select Case G_ProvinciaColegio_Prefijo
                 Case "BZ"
-                    If documento = "PARALIZACION" Then
+                    If UCase(documento) = "PARALIZACION" Then
                         firma = G_PoblacionColegio3 & ", " & G_FechaServidor_S_larga &
                                 vbCrLf & "LA SECRETARIA" &
                                 vbCrLf & vbCrLf & vbCrLf & "Fdo.: Ana Pérez López"
@@ -155,6 +156,7 @@ Partial Public Class fCONTRATOS
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaAyto.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaAyto", False)
             ImprimirRenunciaAyto = False
+            If wrdApp IsNot Nothing Then wrdApp.quit(False)
         End Try
     End Function
 
