@@ -42,6 +42,7 @@ Partial Public Class fCONTRATOS
         ' Cleared first so a contract with no matching rows shows blanks instead of the previous
         ' contract's values.
         txtTI.Text = "" : txtTO.Text = "" : lblRef_Catastral.Text = ""
+        L_TipoIntervencion = "" : L_TipoOBRA = ""
         Try
             Dim CadEstadistica As String
             CadEstadistica = "Select tipointervencionprofesional,[Descripcion],Ref_Catastral from estadistica,vTiposIntervenciones where idTiposIntervenciones=tipointervencionprofesional AND encontrato=@ncontrato"
@@ -50,7 +51,7 @@ Partial Public Class fCONTRATOS
             ' ExecuteReader needs cn already open, unlike Fill, which opens and closes it itself.
             Tdatos.Load(Comando.ExecuteReader())
             For Each fila As DataRow In Tdatos.Rows
-                ' Not reset at the start, so with no matching row it keeps its earlier value; with
+                ' Reset at the start, so with no matching row it stays cleared; with
                 ' several rows the last one wins.
                 L_TipoIntervencion = fila("tipointervencionprofesional")
                 txtTI.Text = fila("tipointervencionprofesional") & " - " & fila("Descripcion")
@@ -72,7 +73,7 @@ Partial Public Class fCONTRATOS
             Next
             Tdatos = Nothing : Comando = Nothing
         Catch ex As Exception
-
+            AlmacenarERROR("Incidencia-103", "¡¡¡ error al cargar datos estadistica !!!" & ex.Message, "FContratos", False)
         End Try
         Tdatos = Nothing : Comando = Nothing
     End Sub
