@@ -110,6 +110,7 @@ Partial Public Class fCONTRATOS
         ' The page is A4 with 36-point margins, which is half an inch on every side.
         Doc = New Document(PageSize.A4, 36, 36, 36, 36)
         pageNumber = 40
+        Dim fsPdf As FileStream = Nothing
 
         Try
 
@@ -123,10 +124,9 @@ Partial Public Class fCONTRATOS
                     ' Doubling single quotes keeps the member number inside the SQL string
                     ' literal.
                     Dim resultadobusccole As String = LanzarSQL_String("SELECT Sociedad FROM COLEGIADOS WHERE ccolegiadooficial='" & Convert.ToString(GridColegiados.Rows(fila - 1).Cells(1).Value).Replace("'", "''") & "'", "cn")
-                    ' The Sociedad value comes back as text and is read with CBool. A value CBool
-                    ' cannot convert raises an error, which the outer Catch handles, so no PDF is
-                    ' made at all.
-                    If CBool(resultadobusccole) Then
+                    ' The Sociedad value comes back as text and is read with CBool. "NULL", which
+                    ' comes back for a null value or no row, is treated as not a firm.
+                    If resultadobusccole <> "NULL" AndAlso CBool(resultadobusccole) Then
                         'realizamos la busqueda para cuando es una sociedad profesional
                         Try
                             Titulo = "Select ccolegiado, nombre, ccolegiadooficial, dni, direccion, poblacion, provincia, cp, incom_activo, incom_descripcion, incom_organismo from SOCIEDADCOLEGIADOS, COLEGIADOS WHERE CODCOLEGIADO=CCOLEGIADO AND CODSOCIEDAD=" & GridColegiados.Rows(fila - 1).Cells(0).Value
@@ -177,10 +177,11 @@ Partial Public Class fCONTRATOS
                                 'sacamos incompatibilidades de los organismos
                                 If (IsDBNull(dr.Item("Incom_Activo")) = False AndAlso dr.Item("Incom_Activo")) Then
                                     ' When the flag is active but no organisation is recorded,
-                                    ' incompatibilidad stays empty and the standard
-                                    ' no-incompatibility declaration is printed.
+                                    ' the incompatibility is stated without listing organisms.
                                     If IsDBNull(dr.Item("Incom_Organismo")) = False Then
                                         incompatibilidad = " - Presenta Incompatibilidad en los siguientes organismos: " & dr.Item("Incom_Organismo")
+                                    Else
+                                        incompatibilidad = " - Presenta Incompatibilidad."
                                     End If
                                 End If
 
@@ -202,6 +203,7 @@ Partial Public Class fCONTRATOS
 
                         Catch ex As Exception
                             AlmacenarERROR("Incidencia-253-2", ex.Message, "OFICIO AYTO - Sociedades", False)
+                            Correcto = False
                         End Try
                     Else
                         Titulo = "Select ccolegiado, nombre, ccolegiadooficial, dni, direccion, poblacion, provincia, cp, incom_activo, incom_descripcion, incom_organismo from COLEGIADOS WHERE CCOLEGIADO =@ccolegiado"
@@ -236,6 +238,8 @@ Partial Public Class fCONTRATOS
                             If (IsDBNull(dr.Item("Incom_Activo")) = False AndAlso dr.Item("Incom_Activo")) Then
                                 If IsDBNull(dr.Item("Incom_Organismo")) = False Then
                                     incompatibilidad = " - Presenta Incompatibilidad en los siguientes organismos: " & dr.Item("Incom_Organismo")
+                                Else
+                                    incompatibilidad = " - Presenta Incompatibilidad."
                                 End If
                             End If
 
@@ -259,6 +263,11 @@ Partial Public Class fCONTRATOS
             'buscamos los datos del  propietario
             'esto solo se ejecuta si tiene propietarios
             For fila = 0 To GridPropietarios.RowCount - 1
+                TextoTitular = ""
+                DomicilioTitular = ""
+                PoblacionTitular = ""
+                MunicipioTitular = ""
+                ProvinciaTitular = ""
                 Titulo = "Select Nombre, Direccion, CP, municipio, Provincia, nombre_representante from PROPIETARIOS WHERE codpropietario=@codpropietario"
                 cm = New SqlClient.SqlCommand(Titulo, cn)
                 cm.Parameters.AddWithValue("@codpropietario", GridPropietarios.Rows(fila).Cells("CODPROPIETARIO").Value)
@@ -287,14 +296,16 @@ Partial Public Class fCONTRATOS
                     End If
 
                 Next
+                If intervienetodos <> "" Then intervienetodos = intervienetodos & vbCrLf
+                intervienetodos = intervienetodos & TextoTitular & vbCrLf & DomicilioTitular & vbCrLf & "Población.: " & PoblacionTitular & " - " & MunicipioTitular & " - " & ProvinciaTitular
                 dt = Nothing
                 cm = Nothing
             Next
 
-            ' The owner block always has three lines, even when fields are empty. For example,
+            ' Each owner's block has three lines, even when fields are empty. For example,
             ' "Ana Pérez / Domicilio.: C/ Sol 3 / Población.: 38001 - La Laguna - Tenerife". With
-            ' no data the last line is just "Población.:  -  - ".
-            intervienetodos = TextoTitular & vbCrLf & DomicilioTitular & vbCrLf & "Población.: " & PoblacionTitular & " - " & MunicipioTitular & " - " & ProvinciaTitular
+            ' no owner the block is built here and its last line is just "Población.:  -  - ".
+            If intervienetodos = "" Then intervienetodos = TextoTitular & vbCrLf & DomicilioTitular & vbCrLf & "Población.: " & PoblacionTitular & " - " & MunicipioTitular & " - " & ProvinciaTitular
 
 
             'localizamos la dirección del inmuebles, municipio
@@ -342,7 +353,8 @@ Partial Public Class fCONTRATOS
             ' FileMode.Create overwrites an existing file. FileShare.None makes the open fail if
             ' the file is already in use, for example still open in a viewer, and that failure
             ' goes to the outer Catch.
-            oWrite = PdfWriter.GetInstance(Doc, New FileStream(Periodista, FileMode.Create, FileAccess.Write, FileShare.None))
+            fsPdf = New FileStream(Periodista, FileMode.Create, FileAccess.Write, FileShare.None)
+            oWrite = PdfWriter.GetInstance(Doc, fsPdf)
 
             Doc.Open()
 
@@ -452,6 +464,8 @@ Partial Public Class fCONTRATOS
 
         Catch ex As Exception
             AlmacenarERROR("Incidencia-253-1", ex.Message, "fContratos - oficio_ayto_CC_PDF", True)
+            Cursor = Cursors.Default
+            If fsPdf IsNot Nothing Then fsPdf.Close()
 
             Correcto = False
         End Try
