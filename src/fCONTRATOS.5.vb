@@ -345,13 +345,6 @@ Partial Public Class fCONTRATOS
 
             If Me.cmbcEstadoDigital.Text <> "" Then dFILA_SALIDA.Item("cestadodigital") = F_EstadoContrato_2(Me.cmbcEstadoDigital.Text)
 
-            ' A movement is logged only when the state differs from the last one logged. Updating
-            ' L_CambioEstado stops repeated saves from logging the same change again.
-            If cmbcEstadoDigital.Text <> L_CambioEstado Then
-                Agregar_Movimiento_Contrato(cmbcEstadoDigital.Text, False, "Cambio estado")
-                L_CambioEstado = cmbcEstadoDigital.Text
-            End If
-
             If cokdescarga.Checked = True Then
                 dFILA_SALIDA.Item("cokdescarga") = True
             Else
@@ -533,6 +526,13 @@ Partial Public Class fCONTRATOS
             L_Modificacion = False
             Me.cmdGuardar.Enabled = False
             L_ncontrato = ultimo
+
+            ' A movement is logged only when the state differs from the last one logged. Updating
+            ' L_CambioEstado stops repeated saves from logging the same change again.
+            If cmbcEstadoDigital.Text <> L_CambioEstado Then
+                Agregar_Movimiento_Contrato(cmbcEstadoDigital.Text, False, "Cambio estado")
+                L_CambioEstado = cmbcEstadoDigital.Text
+            End If
 
             Me.lblmensajes.Text = "Guardado Correctamente"
             ' A duplicate logs its own movements and then clears L_NuevoRegistro. This means the
