@@ -13,6 +13,7 @@ Partial Public Class fCONTRATOS
         Dim listadoDocumentos As String = ""
         Dim valorCodVisado As String = ""
         Dim NUMERO As Long = 0
+        Dim BLOQUEADO As Boolean = False
 
         Try
             If Almacenar() = False Then GoTo SALIR
@@ -38,8 +39,10 @@ Partial Public Class fCONTRATOS
                             SQL = "select vvalori from variables where vnombre='CalculandoCodigoVisado'"
                             NUMERO = LanzarSQL_Long(SQL, "cn")
                             If NUMERO = 0 Then
-                                SQL = "UPDATE   variables SET vvalori='1' where vnombre='CalculandoCodigoVisado'"
-                                NUMERO = LanzarSQL(SQL, "cn")
+                                SQL = "UPDATE   variables SET vvalori='1' where vnombre='CalculandoCodigoVisado' and isnull(vvalori,0)=0"
+                                BLOQUEADO = (LanzarSQL(SQL, "cn") > 0)
+                            End If
+                            If BLOQUEADO Then
                                 CodVisado.Text = CalcularCodigo("VISADO")
                             Else
                                 MsgBox("¡¡¡ ACTUALMENTE HAY OTRO USUARIO VISANDO !!!" & vbCrLf & "Espere unos instantes", MsgBoxStyle.Exclamation)
@@ -57,7 +60,9 @@ Partial Public Class fCONTRATOS
                             listadoDocumentos = " CodVisado=NULL "
                             CodVisado.Text = ""
                         Case "BURGOS"
-                            listadoDocumentos = CodExpediente.Text
+                            listadoDocumentos = " CodVisado=@CodVisado "
+                            valorCodVisado = CodExpediente.Text
+                            CodVisado.Text = CodExpediente.Text
                         Case Else
                     End Select
                 End If
@@ -96,6 +101,7 @@ Partial Public Class fCONTRATOS
                         L_ContratoVisado = True
                     Catch ex As Exception
                         AlmacenarERROR("Incidencia-105-2", ex.Message, "VISAR_CONTRATO", False)
+                        RESULTADO = False
                     End Try
 
                 End If
@@ -108,6 +114,7 @@ Partial Public Class fCONTRATOS
 
         Catch ex As Exception
             AlmacenarERROR("Incidencia-406", ex.Message, "VISAR CONTRATO", False)
+            If BLOQUEADO Then LanzarSQL("UPDATE   variables SET vvalori=0 where vnombre='CalculandoCodigoVisado'", "cn")
             RESULTADO = False
         End Try
         Return RESULTADO
@@ -124,7 +131,7 @@ SALIR:
                 fz.ShowDialog()
             End If
         Catch ex As Exception
-            MsgBox("El colegiado seleccionado no tiene mutua", MsgBoxStyle.Information, "Mutua")
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Mutua")
         End Try
     End Sub
 
@@ -167,6 +174,7 @@ SALIR:
                     fil("cOkDescarga") = cokdescarga.Checked
                 Else
                     errinExportacion = "El estado del contrato no puede estar en BLANCO"
+                    Correcto = False
                 End If
 
                 fil("superficie") = SUPERFICIE.Text
@@ -238,7 +246,7 @@ SALIR:
                         End If
                     End If
 
-                    strcomas = ","
+                    If strtipointprofesional & strtipoobra & strEdifEntreMedianeras <> "" Then strcomas = ","
                     stredifentremasunlado = strcomas + "EdifEntreMasUnLado = 0"
 
                     If IsDBNull(row("EdifEntreMasUnLado")) = False Then
@@ -246,6 +254,7 @@ SALIR:
                             stredifentremasunlado = strcomas + "EdifEntreMasUnLado = 1"
                         End If
                     End If
+                    strcomas = ","
 
                     If IsDBNull(row("E_EdificiosColindantes")) = False Then
                         If IsNumeric(row("E_EdificiosColindantes")) = True Then
@@ -263,6 +272,7 @@ SALIR:
                         'NO HACE FALTA EXPORTAR
                     Case Else
                         'ACTUALIZAR CAMPOS
+                        If stredifentremasunlado <> "" Then
                         STRSQL = "update estadistica set " & strtipointprofesional & strtipoobra & strEdifEntreMedianeras & stredifentremasunlado & strE_EdificiosColindantes & " where Encontrato = " & L_cncontratoexportacion
                         Dim macambe As New SqlCommand
                         macambe.Connection = cnExtranet
@@ -271,6 +281,7 @@ SALIR:
                         If strtipoobra <> "" Then macambe.Parameters.AddWithValue("@TipoObra", valTipoObra)
 
                         macambe.ExecuteNonQuery()
+                        End If
 
                 End Select
             Catch ex As Exception
@@ -315,8 +326,15 @@ SALIR:
 
                     ColegiadoIC2 = LanzarSQL_String("Select ccolegiadooficial from colegiados where ccolegiado=" & row("CCCOLEGIADO"), "cn")
                     ColegiadoExtranet = LanzarSQLExtranet_String("select ccolegiado from colegiados where ccolegiadooficial='" & ColegiadoIC2 & "'")
+                    If ColegiadoExtranet = "" Then Continue For
 
                     strcCFactColegioPagada = "cFactColegioPagada = 0"
+                    strcCFactAgenciaPagada = ""
+                    strcFormaPagoDigital = ""
+                    strcTablaFactColegio = ""
+                    strcTablaFactAgencia = ""
+                    strcNumFactColegio = ""
+                    strcNumFactAgencia = ""
                     If IsDBNull(row("cFactColegioPagada")) = False Then
                         If row("cFactColegioPagada") Then
                             strcCFactColegioPagada = "cFactColegioPagada = 1"
