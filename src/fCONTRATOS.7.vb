@@ -243,6 +243,7 @@ Partial Public Class fCONTRATOS
 
         Dim sqlBorrar, Nombre, NºColegiado As String
         Dim ClaveRegistro As Long
+        If GridColegiados.SelectedCells.Count = 0 Then Exit Sub
         Nombre = GridColegiados.Rows(GridColegiados.SelectedCells(0).RowIndex).Cells("Nombre").Value
         NºColegiado = GridColegiados.Rows(GridColegiados.SelectedCells(0).RowIndex).Cells("ccolegiadooficial").Value
         ClaveRegistro = GridColegiados.Rows(GridColegiados.SelectedCells(0).RowIndex).Cells("cc_clave").Value
@@ -294,6 +295,7 @@ Partial Public Class fCONTRATOS
                 If Not IsNumeric(Porcentaje) Then
                     Porcentaje = "100"
                 End If
+                Porcentaje = Replace(Porcentaje, ",", ".")
                 SQLpropietario = "INSERT INTO CONTRATOSPROPIETARIOS (CNCONTRATO ,CCODPROPIETARIO,PORCENTAJE) VALUES (" & L_ncontrato & "," & codPropietario & "," & Porcentaje & ")"
                 Dim comandoPropitario As New SqlClient.SqlCommand
                 comandoPropitario.Connection = cn
@@ -333,6 +335,7 @@ Partial Public Class fCONTRATOS
 
         Dim sqlBorrar, Nombre, CifPropietario, CodPropietario As String
 
+        If gridClientes.SelectedCells.Count = 0 Then Exit Sub
         Nombre = gridClientes.Rows(gridClientes.SelectedCells(0).RowIndex).Cells("Nombre").Value
         CifPropietario = gridClientes.Rows(gridClientes.SelectedCells(0).RowIndex).Cells("cif").Value
         CodPropietario = gridClientes.Rows(gridClientes.SelectedCells(0).RowIndex).Cells("ccodpropietario").Value
@@ -357,6 +360,7 @@ Partial Public Class fCONTRATOS
 
         Dim sqlBorrar, Nombre, CifPropietario, CodPropietario As String
 
+        If GridPropietarios.SelectedCells.Count = 0 Then Exit Sub
         Nombre = GridPropietarios.Rows(GridPropietarios.SelectedCells(0).RowIndex).Cells("Nombre").Value
         CifPropietario = GridPropietarios.Rows(GridPropietarios.SelectedCells(0).RowIndex).Cells("cif").Value
         CodPropietario = GridPropietarios.Rows(GridPropietarios.SelectedCells(0).RowIndex).Cells("CODPROPIETARIO").Value
