@@ -36,7 +36,8 @@ Partial Public Class fCONTRATOSInterno
 
             comBLOQUEADO = Nothing
         Catch ex As Exception
-            ' On failure the result stays True, so the record is treated as unlocked.
+            ' On failure the result is False, so the record is treated as locked.
+            Resultado = False
             AlmacenarERROR("Incidencia-199-1", SQL & " " & ex.Message, "fCONTRATOS_Shown", False)
         End Try
         Return Resultado
