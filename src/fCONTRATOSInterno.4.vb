@@ -2,7 +2,7 @@ Partial Public Class fCONTRATOSInterno
     Inherits System.Windows.Forms.Form
 
     Public Function MostrarContrato(vsqlcontrato) As Boolean
-        ' Stays True unless no row is found or the lock check fails.
+        ' Stays True unless no row is found, loading fails or the lock check fails.
         MostrarContrato = True
         Dim vexpediente As String = ""
         txtcodObra.Text = ""
@@ -11,6 +11,7 @@ Partial Public Class fCONTRATOSInterno
         FechaCertificado.Text = ""
         FechaFin.Text = ""
         CodExpediente.Text = ""
+        L_codExpediente = ""
         FechaContrato.Text = ""
         cncontratoexportacion.Text = ""
         Dim lCNContrato As Long
@@ -40,6 +41,7 @@ Partial Public Class fCONTRATOSInterno
                     If Not IsDBNull(FilaContratos.Item("ContratoOrigen")) Then l_ContratoAnteriorPrograma = FilaContratos.Item("ContratoOrigen")
 
                     FechaAnulado.Text = ""
+                    lblexistenINCIDENCIAS.Visible = False
                     ' IsDate is False for null, so the cancelled banner appears only when a real
                     ' date is present.
                     If IsDate(FilaContratos.Item("FechaAnulado")) Then
@@ -51,8 +53,8 @@ Partial Public Class fCONTRATOSInterno
                     If Not IsDBNull(FilaContratos.Item("CodExpediente")) Then
                         CodExpediente.Text = FilaContratos.Item("CodExpediente")
                         ToolTip1.SetToolTip(CodExpediente, L_ncontrato)
-                        ' L_codExpediente is set only here, and the path fallback and lock check
-                        ' below depend on it.
+                        ' L_codExpediente is cleared at the start and set only here, and the path
+                        ' fallback and lock check below depend on it.
                         L_codExpediente = FilaContratos.Item("CodExpediente")
                         vexpediente = FilaContratos.Item("CodExpediente")
                     End If
@@ -68,18 +70,19 @@ Partial Public Class fCONTRATOSInterno
                     End If
                     ' The tooltip is set even when there is no verification code.
                     ToolTip1.SetToolTip(ccodigoCSV, "Código de Verificación de Documentos Electrónicos" & vbCrLf & "Un solo click para pegar en el Portapapeles")
+                    EsDigital = False
+                    lblImportacion.Visible = False
                     If Not IsDBNull(FilaContratos.Item("cncontratoexportacion")) Then
-                        ' EsDigital is only ever set to True here and is never reset, so it keeps
-                        ' any value it had before this call.
+                        ' EsDigital is cleared above for every row and set to True only here.
                         If FilaContratos.Item("cncontratoexportacion") > 0 Then
                             EsDigital = True
                             If Not IsDBNull(FilaContratos.Item("cncontratoexportacion2")) Then
                                 cncontratoexportacion.Text = FilaContratos.Item("cncontratoexportacion2")
                             Else
                                 ' Year() reads FechaContrato.Text, so this must stay after
-                                ' FechaContrato is filled. If that column was null the text is "",
-                                ' Year fails, and the Catch below handles the error.
-                                cncontratoexportacion.Text = ConvertirCodigo("DIGITAL", FilaContratos.Item("cncontratoexportacion"), Year(FechaContrato.Text))
+                                ' FechaContrato is filled. If that column was null the text is ""
+                                ' and the code is left blank.
+                                If IsDate(FechaContrato.Text) Then cncontratoexportacion.Text = ConvertirCodigo("DIGITAL", FilaContratos.Item("cncontratoexportacion"), Year(FechaContrato.Text))
                             End If
                             L_cncontratoexportacion = FilaContratos.Item("cncontratoexportacion")
                         End If
@@ -110,7 +113,7 @@ Partial Public Class fCONTRATOSInterno
                         L_RutaExpediente_Desktop = L_RutaExpediente_Cloud 'en los digitales la ruta cloud lo mismo que la desktop
                     Else
                         'si es un contrato normal nos movemos por nuestro directorio
-                        If Not IsDBNull(FilaContratos.Item("cRutacarpeta")) Then
+                        If Not IsDBNull(FilaContratos.Item("cRutacarpeta")) AndAlso FilaContratos.Item("cRutacarpeta") <> "" Then
 
                             If FilaContratos.Item("cRutacarpeta") <> "" Then
                                 L_RutaExpediente_Desktop = FilaContratos.Item("cRutacarpeta")
@@ -120,9 +123,8 @@ Partial Public Class fCONTRATOSInterno
 
                             ' Builds a folder path from fixed positions of L_codExpediente:
                             ' characters 3 to 6 and 8 to 12. For example, "C-2019/00123" becomes
-                            ' "2019\C_2019_00123". This branch runs only when cRutacarpeta is
-                            ' null. An empty cRutacarpeta leaves the previous desktop path in
-                            ' place.
+                            ' "2019\C_2019_00123". This branch runs when cRutacarpeta is null
+                            ' or empty.
                             L_RutaExpediente_Desktop = Mid(L_codExpediente, 3, 4) & "\C_" & Mid(L_codExpediente, 3, 4) & "_" & Mid(L_codExpediente, 8, 5)
                         End If
                         ' Normal contracts also use a single path for both, taken from the desktop
@@ -444,9 +446,10 @@ Partial Public Class fCONTRATOSInterno
                 Me.Text = vexpediente
             End If
         Catch ex As Exception
-            ' The error is only shown. Execution continues to the lock check, and the return value
-            ' stays True.
+            ' The error is shown and the return value becomes False. Execution continues to the
+            ' lock check.
             MessageBox.Show("no funciona: " & ex.Message)
+            MostrarContrato = False
         End Try
 
         ' Cleared only after every control has been filled.
