@@ -47,12 +47,12 @@ Partial Public Class fCONTRATOSInterno
         Dim cm As New SqlCommand
         Dim dt As New DataTable
 
-        ' These are cleared first so a contract with no statistics row shows blank fields.
-        ' L_TipoIntervencion and L_TipoOBRA are not reset here, so with no row they keep their
-        ' previous values, which Almacenar then validates.
+        ' These are cleared first so a contract with no statistics row shows blank fields, and
+        ' keeps no intervention or work type of an earlier contract for Almacenar to validate.
         txtTI.Text = ""
         txtTO.Text = ""
         lblRef_Catastral.Text = ""
+        L_TipoIntervencion = "" : L_TipoOBRA = ""
 
         Try
             ' Cargar Tipo Intervección
@@ -91,6 +91,7 @@ Partial Public Class fCONTRATOSInterno
             cm = Nothing
 
         Catch ex As Exception
+            AlmacenarERROR("Incidencia-103", "¡¡¡ error al cargar estadística !!!" & ex.Message, "FContratos", False)
         End Try
 
         dt = Nothing
@@ -381,13 +382,6 @@ Partial Public Class fCONTRATOSInterno
                 dr.Item("cestadodigital") = F_EstadoContrato_2(cmbcEstadoDigital.Text)
             End If
 
-            ' A status change is logged as a movement before the row itself is written by
-            ' da.Update.
-            If cmbcEstadoDigital.Text <> L_CambioEstado Then
-                Call Agregar_Movimiento_Contrato(cmbcEstadoDigital.Text, False, "Cambio estado")
-                L_CambioEstado = cmbcEstadoDigital.Text
-            End If
-
             If cokdescarga.Checked = True Then dr.Item("cokdescarga") = (True) Else dr.Item("cokdescarga") = (False)
 
             ' Datos Condiciones
@@ -506,6 +500,11 @@ Partial Public Class fCONTRATOSInterno
             ' From here on the form holds the saved number, so the next save edits this contract
             ' instead of inserting another one.
             L_ncontrato = L_ncontrato_NEW
+            ' A status change is logged as a movement once the row is written, under its number.
+            If cmbcEstadoDigital.Text <> L_CambioEstado Then
+                Call Agregar_Movimiento_Contrato(cmbcEstadoDigital.Text, False, "Cambio estado")
+                L_CambioEstado = cmbcEstadoDigital.Text
+            End If
             lblmensajes.Text = "Guardado Correctamente"
 
             ' For a duplicate, setting Retorno to False only skips the statistics block below. The
