@@ -128,7 +128,7 @@ Partial Public Class fCONTRATOSInterno
             Dim f As Dorteno
             f = New Dorteno
             Dim B As Boolean = True
-            Dim Forigen As fCONTRATOS
+            Dim Forigen As New fCONTRATOS
             Forigen.L_ncontrato = L_ncontrato
             Forigen.L_codExpediente = L_codExpediente
 
@@ -515,6 +515,7 @@ Partial Public Class fCONTRATOSInterno
                     frmnorma.Mostrar(sql_arbol)
                 End If
                 frmnorma.ShowDialog()
+                frmnorma.Dispose()
             Catch ex As Exception
                 ' Errors are both shown and logged as Incidencia-118.
                 MsgBox("Incidencia-118" & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "sub_cmdTarifa ")
