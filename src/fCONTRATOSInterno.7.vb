@@ -80,11 +80,13 @@ Partial Public Class fCONTRATOSInterno
         RESULTADO = True
         If Provincia.Text <> "" Then
             ' The town list is re-queried only when the province differs, ignoring case, from the
-            ' one it was last filled for. The cache is updated even when the fill returns False.
+            ' one it was last filled for. The cache is updated only when the fill succeeds.
             If UCase(ProvinciaenCombo) <> UCase(Provincia.Text) Then
                 RESULTADO = RellenarCombo("Select Poblacion from PUEBLOS WHERE Provincia='" & Replace(Provincia.Text, "'", "''") & "' group by Poblacion  order by Poblacion", Municipio, "cn")
             End If
-            ProvinciaenCombo = UCase(Provincia.Text)
+            If RESULTADO = True Then
+                ProvinciaenCombo = UCase(Provincia.Text)
+            End If
         Else
             RESULTADO = False
         End If
@@ -377,6 +379,7 @@ Partial Public Class fCONTRATOSInterno
 
         ' Modal, so this form waits until the statistics window is closed.
         buscador.ShowDialog()
+        buscador.Dispose()
     End Sub
 
     ''' <summary>
