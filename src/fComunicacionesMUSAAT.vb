@@ -60,16 +60,7 @@ Public Class fComunicacionesMUSAAT
             ComboBox1.Items.Add("3 - Certificado final de obra")
             ComboBox1.Items.Add("6 - Renuncias o Anulaciones")
             CargarGrid("SELECT Clave, GENERADA, FECHA, FECHA_EXTORNO, T_VISADO_REG, PORCETAGE, CCOLEGIADOOFICIAL, NOM_APEL, IMPORTE ,OBRA_OFICIAL,FCLIENTE FROM MUSAAT_historico_mensual where NCONTRATO = " & nContrato & " AND (GENERADA = 0 OR FECHA_CREADO <= '" & FechaEstaModific2 & "' AND  FECHA_CREADO >= '" & FechaEstaModific & "')", datagrid_busqueda)
-            datagrid_busqueda.Columns(0).Visible = False
-            datagrid_busqueda.Columns(1).ReadOnly = True
-            datagrid_busqueda.Columns(4).ReadOnly = True
-            datagrid_busqueda.Columns(4).HeaderText = "TIPO_VISADO"
-            datagrid_busqueda.Columns(6).HeaderText = "COD_COLEGIADO"
-            datagrid_busqueda.Columns(6).ReadOnly = True
-            datagrid_busqueda.Columns(7).ReadOnly = True
-            datagrid_busqueda.Columns(5).HeaderText = "PORCENTAJE"
-            datagrid_busqueda.Columns(9).ReadOnly = True
-            datagrid_busqueda.Columns(10).ReadOnly = True
+            FormatoGrid()
             datagrid_busqueda.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells
 
             Dim consulta As String = "SELECT MEDIADOR,M_LIQUID,MONEDA,T_VISADO_REG,N_VISADO_REG,EMPLAZAM,COD_POST,VISAREG_ANT,F_VISADO_REG,F_CALCUL,NIF_ASEG,PREFIJO,NUM_POL,NUM_MUT,PEM,T_INTERV,T_OBRA,SEGURID,OBRA_OFI,PORCENT,SUPERFIC,VOLUMEN,     " & _
@@ -157,6 +148,7 @@ Public Class fComunicacionesMUSAAT
                                 If IsDBNull(row2("cColegiado" & jj)) = False Then
                                     If row2("cColegiado" & jj) <> 0 Then
                                         contador1 = contador1 + 1
+                                        If contador1 > UBound(Ocoleg) Then ReDim Preserve Ocoleg(contador1)
                                         LLenarColegiados(row2("cColegiado" & jj), Ocoleg, contador1, nContrato)
                                         If IsDBNull(row2("CPORCENTAJE" & jj)) = False Then
                                             If row2("CPORCENTAJE" & jj) > 0 Then
@@ -169,6 +161,7 @@ Public Class fComunicacionesMUSAAT
                                                 porcentaje = (porcentaje * row2("CPORCENTAJE" & jj)) / 100
                                                 Ocoleg(contador1).porcenT = Format(porcentaje, "0.00")
                                             Else
+                                                Ocoleg(contador1).AGREGAR = False
                                             End If
                                         Else
                                             Ocoleg(contador1).AGREGAR = False
@@ -196,6 +189,7 @@ Public Class fComunicacionesMUSAAT
                         If Socio = True Then
 
                             contador1 = contador1 + 1
+                            If contador1 > UBound(Ocoleg) Then ReDim Preserve Ocoleg(contador1)
                             LLenarColegiados(row1("Ccolegiado"), Ocoleg, contador1, nContrato)
 
                             If IsDBNull(row("Porcentage")) = False Then
@@ -245,6 +239,7 @@ Public Class fComunicacionesMUSAAT
                 ClienteCargados = True
             End If
         Catch ex As Exception
+            AlmacenarERROR("Incidencia-XX", ex.Message, "busquedaClientes", False)
 
         End Try
     End Sub
@@ -475,6 +470,20 @@ Public Class fComunicacionesMUSAAT
         Me.Cursor = System.Windows.Forms.Cursors.Default
     End Sub
 
+    ' The key column is hidden and the stored fields are read-only, also after each reload.
+    Private Sub FormatoGrid()
+        datagrid_busqueda.Columns(0).Visible = False
+        datagrid_busqueda.Columns(1).ReadOnly = True
+        datagrid_busqueda.Columns(4).ReadOnly = True
+        datagrid_busqueda.Columns(4).HeaderText = "TIPO_VISADO"
+        datagrid_busqueda.Columns(6).HeaderText = "COD_COLEGIADO"
+        datagrid_busqueda.Columns(6).ReadOnly = True
+        datagrid_busqueda.Columns(7).ReadOnly = True
+        datagrid_busqueda.Columns(5).HeaderText = "PORCENTAJE"
+        datagrid_busqueda.Columns(9).ReadOnly = True
+        datagrid_busqueda.Columns(10).ReadOnly = True
+    End Sub
+
     Public Sub CargarGrid(vsql As String, midatagrid As DataGridView)
         Try
             If conexion = "cnColegio" Then
@@ -588,8 +597,9 @@ Public Class fComunicacionesMUSAAT
                         If emisionFact = True Then
                             iterador = 0            ''Recorre la estructura del colegiado por si está más de una vez coge el primero en las renuncias porque es el que está al 100%
                             For Each colegiados As OcolegiadoHis In Ocoleg
-                                If ComboBox2.Text = colegiados.NOM_APEL Then
+                                If colegiados.AGREGAR AndAlso ComboBox2.Text = colegiados.NOM_APEL Then
                                     apu = iterador
+                                    Exit For
                                 End If
                                 iterador = iterador + 1
                             Next
@@ -627,7 +637,8 @@ Public Class fComunicacionesMUSAAT
                             cmdInsert.Parameters.AddWithValue("@MUSAAT_ANULA", anulacion)
                             cmdInsert.ExecuteNonQuery()
                             cmdInsert = Nothing
-                            CargarGrid("SELECT Clave, GENERADA, FECHA, FECHA_EXTORNO, T_VISADO_REG, CCOLEGIADOOFICIAL, NOM_APEL, PORCETAGE,IMPORTE ,OBRA_OFICIAL,FCLIENTE FROM MUSAAT_historico_mensual where NCONTRATO = " & nContrato & " AND (GENERADA = 0 OR FECHA_CREADO <= '" & fecha2 & "' AND  FECHA_CREADO >= '" & fecha1 & "')", datagrid_busqueda)
+                            CargarGrid("SELECT Clave, GENERADA, FECHA, FECHA_EXTORNO, T_VISADO_REG, PORCETAGE, CCOLEGIADOOFICIAL, NOM_APEL, IMPORTE ,OBRA_OFICIAL,FCLIENTE FROM MUSAAT_historico_mensual where NCONTRATO = " & nContrato & " AND (GENERADA = 0 OR FECHA_CREADO <= '" & fecha2 & "' AND  FECHA_CREADO >= '" & fecha1 & "')", datagrid_busqueda)
+                            FormatoGrid()
                         End If
                     Else
                         MsgBox("Porfavor indique Código Obra Oficial", MsgBoxStyle.OkOnly)
@@ -791,8 +802,9 @@ Public Class fComunicacionesMUSAAT
         Try
             i = 0
             For Each colegiados As OcolegiadoHis In Ocoleg
-                If ComboBox2.Text = colegiados.NOM_APEL Then
+                If colegiados.AGREGAR AndAlso ComboBox2.Text = colegiados.NOM_APEL Then
                     ind = i
+                    Exit For
                 End If
                 i = i + 1
             Next
