@@ -74,10 +74,10 @@ Partial Public Class fCONTRATOS
 
             ' The variable names do not match the sizes. font8 is 10 pt, font10 is 12 pt, and
             ' font18 is 16 pt.
-            Dim font8 As Font = New Font(bfArial, 10, Me.Font.Italic, Color_16)
-            Dim font10 As Font = New Font(bfArial, 12, Me.Font.Italic, Color_16)
-            Dim font18 As Font = New Font(bfArial, 16, Me.Font.Bold, Color_16)
-            Dim font12 As Font = New Font(bfArial, 12, Me.Font.Bold, Color_16)
+            Dim font8 As Font = New Font(bfArial, 10, iTextSharp.text.Font.ITALIC, Color_16)
+            Dim font10 As Font = New Font(bfArial, 12, iTextSharp.text.Font.ITALIC, Color_16)
+            Dim font18 As Font = New Font(bfArial, 16, iTextSharp.text.Font.BOLD, Color_16)
+            Dim font12 As Font = New Font(bfArial, 12, iTextSharp.text.Font.BOLD, Color_16)
             Dim Parrafo As Paragraph
 
             Parrafo = New Paragraph(15, "")
@@ -432,6 +432,7 @@ Partial Public Class fCONTRATOS
         Next
 
 
+        Dim fsDocumento As FileStream = Nothing
         Try
 
 
@@ -458,7 +459,8 @@ Partial Public Class fCONTRATOS
             ' The side margins are wider than in the Badajoz notice (65 against 36), which narrows
             ' the justified text block.
             Dim oDoc As New Document(PageSize.A4, 65, 65, 36, 36)
-            Dim pdfw As PdfWriter = PdfWriter.GetInstance(oDoc, New FileStream(vRutaDocumento, FileMode.Create, FileAccess.Write, FileShare.None))
+            fsDocumento = New FileStream(vRutaDocumento, FileMode.Create, FileAccess.Write, FileShare.None)
+            Dim pdfw As PdfWriter = PdfWriter.GetInstance(oDoc, fsDocumento)
             oDoc.Open()
 
             Dim pdfContentByte As PdfContentByte = pdfw.DirectContent
@@ -535,6 +537,8 @@ Partial Public Class fCONTRATOS
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
+            If fsDocumento IsNot Nothing Then fsDocumento.Close()
+            Me.Cursor = Cursors.Default
             MsgBox("ComunicadoAytoLeon")
             funcionesGenerales.AlmacenarERROR("Incidencia-151", ex.Message, "FContratos_ComunicadoAytoLeón", False)
         End Try
