@@ -69,7 +69,6 @@ Partial Public Class fCONTRATOS
             objTable = New DataTable
 
             objApp = CreateObject("Word.Application")
-            objDoc = CreateObject("Word.Document")
 
 
             objDoc = objApp.Documents.open(rutafichero)
@@ -138,9 +137,9 @@ Partial Public Class fCONTRATOS
                     ' The & "" turns an empty cell into an empty string before the quotes are
                     ' doubled.
                     Dim sociedad As String = funcionesGenerales.LanzarSQL_String("SELECT Sociedad FROM COLEGIADOS WHERE ccolegiadooficial='" & Replace(GridColegiados.Rows(indice - 1).Cells(1).Value & "", "'", "''") & "'", "cn")
-                    ' The returned text is converted implicitly to Boolean, so it must read as
-                    ' True/False or as a number. A society expands to one block per member row.
-                    If sociedad Then
+                    ' The returned text is converted implicitly to Boolean; "NULL" (no value or no
+                    ' match) counts as no society. A society expands to one block per member row.
+                    If sociedad <> "NULL" AndAlso sociedad Then
                         ' A failure loading one society's members is only logged, so the letter is
                         ' still produced with the remaining grid rows.
                         Try
@@ -167,10 +166,10 @@ Partial Public Class fCONTRATOS
                                 ' AndAlso keeps a DBNull Incom_Activo from being converted to
                                 ' Boolean.
                                 If Not IsDBNull(fila("Incom_Activo")) AndAlso fila("Incom_Activo") Then
-                                    If Not IsDBNull(fila("Incom_Organismo")) Then Incompatible = " - Presenta Incompatibilidad en los siguientes organismos: " & fila("Incom_Organismo")
+                                    If Not IsDBNull(fila("Incom_Organismo")) Then Incompatible = " - Presenta Incompatibilidad en los siguientes organismos: " & fila("Incom_Organismo") Else Incompatible = " - Presenta Incompatibilidad."
                                 End If
-                                ' If Incom_Activo is set but Incom_Organismo is null, the member
-                                ' still gets the declaration text.
+                                ' If Incom_Activo is set but Incom_Organismo is null, the
+                                ' incompatibility is stated without listing organisms.
                                 If Incompatible <> "" Then registro = Incompatible Else registro = " - Quien tiene presentada ante este Colegio Oficial declaración responsable de que No presta servicios para la Administración Pública, por lo que no está afecto por la Ley de Incompatibilidades de los Funcionarios Públicos."
 
                                 ' Each new member ends with a blank line, which separates the
@@ -203,7 +202,7 @@ Partial Public Class fCONTRATOS
 
                             Incompatible = ""
                             If Not IsDBNull(fila("Incom_Activo")) AndAlso fila("Incom_Activo") Then
-                                If Not IsDBNull(fila("Incom_Organismo")) Then Incompatible = " - Presenta Incompatibilidad en los siguientes organismos: " & fila("Incom_Organismo")
+                                If Not IsDBNull(fila("Incom_Organismo")) Then Incompatible = " - Presenta Incompatibilidad en los siguientes organismos: " & fila("Incom_Organismo") Else Incompatible = " - Presenta Incompatibilidad."
                             End If
                             If Incompatible <> "" Then registro = Incompatible Else registro = " - Quien tiene presentada ante este Colegio Oficial declaración responsable de que No presta servicios para la Administración Pública, por lo que no está afecto por la Ley de Incompatibilidades de los Funcionarios Públicos."
 
@@ -233,7 +232,7 @@ Partial Public Class fCONTRATOS
                     If Not IsDBNull(fila("municipio")) Then CPoblacion = fila("municipio")
                     ' The council name is found only when both CP and municipality match a pueblos
                     ' row. It uses the values just read for this owner.
-                    Ayuntamiento = funcionesGenerales.LanzarSQL_String("select Ayuntamiento from pueblos where CP ='" & Replace(SCP, "'", "''") & "' and Poblacion = '" & Replace(CPoblacion, "'", "''") & "'", "cn")
+                    Ayuntamiento = funcionesGenerales.LanzarSQL_String("select Ayuntamiento from pueblos where CP ='" & Replace(fila("CP") & "", "'", "''") & "' and Poblacion = '" & Replace(fila("municipio") & "", "'", "''") & "'", "cn")
                     ' No match comes back as the text "NULL" and is blanked.
                     If Ayuntamiento = "NULL" Then Ayuntamiento = ""
                     If Not IsDBNull(fila("Provincia")) Then CZona = fila("Provincia")
@@ -334,11 +333,12 @@ Partial Public Class fCONTRATOS
 
 
         Catch ex As Exception
-            ' The error is shown and logged, and the document is closed. The function then returns
-            ' False.
+            ' The error is shown and logged, the document is closed and Word is quit. The function
+            ' then returns False.
             MsgBox(ex.Message)
             funcionesGenerales.AlmacenarERROR("Incidencia-338", ex.Message, "fContratos - SustitucionColegiadosWord", False)
-            objDoc.close()
+            If objDoc IsNot Nothing Then objDoc.close()
+            If objApp IsNot Nothing Then objApp.Quit()
         End Try
 
         Return fin
