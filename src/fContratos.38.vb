@@ -104,6 +104,7 @@ Partial Public Class fCONTRATOS
             objWord.quit()
 
         Catch ex As Exception
+            If objWord IsNot Nothing Then objWord.Quit(False)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaColegiado.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaColegiado", False)
             ImprimirRenunciaColegiado_BORRAR = False
@@ -144,6 +145,7 @@ Partial Public Class fCONTRATOS
                     T_Datos = New DataTable
                     T_Datos.Load(da2.ExecuteReader)
                     T_Datos.TableName = "TABLALECTURA"
+                    nombrecompleto = nombrecompleto & coma
 
                     ' The title priority is Aparejador, then Arquitecto Técnico, then Ingeniero de
                     ' Edificación. Only the first true flag is used.
@@ -172,9 +174,9 @@ Partial Public Class fCONTRATOS
                         End If
 
                         If varaparejador = True Then
-                            ' The " y " separator is emitted only together with a title. Two
+                            ' The " y " separator is emitted before each later member. Two
                             ' titled members give "Aparejador  D. X y Arquitecto Técnico  Dña. Y".
-                            nombrecompleto = nombrecompleto & coma & nombreaparejador
+                            nombrecompleto = nombrecompleto & nombreaparejador
                             ' Cleared here so the next member's title is worked out from scratch.
                             varaparejador = False
                         End If
@@ -221,6 +223,7 @@ Partial Public Class fCONTRATOS
             objWord.quit()
 
         Catch ex As Exception
+            If objWord IsNot Nothing Then objWord.Quit(False)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaAyto.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaAyto", False)
             ImprimirRenunciaAyto_BORRAR = False
@@ -238,7 +241,8 @@ Partial Public Class fCONTRATOS
     Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
         Dim CCOLEGIADO As String
 
-        ' Requires a selected row, because CurrentRow is read directly.
+        ' Does nothing without a selected row, because CurrentRow is read directly.
+        If GridColegiados.CurrentRow Is Nothing Then Exit Sub
         CCOLEGIADO = GridColegiados.Rows(GridColegiados.CurrentRow.Index).Cells.Item("CColegiadoOficial").Value
         Dim formulario As New fRenuncias
         formulario.CargarDatos(CCOLEGIADO, L_ncontrato, "cn")
@@ -257,10 +261,10 @@ Partial Public Class fCONTRATOS
             ' persist.
             cmdEmplazamiento.BackColor = Color.FromArgb(17, 109, 156)
 
-            ' Counts joined rows rather than distinct contracts, so a contract with several
-            ' members, owners or statistics rows is counted several times. Quotes in the typed
+            ' Counts distinct contracts, so a contract with several members, owners or
+            ' statistics rows is counted once. Quotes in the typed
             ' values are doubled to keep them inside the SQL literals.
-            CadenaSQL = " SELECT    ncontrato " & _
+            CadenaSQL = " SELECT DISTINCT   ncontrato " & _
                         " FROM contratos " & _
                         " LEFT JOIN ContratosColegiados ON NContrato=CNContrato " & _
                         " left join contratadopor on ncontrato=CPorContrato  " & _
@@ -275,12 +279,12 @@ Partial Public Class fCONTRATOS
             If Not (refcat = "NULL" OrElse refcat = "") Then
                 ' This clause is appended after the closing parenthesis, so it is OR-ed with the
                 ' whole address condition and is not limited by the cCodigoObra exclusion. The
-                ' current contract matches its own reference, which is why only a count above one
-                ' turns the button red.
+                ' current contract matches its own reference, which is why a count above one is
+                ' needed to turn the button red in that case.
                 CadenaSQLRefCat = " or ref_catastral like '%" & Replace(refcat, "'", "''") & "%' "
             End If
 
-            If LanzarSQL_NumRegistros(CadenaSQL & CadenaSQLRefCat, "cn") > 1 Then
+            If LanzarSQL_NumRegistros(CadenaSQL & CadenaSQLRefCat, "cn") > If(CadenaSQLRefCat = "", 0, 1) Then
                 cmdEmplazamiento.BackColor = Color.PaleVioletRed
             End If
 
