@@ -16,6 +16,7 @@ Partial Public Class fCONTRATOS
 
         Dim sqlRenuncia As String = G_PathReportsNET & modelo & ".docx"
         Dim docVT As String = rutafichero & modelo & ".docx"
+        Dim wApp As Object = Nothing
 
         Try
             '--Copio el fichero de modelos al lugar de trabajo
@@ -49,7 +50,6 @@ Partial Public Class fCONTRATOS
              & "33009 OVIEDO"
             Dim Y As String = ""
 
-            Dim wApp As Object
             Dim wDoc As Object
 
             wApp = CreateObject("Word.Application")
@@ -98,7 +98,7 @@ Partial Public Class fCONTRATOS
             ' Blank address fields keep their separators, so an empty Piso and Puerta still leave
             ' a "-".
             DireccionResumida = Me.CnewVia.Text & " " & Me.CnewDireccion.Text & ", " & Me.CnewNumero.Text & " " & Me.CnewPiso.Text & "-" & Me.CnewPuerta.Text & " " & Me.CnewPortal.Text & " " & Me.CnewEscalera.Text
-            DireccionResumida = DireccionResumida & Me.Municipio.Text & ", (" & Me.CodPos.Text & ")"
+            DireccionResumida = DireccionResumida & ", " & Me.Municipio.Text & ", (" & Me.CodPos.Text & ")"
             ClaseTrabajoTXT = Me.ClaseTrabajo.Text
             Y = ""
 
@@ -188,6 +188,7 @@ Partial Public Class fCONTRATOS
 
 
         Catch ex As Exception
+            If wApp IsNot Nothing Then wApp.Quit(False)
             MsgBox("No pude generarse el fichero de Renuncias " & modelo & vbCrLf & "Asegurese de que está cerrado")
             AlmacenarERROR("Incidencia-402", ex.Message, "fContratos - ImprimirRenuncias", False)
             devolver = False
