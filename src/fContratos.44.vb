@@ -20,6 +20,7 @@ Partial Public Class fCONTRATOS
         Dim respuesta As Boolean = True
 
         Dim MiTabla As DataTable
+        Dim wA As Object = Nothing
         Try
             ' The file name is appended directly, so rutafichero must end with a path separator.
             ' For example, "C:\Exp\" gives "C:\Exp\Reanudacionobracoade.docx".
@@ -38,7 +39,7 @@ Partial Public Class fCONTRATOS
             Dim esTecnico As Boolean = False
 
             'prueba de abrir documento
-            Dim wA As Object = CreateObject("Word.Application")
+            wA = CreateObject("Word.Application")
             Dim wDoc As Object
 
             wDoc = wA.Documents.open(rutafichero)
@@ -85,11 +86,12 @@ Partial Public Class fCONTRATOS
                                 End If
                             End If
                         End If
+                        ' On the first member T9 is still Nothing, which VB concatenates as an
+                        ' empty string, so no " y " comes before the first member. Later
+                        ' members are joined with " y ".
+                        refColegio = refColegio & T9
                         If esTecnico Then
-                            ' On the first member T9 is still Nothing, which VB concatenates as an
-                            ' empty string, so no " y " comes before the first title. Later
-                            ' members are joined with " y ".
-                            refColegio = refColegio & T9 & tipocol
+                            refColegio = refColegio & tipocol
                             ' The flag is reset so the next member starts without a title.
                             esTecnico = False
                         End If
@@ -165,6 +167,7 @@ Partial Public Class fCONTRATOS
 
 
         Catch ex As Exception
+            If wA IsNot Nothing Then wA.Quit(False)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "Reanudacionobracoade.docx")
             ' Failures from the copy, the database reads or the bookmarks all end here.
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirReanudacionRALVOLIX", False)
