@@ -424,7 +424,8 @@ Partial Public Class fCONTRATOS
             datReparacion = Nothing
             adaptadorContra = Nothing
         Catch ex As Exception
-
+            AlmacenarERROR("Incidencia-CalcularCodigo", ex.Message, "fContratos - CalcularCodigo", False)
+            MsgBox("No se ha podido calcular el código: " & ex.Message, MsgBoxStyle.Exclamation, Nothing)
         End Try
 
 
@@ -584,7 +585,7 @@ Partial Public Class fCONTRATOS
     End Sub
 
     Private Sub CmdFinObra_Click(sender As Object, e As EventArgs) Handles CmdFinObra.Click
-        ' Any failure while loading the end-of-work data is ignored, and the dialog doesn't open.
+        ' Any failure while loading the end-of-work data is logged and shown, and the dialog doesn't open.
         Try
             Dim f As New C_CFO
             Dim Ruta As String
@@ -601,7 +602,8 @@ Partial Public Class fCONTRATOS
             f.cargardatos("SELECT FechaFin, FechaCertificado, cchkCFOConjunto, cchkCFOUnico,cchkCFOSoloAparejador FROM contratos where NContrato='" & L_ncontrato & "'")
             f.ShowDialog()
         Catch ex As Exception
-
+            AlmacenarERROR("Incidencia-CmdFinObra", ex.Message, "fContratos - CmdFinObra_Click", False)
+            MsgBox("No se han podido cargar los datos de fin de obra: " & ex.Message, MsgBoxStyle.Exclamation, Nothing)
         End Try
 
 
