@@ -52,10 +52,10 @@ Partial Public Class fCONTRATOSInterno
         Dim vSQl As String
         Dim vSoc As Sociedad
 
-        If GridColegiados.Rows.Count > 0 Then
-            ' Uses the row of the first selected cell, so a cell must be selected and cc_clave
-            ' must convert to a Long.
-            vCCclave = CLng(GridColegiados.Rows(GridColegiados.SelectedCells(0).RowIndex).Cells("cc_clave").Value)
+        If GridColegiados.Rows.Count > 0 AndAlso GridColegiados.SelectedCells.Count > 0 Then
+            ' Uses the row of the first selected cell, and cc_clave is read only when it is
+            ' numeric.
+            If IsNumeric(GridColegiados.Rows(GridColegiados.SelectedCells(0).RowIndex).Cells("cc_clave").Value) Then vCCclave = CLng(GridColegiados.Rows(GridColegiados.SelectedCells(0).RowIndex).Cells("cc_clave").Value)
             ' The key is numeric, so only digits reach the query text.
             If vCCclave > 0 Then
                 vSQl = "SELECT cc_clave, NOMBRE, CCOLEGIADOOFICIAL, conmusat, musaatplus, importecobertura,ctipopoliza, SOCIEDAD, " &
@@ -71,6 +71,7 @@ Partial Public Class fCONTRATOSInterno
                 If vSoc.Mostrar(vSQl) = True Then
                     vSoc.ShowDialog()
                 End If
+                vSoc.Dispose()
             End If
         End If
 
@@ -262,6 +263,8 @@ Partial Public Class fCONTRATOSInterno
                     If ImporteTotal > 0 Then
                         lblTarifas2.Text = "TOTAL: " & ImporteTotal & " €"
                         lblTarifas2.Visible = True
+                    Else
+                        lblTarifas2.Text = ""
                     End If
                     '
                 End If
@@ -378,9 +381,9 @@ Partial Public Class fCONTRATOSInterno
 
         Tarifa = "" : C = 0 : mTarifaD = 0
         '
-        ImportePresupuesto = CDbl(PRESUPUESTO.Text)
-        ImporteSuperficie = CDbl(SUPERFICIE.Text)
-        ImporteVolumen = CDbl(VOLUMEN.Text)
+        If IsNumeric(PRESUPUESTO.Text) = True Then ImportePresupuesto = CDbl(PRESUPUESTO.Text)
+        If IsNumeric(SUPERFICIE.Text) = True Then ImporteSuperficie = CDbl(SUPERFICIE.Text)
+        If IsNumeric(VOLUMEN.Text) = True Then ImporteVolumen = CDbl(VOLUMEN.Text)
         mVariosPais_Where = ""
         mVariosG_Where = ""
         mCharSeparador = ""
