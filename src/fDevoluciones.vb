@@ -128,7 +128,7 @@ Public Class fDevoluciones
             r.Filter = "Archivos xml|*.xml|Archivos X9D|*.x9d|Archivos txt|*.txt"
             r.Title = "Importar XML"
             If Trim(txt_busqueda0.Text) <> "" Then
-                r.InitialDirectory = txt_busqueda0.Text
+                r.InitialDirectory = If(System.IO.Directory.Exists(txt_busqueda0.Text), txt_busqueda0.Text, System.IO.Path.GetDirectoryName(txt_busqueda0.Text))
             Else
                 r.InitialDirectory = G_HistoricosDiscos
             End If
@@ -725,16 +725,16 @@ Public Class fDevoluciones
                     a(UBound(a)) = System.Text.Encoding.UTF8.GetString(lineaByte)
                     linea = sr.ReadLine()
                 Loop
+                sr.Close()
                 ' Drops the last four characters (the extension) and adds "_Arreglado.xml", so
                 ' "devol.x9d" becomes "devol_Arreglado.xml". A name without a four-character
                 ' extension loses real characters.
                 Dim ficheroSalidaCorregido As String = Mid(nombreFichero, 1, nombreFichero.Count - 4) & "_Arreglado.xml"
                 F_VolcadoValores(ficheroSalidaCorregido, a, OpenMode.Append, 0)
+                ' These run only after the copy has been written.
+                txt_busqueda0.Text = ""
+                MsgBox("Fichero modificado se creo una copia con el sufijo: _Arreglado, vuelva a seleccionar el fichero.")
             End If
-            ' These run also when the dialog is cancelled, so the message appears even though
-            ' nothing was written.
-            txt_busqueda0.Text = ""
-            MsgBox("Fichero modificado se creo una copia con el sufijo: _Arreglado, vuelva a seleccionar el fichero.")
         Catch ex As Exception
             AlmacenarERROR("Incidencia-lucas", ex.Message, "fDevoluciones - Corregir", False)
         End Try
