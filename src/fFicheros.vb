@@ -74,9 +74,8 @@ Public Class fFicheros
                 For i = 0 To Numero - 2
                     If i = Numero - 2 Then
                         Dim texto = Carpeta(i)
-                        ' InStr is a substring test, so a parent folder whose name appears
-                        ' anywhere in the root path is shown as "\", meaning the root itself.
-                        If InStr(L_ruta, Carpeta(i)) <> 0 Then
+                        ' A file whose folder is the root path itself is shown as "\".
+                        If String.Equals(IO.Path.GetDirectoryName(archivo).TrimEnd("\"c), IO.Path.GetFullPath(L_ruta).TrimEnd("\"c), StringComparison.OrdinalIgnoreCase) Then
                             Fila("Subcarpeta") = "\"
                         Else
                             Fila("Subcarpeta") = Carpeta(i)
