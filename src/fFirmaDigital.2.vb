@@ -26,6 +26,9 @@ Partial Public Class fFirmaDigital
         ' Refresh repaints the hidden label before the signing work blocks the UI thread.
         Me.Refresh()
 
+        Dim fin As FileStream = Nothing
+        Dim reader As PdfReader = Nothing
+
         Try
 
             Dim Pcert As X509Certificate2
@@ -36,8 +39,6 @@ Partial Public Class fFirmaDigital
             Dim Stamper As PdfStamper
             Dim appearance As PdfSignatureAppearance
             Dim pks As IExternalSignature
-            Dim fin As FileStream
-            Dim reader As PdfReader
             Dim path As String
 
             ' The key is loaded as Exportable because DotNetUtilities.GetKeyPair reads the private
@@ -115,6 +116,9 @@ Partial Public Class fFirmaDigital
             lblMensaje.Text = "¡¡¡ERROR AL FIRMAR!!!"
             lblMensaje.Visible = True
             lblMensaje.BackColor = Color.Red
+            If fin IsNot Nothing Then fin.Dispose()
+            If reader IsNot Nothing Then reader.Close()
+            If fin IsNot Nothing AndAlso File.Exists(FicheroFirmado) Then File.Delete(FicheroFirmado)
             AlmacenarERROR("Incidencia-97", ex.Message, "fFirmaDigital_Load", False)
             Return False
         End Try
@@ -229,6 +233,7 @@ Partial Public Class fFirmaDigital
             If PermisoEscud = True Then
                 MsgBox("Debe exister al menos un colegiado vinculado en el contrato", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
                 Me.Dispose()
+                Exit Sub
             End If
 
             If rutasellado() = True Then
