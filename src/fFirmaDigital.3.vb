@@ -222,11 +222,13 @@ Partial Public Class fFirmaDigital
 
         Dim cb As PdfContentByte = Nothing
         Dim size As Rectangle = Nothing
+        Dim fs As FileStream = Nothing
         Try
             reader = New PdfReader(strRutaFicheroOriginal)
             size = reader.GetPageSizeWithRotation(1)
             ' FileMode.Create overwrites an existing sealed file of the same name.
-            stamper = New PdfStamper(reader, New FileStream(strRutaFicheroSellado, FileMode.Create))
+            fs = New FileStream(strRutaFicheroSellado, FileMode.Create)
+            stamper = New PdfStamper(reader, fs)
 
             cb = stamper.GetOverContent(1)
 
@@ -260,6 +262,7 @@ Partial Public Class fFirmaDigital
             reader = Nothing
             respuesta = True
         Catch ex As Exception
+            CerrarSellado(reader, fs)
 
             Dim mErrores As String
 
@@ -301,6 +304,7 @@ Partial Public Class fFirmaDigital
         L_Times_Bold = BaseFont.CreateFont(BaseFont.TIMES_BOLD, BaseFont.CP1252, False)
         L_Times_Italica = BaseFont.CreateFont(BaseFont.TIMES_ITALIC, BaseFont.CP1252, False)
         L_Times_BoldItalic = BaseFont.CreateFont(BaseFont.TIMES_BOLDITALIC, BaseFont.CP1252, False)
+        Dim fs As FileStream = Nothing
         Try
 
             ' With an empty image path no sealed file is written, but the function still returns
@@ -308,7 +312,8 @@ Partial Public Class fFirmaDigital
             If vRutaImagen <> "" Then
                 reader = New PdfReader(strRutaFicheroOriginal)
                 size = reader.GetPageSizeWithRotation(1)
-                stamper = New PdfStamper(reader, New FileStream(strRutaFicheroSellado, FileMode.Create))
+                fs = New FileStream(strRutaFicheroSellado, FileMode.Create)
+                stamper = New PdfStamper(reader, fs)
 
                 numeroPag = reader.NumberOfPages
 
@@ -412,6 +417,7 @@ Partial Public Class fFirmaDigital
             respuesta = True
 
         Catch ex As Exception
+            CerrarSellado(reader, fs)
 
             Dim mErrores As String
 
@@ -592,11 +598,13 @@ Partial Public Class fFirmaDigital
         ' function.
         L_Times = BaseFont.CreateFont(BaseFont.HELVETICA, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
         Dim f As New iTextSharp.text.Font(L_Times, 6, Font.Bold, BaseColor.YELLOW)
+        Dim fs As FileStream = Nothing
 
         Try
             reader = New PdfReader(strRutaFicheroOriginal)
             size = reader.GetPageSizeWithRotation(1)
-            stamper = New PdfStamper(reader, New FileStream(strRutaFicheroSellado, FileMode.Create))
+            fs = New FileStream(strRutaFicheroSellado, FileMode.Create)
+            stamper = New PdfStamper(reader, fs)
             numeroPag = reader.NumberOfPages
             For pagina As Integer = 1 To numeroPag
                 cb = stamper.GetOverContent(pagina)
@@ -651,6 +659,7 @@ Partial Public Class fFirmaDigital
             respuesta = True
 
         Catch ex As Exception
+            CerrarSellado(reader, fs)
 
             Dim mErrores As String
 
@@ -669,6 +678,11 @@ Partial Public Class fFirmaDigital
         stamper = Nothing
         Return respuesta
     End Function
+
+    Private Sub CerrarSellado(ByVal reader As PdfReader, ByVal fs As FileStream)
+        If fs IsNot Nothing Then fs.Close()
+        If reader IsNot Nothing Then reader.Close()
+    End Sub
 
 #End Region
 
