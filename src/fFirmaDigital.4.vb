@@ -21,12 +21,14 @@ Partial Public Class fFirmaDigital
         Dim P_rect As iTextSharp.text.Rectangle = Nothing
         Dim pdfIn As iTextSharp.text.pdf.PdfReader
         Dim PDfOut As iTextSharp.text.pdf.PdfStamper
+        Dim fs As System.IO.FileStream = Nothing
         Try
             reader = New iTextSharp.text.pdf.PdfReader(strRutaFicheroOriginal)
             P_rect = reader.GetPageSizeWithRotation(1)
             ' FileMode.Create overwrites any existing sealed file. The stream is written and
             ' closed by stamp.Close.
-            stamp = New iTextSharp.text.pdf.PdfStamper(reader, New System.IO.FileStream(strRutaFicheroSellado, IO.FileMode.Create))
+            fs = New System.IO.FileStream(strRutaFicheroSellado, IO.FileMode.Create)
+            stamp = New iTextSharp.text.pdf.PdfStamper(reader, fs)
             ' Only page 1 receives the seal, whatever the page count.
             over = stamp.GetOverContent(1)
 
@@ -59,6 +61,8 @@ Partial Public Class fFirmaDigital
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
+            If fs IsNot Nothing Then fs.Dispose()
             Dim CadenaDevuelta As String = ex.Message 'Este va a ser el mensaje a Almacenar
             Burgos_agregarMarcaAguaImagen_Registro = False
             ' The exact iTextSharp message text marks a PDF protected by an owner password. Any
@@ -106,7 +110,7 @@ Partial Public Class fFirmaDigital
         Try
 
             ' Only the row of the first selected cell is signed. With nothing selected, Item(0)
-            ' throws and the empty Catch below ends the handler with no message.
+            ' throws and the Catch below shows and logs the error and ends the handler.
             Dim RutaOriginal As String = DGridFicheros.Rows(DGridFicheros.SelectedCells.Item(0).RowIndex).Cells("Ruta").Value
             Dim RutaDestino As String = DGridFicheros.Rows(DGridFicheros.SelectedCells.Item(0).RowIndex).Cells("Destino").Value
             Dim RutaFirmada As String = DGridFicheros.Rows(DGridFicheros.SelectedCells.Item(0).RowIndex).Cells("Firmado").Value
@@ -143,8 +147,8 @@ Partial Public Class fFirmaDigital
             contador_doc_visreg()
 
         Catch ex As Exception
-
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+            AlmacenarERROR("Incidencia-81", ex.Message, "Firmador-Sellador", False)
         End Try
 
     End Sub
@@ -333,9 +337,10 @@ Partial Public Class fFirmaDigital
             End If
 
         Catch ex As Exception
-            ' Any failure, including a query error, is only logged. The user sees no message and
-            ' no dialog.
+            ' Any failure, including a query error, is logged and shown to the user. No dialog
+            ' opens.
             AlmacenarERROR("Incidencia-120", ex.Message, "fincidencias CmdEnviar_Click", False)
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "ERROR")
         End Try
 
     End Sub
