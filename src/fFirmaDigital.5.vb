@@ -34,7 +34,7 @@ Partial Public Class fFirmaDigital
         Dim iRotacionOrig As Integer
 
         Dim ContadorPaginas As Integer
-        Dim doc As FileStream
+        Dim doc As FileStream = Nothing
         Dim X_relativo As Single
         Dim Y_relativo As Single
 
@@ -69,7 +69,8 @@ Partial Public Class fFirmaDigital
             rect = pdfReader2.GetPageSizeWithRotation(1)
             ' FileMode.Create replaces any file already at the sealed path. The stamper owns this
             ' stream and releases it in pdfStamper2.Close().
-            pdfStamper2 = New iTextSharp.text.pdf.PdfStamper(pdfReader2, New FileStream(strRutaFicheroSellado, FileMode.Create))
+            doc = New FileStream(strRutaFicheroSellado, FileMode.Create)
+            pdfStamper2 = New iTextSharp.text.pdf.PdfStamper(pdfReader2, doc)
 
             ContadorPaginas = pdfReader2.NumberOfPages
 
@@ -208,6 +209,8 @@ Partial Public Class fFirmaDigital
             ' This code identifies this layout in the log. The two vertical layouts share
             ' "Incidencia-174".
             AlmacenarERROR("Incidencia-174-2", ex.Message, "Firmador-Sellador", False)
+            If doc IsNot Nothing Then doc.Close()
+            If pdfReader2 IsNot Nothing Then pdfReader2.Close()
         End Try
 
         pdfStamper2 = Nothing
@@ -236,7 +239,7 @@ Partial Public Class fFirmaDigital
         Dim fAnchoPagina As Single
 
         Dim ContadorPaginas As Integer
-        Dim doc As FileStream
+        Dim doc As FileStream = Nothing
         Dim X_relativo As Single
         Dim Y_relativo As Single
 
@@ -267,7 +270,8 @@ Partial Public Class fFirmaDigital
         Try
             pdfReader2 = New iTextSharp.text.pdf.PdfReader(strRutaFicheroOriginal)
             rect = pdfReader2.GetPageSizeWithRotation(1)
-            pdfStamper2 = New iTextSharp.text.pdf.PdfStamper(pdfReader2, New FileStream(strRutaFicheroSellado, FileMode.Create))
+            doc = New FileStream(strRutaFicheroSellado, FileMode.Create)
+            pdfStamper2 = New iTextSharp.text.pdf.PdfStamper(pdfReader2, doc)
 
             ContadorPaginas = pdfReader2.NumberOfPages
 
@@ -343,6 +347,8 @@ Partial Public Class fFirmaDigital
             End If
 
             AlmacenarERROR("Incidencia-174", ex.Message, "Firmador-Sellador", False)
+            If doc IsNot Nothing Then doc.Close()
+            If pdfReader2 IsNot Nothing Then pdfReader2.Close()
         End Try
 
         pdfStamper2 = Nothing
@@ -372,7 +378,7 @@ Partial Public Class fFirmaDigital
         Dim fAnchoPagina As Single
 
         Dim ContadorPaginas As Integer
-        Dim doc As FileStream
+        Dim doc As FileStream = Nothing
         Dim X_relativo As Single
         Dim Y_relativo As Single
 
@@ -403,7 +409,8 @@ Partial Public Class fFirmaDigital
         Try
             pdfReader2 = New iTextSharp.text.pdf.PdfReader(strRutaFicheroOriginal)
             rect = pdfReader2.GetPageSizeWithRotation(1)
-            pdfStamper2 = New iTextSharp.text.pdf.PdfStamper(pdfReader2, New FileStream(strRutaFicheroSellado, FileMode.Create))
+            doc = New FileStream(strRutaFicheroSellado, FileMode.Create)
+            pdfStamper2 = New iTextSharp.text.pdf.PdfStamper(pdfReader2, doc)
 
             ContadorPaginas = pdfReader2.NumberOfPages
 
@@ -467,6 +474,8 @@ Partial Public Class fFirmaDigital
             ' This logs under the same code as the previous layout, so the log cannot tell the two
             ' apart.
             AlmacenarERROR("Incidencia-174", ex.Message, "Firmador-Sellador", False)
+            If doc IsNot Nothing Then doc.Close()
+            If pdfReader2 IsNot Nothing Then pdfReader2.Close()
         End Try
 
         pdfStamper2 = Nothing
@@ -588,6 +597,7 @@ Partial Public Class fFirmaDigital
 
 
         Catch ex As Exception
+            firmadoOK = False
             AlmacenarERROR("Incidencia-172", ex.Message, "Firmador-Sellador", False)
         End Try
         ' Assigning the function name sets the result without returning, so rutasellado() still
@@ -682,6 +692,7 @@ Partial Public Class fFirmaDigital
 
         Catch ex As Exception
             AlmacenarERROR("Incidencia-172", ex.Message, "Firmador-Sellador", False)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
         rutasellado()
@@ -767,6 +778,7 @@ Partial Public Class fFirmaDigital
 
         Catch ex As Exception
             AlmacenarERROR("Incidencia-172", ex.Message, "Firmador-Sellador", False)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
         rutasellado()
