@@ -50,12 +50,14 @@ Partial Public Class fFirmaDigital
             tmpID = L_codExpediente
         End If
 
+        Dim fsSellado As FileStream = Nothing
         Try
             rDoc = New PdfReader(strRutaFicheroOriginal)
             copulaCellsource = rDoc.GetPageSizeWithRotation(1)
 
             ' FileMode.Create overwrites any existing file at the sealed path.
-            stp = New PdfStamper(rDoc, New FileStream(strRutaFicheroSellado, FileMode.Create))
+            fsSellado = New FileStream(strRutaFicheroSellado, FileMode.Create)
+            stp = New PdfStamper(rDoc, fsSellado)
 
             pageCount = rDoc.NumberOfPages
             ' Built once since the total is shared, e.g. "Página 3 de 12".
@@ -92,7 +94,7 @@ Partial Public Class fFirmaDigital
                     ' With a correction of 0 the width becomes 60, giving pX = 20 here and pX = 50
                     ' in the other two variants.
                     If chkALEsquina00.Checked Then
-                        tmpWidth = 60 - ALCorreccionAncho.Text
+                        tmpWidth = 60 - If(IsNumeric(ALCorreccionAncho.Text), CDbl(ALCorreccionAncho.Text), 0)
                     End If
                 End If
 
@@ -193,6 +195,8 @@ Partial Public Class fFirmaDigital
             ' stamper's Close.
             Alicante_agregarMarcaAgua = True
         Catch ex As Exception
+            If fsSellado IsNot Nothing Then fsSellado.Close()
+            If rDoc IsNot Nothing Then rDoc.Close()
             Alicante_agregarMarcaAgua = False
             Dim err As String = ex.Message
             ' This is matched on the exact exception text; any other wording shows the raw
@@ -257,12 +261,14 @@ Partial Public Class fFirmaDigital
 
         tit2 = "Autenticidad verificable mediante Código Seguro Verificación: " & L_ccodigoCEV & " en " & G_PaginaWeb
 
+        Dim fsSellado As FileStream = Nothing
         Try
 
             rDoc = New PdfReader(strRutaFicheroOriginal)
             copulaCellsource = rDoc.GetPageSizeWithRotation(1)
 
-            stp = New PdfStamper(rDoc, New FileStream(strRutaFicheroSellado, FileMode.Create))
+            fsSellado = New FileStream(strRutaFicheroSellado, FileMode.Create)
+            stp = New PdfStamper(rDoc, fsSellado)
 
             pageCount = rDoc.NumberOfPages
             tmpStr = " de " & pageCount
@@ -298,7 +304,7 @@ Partial Public Class fFirmaDigital
                     End If
 
                     If chkALEsquina00.Checked Then
-                        tmpWidth = 60 - ALCorreccionAncho.Text
+                        tmpWidth = 60 - If(IsNumeric(ALCorreccionAncho.Text), CDbl(ALCorreccionAncho.Text), 0)
                     End If
                 End If
 
@@ -399,6 +405,8 @@ Partial Public Class fFirmaDigital
             rDoc.Close()
             GR_agregarMarcaAgua = True
         Catch ex As Exception
+            If fsSellado IsNot Nothing Then fsSellado.Close()
+            If rDoc IsNot Nothing Then rDoc.Close()
             GR_agregarMarcaAgua = False
             Dim err As String = ex.Message
             If err = "PdfReader not opened with owner password" Then
@@ -462,12 +470,14 @@ Partial Public Class fFirmaDigital
         tmpTexto = ""
         If Not (txtTextoFirma.Text = "") Then tmpTexto = txtTextoFirma.Text
 
+        Dim fsSellado As FileStream = Nothing
         Try
 
             rDoc = New PdfReader(strRutaFicheroOriginal)
             copulaCellsource = rDoc.GetPageSizeWithRotation(1)
 
-            stp = New PdfStamper(rDoc, New FileStream(strRutaFicheroSellado, FileMode.Create))
+            fsSellado = New FileStream(strRutaFicheroSellado, FileMode.Create)
+            stp = New PdfStamper(rDoc, fsSellado)
 
             pageCount = rDoc.NumberOfPages
             pagNumText = " de " & pageCount
@@ -503,7 +513,7 @@ Partial Public Class fFirmaDigital
                     End If
 
                     If chkALEsquina00.Checked Then
-                        tmpWidth = 60 - ALCorreccionAncho.Text
+                        tmpWidth = 60 - If(IsNumeric(ALCorreccionAncho.Text), CDbl(ALCorreccionAncho.Text), 0)
                     End If
                 End If
 
@@ -588,6 +598,8 @@ Partial Public Class fFirmaDigital
             rDoc.Close()
             BZ_LE_agregarMarcaAgua = True
         Catch ex As Exception
+            If fsSellado IsNot Nothing Then fsSellado.Close()
+            If rDoc IsNot Nothing Then rDoc.Close()
             BZ_LE_agregarMarcaAgua = False
             Dim err As String = ex.Message
             If err = "PdfReader not opened with owner password" Then
