@@ -62,6 +62,7 @@ Partial Public Class fFirmaDigital
         mensaje_col = ""
         NumCertificado = L_codExpediente
         lineaextra = False
+        Dim strFicheroS As IO.FileStream = Nothing
 
         Try
 
@@ -95,7 +96,7 @@ Partial Public Class fFirmaDigital
 
             ' FileMode.Create overwrites any existing file at the destination path. The stamper
             ' writes into this stream, and the output is complete only after pFirmaS.Close().
-            Dim strFicheroS As New IO.FileStream(strRutaFicheroSellado, FileMode.Create)
+            strFicheroS = New IO.FileStream(strRutaFicheroSellado, FileMode.Create)
             pFirmaS = New PdfStamper(pfirma, strFicheroS)
 
 
@@ -168,12 +169,10 @@ Partial Public Class fFirmaDigital
                         End If
                     End If
                     If chkALEsquina00.Checked Then
-                        ' Unlike the IsNumeric checks above, this converts ALCorreccionAncho.Text
-                        ' directly, so text that is not a number throws here and the file is
-                        ' reported as failed through the Catch. With a correction of 0 the anchor
-                        ' becomes 60 - 10 = 50 points from the left edge, because the right-edge
-                        ' rule below still subtracts 10.
-                        WpaginaA = 60 - CDbl(ALCorreccionAncho.Text)
+                        ' Text that is not a number counts as 0 here. With a correction of 0 the
+                        ' anchor becomes 60 - 10 = 50 points from the left edge, because the
+                        ' right-edge rule below still subtracts 10.
+                        WpaginaA = 60 - If(IsNumeric(ALCorreccionAncho.Text), CDbl(ALCorreccionAncho.Text), 0)
                     End If
                 End If
                 'Asignacion de coordenadas
@@ -309,6 +308,8 @@ Partial Public Class fFirmaDigital
             ' Logged after the message box, so the log entry waits until the user closes it.
             AlmacenarERROR("Incidencia-303", dex.Message, "Firmador-Sellador", False)
         Finally
+            If strFicheroS IsNot Nothing Then strFicheroS.Close()
+            If pfirma IsNot Nothing Then pfirma.Close()
         End Try
         pFirmaS = Nothing
         pfirma = Nothing
@@ -358,13 +359,14 @@ Partial Public Class fFirmaDigital
         mensaje_col = ""
         NumCertificado = ""
         lineaextra = False
+        Dim strFicheroS As IO.FileStream = Nothing
 
         Try
 
             pfirma = New PdfReader(strRutaFicheroOriginal)
             paginaTam = pfirma.GetPageSizeWithRotation(1)
 
-            Dim strFicheroS As New IO.FileStream(strRutaFicheroSellado, FileMode.Create)
+            strFicheroS = New IO.FileStream(strRutaFicheroSellado, FileMode.Create)
             pFirmaS = New PdfStamper(pfirma, strFicheroS)
 
 
@@ -475,7 +477,7 @@ Partial Public Class fFirmaDigital
                         End If
                     End If
                     If chkALEsquina00.Checked Then
-                        WpaginaA = 60 - CDbl(ALCorreccionAncho.Text)
+                        WpaginaA = 60 - If(IsNumeric(ALCorreccionAncho.Text), CDbl(ALCorreccionAncho.Text), 0)
                     End If
                 End If
                 'Asignacion de coordenadas
@@ -584,6 +586,8 @@ Partial Public Class fFirmaDigital
             End Select
             AlmacenarERROR("Incidencia-304", dex.Message, "Firmador-Sellador", False)
         Finally
+            If strFicheroS IsNot Nothing Then strFicheroS.Close()
+            If pfirma IsNot Nothing Then pfirma.Close()
         End Try
         pFirmaS = Nothing
         pfirma = Nothing
@@ -748,13 +752,14 @@ Partial Public Class fFirmaDigital
         End If
 
         cadtextopie = "Autenticidad verificable mediante Código Seguro Verificación: " & L_ccodigoCEV & " en " & G_PaginaWeb
+        Dim strFicheroS As IO.FileStream = Nothing
 
         Try
 
             pfirma = New PdfReader(strRutaFicheroOriginal)
             paginaTam = pfirma.GetPageSizeWithRotation(1)
 
-            Dim strFicheroS As New IO.FileStream(strRutaFicheroSellado, FileMode.Create)
+            strFicheroS = New IO.FileStream(strRutaFicheroSellado, FileMode.Create)
             pFirmaS = New PdfStamper(pfirma, strFicheroS)
 
 
@@ -818,7 +823,7 @@ Partial Public Class fFirmaDigital
                         End If
                     End If
                     If chkALEsquina00.Checked Then
-                        WpaginaA = 60 - CDbl(ALCorreccionAncho.Text)
+                        WpaginaA = 60 - If(IsNumeric(ALCorreccionAncho.Text), CDbl(ALCorreccionAncho.Text), 0)
                     End If
                 End If
                 'Asignacion de coordenadas
@@ -920,6 +925,8 @@ Partial Public Class fFirmaDigital
             End Select
             AlmacenarERROR("Incidencia-167", dex.Message, "Firmador-Sellador", False)
         Finally
+            If strFicheroS IsNot Nothing Then strFicheroS.Close()
+            If pfirma IsNot Nothing Then pfirma.Close()
         End Try
         pFirmaS = Nothing
         pfirma = Nothing
