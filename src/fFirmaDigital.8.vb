@@ -113,6 +113,7 @@ Partial Public Class fFirmaDigital
                 ' A failing row ends the loop here, so later rows are not processed, but
                 ' rutasellado still runs.
                 AlmacenarERROR("Incidencia-173", ex.Message, "Firmador-Sellador", False)
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
 
             End Try
 
@@ -188,13 +189,15 @@ Partial Public Class fFirmaDigital
             reg_visCAT = " - VISADO TELEMÁTICO - R.D. 1000/2010"
         End If
         leyenda = "Autenticidad verificable mediante Código Seguro Verificación: " & L_ccodigoCEV & " en " & G_PaginaWeb
+        Dim fsSellado As FileStream = Nothing
 
         Try
 
             PdfReader1 = New PdfReader(strRutaFicheroOriginal)
             pdfPagSize = PdfReader1.GetPageSizeWithRotation(1)
             ' FileMode.Create truncates any existing file at the sealed path.
-            pdfSTAMPER = New PdfStamper(PdfReader1, New FileStream(strRutaFicheroSellado, FileMode.Create))
+            fsSellado = New FileStream(strRutaFicheroSellado, FileMode.Create)
+            pdfSTAMPER = New PdfStamper(PdfReader1, fsSellado)
             paginas = PdfReader1.NumberOfPages
 
             Dim pagact As String = " de " & paginas
@@ -238,8 +241,8 @@ Partial Public Class fFirmaDigital
                     If chkALEsquina00.Checked = True Then
                         ' This replaces the width instead of correcting it, which moves the stamp
                         ' to the left edge. With a correction of 20, ancho is 40 and POS_x becomes
-                        ' 30. Non-numeric text throws, and the function returns False.
-                        ancho = 60 - ALCorreccionAncho.Text
+                        ' 30. Non-numeric text counts as 0.
+                        ancho = 60 - If(IsNumeric(ALCorreccionAncho.Text), CDbl(ALCorreccionAncho.Text), 0)
                     End If
 
                 End If
@@ -334,6 +337,8 @@ Partial Public Class fFirmaDigital
 
         Catch ex As Exception
             resultado = False
+            If fsSellado IsNot Nothing Then fsSellado.Close()
+            If PdfReader1 IsNot Nothing Then PdfReader1.Close()
             Select Case ex.Message
                 ' This is matched by exact exception text, and any other message is shown as it
                 ' is.
@@ -394,12 +399,14 @@ Partial Public Class fFirmaDigital
 
 
         Dim ROTtexto As Integer = 90 ' así, dormida
+        Dim fsSellado As FileStream = Nothing
 
         Try
 
             PdfReader1 = New PdfReader(strRutaFicheroOriginal)
             pdfPagSize = PdfReader1.GetPageSizeWithRotation(1)
-            pdfSTAMPER = New PdfStamper(PdfReader1, New FileStream(strRutaFicheroSellado, FileMode.Create))
+            fsSellado = New FileStream(strRutaFicheroSellado, FileMode.Create)
+            pdfSTAMPER = New PdfStamper(PdfReader1, fsSellado)
             paginas = PdfReader1.NumberOfPages
             Dim pagact As String = " de " & paginas
 
@@ -407,11 +414,11 @@ Partial Public Class fFirmaDigital
 
             Dim corr_x, corr_y As Long
 
-            ' These conversions run before the IsNumeric checks below, so an empty or non-numeric
-            ' correction box makes the whole stamp return False even when chkALCambiarCoordenadas
-            ' is off.
-            corr_x = ALCorreccionAncho.Text
-            corr_y = ALCorreccionAlto.Text
+            ' These conversions run only for numeric correction boxes, so an empty or non-numeric
+            ' correction box leaves its value at 0 and the checks below decide whether it is
+            ' used.
+            If IsNumeric(ALCorreccionAncho.Text) Then corr_x = ALCorreccionAncho.Text
+            If IsNumeric(ALCorreccionAlto.Text) Then corr_y = ALCorreccionAlto.Text
 
             For i As Integer = 1 To paginas
                 'obtengo altura y anchura y su relación
@@ -484,6 +491,8 @@ Partial Public Class fFirmaDigital
 
         Catch ex As Exception
             resultado = False
+            If fsSellado IsNot Nothing Then fsSellado.Close()
+            If PdfReader1 IsNot Nothing Then PdfReader1.Close()
             Select Case ex.Message
                 Case "PdfReader not opened with owner password"
                     MsgBox("El documento no puede ser firmado, probablemente esté protegido contra escritura", MsgBoxStyle.Critical)
@@ -667,6 +676,7 @@ Partial Public Class fFirmaDigital
         Catch ex As Exception
 
             funcionesGenerales.AlmacenarERROR("Incidencia-355", ex.Message, "fincidencias CmdSMS_Click", False)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
 
         End Try
 
