@@ -122,6 +122,7 @@ Partial Public Class fFirmaDigital
                     ' including their percentage check.
                     If L_Valido_con_fletase And L_Valido_con_PagoReferencia Then
                         'si no es cargo por cuenta bancaria no continuamos con forma de pago automatizable
+                        sFormaDePago = ""
                         If Not IsDBNull(FilaCol("cFormaPagoDigital")) Then sFormaDePago = FilaCol("cFormaPagoDigital")
                         ' The text "NULL" or an empty value counts as no payment method, which
                         ' falls into Case Else and blocks automation.
@@ -193,6 +194,7 @@ Partial Public Class fFirmaDigital
 
                 For Each FilaCol As DataRow In TablaCol.Rows
                     'FACTURACION 1 CADA PAGADOR DIFERENTE
+                    sFormaDePago = ""
                     If Not IsDBNull(FilaCol("cFormaPagoDigital")) Then sFormaDePago = FilaCol("cFormaPagoDigital")
                     If sFormaDePago = "NULL" Or sFormaDePago = "" Then sFormaDePago = "NO SELECCIONADA"
                     Select Case UCase(sFormaDePago)
