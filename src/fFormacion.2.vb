@@ -120,6 +120,7 @@ Partial Public Class fFormacion
                         L_Modificacion = False
                         CmdGuardar.Enabled = False
                         Almacenar = False
+                        If Resultado Then L_ncurso = 0
                         MsgBox("El máximo número de alumnos debe ser mayor que el mínimo número de alumnos")
                         Exit Function
                     End If
@@ -138,9 +139,9 @@ Partial Public Class fFormacion
 
             ' ACTUALIZAR EL NUM MAX ALUMNOS
             If IsNumeric(MaxAlumnos.Text) Then
-                ' The course is marked full only when the confirmed count exactly equals the
+                ' The course is marked full when the confirmed count reaches or exceeds the
                 ' maximum, e.g. 20 of 20.
-                If Integer.Parse(MaxAlumnos.Text) = NumAlumnos.Text Then
+                If Integer.Parse(MaxAlumnos.Text) <= Integer.Parse(NumAlumnos.Text) Then
                     Completo.Checked = True
                 Else
                     Completo.Checked = False
@@ -178,6 +179,7 @@ Partial Public Class fFormacion
                             L_Modificacion = False
                             CmdGuardar.Enabled = False
                             Almacenar = False
+                            If Resultado Then L_ncurso = 0
                             MsgBox("Introduzca un intervalo válido de fechas")
                             Exit Function
                         End If
@@ -201,6 +203,7 @@ Partial Public Class fFormacion
                         L_Modificacion = False
                         CmdGuardar.Enabled = False
                         Almacenar = False
+                        If Resultado Then L_ncurso = 0
                         MsgBox("Las horas de duración del curso debe ser más que las de asistencia mínima")
                         Exit Function
                     End If
@@ -223,6 +226,7 @@ Partial Public Class fFormacion
             lblmensajes.Text = "¡¡¡ NO SE GUARDÓ EL CURSO ACTUAL !!!"
             MsgBox("¡¡¡ NO SE GUARDÓ EL CURSO ACTUAL !!!", vbCritical)
             Almacenar = False
+            If Resultado Then L_ncurso = 0
             ' Any database or conversion error is recorded as Incidencia-101, and the function
             ' returns False.
             AlmacenarERROR("Incidencia-101", "¡¡¡ NO SE GUARDÓ EL CURSO ACTUAL !!!" + ex.Message, "Fformacion.Almacenar", False)
@@ -268,7 +272,7 @@ Partial Public Class fFormacion
             DT.Load(comando.ExecuteReader())
 
             ' The function returns False when the query finds no course. Exceptions in the body
-            ' are swallowed.
+            ' are shown in a message and also return False.
             If DT.Rows.Count = 0 Then
                 MsgBox("El número de curso introducido no existe")
                 Return False
@@ -356,8 +360,11 @@ Partial Public Class fFormacion
                 Next
                 L_Modificacion = False
                 CmdGuardar.Enabled = False
+                MostrarCurso = True
             End If
         Catch ex As Exception
+            MostrarCurso = False
+            MsgBox("Incidencia, no se pudo cargar el curso: " & ex.Message)
         End Try
 
     End Function
