@@ -123,11 +123,14 @@ Partial Public Class fFormacion
             L_Libro.SaveAs(L_Fichero)
             Process.Start(L_Fichero)
         Catch ex As Exception
-
+            AlmacenarERROR("Incidencia", ex.Message, "fFormacion-Abrir_Excel", False)
+            MsgBox("Incidencia en el informe económico: " & ex.Message)
         End Try
 
-        ' This runs even when the report failed, because errors inside the Try are dropped without
-        ' a message.
+        L_Libro.Dispose()
+
+        ' This runs even when the report failed; errors inside the Try are logged and shown to
+        ' the user.
         Me.Cursor = Cursors.Default
 
     End Sub
@@ -321,7 +324,7 @@ Partial Public Class fFormacion
     Public Function RellenarCombo_Num(ByVal max As Integer, ByVal cbo As ComboBox) As Boolean
         Dim R As Boolean = True
         Try
-            For numero = 1 To 100
+            For numero = 1 To max
                 cbo.Items.Add(numero)
             Next
         Catch ex As Exception
