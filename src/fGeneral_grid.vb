@@ -65,7 +65,7 @@ Public Class fGeneral_Grid
     Private Sub usuarios_cmdpassword_Click(sender As Object, e As EventArgs) Handles usuarios_cmdpassword.Click
         Try
             ' Uses the row of the first selected cell and needs columns "Nombre" and "password".
-            Dim nombre As String = midatagrid.Rows(midatagrid.SelectedCells(0).RowIndex).Cells("Nombre").Value
+            Dim nombre As String = Convert.ToString(midatagrid.Rows(midatagrid.SelectedCells(0).RowIndex).Cells("Nombre").Value)
             Dim psw As String = InputBox("Cambio Contraseña", "Cambiar Contraseña para " + nombre, "")
             ' Upper-cased before Encriptar, so letter case is not kept. A cancelled prompt returns
             ' "" and leaves the row unchanged.
@@ -77,6 +77,8 @@ Public Class fGeneral_Grid
                 midatagrid.Rows(midatagrid.SelectedCells(0).RowIndex).Cells("password").Value = PASSWORDCIFRADO
             End If
         Catch ex As Exception
+            lblMensajes.Text = ex.Message
+            lblMensajes.Visible = True
 
         End Try
     End Sub
