@@ -345,6 +345,8 @@ Partial Public Class fListadosEntreFechas
                         contadorDestino = DRx("DestinoPrincipal")
                         moduloO = PonerrellenocadIzq(DRx("DestinoPrincipal"), 2, " ")
                     Else
+                        ReDim Preserve LineasErrores(UBound(LineasErrores) + 1)
+                        LineasErrores(UBound(LineasErrores)) = "Error. Al contrato con " & contrato & ", Estadística - Destino Principal No válido"
                         hayerrores = True
                     End If
                 End If
@@ -399,7 +401,7 @@ Partial Public Class fListadosEntreFechas
                     moduloO = DRx("NViviendas")
                 End If
 
-                linea = linea & PonerrellenocadIzq("" & DRx("NViviendas"), 4, " ")
+                linea = linea & PonerrellenocadIzq("" & moduloO, 4, " ")
 
                 Dim supertotal As Double
                 Dim superdestvivienda As Double
@@ -607,7 +609,7 @@ Partial Public Class fListadosEntreFechas
                     vari(7, nColegiado) = Space(1)
                 Next
 
-                ' The counter starts at 1 and advances for every row read, so the first six
+                ' The counter starts at 1 and advances for every row read, so the first five
                 ' members fill vari and each further row raises the message instead. Only members
                 ' with porcentage above 0 are read.
                 NumeroTotalocolegiados = 1
@@ -618,7 +620,7 @@ Partial Public Class fListadosEntreFechas
                 cmd4.Parameters.AddWithValue("@NContrato", DRx("NContrato"))
                 dtContratoscolegiados.Load(cmd4.ExecuteReader)
                 For Each DR2 As DataRow In dtContratoscolegiados.Rows
-                    If NumeroTotalocolegiados <= 6 Then
+                    If NumeroTotalocolegiados <= 5 Then
                         If IsDBNull(DR2("ConMusat")) = False Then
                             If DR2("ConMusat") Then vari(1, NumeroTotalocolegiados) = PonerrellenocadIzq("MUSAAT", 50, " ")
                         End If
@@ -701,7 +703,7 @@ Partial Public Class fListadosEntreFechas
                 ' a longer code is cut to 3 chars.
                 cod = "000"
                 If IsDBNull(DRx("CodPos")) = False Then
-                    cod = LanzarSQL_String("SELECT codigo_municipio FROM PUEBLOS WHERE CP = '" & Replace(DRx("CodPos"), "'", "''") & "'" & "  AND POBLACION='" & Replace(DRx("Municipio"), "'", "''") & "'", "cn")
+                    cod = LanzarSQL_String("SELECT codigo_municipio FROM PUEBLOS WHERE CP = '" & Replace(DRx("CodPos"), "'", "''") & "'" & "  AND POBLACION='" & Replace("" & DRx("Municipio"), "'", "''") & "'", "cn")
 
                     If cod <> "NULL" Then
                         cod = Mid(cod, 1, 3)
