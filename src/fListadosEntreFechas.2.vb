@@ -78,9 +78,9 @@ Partial Public Class fListadosEntreFechas
 
         '--------------------- LIQUIDACIONES 
         Try
-            ' Both factliquidacion2016 and factliquidacion2017 are always read whatever dates are
-            ' picked. Only the FLFECHA filter limits which rows come back.
-            For aFechas As Integer = 2016 To 2017
+            ' One factliquidacion table is read for each year from the initial date to the final
+            ' date. The FLFECHA filter limits which rows come back.
+            For aFechas As Integer = Year(dtpFichaInicial.Value) To Year(dtpFichaFinal.Value)
 
                 ' sTitulo is also appended to every abonos section title.
                 sTitulo = " entre el " & dtpFichaInicial.Value & " y el " & dtpFichaFinal.Value
@@ -108,7 +108,11 @@ Partial Public Class fListadosEntreFechas
                     ' Splits the account into blocks of four characters; a 24-character account
                     ' yields six blocks. Mid past the end of a shorter value yields empty blocks,
                     ' leaving trailing spaces.
-                    nodo.Item("Texto5") = Mid(fila.Item("CCAbonos"), 1, 4) & " " & Mid(fila.Item("CCAbonos"), 5, 4) & " " & Mid(fila.Item("CCAbonos"), 9, 4) & " " & Mid(fila.Item("CCAbonos"), 13, 4) & " " & Mid(fila.Item("CCAbonos"), 17, 4) & " " & Mid(fila.Item("CCAbonos"), 21, 4)
+                    If Not (IsDBNull(fila.Item("CCAbonos"))) Then
+                        nodo.Item("Texto5") = Mid(fila.Item("CCAbonos"), 1, 4) & " " & Mid(fila.Item("CCAbonos"), 5, 4) & " " & Mid(fila.Item("CCAbonos"), 9, 4) & " " & Mid(fila.Item("CCAbonos"), 13, 4) & " " & Mid(fila.Item("CCAbonos"), 17, 4) & " " & Mid(fila.Item("CCAbonos"), 21, 4)
+                    Else
+                        nodo.Item("Texto5") = "No tiene Cuenta Abonos"
+                    End If
                     nodo.Item("Texto6") = fila.Item("email")
                     nodo.Item("Texto7") = G_nickColegio
                     ' total is reused for three different amounts: the IVA on fees, then the sum
@@ -148,41 +152,43 @@ Partial Public Class fListadosEntreFechas
         '   Factura VARIOS cuota (Linea C Y FACTVARIOSCUOTAABONOS)
         '****************************************
         Try
+            For aFecha = Year(dtpFichaInicial.Value) To Year(dtpFichaFinal.Value)
             For aFechas As Integer = 1 To 6
                 Select Case aFechas
                     Case 1
-                        ' Every table name takes the year of the initial date only, so a range
-                        ' crossing into another year reads only the initial year's tables.
-                        NomTablaRemesa = "FACTVARIOSCUOTAABONOS" & Year(dtpFichaInicial.Value)
+                        ' Every table name takes the year being read, from the year of the
+                        ' initial date to the year of the final date.
+                        NomTablaRemesa = "FACTVARIOSCUOTAABONOS" & aFecha
                         sNickPie = G_nickColegio
                         sTituloAbonos = "Abonos NORRAVIA" & sTitulo
                     Case 2
-                        NomTablaRemesa = "FACTMUSAATABONOS" & Year(dtpFichaInicial.Value)
+                        NomTablaRemesa = "FACTMUSAATABONOS" & aFecha
                         sNickPie = G_nickColegio2
                         sTituloAbonos = "Abonos MUSAAT" & sTitulo
                     Case 3
-                        NomTablaRemesa = "COAATICR" & Year(dtpFichaInicial.Value)
+                        NomTablaRemesa = "COAATICR" & aFecha
                         sNickPie = G_nickColegio
                         sTituloAbonos = "Abonos Linea C" & sTitulo
                     Case 4
-                        NomTablaRemesa = "COAATISR" & Year(dtpFichaInicial.Value)
+                        NomTablaRemesa = "COAATISR" & aFecha
                         sNickPie = G_nickColegio
                         sTituloAbonos = "Abonos Linea S" & sTitulo
                     Case 5
-                        NomTablaRemesa = "MUSAATGR" & Year(dtpFichaInicial.Value)
+                        NomTablaRemesa = "MUSAATGR" & aFecha
                         sNickPie = G_nickColegio2
                         sTituloAbonos = "Abonos Linea G" & sTitulo
                     Case 6
-                        NomTablaRemesa = "MUSAATPR" & Year(dtpFichaInicial.Value)
+                        NomTablaRemesa = "MUSAATPR" & aFecha
                         sNickPie = G_nickColegio2
                         sTituloAbonos = "Abonos Linea P" & sTitulo
                 End Select
 
                 ' The first half lists members (FVCCLIENTE = 0, code from CColegiadoOficial), and
-                ' the second lists clients with FVCCLIENTE as the code. UNION also drops rows that
-                ' are identical in every column.
+                ' the second lists clients with FVCCLIENTE as the code. UNION ALL keeps rows that
+                ' are identical in every column, and rows are ordered by NumFact.
                 ConsultaUnion = "select NumFact, CColegiadoOficial as codigo, Nombre, IMPORTE,IVA,IRPF,CCAbonos,[e-mail] as email,NumFactCompleto from " & NomTablaRemesa & ",COLEGIADOS where codcolegiado=CColegiado AND FVCCLIENTE=0 AND FECHA >= @FechaInicial AND FECHA <= @FechaFinal"
-                ConsultaUnion = ConsultaUnion & " UNION select NumFact, FVCCLIENTE as codigo, Nombre, IMPORTE,IVA,IRPF,CCAbonos,[e-mail] as email,NumFactCompleto from " & NomTablaRemesa & ",CLIENTES where FVCCLIENTE=CCLIENTE AND FECHA >= @FechaInicial AND FECHA <= @FechaFinal"
+                ConsultaUnion = ConsultaUnion & " UNION ALL select NumFact, FVCCLIENTE as codigo, Nombre, IMPORTE,IVA,IRPF,CCAbonos,[e-mail] as email,NumFactCompleto from " & NomTablaRemesa & ",CLIENTES where FVCCLIENTE=CCLIENTE AND FECHA >= @FechaInicial AND FECHA <= @FechaFinal"
+                ConsultaUnion = ConsultaUnion & " ORDER BY NumFact"
 
                 'Rellenamos la tabla
                 tablaSelec = New DataTable
@@ -237,6 +243,7 @@ Partial Public Class fListadosEntreFechas
                 tablaSelec = Nothing
                 comandosql6 = Nothing
 
+            Next
             Next
         Catch ex As Exception
             ' NomTablaRemesa names the table being read when the error occurred.
