@@ -146,12 +146,12 @@ Partial Public Class fListadosEntreFechas
     End Sub
 
     Private Sub F_Listado_x_NumRemesa_desHuso()
+        Dim excelApp As Microsoft.Office.Interop.Excel.Application = Nothing
         Try
             Dim dTabla = New DataTable
             Dim dTablaTemp = New DataTable
             Dim comando, comando2 As SqlCommand
             Dim p As Integer = 1
-            Dim excelApp As New Microsoft.Office.Interop.Excel.Application
 
             Dim pagina As Microsoft.Office.Interop.Excel.Worksheet
             Dim lbro As Microsoft.Office.Interop.Excel.Workbook
@@ -187,6 +187,7 @@ Partial Public Class fListadosEntreFechas
                 If dTabla.Rows.Count > 0 Then
 
                     'Abrimos libro excel existente
+                    excelApp = New Microsoft.Office.Interop.Excel.Application
                     lbro = excelApp.Workbooks.Add(G_PathReportsNET & "plant_a4_ver.xls")
                     pagina = lbro.ActiveSheet
                     ' A width of zero hides column A, so the data starts in column B.
@@ -230,7 +231,7 @@ Partial Public Class fListadosEntreFechas
                         ' Clientes by Rcliente and shown by that code. Any other value is a
                         ' colegiado, looked up in Colegiados by ROrigen and shown by
                         ' ROrigenOficial.
-                        If IsDBNull(row("ROrigen")) Or row("ROrigen") = 0 Then
+                        If IsDBNull(row("ROrigen")) OrElse row("ROrigen") = 0 Then
                             'Es cliente
                             esHuso = True
                             QueSQL = "SELECT Nombre, DNI, CCAbonos FROM Clientes WHERE CCliente=@Codigo"
@@ -356,6 +357,11 @@ Partial Public Class fListadosEntreFechas
 
 
         Catch ex As Exception
+            If excelApp IsNot Nothing Then
+                excelApp.DisplayAlerts = False
+                excelApp.Quit()
+                excelApp = Nothing
+            End If
             MsgBox(ex.Message)
             AlmacenarERROR("Incidencia-23", ex.Message, "Flistadosentrefechas-Flistado_x_NumRemesa", False)
         End Try
