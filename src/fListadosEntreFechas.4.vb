@@ -403,9 +403,9 @@ Partial Public Class fListadosEntreFechas
             dt = Nothing
 
 
-            ' Unlike the other queries, this one compares against the dates alone. Both bounds are
-            ' midnight, so the last day counts only rows stamped exactly at midnight.
-            miSQL = "select count(clave) from Contrato_Movimientos where mov_fecha >= '" & dtpMovIni.Value.Date & "' and mov_fecha <= '" & dtpMovFin.Value.Date & "' and mov_denominacion = 'ACTA DE APROBACIÓN'"
+            ' Unlike the other queries, this one compares against the dates alone. The upper bound
+            ' is midnight of the day after the end date, so the whole last day is counted.
+            miSQL = "select count(clave) from Contrato_Movimientos where mov_fecha >= '" & dtpMovIni.Value.Date & "' and mov_fecha < '" & dtpMovFin.Value.Date.AddDays(1) & "' and mov_denominacion = 'ACTA DE APROBACIÓN'"
             DatosC1 = New SqlCommand(miSQL, cn)
             dt = New DataTable
             dt.Load(DatosC1.ExecuteReader())
@@ -627,8 +627,10 @@ Partial Public Class fListadosEntreFechas
             miHojaExcel.Range("F4:F" & F_Bloque).Style.Border.OutsideBorder = XLBorderStyleValues.Thin
             miHojaExcel.Range("F4:F" & F_Bloque).Style.Border.InsideBorder = XLBorderStyleValues.Thin
 
-            miHojaExcel.Range("H5:L" & F_BloqueTI).Style.Border.OutsideBorder = XLBorderStyleValues.Thin
-            miHojaExcel.Range("H5:L" & F_BloqueTI).Style.Border.InsideBorder = XLBorderStyleValues.Thin
+            If F_BloqueTI > 5 Then
+                miHojaExcel.Range("H5:L" & (F_BloqueTI - 1)).Style.Border.OutsideBorder = XLBorderStyleValues.Thin
+                miHojaExcel.Range("H5:L" & (F_BloqueTI - 1)).Style.Border.InsideBorder = XLBorderStyleValues.Thin
+            End If
 
             ' A new temporary name is used on each run, so an earlier report still open in Excel
             ' does not block the save.
