@@ -27,6 +27,7 @@ Partial Public Class fListadosEntreFechas
         Dim iContador As Integer
         Dim vColumna As Integer
         Dim vMotivo As String = ""
+        Dim ObjetoExcel As Object = Nothing
 
         Try
 
@@ -34,7 +35,7 @@ Partial Public Class fListadosEntreFechas
             Dim vFichero As String
 
             vFichero = G_PathReportsNET & "movimientosAltasBajas.xls"
-            Dim ObjetoExcel = CreateObject("Excel.Application")
+            ObjetoExcel = CreateObject("Excel.Application")
             Dim Libro = ObjetoExcel.Workbooks.add(vFichero)
 
             Dim pagina
@@ -135,7 +136,7 @@ Partial Public Class fListadosEntreFechas
                     Next
 
                     vEscuela = LanzarSQL_String("Select TOP(1) observaciones from [Colegiado_MovColegiado] where ccolegiado=" & Dr("ccolegiado") & " and estado='ALTA' ORDER BY FECHACAMBIO DESC", "cn")
-                    If vEscuela <> "NULL" Then pagina.Cells(iContador + 7, 14) = vEscuela Else pagina.Cells(iContador + 7, 14) = Dr("CausaBaja")
+                    If vEscuela <> "NULL" Then pagina.Cells(iContador + 7, Math.Max(vCelda, 14)) = vEscuela Else pagina.Cells(iContador + 7, Math.Max(vCelda, 14)) = Dr("CausaBaja")
 
                     iContador = iContador + 1
                     If UCase(Dr("Acreditado")) = "RESIDENTE" Then
@@ -220,6 +221,14 @@ Partial Public Class fListadosEntreFechas
             ObjetoExcel.Visible = True
         Catch ex As Exception
             AlmacenarERROR("Incidencia-130", ex.Message, "fListadosEntreFechas- movimientoscolegiados", False)
+            If ObjetoExcel IsNot Nothing Then
+                Try
+                    ObjetoExcel.DisplayAlerts = False
+                    ObjetoExcel.Quit()
+                Catch
+                End Try
+                ObjetoExcel = Nothing
+            End If
         End Try
 
     End Sub
