@@ -87,16 +87,20 @@ Partial Public Class fListadosEntreFechas
             End If
 
         Catch ex As Exception
+            If excelApp IsNot Nothing Then
+                excelApp.DisplayAlerts = False
+                excelApp.Quit()
+            End If
             AlmacenarERROR("Incidencia-XX", ex.Message, "fListadosEntreFechas - GeneraListadoMovimientoColegiados", False)
         End Try
     End Sub
 
     Private Sub CmdListadoSituacion_Click(sender As Object, e As EventArgs) Handles CmdListadoSituacion.Click
-        ' Both dates are passed as dd/MM/yyyy strings. SQL Server converts them when it compares
-        ' them with fechacambio.
-        imprimir_ListadoSituacion(Format(DtpFini.Value, "dd/MM/yyyy"), Format(DtpFfin.Value, "dd/MM/yyyy"))
+        ' Both dates are passed as dates, so SQL Server compares them with fechacambio whatever
+        ' its date format.
+        imprimir_ListadoSituacion(DtpFini.Value.Date, DtpFfin.Value.Date)
     End Sub
-    Private Sub imprimir_ListadoSituacion(vFechaIni As String, vFechaFin As String)
+    Private Sub imprimir_ListadoSituacion(vFechaIni As Date, vFechaFin As Date)
         Dim i As Integer = 0
         Dim strOrdenHasta As String
         Try
