@@ -50,6 +50,8 @@ Public Class fNuevaDevolucion
         Try
             ' Cleared first so a failed or empty lookup leaves Agregar disabled.
             nreg = 0
+            coleg = Nothing
+            Button5.Enabled = False
             If IsNumeric(TextBox1.Text) Then
 
                 rs = New SqlCommand("SELECT * FROM REMESAS WHERE RCLAVE=@RCLAVE", cn)
