@@ -81,9 +81,11 @@ Partial Public Class fPrincipal
     End Sub
 
     Private Sub CambiarColegioToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CambiarColegioToolStripMenuItem.Click
-        ' InputBox returns an empty string on Cancel, so cancelling clears the current value.
-        G_ProvinciaColegio = InputBox("Provincia nuevo colegio", , G_ProvinciaColegio)
-        G_ProvinciaColegio_Prefijo = InputBox("Prefijo nuevo colegio", , G_ProvinciaColegio_Prefijo)
+        ' InputBox returns an empty string on Cancel, so an empty answer keeps the current value.
+        Dim respuesta As String = InputBox("Provincia nuevo colegio", , G_ProvinciaColegio)
+        If respuesta <> "" Then G_ProvinciaColegio = respuesta
+        respuesta = InputBox("Prefijo nuevo colegio", , G_ProvinciaColegio_Prefijo)
+        If respuesta <> "" Then G_ProvinciaColegio_Prefijo = respuesta
     End Sub
 
     Private Sub GestorDeContenidoToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GestorDeContenidoToolStripMenuItem.Click
@@ -130,9 +132,11 @@ Partial Public Class fPrincipal
         ' differ by 1.
         Dim diferencia = DateDiff(DateInterval.Day, CDate(G_FechaServidor_S), fechaSistema)
 
-        ' The warning repeats on every tick for as long as the dates differ.
+        ' The timer waits while the warning is open; it repeats for as long as the dates differ.
         If diferencia <> 0 Then
+            Timer1.Stop()
             MsgBox("¡¡¡¡ Atención !!!!" & vbCrLf & "RECUERDE QUE LA FECHA ACTUAL ES DISTINTA DE LA QUE USTED ESTÁ TRABAJANDO", vbInformation)
+            Timer1.Start()
 
         End If
 
@@ -164,8 +168,8 @@ Partial Public Class fPrincipal
         Dim pos As Long
 
         FormularioOrigen.Cursor = Cursors.WaitCursor
+        Dim appXL As Object = Nothing
         Try
-            Dim appXL As Object
             Dim wbXL As Object 'Excel.Workbook
             Dim shXL As Object
 
@@ -237,7 +241,9 @@ Partial Public Class fPrincipal
 
             ' This merges the unused template rows, from just after the last written row through
             ' row 301, into one block.
-            shXL.Range("A" & Columna & ":P301").Merge()
+            If Columna <= 301 Then
+                shXL.Range("A" & Columna & ":P301").Merge()
+            End If
 
             ' Excel is left open and visible for the user. References are released without
             ' quitting.
@@ -247,6 +253,11 @@ Partial Public Class fPrincipal
             FormularioOrigen.Cursor = Cursors.Default
 
         Catch ex As Exception
+            FormularioOrigen.Cursor = Cursors.Default
+            If appXL IsNot Nothing Then
+                appXL.DisplayAlerts = False
+                appXL.Quit()
+            End If
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-298", "Error al crear excel" & ex.Message, "generar_ListadoBolsaCO", False)
         End Try
