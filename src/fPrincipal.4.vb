@@ -95,11 +95,17 @@ Partial Public Class fPrincipal
             i.Visible = True
             MiLibro = Nothing
             i = Nothing
-            FormularioOrigen.Cursor = Cursors.Default
 
         Catch ex As Exception
+            If i IsNot Nothing Then
+                i.DisplayAlerts = False
+                i.Quit()
+                i = Nothing
+            End If
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-298", "Error al crear excel" & ex.Message, "generar_ListadoBolsaTE", False)
+        Finally
+            FormularioOrigen.Cursor = Cursors.Default
         End Try
     End Sub
 
