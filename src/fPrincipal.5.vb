@@ -16,10 +16,11 @@ Partial Public Class fPrincipal
         Dim dr As DataRow
         ' FormularioOrigen is late bound, so whatever is passed must expose a Cursor property.
         FormularioOrigen.Cursor = Cursors.WaitCursor
+        Dim xlApp As Object = Nothing
 
         Try
 
-            Dim xlApp = CreateObject("Excel.Application")
+            xlApp = CreateObject("Excel.Application")
             ' Workbooks.Add with a path creates a new workbook from that file, so the template
             ' itself is never modified.
             Dim xlbook = xlApp.Workbooks.Add(variables.G_PathReportsNET & "bolsa_listados.xls")
@@ -134,6 +135,12 @@ Partial Public Class fPrincipal
 
         Catch ex As Exception
 
+            If xlApp IsNot Nothing Then
+                xlApp.DisplayAlerts = False
+                xlApp.Quit()
+                xlApp = Nothing
+            End If
+            FormularioOrigen.Cursor = Cursors.Default
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-298", "Error al crear excel" & ex.Message, "generar_ListadoBolsaTE", False)
         End Try
