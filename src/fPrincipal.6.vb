@@ -95,7 +95,9 @@ Partial Public Class fPrincipal
 
             ' Merges the leftover template area, from the first row after the data down to row
             ' 301.
-            oSheet.Range("A" & CStr(row) & ":P301").Merge()
+            If row <= 301 Then
+                oSheet.Range("A" & CStr(row) & ":P301").Merge()
+            End If
 
             ' The workbook is left open for the user, and the references are only released, not
             ' closed.
@@ -107,6 +109,12 @@ Partial Public Class fPrincipal
             'Ponemos el Cursor en su estado original
             FormularioOrigen.Cursor = Cursors.Default
         Catch ex As Exception
+            FormularioOrigen.Cursor = Cursors.Default
+            If oExcel IsNot Nothing Then
+                oExcel.DisplayAlerts = False
+                oExcel.Quit()
+                oExcel = Nothing
+            End If
             MsgBox("Error al crear excel " & ex.Message)
             funcionesGenerales.AlmacenarERROR("Incidencia-298", "Error al crear excel" & ex.Message, "generar_ListadoBolsaTE", False)
         End Try
