@@ -447,8 +447,8 @@ Public Class fRemesas
         Try
 
             DA_Generica_Aux = New SqlDataAdapter(vSQL, cn)
-            ' The same query used to build the file is run again with the batch number, so the
-            ' rows updated are those the SELECT returns now.
+            ' The same query used to build the file is run again with the batch number. Only the
+            ' rows that went into the file (their Rclave is in Generica) are updated.
             DA_Generica_Aux.SelectCommand.Parameters.AddWithValue("@nremesa", Nremesa.Text)
             DA_Generica_Aux.Fill(DS_Generica_Aux, "Remesas")
 
@@ -458,6 +458,7 @@ Public Class fRemesas
             DA_Generica_Aux.UpdateCommand = cmdBuilder_aux.GetUpdateCommand
 
             For Each row As DataRow In DS_Generica_Aux.Tables("Remesas").Rows
+                If DS_Generica.Tables("Generica").Select("Numerico2 = " & row("Rclave")).Length = 0 Then Continue For
                 row("rpendiente") = False
                 row("rpagado") = True
                 row("RDevolucionPendiente") = False
@@ -606,9 +607,9 @@ Public Class fRemesas
                 vBIC_Banco = Calcular_Bic(vEntidadBanco)
                 vCadenVencimiento = vCadenVencimiento & "<DbtrAgt><FinInstnId><BIC>" & vBIC_Banco & "</BIC></FinInstnId></DbtrAgt>"
 
-                vCadenVencimiento = vCadenVencimiento & "<Dbtr><Nm>" & Trim(row("texto2")) & "</Nm></Dbtr>" & _
+                vCadenVencimiento = vCadenVencimiento & "<Dbtr><Nm>" & System.Security.SecurityElement.Escape(Trim(row("texto2"))) & "</Nm></Dbtr>" & _
             "<DbtrAcct><Id><IBAN>" & Trim(row("TEXTO3")) & "</IBAN></Id></DbtrAcct>" & _
-            "<RmtInf><Ustrd>" & Mid(Trim(row("TEXTO4")), 1, 140) & "</Ustrd></RmtInf>" & _
+            "<RmtInf><Ustrd>" & System.Security.SecurityElement.Escape(Mid(Trim(row("TEXTO4")), 1, 140)) & "</Ustrd></RmtInf>" & _
             "</DrctDbtTxInf>"
                 'aumentamos el numero de recibos
                 optX = optX + 1
@@ -740,8 +741,9 @@ Public Class fRemesas
             dt_Colegiados.Load(Cmd.ExecuteReader)
             If dt_Colegiados.Rows.Count > 0 Then
                 For Each R_Colegiados In dt_Colegiados.Rows
-                    rebajaEfectuada = R_Colegiados("RCuentaSalida")
+                    If Not IsDBNull(R_Colegiados("RCuentaSalida")) Then rebajaEfectuada = R_Colegiados("RCuentaSalida")
                     esValido = True
+                    VEntidad = ""
 
                     ' A non-zero ROrigen means a colegiado looked up by that code. A null or zero
                     ' ROrigen means a client looked up by RCliente.
