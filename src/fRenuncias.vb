@@ -56,8 +56,8 @@ Public Class fRenuncias
     Private Sub AddObservacion(desc As String)
         Try
             Dim tipo = "RENUNCIA"
-            ' Notes are stored as "RENUNCIA", while CargarObservaciones lists only "RENUNCIADO"
-            ' rows.
+            ' Notes are stored as "RENUNCIA"; CargarObservaciones lists them with the contract's
+            ' "RENUNCIADO" rows.
             Dim sqlObserv = "insert into CONTRATO_MOVIMIENTOS ([mov_nContrato],[mov_denominacion],[mov_descripcion]) VALUES ('" & L_ncontrato & "','" & tipo & "','" & Replace(desc, "'", "''") & "')"
             Dim ok = LanzarSQL(sqlObserv, conexion)
             ' A negative result from LanzarSQL is treated as failure; zero rows affected still
@@ -183,7 +183,7 @@ Public Class fRenuncias
 
         ' Newest first; each line is "dd/MM/yyyy HH:mm:ss - descripción", or " - descripción" when
         ' the date is null.
-        Dim SQL = "SELECT [mov_fecha],[mov_denominacion],[mov_descripcion] from CONTRATO_MOVIMIENTOS where mov_denominacion='RENUNCIADO' and  mov_nContrato=" & L_ncontrato & " ORDER BY mov_fecha DESC"
+        Dim SQL = "SELECT [mov_fecha],[mov_denominacion],[mov_descripcion] from CONTRATO_MOVIMIENTOS where mov_denominacion IN ('RENUNCIA','RENUNCIADO') and  mov_nContrato=" & L_ncontrato & " ORDER BY mov_fecha DESC"
 
         Try
             Dim cmd As New SqlCommand()
@@ -202,9 +202,8 @@ Public Class fRenuncias
                 If Not IsDBNull(row("mov_fecha")) Then
                     fi = row("mov_fecha")
                     fe = fi.ToString("dd/MM/yyyy HH:mm:ss", System.Globalization.CultureInfo.CreateSpecificCulture("es-ES"))
-                    ' This runs after CargarRenuncia on load, so the last row's date state
-                    ' overrides the SoloPorcentaje set by HabilitarControles until the next text
-                    ' edit.
+                    ' This runs after CargarRenuncia on load; HabilitarControles after the loop
+                    ' recomputes SoloPorcentaje from the current fields.
                     SoloPorcentaje = False
                 Else
                     SoloPorcentaje = True
@@ -219,6 +218,7 @@ Public Class fRenuncias
 
 
             Next
+            HabilitarControles()
 
 
         Catch ex As Exception
