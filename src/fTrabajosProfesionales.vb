@@ -20,6 +20,7 @@ Public Class fTrabajosProfesionales
     
     Private Sub DGTrabajosProfesionales_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGTrabajosProfesionales.CellDoubleClick
 
+        If e.RowIndex < 0 Then Exit Sub
         ' L_Boton must hold one of these keys before the grid is used. Any other value writes
         ' nothing, and the window still closes.
         Select Case L_Boton
