@@ -113,7 +113,7 @@ Partial Public Class fTransferencias
                 ' A non-numeric batch number is ignored, so the search runs without a batch
                 ' filter.
                 If IsNumeric(txt_busqueda2.Text) Then
-                    Criterioremesa = " and tnumremesa =" & txt_busqueda2.Text
+                    Criterioremesa = " and tnumremesa =" & CDbl(txt_busqueda2.Text).ToString(Globalization.CultureInfo.InvariantCulture)
                     Criterios = True
                 End If
             End If
@@ -179,6 +179,9 @@ Partial Public Class fTransferencias
 
         Catch ex As Exception
             AlmacenarERROR("Incidencia-soporte", ex.Message, "fTransferencias - LlenarGrid", False)
+            If TypeOf dataGrid.DataSource Is DataTable Then
+                DirectCast(dataGrid.DataSource, DataTable).Rows.Clear()
+            End If
         End Try
         ' The cursor is reset outside the Try, so it is restored even when the fill fails and the
         ' error is only logged.
