@@ -268,7 +268,7 @@ Partial Public Class fTransferencias
                                     i = 1
                                 End If
                                 If i <> 0 Then newRow("TNumfact") = Dw("FLNumfact")
-                                newRow("TNumfactTabla") = "FACTLIQUIDACION" & Year(G_FechaServidor_S)
+                                newRow("TNumfactTabla") = Dw("TABLA")
                                 If IsDBNull(Dw("FLCodColegiado")) OrElse Trim(Dw("FLCodColegiado")) = "" Then
                                     i = 0
                                 Else
