@@ -21,6 +21,7 @@ Partial Public Class fTransferencias
 
         Dim xServicio As String = ""
         Dim ovSeleccion As String = ""
+        Dim xlRemesas As Object = Nothing
 
         Try
             If DataGridView2.Rows.Count > 0 Then
@@ -62,6 +63,7 @@ Partial Public Class fTransferencias
 
 
                 objApp_Remesas = CreateObject("Excel.Application")
+                xlRemesas = objApp_Remesas
                 ' Workbooks.Add with a file path opens a new workbook based on the copied
                 ' template, not the file itself.
                 objLibro_Remesas = objApp_Remesas.Workbooks.Add(MdMsgCadena)
@@ -214,9 +216,16 @@ Partial Public Class fTransferencias
 
 
         Catch ex As Exception
-            ' The exception is not rethrown. An Excel instance that was already started stays
-            ' open.
+            ' The exception is not rethrown. An Excel instance that was already started is
+            ' closed without saving.
             funcionesGenerales.AlmacenarERROR("Incidencia-soporte", ex.Message, "fTransferencias - TransferenciasExcel", False)
+            If xlRemesas IsNot Nothing Then
+                Try
+                    xlRemesas.DisplayAlerts = False
+                    xlRemesas.Quit()
+                Catch
+                End Try
+            End If
         End Try
     End Sub
 
