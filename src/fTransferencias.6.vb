@@ -54,6 +54,7 @@ Partial Public Class fTransferencias
                 ' previous remittance. Because importe is a String, it becomes "0" when RImporte
                 ' is empty.
                 importe = 0
+                tabla = ""
                 idcolegiado = 0
                 cCliente = 0
                 ncolegiado = ""
@@ -288,9 +289,9 @@ Partial Public Class fTransferencias
             cmd = Nothing
             dt = Nothing
             If conta > 0 Then
-                ' ErrorGrabar becomes True once any insert succeeds. The partial-error message
-                ' therefore appears only when no insert was written.
-                If ErrorGrabar = True Then
+                ' The success message needs every remittance read to have been written. Otherwise
+                ' the partial-error message reports the real count.
+                If contador = conta Then
                     MsgBox("Transferencias traspasadas " & conta & vbCrLf & "Importe total: " & ImporteTransferir & " €", MsgBoxStyle.Information, "GESCOAAT")
                     buscarTransacciones(True)
                 Else
