@@ -306,6 +306,7 @@ Partial Public Class fbusquedacol
 
             Catch ex As Exception
                 AlmacenarERROR("Incidencia-59", ex.Message, "WhereComboBusqueda_fbusquedaFactura", False)
+                where = " AND 1=0 "
                 cn.Close()
                 cn.Dispose()
                 cn = New SqlConnection(netccsyveZo)
