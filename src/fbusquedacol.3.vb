@@ -91,14 +91,14 @@ Partial Public Class fbusquedacol
                         ' The lower bound is added only for numeric input. The upper-bound prompt
                         ' appears either way.
                         If IsNumeric(txt_busqueda0.Text) = True Then
-                            Where_0 = Where_0 & " and " & LeerCampo_0 & ">=" & txt_busqueda0.Text
+                            Where_0 = Where_0 & " and " & LeerCampo_0 & ">=" & CDbl(txt_busqueda0.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
                         End If
                         ' The default is the typed value, so accepting the prompt as is gives an
                         ' exact match: 5 gives >=5 AND <=5. Cancel returns "", which is not
                         ' numeric, so no upper bound is added.
                         LimSupNum = InputBox(CampoBuscadoRetocado0 & " intervalo máximo:", "Selección del intervalo", txt_busqueda0.Text)
                         If IsNumeric(LimSupNum) = True Then
-                            Where_0 = Where_0 & " AND " & LeerCampo_0 & "<=" & LimSupNum
+                            Where_0 = Where_0 & " AND " & LeerCampo_0 & "<=" & CDbl(LimSupNum).ToString(System.Globalization.CultureInfo.InvariantCulture)
                         End If
                     Case "Fecha"
                         ' Dates go to the server as quoted text, so the server's date parsing
@@ -158,11 +158,11 @@ Partial Public Class fbusquedacol
                         End If
                     Case "Numerico"
                         If IsNumeric(txt_busqueda1.Text) = True Then
-                            Where_1 = Where_1 & " and " & LeerCampo_1 & ">=" & txt_busqueda1.Text
+                            Where_1 = Where_1 & " and " & LeerCampo_1 & ">=" & CDbl(txt_busqueda1.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
                         End If
                         LimSupNum = InputBox(CampoBuscadoRetocado1 & " intervalo máximo:", "Selección del intervalo", txt_busqueda1.Text)
                         If IsNumeric(LimSupNum) = True Then
-                            Where_1 = Where_1 & " AND " & LeerCampo_1 & "<=" & LimSupNum
+                            Where_1 = Where_1 & " AND " & LeerCampo_1 & "<=" & CDbl(LimSupNum).ToString(System.Globalization.CultureInfo.InvariantCulture)
                         End If
                     Case "Fecha"
                         FecDes = txt_busqueda1.Text
@@ -215,11 +215,11 @@ Partial Public Class fbusquedacol
                         End If
                     Case "Numerico"
                         If IsNumeric(txt_busqueda2.Text) = True Then
-                            Where_2 = Where_2 & " and " & LeerCampo_2 & ">=" & txt_busqueda2.Text
+                            Where_2 = Where_2 & " and " & LeerCampo_2 & ">=" & CDbl(txt_busqueda2.Text).ToString(System.Globalization.CultureInfo.InvariantCulture)
                         End If
                         LimSupNum = InputBox(CampoBuscadoRetocado2 & " intervalo máximo:", "Selección del intervalo", txt_busqueda2.Text)
                         If IsNumeric(LimSupNum) = True Then
-                            Where_2 = Where_2 & " AND " & LeerCampo_2 & "<=" & LimSupNum
+                            Where_2 = Where_2 & " AND " & LeerCampo_2 & "<=" & CDbl(LimSupNum).ToString(System.Globalization.CultureInfo.InvariantCulture)
                         End If
                     Case "Fecha"
                         FecDes = txt_busqueda2.Text
@@ -267,11 +267,11 @@ Partial Public Class fbusquedacol
                 LlenarGrid("Select ccolegiado, CCOLEGIADOOFICIAL, NOMBRE, DNI, DIRECCION, POBLACION, PROVINCIA, CP, MOVIL, [E-MAIL] from Colegiados WHERE dni='" & Replace(txtAnadir.Text, "'", "''") & "'")
                 lbl_Resultados.Text = "YA EXISTE UN COLEGIADO/A CON ESTE MISMO NIF/CIF"
             Else
-                CrearRegistro_FormularioDatos()
                 ' No existing row is found on this branch, so the grid is hidden instead of shown
                 ' empty.
                 datagrid_busqueda.Visible = False
                 lbl_Resultados.Text = "Total resultados: 0"
+                CrearRegistro_FormularioDatos()
             End If
         End If
 
