@@ -474,7 +474,7 @@ Partial Public Class fbusquedacol
             ' This is reached after the inner Catch too, so the file is closed whether or not
             ' reading succeeded.
             FileClose(2)
-            If Contador > 0 Then
+            If Contador > 0 Or todo_correcto = False Then
                 If todo_correcto = True Then
 
                     MsgBox("Fichero generado correctamente " & vbCrLf & G_HistoricosDiscos & "Importacion_Activatie_Bajas.csv", MsgBoxStyle.Information, "Fichero CSV")
