@@ -17,9 +17,9 @@ Partial Public Class fbusquedacol
         Dim letra As Object
 
 
-        Try
+        Dim Excel As Object = Nothing, Libro As Object = Nothing, Hoja As Object = Nothing
 
-            Dim Excel As Object, Libro As Object, Hoja As Object
+        Try
 
             Excel = CreateObject("Excel.Application")
             Libro = Excel.Workbooks.Add()
@@ -80,6 +80,13 @@ Partial Public Class fbusquedacol
         Catch ex As Exception
 
             AlmacenarERROR("Incidencia-262", "Error generando Excel: " & Err.Description, "LlenarExcel", False)
+            If Excel IsNot Nothing Then
+                Try
+                    Excel.DisplayAlerts = False
+                    Excel.Quit()
+                Catch
+                End Try
+            End If
             MsgBox("No se puede generar el informe en Excel")
 
 
@@ -303,6 +310,8 @@ Partial Public Class fbusquedacol
         Catch ex As Exception
 
             AlmacenarERROR("Incidencia-281", ex.Message, "ImportarXML_vu", False)
+            Me.Visible = True
+            MsgBox("No se puede importar el fichero XML", MsgBoxStyle.Critical)
 
         End Try
 
