@@ -232,7 +232,12 @@ Partial Public Class fbusquedacol
             vdatos_Coef = Nothing
             Comando_Coef = Nothing
 
-            vSQLAux = "<credenciales><usuario>" & vuSUARIO & "</usuario><cod_entidad>" & F_CodigoColegio() & "</cod_entidad><password>" & vContraseña & "</password></credenciales>"
+            If vuSUARIO = "" OrElse vContraseña = "" Then
+                MsgBox("Debe configurar el usuario y la contraseña de conexión (VU_LOGIN / VU_PASSWORD)", MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
+
+            vSQLAux = "<credenciales><usuario>" & System.Security.SecurityElement.Escape(vuSUARIO) & "</usuario><cod_entidad>" & F_CodigoColegio() & "</cod_entidad><password>" & System.Security.SecurityElement.Escape(vContraseña) & "</password></credenciales>"
 
             Dim vcomienzo As String = "<BorraSociedad xmlns=" & Chr(34) & "http://vu.cgate.es/" & Chr(34) & ">"
             Dim vFin As String = "</BorraSociedad>"
