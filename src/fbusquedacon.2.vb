@@ -319,8 +319,8 @@ Partial Class fbusquedacon
 
 
                 Dim nContratoHis As Object = Registro("ncontratohis")
-                ' A NULL FECHAENVIO is passed as an empty string.
-                Dim fechaEnvio As String = Registro("FECHAENVIO").ToString()
+                ' A NULL FECHAENVIO is passed as NULL.
+                Dim fechaEnvio As Object = Registro("FECHAENVIO")
 
                 Dim cmdEstado As New SqlCommand("select cestadodigital from contratos where ncontrato=@ncontrato", cn)
                 cmdEstado.Parameters.AddWithValue("@ncontrato", nContratoHis)
