@@ -111,6 +111,7 @@ Public Class fbusquedafactura
             Catch ex As Exception
 
                 AlmacenarERROR("Incidencia-33", ex.Message, "WhereComboBusqueda_fbusquedaFactura", False)
+                WhereComboBusqueda_fbusquedaFactura = " AND 1=0 "
                 cn.Close()
                 cn.Dispose()
                 cn = New SqlConnection(netccsyveZo)

@@ -103,6 +103,7 @@ Partial Public Class fbusquedafactura_v2
                 myTabla = Nothing
             Catch ex As Exception
                 AlmacenarERROR("Incidencia-33", ex.Message, "WhereComboBusqueda_fbusquedaFactura", False)
+                myWhere = " AND 1=0 "
                 cn.Close()
                 cn.Dispose()
                 cn = New SqlConnection(netccsyveZo)
