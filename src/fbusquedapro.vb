@@ -231,9 +231,9 @@ Public Class fbusquedapro
         End If
 
         If CONTINUAR Then
-            CrearRegistro_FormularioDatos()
             Me.datagrid_busqueda.Visible = False
             lbl_Resultados.Text = "Total resultados: 0"
+            CrearRegistro_FormularioDatos()
         End If
     End Sub
 
