@@ -154,7 +154,7 @@ Partial Module funcionesAgentes
                 Dim finEnvioSoap As String
 
 
-                user = "<credenciales><usuario>" & login & "</usuario><cod_entidad>" & F_CodigoColegio() & "</cod_entidad><password>" & password & "</password></credenciales>"
+                user = "<credenciales><usuario>" & System.Security.SecurityElement.Escape(login) & "</usuario><cod_entidad>" & F_CodigoColegio() & "</cod_entidad><password>" & System.Security.SecurityElement.Escape(password) & "</password></credenciales>"
 
                 System.Net.ServicePointManager.ServerCertificateValidationCallback = AddressOf validarCertificado
                 Dim fechaAct As Date = DateAdd(Microsoft.VisualBasic.DateInterval.Month, -6, G_FechaServidor_S)

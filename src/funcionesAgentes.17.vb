@@ -84,7 +84,7 @@ Partial Module funcionesAgentes
             miCommandCES = Nothing
 
             If numCES = 3 Then
-                miCredenciales = "<credenciales><usuario>" & vuUsuario & "</usuario><cod_entidad>" & F_CodigoColegio() & "</cod_entidad><password>" & vuPassword & "</password></credenciales>"
+                miCredenciales = "<credenciales><usuario>" & System.Security.SecurityElement.Escape(vuUsuario) & "</usuario><cod_entidad>" & F_CodigoColegio() & "</cod_entidad><password>" & System.Security.SecurityElement.Escape(vuPassword) & "</password></credenciales>"
                 ServicePointManager.ServerCertificateValidationCallback = New Net.Security.RemoteCertificateValidationCallback(AddressOf validarCertificado)
 
                 Dim fechaComparar As Date = DateAdd(DateInterval.Month, -6, G_FechaServidor_S)
