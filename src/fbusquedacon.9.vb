@@ -251,9 +251,9 @@ Partial Public Class fbusquedacon
                         & CMP_ESTADO _
                         & " where ncontrato=@p1"
 
-                ' The & "" turns a null FECHAENVIO into an empty string, so a string is passed
-                ' rather than DBNull. True is returned only if at least one contract row changed.
-                If ComandoConParametros(Sql, Registro("FECHAENVIO") & "", Registro("ncontratohis")).ExecuteNonQuery() > 0 Then
+                ' A null FECHAENVIO is passed as NULL. True is returned only if at least one
+                ' contract row changed.
+                If ComandoConParametros(Sql, Registro("FECHAENVIO"), Registro("ncontratohis")).ExecuteNonQuery() > 0 Then
                     Traspasar_LIE_LOE = True
                     'pasar estado DE Lanzarsql de anexos a TRASPASADO
                     Sql = "Update vAnexos set Estado=1 where IDANEXO=" & Registro("IDANEXO")
@@ -281,7 +281,7 @@ Partial Public Class fbusquedacon
                         & CMP_ESTADO _
                         & " where CNContratoExportacion=@p1"
 
-                    If ComandoConParametros(Sql, Registro("FECHAENVIO") & "", Registro("ncontratodig") & "").ExecuteNonQuery() > 0 Then
+                    If ComandoConParametros(Sql, Registro("FECHAENVIO"), Registro("ncontratodig") & "").ExecuteNonQuery() > 0 Then
                         Traspasar_LIE_LOE = True
                         'pasar estado DE Lanzarsql de anexos a TRASPASADO
                         Sql = "Update vAnexos set Estado=1 where IDANEXO=" & Registro("IDANEXO")
