@@ -193,6 +193,13 @@ Public Class EconomicoTests
         Assert.Equal("LIQUIDADO J65, PEDRO", tx.Element(ns + "Cdtr").Element(ns + "Nm").Value)
         Assert.Equal(IBAN, tx.Descendants(ns + "IBAN").Single().Value)
         Assert.Equal("121.00", tx.Descendants(ns + "InstdAmt").Single().Value)
+        ' Traspasos > de Todas las lineas: a credit paid back by transfer to the member, then one with
+        ' neither member nor client, which does not take the member's name and account.
+        p.Valor("INSERT INTO remesas (rformapago, rpagado, abono, rfechacreacion, rimporte, rlinea, rclavefactura, rorigen, rconcepto1) VALUES ('Transferencia', 0, 1, @p0, 30, 'FACTVARIOSCUOTAABONOS2026', 6502, 6501, 'ABONO J65')", Hoy)
+        p.Valor("INSERT INTO remesas (rformapago, rpagado, abono, rfechacreacion, rimporte, rlinea, rclavefactura, rorigen, rconcepto1) VALUES ('Transferencia', 0, 1, @p0, 20, 'FACTVARIOSCUOTAABONOS2026', 6503, 0, 'ABONO J65 SIN TITULAR')", Hoy)
+        p.Ui(Sub() t.ToolStripMenuItem1.PerformClick())
+        Assert.Equal(IBAN, CStr(p.Valor("SELECT tcc FROM transferencias WHERE tconcepto='ABONO J65'")))
+        Assert.Equal("", CStr(p.Valor("SELECT tcc FROM transferencias WHERE tconcepto='ABONO J65 SIN TITULAR'")))
     End Sub
 
     ' The lines a step added to a text file (the accounting files are written in append mode).
