@@ -194,10 +194,12 @@ Partial Public Class fFirmaDigital
     Private Function EstamparTexto(ByVal strRutaFicheroOriginal As String, ByVal strRutaFicheroSellado As String, ByVal Lineas() As String) As Boolean
         Dim reader As PdfReader = Nothing
         Dim stamp As PdfStamper = Nothing
+        Dim fs As FileStream = Nothing
         Try
             Dim bf As BaseFont = BaseFont.CreateFont(BaseFont.HELVETICA_BOLD, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
             reader = New PdfReader(strRutaFicheroOriginal)
-            stamp = New PdfStamper(reader, New FileStream(strRutaFicheroSellado, FileMode.Create))
+            fs = New FileStream(strRutaFicheroSellado, FileMode.Create)
+            stamp = New PdfStamper(reader, fs)
             For i As Integer = 1 To reader.NumberOfPages
                 Dim over As PdfContentByte = stamp.GetOverContent(i)
                 Dim alto As Single = reader.GetPageSizeWithRotation(i).Height
@@ -214,7 +216,7 @@ Partial Public Class fFirmaDigital
             reader.Close()
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing Then reader.Close()
+            CerrarSellado(reader, fs)
             AlmacenarERROR("Incidencia-81", ex.Message, "Firmador-Sellador EstamparTexto", False)
             Return False
         End Try
