@@ -47,7 +47,7 @@ Partial Public Class econ_NuevaFactura
     End Sub
     Private Sub cmdBuscarFichero1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBuscarFichero1.Click
         OpenFileDialog1.Title = "Importar Facturas"
-        OpenFileDialog1.InitialDirectory = txt_Pathexcel.Text
+        OpenFileDialog1.InitialDirectory = If(IO.File.Exists(txt_Pathexcel.Text), IO.Path.GetDirectoryName(txt_Pathexcel.Text), txt_Pathexcel.Text)
         OpenFileDialog1.Filter = "Todos los ficheros (*.*)|*.*|Excel (*.xls)|*.xls|CSV Contabilidad (*.csv)|*.csv|Excel 2013(*.xlsx)|*.xlsx"
         ' FilterIndex is 1-based, so 3 selects the CSV filter.
         OpenFileDialog1.FilterIndex = 3

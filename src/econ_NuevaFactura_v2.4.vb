@@ -555,7 +555,7 @@ Partial Public Class econ_NuevaFactura_v2
 
     Private Sub cmdBuscarFichero1_Click(sender As System.Object, e As System.EventArgs) Handles cmdBuscarFichero1.Click
         OpenFileDialog1.Title = "Importar Facturas"
-        OpenFileDialog1.InitialDirectory = txt_Pathexcel.Text
+        OpenFileDialog1.InitialDirectory = If(IO.File.Exists(txt_Pathexcel.Text), IO.Path.GetDirectoryName(txt_Pathexcel.Text), txt_Pathexcel.Text)
         OpenFileDialog1.Filter = "Todos los ficheros (*.*)|*.*|Excel (*.xls)|*.xls|CSV Contabilidad (*.csv)|*.csv|Excel 2013(*.xlsx)|*.xlsx"
         ' FilterIndex counts from 1, so 3 preselects the CSV filter.
         OpenFileDialog1.FilterIndex = 3

@@ -326,7 +326,7 @@ Partial Public Class econ_mod347
 
     Private Sub cmd_buscar_Click(sender As Object, e As EventArgs) Handles cmd_buscar.Click
         OpenFileDialog1.Title = "Importar 347"
-        OpenFileDialog1.InitialDirectory = txtRuta.Text
+        OpenFileDialog1.InitialDirectory = If(IO.File.Exists(txtRuta.Text), IO.Path.GetDirectoryName(txtRuta.Text), txtRuta.Text)
         OpenFileDialog1.Filter = "Todos los ficheros (*.*)|*.*|Excel (*.xls)|*.xls|CSV Contabilidad (*.csv)|*.csv|Excel 2013(*.xlsx)|*.xlsx"
         ' FilterIndex is 1-based, so 2 preselects the .xls filter.
         OpenFileDialog1.FilterIndex = 2
