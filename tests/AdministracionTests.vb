@@ -503,6 +503,14 @@ Public Class AdministracionTests
         Assert.Equal("CURSO J112 DE PREVENCION", CStr(fila("nombre")))
         Assert.Equal(52.5D, CDec(fila("precio colegiado")))
         Assert.Equal("EN PROGRAMACIÓN", CStr(fila("estado")))
+        ' Two confirmed students and a maximum of one: the course is saved as full.
+        p.Valor("INSERT INTO form_inscripciones ([cod curso], iccolegiado, confirmado) VALUES (@p0, 1, 1)", codigo)
+        p.Valor("INSERT INTO form_inscripciones ([cod curso], iccolegiado, confirmado) VALUES (@p0, 2, 1)", codigo)
+        p.Ui(Sub()
+                 f.MaxAlumnos.Text = "1"
+                 f.CmdGuardar.PerformClick()
+             End Sub)
+        Assert.True(CBool(p.Valor("SELECT completo FROM form_cursos WHERE cod_curso=@p0", codigo)))
         ' The search lists it; a double-click opens its record.
         Dim abiertos = p.Abiertos(Of Global.syveZo.fFormacion)(Sub()
                                                                     f.Close()
