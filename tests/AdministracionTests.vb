@@ -536,9 +536,13 @@ Public Class AdministracionTests
         Dim carpeta = IO.Path.Combine(Global.syveZo.variables.G_PathContabilidad_ruta.Replace("\", "/"), "DOC_CURSO", CStr(codigo))
         IO.Directory.CreateDirectory(IO.Path.Combine(carpeta, "ACTAS"))
         IO.File.WriteAllText(IO.Path.Combine(carpeta, "ACTAS", "acta.pdf"), "%PDF-1.4")
-        Dim subcarpeta As String = Nothing
+        ' A subfolder whose name is part of the course's path, and a file in the course folder itself ("\").
+        IO.Directory.CreateDirectory(IO.Path.Combine(carpeta, "DOC"))
+        IO.File.WriteAllText(IO.Path.Combine(carpeta, "DOC", "programa.pdf"), "%PDF-1.4")
+        IO.File.WriteAllText(IO.Path.Combine(carpeta, "cartel.pdf"), "%PDF-1.4")
+        Dim subcarpetas As String() = Nothing
         p.Responder(Sub(v)
-                        subcarpeta = CStr(DirectCast(v, Global.syveZo.fFicheros).DGridFicheros.Rows(0).Cells("Subcarpeta").Value)
+                        subcarpetas = DirectCast(v, Global.syveZo.fFicheros).DGridFicheros.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells("Fichero").Value) & " " & CStr(r.Cells("Subcarpeta").Value)).OrderBy(Function(t) t).ToArray()
                         v.DialogResult = DialogResult.Cancel
                     End Sub)
         p.Ui(Sub()
@@ -546,7 +550,7 @@ Public Class AdministracionTests
                  abiertos.Single().Close()
                  b.Close()
              End Sub)
-        Assert.Equal("ACTAS", subcarpeta)
+        Assert.Equal({"acta.pdf ACTAS", "cartel.pdf \", "programa.pdf DOC"}, subcarpetas)
         Assert.True(IO.Directory.Exists(IO.Path.Combine(carpeta, "05_CERTIFICADOS")), carpeta)
         Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM form_cursos WHERE cod_curso=@p0", codigo)))
     End Sub
