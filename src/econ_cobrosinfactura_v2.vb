@@ -60,7 +60,7 @@ Public Class econ_CobroSinFactura_v2
                             sTotal = sTotal & " ¡¡¡ COLEGIADO DE BAJA !!!"
                         End If
                         ' noremesar is checked only when situacion is not null.
-                        If RowDatos("noremesar") = True Then
+                        If IsDBNull(RowDatos("noremesar")) = False AndAlso RowDatos("noremesar") = True Then
                             sTotal = sTotal & " ¡¡¡ COLEGIADO CON NO REMESAR ACTIVADO !!!"
                         End If
                     End If
@@ -117,7 +117,7 @@ Public Class econ_CobroSinFactura_v2
                     End If
                     ' imprimirnombre holds the name of whichever party was loaded last, and that
                     ' name goes on the receipt.
-                    imprimirnombre = RowDatos("Nombre")
+                    imprimirnombre = If(IsDBNull(RowDatos("Nombre")), "", RowDatos("Nombre").ToString)
                 Next
 
                 lblcliente.Text = sTotal
@@ -508,7 +508,7 @@ Public Class econ_CobroSinFactura_v2
 
                 ' Any change to the count rebuilds the grid from scratch. Dates, amounts, methods
                 ' and banks already edited are lost.
-                NumVen = txttotalvenci.Text
+                If Not Integer.TryParse(txttotalvenci.Text, NumVen) Then Exit Sub
                 imp = 0
                 gridvencimientos.Rows.Clear()
                 incre = 0
@@ -616,7 +616,7 @@ Public Class econ_CobroSinFactura_v2
             End If
             Dim formpago As Object
             formpago = FilaActual.Cells(4).Value
-            If FilaActual.Cells(3).Value = "Transferencia" And formpago = "" Then
+            If FilaActual.Cells(3).Value = "Transferencia" And (formpago = "" Or formpago = "-") Then
                 MsgBox("Falta seleccionar banco")
                 f = 1
             End If
@@ -692,7 +692,7 @@ Public Class econ_CobroSinFactura_v2
     Private Sub Imprimircobrosinfactura()
 
         Dim Doc As Object
-        Dim wordApp As Object
+        Dim wordApp As Object = Nothing
 
 
         Try
@@ -725,6 +725,7 @@ Public Class econ_CobroSinFactura_v2
 
 
         Catch ex As Exception
+            If wordApp IsNot Nothing Then wordApp.Quit(False)
             MsgBox("No puede abrirse el fichero: " & variables.G_PathReportsNET & "cobro_sin_factura.docx")
             AlmacenarERROR("Incidencia-cobro1", ex.Message, "econ_cobrosinfactura - Imprimir Cobro sin factura", False)
 
