@@ -210,11 +210,15 @@ Partial Public Class econ_cuadre_caja
     End Sub
 
 
+    Private valoresIniciales As Boolean = False
+
     ''' <summary>
-    ''' Runs on every activation, not only the first show, so the entity and both dates go back to
-    ''' these defaults whenever the form regains focus.
+    ''' Runs on every activation, not only the first show; only on the first do the entity and both
+    ''' dates take these defaults, so later choices are kept.
     ''' </summary>
     Private Sub econ_Contabilidad_Activate(sender As Object, e As EventArgs) Handles MyBase.Activated
+        If valoresIniciales Then Return
+        valoresIniciales = True
         ' On a DropDownList this text selects the matching item, so it must equal one of the
         ' listed entries.
         cmbEmpresa.Text = "COAAT"
