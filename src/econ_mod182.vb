@@ -13,13 +13,15 @@ Public Class econ_mod182
 
 #Region "INICIALIZACION FORMULARIO"
     ''' <summary>
-    ''' Activated fires every time the form regains focus, not only when it opens. The entity and
-    ''' the year are therefore reset to their defaults on each activation; the default year is the
+    ''' Activated fires every time the form regains focus, not only when it opens. The entity is
+    ''' therefore reset on each activation; the year is set only while the field is empty, to the
     ''' one before the server date's year.
     ''' </summary>
     Private Sub econ_Contabilidad_Activate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         cmbEmpresa.Text = "BELLAREX"
-        finicio.Text = Year(G_FechaServidor_S) - 1
+        If finicio.Text = "" Then
+            finicio.Text = Year(G_FechaServidor_S) - 1
+        End If
     End Sub
 #End Region
 
@@ -209,6 +211,7 @@ Public Class econ_mod182
             oExcel.Visible = True
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             MsgBox("No puede abrirse el fichero: " & PathArchivo & ex.Message)
             AlmacenarERROR("Incidencia-cc1", ex.Message, "econ_mod182 - CmdImprimir_Click", False)
         End Try
@@ -537,6 +540,8 @@ Public Class econ_mod182
             System.Diagnostics.Process.Start(G_HistoricosDiscos & "modelo182.txt")
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            FileClose(10)
+            Me.Cursor = Cursors.Default
             MsgBox("No puede abrirse el fichero: ")
             AlmacenarERROR("Incidencia-cc1", ex.Message, "econ_mod182 - CmdImprimir_Click", False)
         End Try
