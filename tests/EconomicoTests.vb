@@ -349,7 +349,7 @@ Public Class EconomicoTests
         Assert.Equal({"6801", "68000001X", "1000", "28004", "150"}, {socio(0), socio(2), socio(3), socio(4), socio(5)})
         Dim lineas = IO.File.ReadAllLines(fichero)
         Assert.StartsWith("1190" & "2025" & Global.syveZo.variables.G_CIFColegio, lineas(0))
-        Assert.Contains("CPEREZ GOMEZ LUCIA", lineas(0))
+        Assert.Contains("C" & Space(9) & "PEREZ GOMEZ LUCIA", lineas(0)) ' nine blanks for the phone outside Álava
         Dim detalle = lineas.Single(Function(l) l.Contains("068000001X") OrElse l.Contains("68000001X"))
         Assert.StartsWith("21902025" & Global.syveZo.variables.G_CIFColegio & "68000001X         RETENIDO J68 LUIS", detalle)
         Assert.Contains("28G01 00000001000000000000015000 ", detalle)
