@@ -524,6 +524,21 @@ Public Class EconomicoTests
         Dim remesa = Hoja(libro, "Remesa N. 7401")
         Assert.Equal({"7401", "CUOTA J74", "1001", "60", "7200000001", "1"}, remesa.Single(Function(r) r(0) = "7401").Take(6).ToArray())
         Assert.Contains(Hoja(libro, "Metálico"), Function(r) r(5) = "60")
+        ' Two remittances in the B field: the summary adds the fees of both.
+        p.Valor("INSERT INTO COAATIBB2026 (numfact, codcolegiado, concepto, importe, fecha) VALUES (7402, 1, 'CUOTA J74 B', 40, @p0)", Date.Today)
+        p.Valor("INSERT INTO COAATIBB2026 (numfact, codcolegiado, concepto, importe, fecha) VALUES (7403, 1, 'CUOTA J74 B', 50, @p0)", Date.Today)
+        p.Valor("INSERT INTO remesas (rnumremesa, rclavefactura, rlinea, rconcepto1, rorigen, rorigenoficial, rimporte) VALUES (7402, 7402, 'COAATIBB2026', 'CUOTA B J74', 1, '1001', 40)")
+        p.Valor("INSERT INTO remesas (rnumremesa, rclavefactura, rlinea, rconcepto1, rorigen, rorigenoficial, rimporte) VALUES (7403, 7403, 'COAATIBB2026', 'CUOTA B J74', 1, '1001', 50)")
+        libro = LibroNuevo(Sub()
+                               p.Ui(Sub()
+                                        Menu().InformeCuotaBimestralToolStripMenuItem.PerformClick()
+                                        Dim f = Abierto(Of Global.syveZo.econ_informe_cuotas_TE)()
+                                        f.ano.Text = "2026" : f.remesa_b.Text = "7402,7403"
+                                        f.cmdgenerar.PerformClick()
+                                        f.Close()
+                                    End Sub)
+                           End Sub)
+        Assert.Contains(Hoja(libro, "Resumen"), Function(r) r(5) = "90" AndAlso r(6) = "7402,7403")
     End Sub
 
     <Fact>
