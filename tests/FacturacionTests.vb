@@ -320,6 +320,7 @@ Public Class FacturacionTests
                                Activar(c) ' back from the picker the window is activated again and takes the member
                                c.txtConceptoGeneral.Text = "Fotocopias"
                                c.TabControl1.SelectedTab = c.TabFormaPago
+                               c.txttotalvenci.Text = "1 2" ' a space typed between digits (the box lets spaces through)
                                c.txttotalvenci.Text = "1"
                                c.gridvencimientos.Rows(0).Cells(2).Value = "25,00"
                                c.gridvencimientos.Rows(0).Cells(3).Value = "Caja"
