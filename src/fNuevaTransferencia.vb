@@ -8,6 +8,7 @@ Public Class fNuevaTransferencia
         If HuboCambios = True Then
             If MsgBoxResult.Ok = MsgBox("Se produjo una modificación." & vbNewLine & "¿Desea guardar cambios antes de salir?", MsgBoxStyle.OkCancel) Then
                 guardartransfe()
+                If HuboCambios = True Then e.Cancel = True
             End If
         End If
     End Sub
@@ -300,7 +301,7 @@ Public Class fNuevaTransferencia
             ''''''''''''''''''''''''''''''''''''''''''
             Dim importeok As String = Nothing
             Dim importe As Double
-            If Not IsNumeric(TextBox9.Text) Or TextBox9.Text = 0 Then
+            If Not IsNumeric(TextBox9.Text) OrElse TextBox9.Text = 0 Then
                 validar = False
                 MsgBox("El importe introducido no es valido")
             Else
@@ -378,7 +379,7 @@ Public Class fNuevaTransferencia
                 validar = False
                 MsgBox("La fecha introducida no es correcta")
             End If
-            If Not IsNumeric(TextBox9.Text) Or TextBox9.Text = 0 Then
+            If Not IsNumeric(TextBox9.Text) OrElse TextBox9.Text = 0 Then
                 validar = False
                 MsgBox("El importe introducido no es valido")
             End If
