@@ -191,7 +191,7 @@ Partial Module funcionesAgentes
             Next
             ' Everything from the row after the last entry down to row 301 becomes one merged
             ' block. With no entries this is A6:P301.
-            oWorkSheet.Range("A" & fila & ":P301").Merge
+            If fila <= 301 Then oWorkSheet.Range("A" & fila & ":P301").Merge
             oExcelApp.Visible = True
             ' These references are dropped, but the workbook stays open in the now visible Excel.
             oWorkBook = Nothing
