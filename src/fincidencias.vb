@@ -212,6 +212,7 @@ Public Class fincidencias
     End Sub
 
     Private Sub GridIncidencias_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GridIncidencias.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Dim lCadena As String
 
         With Me.GridIncidencias
