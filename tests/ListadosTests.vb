@@ -455,6 +455,11 @@ Public Class ListadosTests
     Public Sub J92_Listado_de_liquidaciones_y_abonos_entre_fechas()
         ' A credit note of 100 (21% VAT, 15% withholding) to member 1001 on 15/03/2026.
         p.Valor("INSERT INTO FACTVARIOSCUOTAABONOS2026 (numfact, numfactcompleto, codcolegiado, fvccliente, importe, iva, irpf, fecha) VALUES (9921, 'AB-', 1, 0, 100, 21, 15, @p0)", New Date(2026, 3, 15))
+        ' A 2026 liquidación of 1000 in fees (same VAT and withholding), and a credit note of two equal lines of 50.
+        p.Valor("INSERT INTO FACTLIQUIDACION2026 (flnumfact, flcodcolegiado, flfecha, flhonorarios, flcantidad1, flcantidad2, flcantidad3, flcantidad4, flcantidad5, fliva, flporcentajeirpf, flcontabilizada) VALUES (9922, 1, @p0, 1000, 0, 0, 0, 0, 0, 21, 15, 1)", New Date(2026, 3, 16))
+        For linea = 1 To 2
+            p.Valor("INSERT INTO FACTVARIOSCUOTAABONOS2026 (numfact, numfactcompleto, codcolegiado, fvccliente, importe, iva, irpf, fecha) VALUES (9923, 'AB-', 1, 0, 50, 21, 15, @p0)", New Date(2026, 3, 15))
+        Next
         Dim f = p.Ui(Function()
                          Menu().ListadoEntreFechasToolStripMenuItem.PerformClick()
                          Return p.Principal.MdiChildren.OfType(Of Global.syveZo.fListadosEntreFechas)().Single()
@@ -469,6 +474,9 @@ Public Class ListadosTests
         Assert.Equal("1001", hoja.Cell(fila, 2).GetString())
         Assert.Equal("PRUEBA UNO, ANA", hoja.Cell(fila, 3).GetString())
         Assert.Equal(106.0, hoja.Cell(fila, 4).GetDouble(), 2)
+        Dim total = Function(numero As String) hoja.Cell(hoja.CellsUsed().Single(Function(c) c.GetString() = numero).Address.RowNumber, 4).GetDouble()
+        Assert.Equal(1060.0, total("L-9922"), 2)
+        Assert.Equal(106.0, total("AB-9923"), 2)
         p.Ui(Sub()
                  Assert.Equal("Listado Generado, abra el excel", f.lblPF_mensaje.Text)
                  f.Close()
