@@ -611,6 +611,9 @@ Public Class FacturacionTests
             claves.Add(Recibo("COAATICC2026", "CC26/63/" & claves.Count + 1, importe, Date.Today))
             p.Valor("UPDATE remesas SET rorigen=63, rorigenoficial='1063', rnumremesa=@p1, rpendiente=1 WHERE rclave=@p0", claves.Last(), numero)
         Next
+        ' After them, a receipt of a member no longer on file: left out of the file and not marked paid.
+        Dim huerfano = Recibo("COAATICC2026", "CC26/63/3", 10D, Date.Today)
+        p.Valor("UPDATE remesas SET rorigen=9063, rorigenoficial='9063', rnumremesa=@p1, rpendiente=1 WHERE rclave=@p0", huerfano, numero)
         Dim carpeta = Global.syveZo.variables.G_HistoricosDiscos & "Remesas"
         Dim excel = Global.Microsoft.Office.Interop.Excel.Application.CarpetaSalida
         Dim listados = p.Ficheros(excel, "*.xlsx")
@@ -651,6 +654,7 @@ Public Class FacturacionTests
             Assert.Equal("BANCO PRUEBA COLEGIO", CStr(fila("rbanco")))
             Assert.Equal("57200001", CStr(fila("rcuentacontablebanco")))
         Next
+        Assert.False(CBool(p.Valor("SELECT rpagado FROM remesas WHERE rclave=@p0", huerfano)))
         ' The remittance listing on the Excel template.
         Using libro As New ClosedXML.Excel.XLWorkbook(p.Nuevo(excel, "*.xlsx", listados))
             Dim hoja = libro.Worksheets.First()
