@@ -385,12 +385,14 @@ Public Class ContratosTests
     Public Sub J34_Renuncia_del_colegiado_con_fecha_y_porcentaje()
         Dim f = Completo()
         Dim n = CLng(Contrato(f)("ncontrato"))
+        Dim notas As String = Nothing
         p.Responder(Sub(b As Form)
                         Dim r = DirectCast(b, Global.syveZo.fRenuncias)
                         r.avisoFecha.Text = "10/12/2026"
                         r.txtPorcentaje.Text = "40"
                         r.txtObserv.Text = "DEJA LA OBRA"
                         r.btn_guardar.PerformClick()
+                        notas = r.txtObservaciones.Text
                         r.Button2.PerformClick()
                     End Sub)
         p.Ui(Sub()
@@ -401,6 +403,8 @@ Public Class ContratosTests
         Assert.Equal(New Date(2026, 12, 10), CDate(fila("ccfecharenuncia0")))
         Assert.Equal(40.0, CDbl(fila("porcentage")))
         Assert.Equal("Fecha de Renuncia 10/12/2026: DEJA LA OBRA - porcentaje de renuncia: 40%", CStr(p.Valor("SELECT mov_descripcion FROM contrato_movimientos WHERE mov_ncontrato=@p0 AND mov_denominacion='RENUNCIA'", n)))
+        ' The note is listed in the window's observations.
+        Assert.Contains("DEJA LA OBRA", notas)
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
