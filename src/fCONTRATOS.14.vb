@@ -189,7 +189,7 @@ Partial Public Class fCONTRATOS
 
         Select Case tiposalida
             Case "Oficio_Ayuntamiento"
-                parrafo3 = "Dando cumplimiento a lo dispuesto en el Decreto de 16 de Julio de 1935 y Órdenes del Excmo. Gobierno Civil publicados en el B.O. de la provincia del 27 de Octubre de 1970 y 15 de Mayo de 1976, y Real Decreto de 13 de Mayo de 1977, con esta fecha queda VISADO en este Colegio el nombramiento del técnico/s para la obra que a continuación se detalla."
+                parrafo3 = "Dando cumplimiento a lo dispuesto en el Decreto de 16 de Julio de 1935 y Órdenes del Excmo. Gobierno Civil publicados en el B.O. de la provincia del 27 de Octubre de 1970 y 15 de Mayo de 1976, y Real Decreto de 13 de Mayo de 1977, con esta fecha queda " & pregunta & " en este Colegio el nombramiento del técnico/s para la obra que a continuación se detalla."
 
             Case "Designacion_Coordinador"
                 parrafo3 = "Dando cumplimiento a lo dispuesto en el artículo 3 del R.D. 1627/1997, el promotor ha designado COORDINADOR EN MATERIA DE SEGURIDAD Y SALUD DURANTE LA EJECUCIÓN DE OBRA y ha quedado " & pregunta & " en este Colegio el correspondiente encargo profesional relativo a la obra que a continuación se detalla."
@@ -203,7 +203,7 @@ Partial Public Class fCONTRATOS
         Try
 
             ' FileMode.Create overwrites an existing file. FileShare.None makes this fail if the
-            ' file is open elsewhere, and the Catch only logs it.
+            ' file is open elsewhere, and the Catch reports and logs it.
             wri = PdfWriter.GetInstance(doc, New FileStream(nombrearchivo, FileMode.Create, FileAccess.Write, FileShare.None))
             doc.Open()
 
@@ -357,6 +357,7 @@ Partial Public Class fCONTRATOS
             MsgBox("Documento generado correctamente", MsgBoxStyle.Information)
 
         Catch ex As Exception
+            MsgBox("No se ha podido generar el documento: " & nombrearchivo, MsgBoxStyle.Critical)
             'registra el error
             Call AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - OficioAytoPDF", False)
 
@@ -364,6 +365,8 @@ Partial Public Class fCONTRATOS
 
         ' wri is still Nothing when GetInstance threw.
         If wri IsNot Nothing Then wri.Flush()
+        ' A page counted as used lets Close finish even when nothing was added.
+        If wri IsNot Nothing Then wri.PageEmpty = False
         ' Runs whether or not an error was caught. Closing the document finishes the PDF and
         ' closes its file stream.
         doc.Close()
