@@ -62,6 +62,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "libro_ordenes.doc")
             AlmacenarERROR("Incidencia-143", ex.Message, "fContratos - LibroOrdenes", False)
+            If wApp IsNot Nothing Then wApp.Quit(False)
         End Try
     End Sub
     Private Sub LibroOrdenesPDF(ByVal rutafichero As String)
@@ -102,7 +103,7 @@ Partial Public Class fCONTRATOS
 
         Try
             ' FileShare.None locks the file while it is written. If the file is already open
-            ' elsewhere, this throws and the error is logged.
+            ' elsewhere, this throws and the error is shown and logged.
             PdfWr = PdfWriter.GetInstance(MiDocumento, New FileStream(rutafichero, FileMode.Create, FileAccess.Write, FileShare.None))
             MiDocumento.Open()
 
@@ -175,6 +176,7 @@ Partial Public Class fCONTRATOS
 
             Parrafo = New Paragraph(15, texto_FechaTerminacion & FechaFin.Text)
             Parrafo.Alignment = Element.ALIGN_JUSTIFIED
+            MiDocumento.Add(Parrafo)
             MiDocumento.Add(Chunk.NEWLINE)
             Parrafo = New Paragraph(15, texto_LeyRiesgos)
             Parrafo.Alignment = Element.ALIGN_JUSTIFIED
@@ -203,12 +205,15 @@ Partial Public Class fCONTRATOS
             MsgBox("Documento generado correctamente", MsgBoxStyle.Information)
 
         Catch ex As Exception
+            MsgBox("No puede generarse el fichero: " & rutafichero)
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - OficioAytoPDF", False)
         End Try
 
         ' This cleanup runs after the Try, so it also runs when building fails. Closing the
         ' document finishes the PDF file.
         If PdfWr IsNot Nothing Then PdfWr.Flush()
+        ' A page counted as used lets Close finish even when nothing was added.
+        If PdfWr IsNot Nothing Then PdfWr.PageEmpty = False
         MiDocumento.Close()
         PdfWr = Nothing
         MiDocumento = Nothing
@@ -228,6 +233,7 @@ Partial Public Class fCONTRATOS
         Dim cb As iTextSharp.text.pdf.BaseFont
         Dim cbb As iTextSharp.text.pdf.BaseFont
         Dim x, y As Integer
+        Dim fsDestino As FileStream = Nothing
         Try
             Dim NumeroFichas As Integer = 4
 
@@ -235,7 +241,8 @@ Partial Public Class fCONTRATOS
             ' book number.
             Dim NumeroLibro As String = InputBox("Libro Nº: ", "Libro Ordenes")
 
-            MiContenidoPDF = PdfWriter.GetInstance(Plantilla, New FileStream(FicheroDestino, FileMode.Create, FileAccess.Write, FileShare.None))
+            fsDestino = New FileStream(FicheroDestino, FileMode.Create, FileAccess.Write, FileShare.None)
+            MiContenidoPDF = PdfWriter.GetInstance(Plantilla, fsDestino)
             Dim ObraEmplazamiento As String = CnewVia.Text & " " & CnewDireccion.Text & " " & CnewNumero.Text & " " & CnewPortal.Text & " " & CnewPiso.Text & " " & CnewPuerta.Text & " " & CnewEscalera.Text
 
             campos(0) = NumeroLibro
@@ -329,6 +336,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero")
             AlmacenarERROR("Incidencia-142", ex.Message, "fContratos - LibroOrdenesBU", False)
+            If fsDestino IsNot Nothing Then fsDestino.Dispose()
         End Try
     End Sub
 End Class
