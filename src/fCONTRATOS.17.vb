@@ -26,9 +26,8 @@ Partial Public Class fCONTRATOS
                     ' province code, e.g. "28" gives cp like '280%'. The first PUEBLOS row
                     ' matching that pattern supplies the province.
                     CodProvincia = Mid(CStr(GridColegiados.Rows(j - 1).Cells(1).Value), 1, 2)
-                    ' When the prefix is not numeric, ProvinciaColegiado keeps the previous
-                    ' member's province, or "" for the first member.
-                    If IsNumeric(CodProvincia) Then ProvinciaColegiado = LanzarSQL_String("SELECT TOP(1) Provincia FROM PUEBLOS WHERE cp like '" & CodProvincia & "0%'", "cn")
+                    ' When the prefix is not numeric, ProvinciaColegiado is left empty.
+                    If IsNumeric(CodProvincia) Then ProvinciaColegiado = LanzarSQL_String("SELECT TOP(1) Provincia FROM PUEBLOS WHERE cp like '" & CodProvincia & "0%'", "cn") Else ProvinciaColegiado = ""
                     DatosColegiado = CStr("(" & GridColegiados.Rows(j - 1).Cells(1).Value & ") " & GridColegiados.Rows(j - 1).Cells(2).Value)
                     Letrado = "El Aparejador " & DatosColegiado & " adscrito al Colegio Oficial de Aparejadores de " & ProvinciaColegiado
 
@@ -87,6 +86,7 @@ Partial Public Class fCONTRATOS
         Catch objException As Exception
             ' Any error in the Try, including a bookmark missing from the template, reaches this
             ' message.
+            If aplicacionWord IsNot Nothing Then aplicacionWord.Quit(False)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "designacion_ayto.doc")
             AlmacenarERROR("Incidencia-141", objException.Message, "fContratos - ImprimirDesignacionGR", False)
         End Try
@@ -160,6 +160,7 @@ Partial Public Class fCONTRATOS
 
 
         Catch objException As Exception
+            If aplicacionWord IsNot Nothing Then aplicacionWord.Quit(False)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "acreditacionCFO.doc")
             AlmacenarERROR("Incidencia-148-11", objException.Message, "fContratos - AcreditacionCFO", False)
         End Try
