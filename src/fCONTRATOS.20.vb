@@ -17,9 +17,10 @@ Partial Public Class fCONTRATOS
 
         FileCopy(G_PathReportsNET & Fichero_procesar, vRutaFichero)
 
+        Dim appWord, docWord
+
         Try ' -- abrimos el fichero
 
-            Dim appWord, docWord
             appWord = CreateObject("Word.Application")
 
             docWord = appWord.Documents.open(vRutaFichero)
@@ -79,6 +80,7 @@ Partial Public Class fCONTRATOS
             appWord.quit
 
         Catch ex As Exception
+            If appWord IsNot Nothing Then appWord.Quit(False)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "ResolucionOtorgamientoVisado.docx")
             AlmacenarERROR("Incidencia-198", ex.Message, "fContratos - ImprimirResolucionOtorgamientoVisado", False)
             resultado = False
@@ -135,6 +137,7 @@ Partial Public Class fCONTRATOS
     ''' </summary>
     Private Function oficio_ayto_LA_RIOJA_PDF(nombrearchivo As String, ByVal vProp As String, indice As Integer) As Boolean
         Dim resultado As Boolean
+        Dim fsPdf As IO.FileStream = Nothing
         Try
             'variables
             Dim fecha As String
@@ -218,7 +221,8 @@ Partial Public Class fCONTRATOS
             nombrearchivo = nombrearchivo + "oficioayto" & indice & ".pdf"
 
             'Creamos un Writter que escucha al documento
-            writter = iTextSharp.text.pdf.PdfWriter.GetInstance(pdfDoc, New IO.FileStream(nombrearchivo, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None))
+            fsPdf = New IO.FileStream(nombrearchivo, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
+            writter = iTextSharp.text.pdf.PdfWriter.GetInstance(pdfDoc, fsPdf)
             'Abrimos el documento para trabajar con él
             pdfDoc.Open()
 
@@ -326,14 +330,14 @@ Partial Public Class fCONTRATOS
             If GridColegiados.Rows.Count > 0 Then
                 Dim ncontador As Integer
                 ncontador = 0
-                Dim EsSoc As Boolean
+                Dim EsSoc As String
 
                 For ncontador = 1 To GridColegiados.Rows.Count
 
                     ' Column 1 holds the official number. Doubling quotes keeps an apostrophe in
                     ' it from ending the SQL literal.
                     EsSoc = LanzarSQL_String("SELECT Sociedad FROM COLEGIADOS WHERE ccolegiadooficial='" & Replace(Convert.ToString(GridColegiados.Rows(ncontador - 1).Cells(1).Value), "'", "''") & "'", "cn")
-                    If EsSoc = True Then ' ES SOCIEDAD
+                    If EsSoc <> "NULL" AndAlso EsSoc = True Then ' ES SOCIEDAD
                         Try
                             'cogeré los SOCIOS de la sociedad
                             Dim ccol_so As String
@@ -431,6 +435,8 @@ Partial Public Class fCONTRATOS
             System.Diagnostics.Process.Start(nombrearchivo)
 
         Catch ex As Exception
+            If fsPdf IsNot Nothing Then fsPdf.Close()
+            Cursor = Cursors.Default
             AlmacenarERROR("Incidencia-314", ex.Message, "oficio ayuntamiento PDF", False)
         End Try
     End Function
