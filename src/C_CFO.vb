@@ -354,7 +354,7 @@ Public Class C_CFO
                 Z.ShowDialog()
             End If
         Catch ex As Exception
-            MsgBox("El colegiado seleccionado no tiene mutua", MsgBoxStyle.Information, "Mutua")
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Mutua")
         End Try
     End Sub
 End Class
