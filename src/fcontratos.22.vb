@@ -162,6 +162,7 @@ Partial Public Class fCONTRATOS
         End If
 
         If pasa = True Then
+            Dim app As Object, doc As Object
             Try
 
                 Dim rutaPLANTILLA As String
@@ -206,7 +207,6 @@ Partial Public Class fCONTRATOS
                 Dim despedida As String
                 Dim pie As String
                 Dim cual As String
-                Dim app As Object, doc As Object
                 ' Word is driven through late binding (Object and CreateObject). The build
                 ' therefore needs no Office interop reference, but Word must be installed at run
                 ' time.
@@ -247,6 +247,7 @@ Partial Public Class fCONTRATOS
                 app.Visible = True
 
             Catch ex As Exception
+                If app IsNot Nothing Then app.Quit(False)
                 MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificados.docx")
                 AlmacenarERROR("Incidencia-231", ex.Message, "fcolegiados - ImprimirCertificadoSRC", False)
             End Try
