@@ -379,6 +379,19 @@ Public Class ContratosTests
         Assert.Contains("DIRECCION DE OBRA", texto)
         Assert.Contains("MAYOR", texto)
         Assert.Contains("(1001) PRUEBA UNO, ANA", texto)
+        ' Granada's Oficio Ayuntamiento PDF of a contract ticked for registration only says REGISTRADO.
+        p.Ui(Sub()
+                 f.Cctp.Checked = False
+                 f.cchkRedap.Checked = True
+             End Sub)
+        antes = Now.AddSeconds(-1)
+        CambiarColegio("GRANADA")
+        Try
+            p.Ui(Sub() f.OficioAyuntamientoPDFToolStripMenuItem.PerformClick())
+        Finally
+            CambiarColegio("MADRID")
+        End Try
+        Assert.Contains("REGISTRADO", TextoPdf(Escrito("OficioAyto.pdf", antes)))
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
