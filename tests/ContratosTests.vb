@@ -332,6 +332,16 @@ Public Class ContratosTests
         Assert.Contains("PRUEBA UNO", pdf)
         Dim libros = p.Tabla("SELECT linumero FROM libroincidencias WHERE licontrato=@p0", CStr(n))
         Assert.Equal(CLng(p.Valor("SELECT MAX(linumero) FROM libroincidencias")), CLng(libros.Rows.Cast(Of DataRow)().Single()("linumero")))
+        ' Granada's Libro de Órdenes PDF states the contract's end date.
+        p.Ui(Sub() f.FechaFin.Text = "30/06/2027")
+        Dim desde = Now.AddSeconds(-1)
+        CambiarColegio("GRANADA")
+        Try
+            p.Ui(Sub() f.LibroDeÓrdenesPDFToolStripMenuItem.PerformClick())
+        Finally
+            CambiarColegio("MADRID")
+        End Try
+        Assert.Contains("30/06/2027", TextoPdf(Escrito("LibroOrdenes.pdf", desde)))
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
