@@ -447,6 +447,22 @@ Public Class ContratosTests
         Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contrato_movimientos WHERE mov_ncontrato=@p0 AND mov_denominacion='VISADO'", n)))
         Assert.Equal(0L, CLng(p.Valor("SELECT vvalori FROM variables WHERE vnombre='CalculandoCodigoVisado'")))
         p.Ui(Sub() f.Close())
+        ' Burgos registers a contract under its file code.
+        f = Completo()
+        p.Ui(Sub()
+                 f.Cctp.Checked = False
+                 f.cchkRedap.Checked = True
+             End Sub)
+        CambiarColegio("BURGOS")
+        Try
+            p.Ui(Sub() f.cmdVisado.PerformClick())
+        Finally
+            CambiarColegio("MADRID")
+        End Try
+        fila = Contrato(f)
+        Assert.True(CBool(fila("visar")))
+        Assert.Equal(CStr(fila("codexpediente")), CStr(fila("codvisado")))
+        p.Ui(Sub() f.Close())
     End Sub
     <Fact>
     Public Sub J36_Visar_un_contrato_de_un_asegurado_en_Catalana_lo_registra_y_Exportar_lo_envia_a_la_web()
