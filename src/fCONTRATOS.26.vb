@@ -13,13 +13,13 @@ Partial Public Class fCONTRATOS
 
         Dim cmd As SqlCommand
         Dim tb As DataTable
+        Dim App As Object = Nothing
 
         Try
             cmd = New SqlClient.SqlCommand
             tb = New DataTable
             Dim strColegiados As String = ""
             Dim Doc1 As Object
-            Dim App As Object
             App = CreateObject("Word.Application")
 
             Doc1 = App.Documents.Open(rutafichero)
@@ -57,9 +57,8 @@ Partial Public Class fCONTRATOS
                     esSociedad = Convert.ToString(cmdSociedad.ExecuteScalar())
 
                     ' ExecuteScalar returns Nothing when no row matches, and Convert.ToString
-                    ' turns that into an empty string. Converting an empty string to Boolean here
-                    ' raises an error, which lands in the outer Catch and stops the whole letter.
-                    If esSociedad Then
+                    ' turns that into an empty string, which is treated here as not a firm.
+                    If esSociedad <> "" AndAlso CBool(esSociedad) Then
                         Try
                             Dim Colegiadosn As String
                             Colegiadosn = "Select ccolegiado, nombre, ccolegiadooficial, dni, direccion, poblacion, provincia, cp, incom_activo, incom_descripcion, incom_organismo from SOCIEDADCOLEGIADOS, COLEGIADOS WHERE CODCOLEGIADO=CCOLEGIADO AND CODSOCIEDAD=" & GridColegiados.Rows(i - 1).Cells(0).Value
@@ -103,12 +102,13 @@ Partial Public Class fCONTRATOS
                                 If Incom_activo Then
                                     If Not IsDBNull(row("Incom_Organismo")) Then
                                         TextoColegiado = " - Presenta Incompatibilidad en los siguientes organismos: " & row("Incom_Organismo")
+                                    Else
+                                        TextoColegiado = " - Presenta Incompatibilidad."
                                     End If
                                 End If
                                 Dim TextoColegiado2 As String
                                 ' When Incom_Activo is set but Incom_Organismo is null,
-                                ' TextoColegiado stays empty and the no-incompatibility
-                                ' declaration is printed.
+                                ' the incompatibility is stated without listing organisms.
                                 If TextoColegiado <> "" Then
                                     TextoColegiado2 = TextoColegiado
                                 Else
@@ -154,6 +154,8 @@ Partial Public Class fCONTRATOS
                             If Incom_activo Then
                                 If Not IsDBNull(row("Incom_Organismo")) Then
                                     TextoColegiado = " - Presenta Incompatibilidad en los siguientes organismos: " & row("Incom_Organismo")
+                                Else
+                                    TextoColegiado = " - Presenta Incompatibilidad."
                                 End If
                             End If
                             Dim TextoColegiado2 As String
@@ -244,6 +246,7 @@ Partial Public Class fCONTRATOS
 
             ' The same message appears whatever step failed, not only when the file cannot be
             ' opened.
+            If App IsNot Nothing Then App.Quit(False)
             MsgBox("No puede abrirse el fichero: " & rutafichero)
             AlmacenarERROR("Incidencia-319", ex.Message, "fContratos - OficioNotificacionTE", False)
         End Try
