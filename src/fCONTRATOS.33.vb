@@ -12,6 +12,7 @@ Partial Public Class fCONTRATOS
     ''' </summary>
     Private Function ImprimirRenunciaInspeccionTrabajo(ByVal rutafichero As String, ByVal indice As Integer, ByVal vDireccionPro As String, Optional documento As String = "RENUNCIA") As Boolean
         ImprimirRenunciaInspeccionTrabajo = True
+        Dim apli As Object = Nothing
 
         Try
 
@@ -48,7 +49,6 @@ Partial Public Class fCONTRATOS
             colegiados = ""
             Boolcolegiados = False
             sf = ""
-            Dim apli As Object
             Dim doc As Object
 
             apli = CreateObject("Word.Application")
@@ -75,6 +75,7 @@ Partial Public Class fCONTRATOS
                     DT = New DataTable
                     DT.Load(cmd.ExecuteReader)
                     DT.TableName = "TABLALECTURA"
+                    colegiados = colegiados + sf
 
                     For Each dr As DataRow In DT.Rows
 
@@ -109,11 +110,11 @@ Partial Public Class fCONTRATOS
                             End If
                         End If
 
-                        ' The title is appended with the separator, which is empty for the first
+                        ' The title follows the separator, which is empty for the first
                         ' professional and " y " after that. Because campo ends in a space, the
                         ' text reads like "Aparejador  D. Name Surname".
                         If Boolpropietario Then 'El campo
-                            colegiados = colegiados + sf + campo
+                            colegiados = colegiados + campo
                             Boolpropietario = False
                         End If
 
@@ -167,7 +168,7 @@ Partial Public Class fCONTRATOS
             doc.bookmarks.item("expediente").range.text = CodExpediente.Text
 
             ' Only the work-stoppage notice in BADAJOZ gets the dated signature footer.
-            If documento = "PARALIZACION" And G_ProvinciaColegio = "BADAJOZ" Then
+            If UCase(documento) = "PARALIZACION" And G_ProvinciaColegio = "BADAJOZ" Then
                 Dim fechacorta As String
                 fechacorta = G_PoblacionColegio3 & ", " & G_FechaServidor_S_larga & vbCrLf & "LA SECRETARIA" & vbCrLf & vbCrLf & vbCrLf & "Fdo.: Ana Ruiz Torres"
                 doc.bookmarks.item("pie").range.text = fechacorta
@@ -183,6 +184,7 @@ Partial Public Class fCONTRATOS
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaPromotor.docx")
             AlmacenarERROR("Incidencia-XX", e.Message, "fContratos - ImprimirRenunciaPromotor")
             ImprimirRenunciaInspeccionTrabajo = False
+            If apli IsNot Nothing Then apli.quit(False)
         End Try
 
 
