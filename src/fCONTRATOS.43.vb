@@ -10,6 +10,7 @@ Partial Public Class fCONTRATOS
 
 
         ImprimirReanudacionInspeccionTrabajo = True
+        Dim oWord As Object = Nothing
         Try
             ' Each index gets its own copy, e.g. indice 2 writes
             ' "ReanudacionobraInspeccionTrabajo2.docx" in rutafichero, so several notices can be
@@ -32,7 +33,6 @@ Partial Public Class fCONTRATOS
             Dim tipoAux As String = ""
 
 
-            Dim oWord As Object
             Dim oDoc As Object
 
             oWord = CreateObject("Word.Application")
@@ -53,6 +53,7 @@ Partial Public Class fCONTRATOS
                     tablaColegiado = New DataTable
                     tablaColegiado.Load(j.ExecuteReader)
                     tablaColegiado.TableName = "TABLALECTURA"
+                    Colegiados = Colegiados & ColegiadoRepre
 
                     For Each row As DataRow In tablaColegiado.Rows
                         ' Only one title is used, in the order Aparejador, Arquitecto Técnico,
@@ -79,11 +80,11 @@ Partial Public Class fCONTRATOS
                                 End If
                             End If
                         End If
-                        ' ColegiadoRepre is empty before the first professional and " y "
-                        ' afterwards, so names join as "A y B". Resetting tipoCol lets the next
-                        ' row be checked from scratch.
+                        ' ColegiadoRepre, added before the loop, is empty before the first
+                        ' professional and " y " afterwards, so names join as "A y B". Resetting
+                        ' tipoCol lets the next row be checked from scratch.
                         If tipoCol Then
-                            Colegiados = Colegiados & ColegiadoRepre & tipoAux
+                            Colegiados = Colegiados & tipoAux
                             tipoCol = False
                         End If
                         ' A "HOMBRE" value in any case gives "D."; any other value gives "Dña."; a
@@ -150,6 +151,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "ReanudacionPromotor.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirReanudacionPromotor", False)
+            If oWord IsNot Nothing Then oWord.quit(False)
 
             ' Any failure, including a missing bookmark, makes the function return False.
             Return False
