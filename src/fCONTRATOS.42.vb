@@ -170,6 +170,7 @@ Partial Public Class fCONTRATOS
                     tablaFin = New DataTable
                     tablaFin.Load(sqlSein.ExecuteReader)
                     tablaFin.TableName = "TABLALECTURA"
+                    obra = obra & rellenoF
 
                     ' The title order is Aparejador, then Arquitecto Técnico, then Ingeniero de
                     ' Edificación. Only the first true flag is used.
@@ -200,7 +201,7 @@ Partial Public Class fCONTRATOS
                         End If
 
                         If continua Then
-                            obra = obra & rellenoF & Titulacion
+                            obra = obra & Titulacion
                             ' continua is reset so the next technician's flags are tested from
                             ' scratch.
                             continua = False
@@ -284,6 +285,7 @@ Partial Public Class fCONTRATOS
             ' template. The function then returns False.
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "ReanudacionobraAyto.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirReanudacionAyto", False)
+            If ObjWord IsNot Nothing Then ObjWord.quit(False)
             ResultadoB = False
         End Try
         ImprimirReanudacionAyto = ResultadoB
