@@ -14,6 +14,7 @@ Partial Public Class fCONTRATOS
                                                    Optional ByVal documento As String = "RENUNCIA") As Boolean
 
         Dim rc As Boolean = True
+        Dim W_APP, W_DOC As Object
 
         Try
             ' The row number goes into the file name, so each member gets a separate document and
@@ -31,7 +32,6 @@ Partial Public Class fCONTRATOS
             Dim encontrado As Boolean = False
             Dim sIn As String = ""
 
-            Dim W_APP, W_DOC As Object
             W_APP = CreateObject("Word.Application")
             ' W_DOC is the opened copy, so every bookmark write below goes into that copy.
             W_DOC = W_APP.Documents.open(rutafichero)
@@ -88,6 +88,7 @@ Partial Public Class fCONTRATOS
                     TablaLectura = New DataTable
                     TablaLectura.Load(cmdLectura.ExecuteReader())
                     TablaLectura.TableName = "TABLALECTURA"
+                    Colegiado = Colegiado & sIn
                     For Each DRWRow As DataRow In TablaLectura.Rows
                         ' Titles are checked in a fixed order: Aparejador, then Arquitecto
                         ' Técnico, then Ingeniero de Edificación. Only the first true one is
@@ -115,7 +116,7 @@ Partial Public Class fCONTRATOS
                             End If
                         End If
                         If encontrado = True Then
-                            Colegiado = Colegiado & sIn & tipocolegiado
+                            Colegiado = Colegiado & tipocolegiado
                             ' Reset so that the next member's title is looked up afresh.
                             encontrado = False
                         End If
@@ -165,6 +166,7 @@ Partial Public Class fCONTRATOS
             ' The real message goes only to the error log.
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "ReanudacionobraAparejadores.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirReanudacionColegiado", False)
+            If W_APP IsNot Nothing Then W_APP.quit(False)
             rc = False
         End Try
         Return rc
