@@ -367,11 +367,11 @@ Partial Public Class fCONTRATOS
         Dim realizado As Boolean = True
         If Provincia.Text <> "" Then
             ' The town list is reloaded only when the province differs, ignoring case, from the
-            ' one it was last filled for.
+            ' one it was last filled for. The cache is updated only when the fill succeeds.
             If UCase(ProvinciaenCombo) <> UCase(Provincia.Text) Then
                 realizado = RellenarCombo("Select Poblacion from PUEBLOS WHERE Provincia='" & Replace(Provincia.Text, "'", "''") & "' group by Poblacion  order by Poblacion", Municipio, "cn")
             End If
-            ProvinciaenCombo = UCase(Provincia.Text)
+            If realizado = True Then ProvinciaenCombo = UCase(Provincia.Text)
         Else
             realizado = False
         End If
