@@ -22,6 +22,8 @@ Partial Public Class fCONTRATOS
                 Resultado = False
             Next
         Catch ex As Exception
+            ' On failure the result is False, so the record is treated as locked.
+            Resultado = False
             AlmacenarERROR("Incidencia-199-1", SQL & " " & ex.Message, "fCONTRATOS - COMPROBAR_CONTRATO_BLOQUEADO", False)
         End Try
         Return Resultado
