@@ -80,6 +80,18 @@ Public Class ContratosTests
         p.Ui(Sub() f.cmdAnadirColegiado.PerformClick())
     End Sub
 
+    ' "+" owner on a contract: the owners' search and a double-click on the owner.
+    Private Sub AnadirPropietario(f As Global.syveZo.fCONTRATOS, nombre As String)
+        p.Responder(Sub(b As Form)
+                        Dim s = DirectCast(b, Global.syveZo.fbusquedapro)
+                        s.cbo_busqueda0.Text = "Nombre"
+                        s.txt_busqueda0.Text = nombre
+                        s.Button1.PerformClick()
+                        Programa.DobleClic(s.datagrid_busqueda, 0)
+                    End Sub)
+        p.Ui(Sub() f.cmdAnadirPropietario.PerformClick())
+    End Sub
+
     ' Estadística: intervention type 1, private promoter, 100 m2 of dwellings above grade, Guardar; returns the statistics window's message.
     Private Function Estadistica(f As Global.syveZo.fCONTRATOS) As String
         Dim mensaje = ""
@@ -428,6 +440,18 @@ Public Class ContratosTests
         Assert.Equal("Fecha de Renuncia 10/12/2026: DEJA LA OBRA - porcentaje de renuncia: 40%", CStr(p.Valor("SELECT mov_descripcion FROM contrato_movimientos WHERE mov_ncontrato=@p0 AND mov_denominacion='RENUNCIA'", n)))
         ' The note is listed in the window's observations.
         Assert.Contains("DEJA LA OBRA", notas)
+        ' Imprimir > Renuncias and Reanudación de obras (both dates as offered), with a second member
+        ' and an owner: each letter joins the two members, neither with a title, with " y ".
+        AnadirColegiado(f, "PRUEBA DOS")
+        AnadirPropietario(f, "PROMOTORA DE PRUEBA")
+        Dim antes = Now.AddSeconds(-1)
+        p.Ui(Sub() f.RenunciasToolStripMenuItem.PerformClick())
+        p.Responder(AddressOf Programa.Aceptar)
+        p.Responder(AddressOf Programa.Aceptar)
+        p.Ui(Sub() f.ReanudaciónDeObrasToolStripMenuItem.PerformClick())
+        For Each carta In {"RenunciaAyto.docx", "ReanudacionobraAyto.docx", "ReanudacionobraInspeccionTrabajo1.docx", "ReanudacionobraAparejadores1.docx"}
+            Assert.Contains("PRUEBA UNO y ", TextoDocx(Escrito(carta, antes)))
+        Next
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
