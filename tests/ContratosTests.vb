@@ -414,6 +414,20 @@ Public Class ContratosTests
             CambiarColegio("MADRID")
         End Try
         Assert.Contains("REGISTRADO", TextoPdf(Escrito("OficioAyto.pdf", antes)))
+        ' Oficio Ayuntamiento PDF in Tenerife, for a contract of two owners: the letter names both.
+        p.Valor("INSERT INTO propietarios (codpropietario, nombre, cif, direccion, cp, municipio, provincia) VALUES (9321, 'SEGUNDA PROPIETARIA SL', 'B00009321', 'CALLE DOS 2', '28002', 'MADRID', 'MADRID')")
+        AnadirPropietario(f, "PROMOTORA DE PRUEBA")
+        AnadirPropietario(f, "SEGUNDA PROPIETARIA")
+        antes = Now.AddSeconds(-1)
+        CambiarColegio("TENERIFE")
+        Try
+            p.Ui(Sub() f.OficioAyuntamientoPDFToolStripMenuItem.PerformClick())
+        Finally
+            CambiarColegio("MADRID")
+        End Try
+        Dim pdf = TextoPdf(Escrito("oficioayto*.pdf", antes))
+        Assert.Contains("PROMOTORA DE PRUEBA SA", pdf)
+        Assert.Contains("SEGUNDA PROPIETARIA SL", pdf)
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
