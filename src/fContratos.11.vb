@@ -13,6 +13,7 @@ Partial Public Class fCONTRATOS
             ' The temporary file is kept only when the matching case-folder path is empty.
             ' Otherwise it is replaced by a file under "\otros" in the digital or paper folder.
             R_rutafichero = NuevoFicheroTemporal("pdf")
+            R_rutaficherocarpeta = Path.GetDirectoryName(R_rutafichero) & Path.DirectorySeparatorChar
             R_Propietario = ""
             error_pdf = False
 
@@ -201,6 +202,7 @@ Partial Public Class fCONTRATOS
             ' Word is shown and not closed, so the user can review and edit the saved document.
             miPalabra.Visible = True
         Catch ex As Exception
+            If miPalabra IsNot Nothing Then miPalabra.Quit(False)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "LibrOrdenes.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - LibroOrdenesHU", False)
         End Try
