@@ -43,15 +43,16 @@ Partial Public Class fCONTRATOS
                         ' the owner's name.
                         vTodosPropietarios = vTodosPropietarios & vSeparadorPropietarios & GridPropietarios.Rows(vI - 1).Cells(2).Value
                         vSeparadorPropietarios = " y "
+                    Next
 
+                    For vI As Integer = 1 To GridPropietarios.Rows.Count
                         vDatosPropietario = "D/Dña " & GridPropietarios.Rows(vI - 1).Cells(2).Value
                         vDatosPropietario = vDatosPropietario & vbCrLf & GridPropietarios.Rows(vI - 1).Cells("DIRECCION").Value
                         vDatosPropietario = vDatosPropietario & vbCrLf & GridPropietarios.Rows(vI - 1).Cells("municipio").Value
                         vDatosPropietario = vDatosPropietario & vbCrLf & "(" & GridPropietarios.Rows(vI - 1).Cells("cp").Value & ")" & GridPropietarios.Rows(vI - 1).Cells("PROVINCIA").Value
-                        ' vTodosPropietarios is passed while it is still being built, so the
-                        ' letter for owner vI carries only the names of owners 1 to vI. Only the
-                        ' last letter carries every name.
-                        vContinuar = ImprimirRenunciaAsturias(vRutaFichero, "RenunciaCliente", vTodosPropietarios, CStr(vI), vDatosPropietario)
+                        ' vTodosPropietarios already holds every owner's name, so each letter
+                        ' carries all of them. A failed letter for any owner clears vContinuar.
+                        vContinuar = ImprimirRenunciaAsturias(vRutaFichero, "RenunciaCliente", vTodosPropietarios, CStr(vI), vDatosPropietario) And (vI = 1 OrElse vContinuar)
                     Next
                 End If
 
@@ -67,7 +68,7 @@ Partial Public Class fCONTRATOS
                         ' The letter text is name, address, "(" postcode ") " town and then column
                         ' 6, in grid column order 2, 4, 5, 3 and 6.
                         vEscrito = GridPropietarios.Rows(vI - 1).Cells(2).Value & vbCrLf & GridPropietarios.Rows(vI - 1).Cells(4).Value & vbCrLf & "(" & GridPropietarios.Rows(vI - 1).Cells(5).Value & ") " & GridPropietarios.Rows(vI - 1).Cells(3).Value & vbCrLf & GridPropietarios.Rows(vI - 1).Cells(6).Value
-                        vContinuar = ImprimirRenunciaPromotor(vRutaFichero, vI, vEscrito, "RENUNCIA")
+                        vContinuar = ImprimirRenunciaPromotor(vRutaFichero, vI, vEscrito, "RENUNCIA") And (vI = 1 OrElse vContinuar)
                     Next
                 Else
                     MsgBox("El expediente " & CodExpediente.Text & ", no contiene promotores para poder realizar el documento de renuncia", MsgBoxStyle.Exclamation, "Renuncia")
@@ -76,7 +77,7 @@ Partial Public Class fCONTRATOS
                 If GridColegiados.Rows.Count > 0 Then
                     For vI As Integer = 1 To GridColegiados.Rows.Count
                         vEscrito = GridColegiados.Rows(vI - 1).Cells(2).Value
-                        VImpresionAsturias = ImprimirRenunciaColegiado(vRutaFichero, vI, "RENUNCIA")
+                        VImpresionAsturias = ImprimirRenunciaColegiado(vRutaFichero, vI, "RENUNCIA") And (vI = 1 OrElse VImpresionAsturias)
                     Next
                 Else
                     MsgBox("El expediente " & CodExpediente.Text & ", no contiene colegiados para poder realizar el documento de renuncia", MsgBoxStyle.Exclamation, "Renuncia")
@@ -213,6 +214,7 @@ Partial Public Class fCONTRATOS
 
     Private Sub gridClientes_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles gridClientes.CellDoubleClick
 
+        If e.RowIndex < 0 Then Exit Sub
         Dim vPropietariosFrm As New fpropietarios
 
         vPropietariosFrm.MdiParent = FORM_PRINCIPAL
@@ -243,7 +245,7 @@ Partial Public Class fCONTRATOS
         ' Both click and double-click copy the last 16 characters of the code. A shorter text is
         ' copied whole.
         vccodigoCSV = Microsoft.VisualBasic.Right(vccodigoCSV, 16)
-        Clipboard.SetText(vccodigoCSV)
+        If vccodigoCSV <> "" Then Clipboard.SetText(vccodigoCSV)
 
     End Sub
 
@@ -251,7 +253,7 @@ Partial Public Class fCONTRATOS
         Dim vccodigoCSV As String
         vccodigoCSV = ccodigoCSV.Text
         vccodigoCSV = Microsoft.VisualBasic.Right(vccodigoCSV, 16)
-        Clipboard.SetText(vccodigoCSV)
+        If vccodigoCSV <> "" Then Clipboard.SetText(vccodigoCSV)
     End Sub
 #End Region
 
@@ -365,6 +367,7 @@ Partial Public Class fCONTRATOS
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "SolicitudHabilitacion.doc")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - imprimirSolicitudHabilitacion", False)
             vContinuar = False
+            If word IsNot Nothing Then word.Quit(False)
         End Try
 
         Return vContinuar
@@ -403,9 +406,8 @@ Partial Public Class fCONTRATOS
             ' One work-start notice is printed per colegiado row. vI selects the row.
             If GridColegiados.Rows.Count > 0 Then
                 For vI As Integer = 1 To GridColegiados.Rows.Count
-                    ' Only the result for the last colegiado is kept, so an earlier failure does
-                    ' not suppress the success message.
-                    vContinuar = imprimirInicioObras(vRutaFichero, vI)
+                    ' A failure for any colegiado suppresses the success message.
+                    vContinuar = imprimirInicioObras(vRutaFichero, vI) And (vI = 1 OrElse vContinuar)
                 Next
             Else
                 MsgBox("El expediente " & CodExpediente.Text & ", no contiene colegiados para poder realizar el documento", MsgBoxStyle.Exclamation, "Inicio Obras")
