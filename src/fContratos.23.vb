@@ -35,9 +35,10 @@ Partial Public Class fCONTRATOS
             Exit Function
         End Try
 
+        Dim appWord As Object = Nothing
         Try
 
-            Dim appWord As Object = CreateObject("Word.Application")
+            appWord = CreateObject("Word.Application")
             Dim appdoc As Object
 
 
@@ -85,6 +86,7 @@ Partial Public Class fCONTRATOS
             appWord.quit()
 
         Catch ex As Exception
+            If appWord IsNot Nothing Then appWord.Quit(False)
             MsgBox("No puede abrirse el fichero: " + G_PathReportsNET & "ComunicacionRecepcionSolicitudVisado.docx")
             AlmacenarERROR("Incidencia-296-2", ex.Message, "fContratos - ComunicacionRecepcionSolicitudVisado", False)
             IsCorrecto = False
@@ -112,6 +114,7 @@ Partial Public Class fCONTRATOS
     ''' </summary>
     Private Sub HABILITACION_SOLICITUD_CC()
         'Habilitación Profesional
+        Dim fsPdf As FileStream = Nothing
         Try
             Me.Cursor = Cursors.WaitCursor
 
@@ -305,8 +308,9 @@ Partial Public Class fCONTRATOS
             doc = New iTextSharp.text.Document(iTextSharp.text.PageSize.A4, 65, 65, 36, 36)
             ' FileMode.Create overwrites an earlier habilitacion_solicitud.pdf. FileShare.None
             ' makes this throw if the file is still open, for example in a viewer from an earlier
-            ' run; the exception is only logged at the final Catch.
-            writer = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, New FileStream(L_RutadeSave, FileMode.Create, FileAccess.Write, FileShare.None))
+            ' run; the exception is logged and shown at the final Catch.
+            fsPdf = New FileStream(L_RutadeSave, FileMode.Create, FileAccess.Write, FileShare.None)
+            writer = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, fsPdf)
 
             doc.Open()
             Dim cb As iTextSharp.text.pdf.PdfContentByte
@@ -481,7 +485,9 @@ Partial Public Class fCONTRATOS
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
-            AlmacenarERROR("Incidencia-151", ex.Message, "FContratos_Solicitud", False)
+            If fsPdf IsNot Nothing Then fsPdf.Close()
+            Me.Cursor = Cursors.Default
+            AlmacenarERROR("Incidencia-151", ex.Message, "FContratos_Solicitud", True)
         End Try
     End Sub
 
