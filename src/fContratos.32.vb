@@ -53,22 +53,24 @@ Partial Public Class fCONTRATOS
         ' function. The addressee block is four lines: cell 2, then cell 4, then cell 5 in
         ' parentheses followed by cell 3, then cell 6.
         If GridPropietarios.Rows.Count > 0 Then
+            R1 = True
             For i = 1 To GridPropietarios.Rows.Count
                 L_PROPIETARIOS = GridPropietarios.Rows(i - 1).Cells(2).Value & vbNewLine & GridPropietarios.Rows(i - 1).Cells(4).Value & vbNewLine & "(" & GridPropietarios.Rows(i - 1).Cells(5).Value & ") " & GridPropietarios.Rows(i - 1).Cells(3).Value & vbNewLine & GridPropietarios.Rows(i - 1).Cells(6).Value
-                R1 = ImprimirRenunciaPromotor(f, i, L_PROPIETARIOS, "PARALIZACION")
+                R1 = ImprimirRenunciaPromotor(f, i, L_PROPIETARIOS, "PARALIZACION") And R1
             Next
         Else
             MsgBox("El expediente " & CodExpediente.Text & ", no contiene promotores para poder realizar el documento de paralización de obras", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Paralización de obras")
             R1 = False
         End If
 
-        ' Each group of letters is produced only if the previous group succeeded. R1 and R2 hold
-        ' only the result of the last row in their loop.
+        ' Each group of letters is produced only if the previous group succeeded. R1 and R2 are
+        ' False if any row in their loop failed.
         If R1 = True Then
             If GridColegiados.Rows.Count > 0 Then
+                R2 = True
                 For CuentaReg = 1 To GridColegiados.Rows.Count
                     L_PROPIETARIOS = GridColegiados.Rows(CuentaReg - 1).Cells(2).Value
-                    R2 = ImprimirRenunciaColegiado(f, CuentaReg, "PARALIZACION")
+                    R2 = ImprimirRenunciaColegiado(f, CuentaReg, "PARALIZACION") And R2
                 Next
             Else
                 MsgBox("El expediente " & CodExpediente.Text & ", no contiene colegiados para poder realizar el documento de paralización de obras", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Paralización de obras")
@@ -81,9 +83,9 @@ Partial Public Class fCONTRATOS
                     R4 = ImprimirRenunciaInspeccionTrabajo(f, 1, "INSPECCION DE TRABAJO " & vbNewLine & " BADAJOZ ", "PARALIZACION")
                     If R4 = True Then
                         R5 = ImprimirRenunciaRALVOLIX(f, "PARALIZACION")
-                        ' R5 is not part of this condition, so this message does not depend on the
+                        ' R5 is part of this condition, so this message depends on the
                         ' association letter's result.
-                        If R1 = True And R2 = True And R3 = True And R4 = True Then
+                        If R1 = True And R2 = True And R3 = True And R4 = True And R5 = True Then
                             MsgBox("Cartas de paralización de obra generadas correctamente", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Paralizacion de obras")
                         End If
                     End If
@@ -136,6 +138,7 @@ Partial Public Class fCONTRATOS
                     dt = New DataTable
                     dt.Load(cmd.ExecuteReader())
                     dt.TableName = "TABLALECTURA"
+                    param = param & paso
                     ' Titles are checked in a fixed order: Aparejador, then Arquitecto Técnico,
                     ' then Ingeniero de Edificación. The first true flag wins. Aparejador works
                     ' here as a "title found" flag and is reset after the title is appended.
@@ -163,9 +166,9 @@ Partial Public Class fCONTRATOS
                             End If
                         End If
                         If Aparejador = True Then
-                            ' paso is empty before the first technician and " y " after it, so the
-                            ' names are joined with " y ".
-                            param = param & paso & L_colegiados
+                            ' paso was added before this technician: empty before the first and
+                            ' " y " after it, so the names are joined with " y ".
+                            param = param & L_colegiados
                             Aparejador = False
                         End If
                         ' A null sexo adds no form of address. Any value other than HOMBRE adds
@@ -216,6 +219,7 @@ Partial Public Class fCONTRATOS
             appWord.quit()
         Catch ex As Exception
             ' Any failure in the block ends here, not only a failure to open the template.
+            If appWord IsNot Nothing Then appWord.Quit(False)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "Paralizacionobracoade.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaRALVOLIX", False)
             ImprimirRenunciaRALVOLIX = False
