@@ -60,6 +60,7 @@ Partial Public Class fCONTRATOS
 
                     ' Only one title is used, in this order of priority: Aparejador, then
                     ' Arquitecto Técnico, then Ingeniero de Edificación.
+                    NombreColegs &= y
                     For Each fila In tabla.Rows
                         If Not IsDBNull(fila("vuAparejador")) Then
                             If fila("vuAparejador") Then
@@ -83,10 +84,10 @@ Partial Public Class fCONTRATOS
                                 End If
                             End If
                         End If
-                        ' The " y " separator is written only together with a title. Resetting
+                        ' The " y " separator is written before each colegiado's entry. Resetting
                         ' esPromotor lets the next row be judged on its own flags.
                         If esPromotor Then
-                            NombreColegs &= y & piece1
+                            NombreColegs &= piece1
                             esPromotor = False
                         End If
                         If Not IsDBNull(fila("sexo")) Then
@@ -148,7 +149,7 @@ Partial Public Class fCONTRATOS
                     End If
                 Case "BZ"
                     wdDoc.Bookmarks.Item("promotor").Range.Text = Propietario
-                    If documento = "PARALIZACION" Then
+                    If UCase(documento) = "PARALIZACION" Then
 
                         PoblacionProp = G_PoblacionColegio3 & ", " & G_FechaServidor_S_larga & vbCrLf &
                             "LA SECRETARIA" & vbCrLf & vbCrLf & vbCrLf & "Fdo.: Ana Ruiz Gómez"
@@ -176,6 +177,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaPromotor.docx")
             funcionesGenerales.AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaPromotor", False)
+            If wdApp IsNot Nothing Then wdApp.Quit(False)
             RET = False
         End Try
         Return RET
