@@ -58,6 +58,7 @@ Partial Public Class fCONTRATOS
                     dt.TableName = "TABLALECTURA"
                     ' Only the first true flag sets the title, in the order Aparejador, Arquitecto
                     ' Técnico, Ingeniero de Edificación; null flags count as false.
+                    vColegiados = vColegiados & cadenavalores
                     For Each vFila In dt.Rows
                         If IsDBNull(vFila!vuAparejador) = False Then
                             If vFila!vuAparejador Then
@@ -84,10 +85,10 @@ Partial Public Class fCONTRATOS
                             End If
                         End If
 
-                        ' The " y " separator is written only together with a title, and the flag
+                        ' The " y " separator is written before each later member, and the flag
                         ' is cleared so the next row starts from no title.
                         If aparejador = True Then
-                            vColegiados = vColegiados & cadenavalores & txtaparejador
+                            vColegiados = vColegiados & txtaparejador
                             aparejador = False
                         End If
 
@@ -148,6 +149,7 @@ Partial Public Class fCONTRATOS
             wrdDoc.close()
             appWord.quit()
         Catch ex As Exception
+            If appWord IsNot Nothing Then appWord.Quit(False)
             ' Any error inside the Try, such as Word, a bookmark or the query failing, lands here,
             ' and the message always names the template file.
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaPromotor.docx")
@@ -204,6 +206,7 @@ Partial Public Class fCONTRATOS
                     dt.Load(cm.ExecuteReader())
                     dt.TableName = "TABLALECTURA"
                     ' Title priority and the separator rule are the same as in the function above.
+                    vColegiados = vColegiados & cadenavalores
                     For Each vFila In dt.Rows
                         If IsDBNull(vFila!vuAparejador) = False Then
                             If vFila!vuAparejador Then
@@ -231,7 +234,7 @@ Partial Public Class fCONTRATOS
                         End If
 
                         If aparejador = True Then
-                            vColegiados = vColegiados & cadenavalores & txtaparejador
+                            vColegiados = vColegiados & txtaparejador
                             aparejador = False
                         End If
 
@@ -283,6 +286,7 @@ Partial Public Class fCONTRATOS
             wrdDoc.close()
             appWord.quit()
         Catch ex As Exception
+            If appWord IsNot Nothing Then appWord.Quit(False)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaPromotor.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaPromotor", False)
 
