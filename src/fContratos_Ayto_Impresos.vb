@@ -28,12 +28,12 @@ Partial Public Class fCONTRATOS
         ' Word opens and edits the copy, never the template in G_PathReportsNET. Each call
         ' overwrites the copy for the same indice.
         FileCopy(G_PathReportsNET & "InicioObras.doc", vRutaFichero)
+        Dim objetoWord
         Try
 
             Dim sqlN As String
             Dim ordenN As SqlCommand
 
-            Dim objetoWord
             Dim ObjetoDoc
 
             Dim tablaMovCONTRATO As DataTable
@@ -160,6 +160,7 @@ Partial Public Class fCONTRATOS
             objetoWord.quit()
 
         Catch ex As Exception
+            If objetoWord IsNot Nothing Then objetoWord.Quit(False)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "InicioObras.doc")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - imprimirSolicitudHabilitacion", False)
             ResultadoAccion = False
@@ -428,7 +429,7 @@ Partial Public Class fCONTRATOS
 
         ' Closing the document is what completes the PDF file, so it has to happen before
         ' Process.Start hands the file to the default viewer.
-        writer.Flush()
+        If writer IsNot Nothing Then writer.Flush()
         document.Close()
         writer = Nothing
         document = Nothing
