@@ -3,8 +3,8 @@ Imports System.Data.SqlClient
 Public Class FAnulacionContrato
 
     ''' <summary>
-    ''' Slots are filled starting at index 1, because IO is incremented before each use. At most ten
-    ''' contributors fit.
+    ''' Slots are filled starting at index 1, because IO is incremented before each use. The array
+    ''' grows when more than ten contributors are found.
     ''' </summary>
     Dim Ocoleg(10) As OcolegiadoHis
     Public NContrato As Long
@@ -293,6 +293,7 @@ Public Class FAnulacionContrato
                                 If Not IsDBNull(Dra3.Item("cColegiado" & I2)) Then
                                     If Dra3.Item("cColegiado" & I2) <> 0 Then
                                         IO = IO + 1
+                                        If IO > UBound(Ocoleg) Then ReDim Preserve Ocoleg(IO)
                                         LLenarColegiados(Dra3.Item("cColegiado" & I2), Ocoleg, IO, NContrato)
                                         If Not IsDBNull(Dra3.Item("CPORCENTAJE" & I2)) Then
                                             If Dra3.Item("CPORCENTAJE" & I2) > 0 Then
@@ -320,6 +321,7 @@ Public Class FAnulacionContrato
                     Else
                         If ColegAgregar Then
                             IO = IO + 1
+                            If IO > UBound(Ocoleg) Then ReDim Preserve Ocoleg(IO)
                             LLenarColegiados(Dra.Item("Ccolegiado"), Ocoleg, IO, NContrato)
                             ' Without a percentage, an individual counts as 100.00. A share of
                             ' zero or less is still stored but excluded through AGREGAR.
