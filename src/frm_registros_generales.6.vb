@@ -90,8 +90,8 @@ Partial Public Class frm_registros_generales
     End Sub
 
     Private Sub lblcsv_Click(sender As Object, e As System.EventArgs) Handles lblcsv.Click
-        ' Clipboard.SetText throws on an empty string, so this fails while lblcsv is blank.
-        Clipboard.SetText(lblcsv.Text)
+        ' Clipboard.SetText throws on an empty string, so nothing is copied while lblcsv is blank.
+        If lblcsv.Text <> "" Then Clipboard.SetText(lblcsv.Text)
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As System.EventArgs) Handles Button1.Click
