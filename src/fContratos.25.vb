@@ -17,6 +17,7 @@ Partial Public Class fCONTRATOS
 #Region "RESPALDO"
     Private Sub EscritoDeComunicaciónAyuntamientoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EscritoDeComunicaciónAyuntamientoToolStripMenuItem.Click
 
+        Dim wrdApp, wrdDoc As Object
         Try
             Dim nuevoFichero As String
             nuevoFichero = funcionesGenerales.NuevoFicheroTemporal("doc")
@@ -24,8 +25,6 @@ Partial Public Class fCONTRATOS
             ' The letter is filled in a temporary copy, so the certificados.docx template itself
             ' is never written to.
             FileCopy("" & G_PathReportsNET & "certificados.docx", nuevoFichero)
-
-            Dim wrdApp, wrdDoc As Object
 
             Dim Titulo, subtitulo, texto, pie As String
             Dim cuerpo, despedida As String
@@ -97,6 +96,7 @@ Partial Public Class fCONTRATOS
             wrdApp.Visible = True
 
         Catch ex As Exception
+            If wrdApp IsNot Nothing Then wrdApp.Quit(False)
             AlmacenarERROR("Incidencia-309", ex.Message, "FContratos_Confirmación", False)
         End Try
 
