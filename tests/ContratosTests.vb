@@ -432,6 +432,34 @@ Public Class ContratosTests
     End Sub
     <Fact>
     Public Sub J34_Renuncia_del_colegiado_con_fecha_y_porcentaje()
+        ' Imprimir > Renuncias, then Reanudación de obras (both dates as offered), two members without a
+        ' title and an owner: each letter joins the members with " y "; in Asturias (prefix AS) the
+        ' owner's site line parts the staircase from the town.
+        Dim g = Completo()
+        AnadirColegiado(g, "PRUEBA DOS")
+        AnadirPropietario(g, "PROMOTORA DE PRUEBA")
+        p.Ui(Sub() g.CnewEscalera.Text = "B")
+        Dim antes = Now.AddSeconds(-1)
+        p.Ui(Sub() g.RenunciasToolStripMenuItem.PerformClick())
+        For Each carta In {"*RenunciaPromotor1.docx", "RenunciaAyto.docx"}
+            Assert.Contains("PRUEBA UNO y ", TextoDocx(Escrito(carta, antes)))
+        Next
+        Dim prefijo = Global.syveZo.variables.G_ProvinciaColegio_Prefijo
+        Try
+            Global.syveZo.variables.G_ProvinciaColegio_Prefijo = "AS"
+            p.Ui(Sub() g.RenunciasToolStripMenuItem.PerformClick())
+        Finally
+            Global.syveZo.variables.G_ProvinciaColegio_Prefijo = prefijo
+        End Try
+        Assert.Contains("B, MADRID", TextoDocx(Escrito("*RenunciaCliente1.docx", antes)))
+        antes = Now.AddSeconds(-1)
+        p.Responder(AddressOf Programa.Aceptar)
+        p.Responder(AddressOf Programa.Aceptar)
+        p.Ui(Sub() g.ReanudaciónDeObrasToolStripMenuItem.PerformClick())
+        For Each carta In {"ReanudacionobraAyto.docx", "ReanudacionobraInspeccionTrabajo1.docx", "ReanudacionobraAparejadores1.docx"}
+            Assert.Contains("PRUEBA UNO y ", TextoDocx(Escrito(carta, antes)))
+        Next
+        p.Ui(Sub() g.Close())
         Dim f = Completo()
         Dim n = CLng(Contrato(f)("ncontrato"))
         Dim notas As String = Nothing
@@ -454,18 +482,6 @@ Public Class ContratosTests
         Assert.Equal("Fecha de Renuncia 10/12/2026: DEJA LA OBRA - porcentaje de renuncia: 40%", CStr(p.Valor("SELECT mov_descripcion FROM contrato_movimientos WHERE mov_ncontrato=@p0 AND mov_denominacion='RENUNCIA'", n)))
         ' The note is listed in the window's observations.
         Assert.Contains("DEJA LA OBRA", notas)
-        ' Imprimir > Renuncias and Reanudación de obras (both dates as offered), with a second member
-        ' and an owner: each letter joins the two members, neither with a title, with " y ".
-        AnadirColegiado(f, "PRUEBA DOS")
-        AnadirPropietario(f, "PROMOTORA DE PRUEBA")
-        Dim antes = Now.AddSeconds(-1)
-        p.Ui(Sub() f.RenunciasToolStripMenuItem.PerformClick())
-        p.Responder(AddressOf Programa.Aceptar)
-        p.Responder(AddressOf Programa.Aceptar)
-        p.Ui(Sub() f.ReanudaciónDeObrasToolStripMenuItem.PerformClick())
-        For Each carta In {"RenunciaAyto.docx", "ReanudacionobraAyto.docx", "ReanudacionobraInspeccionTrabajo1.docx", "ReanudacionobraAparejadores1.docx"}
-            Assert.Contains("PRUEBA UNO y ", TextoDocx(Escrito(carta, antes)))
-        Next
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
