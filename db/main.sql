@@ -1284,7 +1284,6 @@ CREATE TABLE contratoscolegiados (
     cporcentaje3 decimal(18,2) NULL,
     cporcentaje4 decimal(18,2) NULL,
     cporcentaje5 decimal(18,2) NULL,
-    cporreferencia nvarchar(255) NULL,
     ctablafactagencia nvarchar(255) NULL,
     ctablafactcolegio nvarchar(255) NULL,
     fechacreacion datetime NULL,
