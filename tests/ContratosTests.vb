@@ -566,13 +566,13 @@ Public Class ContratosTests
         p.Ui(Sub() web.Close())
     End Sub
 
-    ' zalvovel > Cambiar Colegio: the province typed in the first box, the prefix kept.
-    Private Sub CambiarColegio(provincia As String)
+    ' zalvovel > Cambiar Colegio: the province typed in the first box, the prefix kept unless one is given.
+    Private Sub CambiarColegio(provincia As String, Optional prefijo As String = Nothing)
         p.Responder(Sub(b As Form)
                         b.Controls.OfType(Of TextBox)().First().Text = provincia
                         Programa.Aceptar(b)
                     End Sub)
-        p.Responder(AddressOf Programa.Aceptar)
+        p.Responder(If(prefijo Is Nothing, New Action(Of Form)(AddressOf Programa.Aceptar), Programa.Escribir(prefijo)))
         p.Ui(Sub() DirectCast(p.Principal, Global.syveZo.fPrincipal).CambiarColegioToolStripMenuItem.PerformClick())
     End Sub
 
@@ -621,15 +621,16 @@ Public Class ContratosTests
     ' A step run with another college (zalvovel > Cambiar Colegio). Signing ends at the licence check
     ' (dey), which ends the program: with a wrong certificate password, as a user may type it, each
     ' signing stops at the certificate, just before that check.
-    Private Sub EnColegioConClaveErronea(provincia As String, paso As Action)
+    Private Sub EnColegioConClaveErronea(provincia As String, paso As Action, Optional prefijo As String = Nothing)
         Dim clave = Global.syveZo.variables.G_pass_Certificado_COAATIE
-        CambiarColegio(provincia)
+        Dim prefijoAntes = Global.syveZo.variables.G_ProvinciaColegio_Prefijo
+        CambiarColegio(provincia, prefijo)
         Try
             Global.syveZo.variables.G_pass_Certificado_COAATIE = "clave errónea"
             paso()
         Finally
             Global.syveZo.variables.G_pass_Certificado_COAATIE = clave
-            CambiarColegio("MADRID")
+            CambiarColegio("MADRID", prefijoAntes)
         End Try
     End Sub
 
@@ -742,6 +743,54 @@ Public Class ContratosTests
                            End Sub)
         Next
         Assert.Equal({"FIRMA VÁLIDA", "FIRMA NO VÁLIDA", "FIRMA NO VÁLIDA", "SIN FIRMA"}, estados)
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
+    Public Sub J30_Automatizar_visa_y_factura_por_cargo_en_cuenta_y_no_carga_a_quien_no_eligio_forma_de_pago()
+        ' Alicante's Automat on the signing screen (FICHEROS) of a contract whose members chose their payment
+        ' method on the web and pay by reference: checks, visa, a bank-charge invoice and remittance per
+        ' member, then the signing, stopped here at the certificate. Returns the messages shown.
+        Dim automatizar = Function(c As Global.syveZo.fCONTRATOS) As String
+                              Dim antes = p.Modales.Count
+                              p.Ui(Sub() c.Cctp.Checked = True)
+                              EnColegioConClaveErronea("ALICANTE", Sub() Firmar(c, PdfNuevo(), Sub(d, seleccionar)
+                                                                                                  seleccionar()
+                                                                                                  d.cmdAutomatizado.PerformClick()
+                                                                                              End Sub), "AL")
+                              Return String.Join(" | ", p.Modales.Skip(antes))
+                          End Function
+        p.Valor("UPDATE colegiados SET cporreferencia=1 WHERE ccolegiado IN (1, 2)")
+        Dim tabla = "FactVariosCuota" & Year(CDate(Global.syveZo.variables.G_FechaServidor_S))
+        Dim f = Completo()
+        Dim n = CLng(Contrato(f)("ncontrato"))
+        p.Valor("UPDATE contratoscolegiados SET cformapagodigital='CARGO CUENTA BANCARIA' WHERE cncontrato=@p0", n)
+        Dim avisos = automatizar(f)
+        Dim fila = Contrato(f)
+        Assert.True(CBool(fila("visar")), avisos)
+        Assert.Equal(p.Ui(Function() f.CodVisado.Text), CStr(fila("codvisado")))
+        Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM contrato_movimientos WHERE mov_ncontrato=@p0 AND mov_denominacion='VISADO'", n)))
+        ' One invoice for the member: the Alicante visa fee (the minimum, plus the non-digital supplement), charged to the bank.
+        Dim fac = p.Tabla("SELECT * FROM " & tabla & " WHERE numcontrato=@p0", n)
+        Assert.Equal(1, fac.Rows.Count)
+        Assert.Equal(1L, CLng(fac.Rows(0)("codcolegiado")))
+        Assert.Equal("DERECHO INTERVENCIÓN DE VISADO", CStr(fac.Rows(0)("concepto")))
+        Assert.Equal(33D, CDec(fac.Rows(0)("importe")))
+        Assert.Equal("Cargo Cuenta Bancaria", CStr(fac.Rows(0)("fvcformapago")))
+        Dim remesa = p.Tabla("SELECT * FROM remesas WHERE rlinea=@p0 AND rclavefactura=@p1", tabla.ToUpper(), fac.Rows(0)("numfact"))
+        Assert.Equal(1, remesa.Rows.Count)
+        Assert.Equal(1L, CLng(remesa.Rows(0)("rorigen")))
+        Assert.Contains("Generada la factura número: " & CStr(fac.Rows(0)("numfact")), avisos)
+        p.Ui(Sub() f.Close())
+        ' A second member who chose no payment method stops the automation: nothing visaed nor invoiced.
+        f = Completo()
+        AnadirColegiado(f, "PRUEBA DOS")
+        n = CLng(Contrato(f)("ncontrato"))
+        p.Valor("UPDATE contratoscolegiados SET cformapagodigital='CARGO CUENTA BANCARIA' WHERE cncontrato=@p0 AND cccolegiado=1", n)
+        avisos = automatizar(f)
+        Assert.Contains("P21) La forma de pago elegida desde la web galvaTorCloud: NO SELECCIONADA", avisos)
+        Assert.False(CBool(Contrato(f)("visar")))
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM " & tabla & " WHERE numcontrato=@p0", n)))
         p.Ui(Sub() f.Close())
     End Sub
 End Class
