@@ -211,6 +211,7 @@ Public Class FrmEmail_Masivo
                         '-- Send
                         mySmtpClient.Send(mymessage)
                         mymessage.Dispose()
+                        attachFile.Dispose()
                         ' This line is reached only after Send returns, so errors = True here
                         ' means "sent", not "failed". The block below relies on that.
                         errors = True
