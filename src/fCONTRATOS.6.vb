@@ -310,13 +310,6 @@ SALIR:
                 Dim valTablaFactColegio As Object = Nothing
                 Dim valTablaFactAgencia As Object = Nothing
 
-                strcCFactColegioPagada = ""
-                strcCFactAgenciaPagada = ""
-                strcFormaPagoDigital = ""
-                strcTablaFactColegio = ""
-                strcTablaFactAgencia = ""
-                strcNumFactColegio = ""
-                strcNumFactAgencia = ""
                 macam = New SqlCommand(STRSQL, cn)
                 datatableCONTRATOSCOLEGIADOS.Load(macam.ExecuteReader())
                 Dim ColegiadoExtranet As String
