@@ -147,14 +147,7 @@ Public Class ContratosTests
         Dim n = CLng(Contrato(f)("ncontrato"))
         AnadirColegiado(f, "PRUEBA UNO")
         ' "+" owner: the owners' search and a double-click.
-        p.Responder(Sub(b As Form)
-                        Dim s = DirectCast(b, Global.syveZo.fbusquedapro)
-                        s.cbo_busqueda0.Text = "Nombre"
-                        s.txt_busqueda0.Text = "PROMOTORA DE PRUEBA"
-                        s.Button1.PerformClick()
-                        Programa.DobleClic(s.datagrid_busqueda, 0)
-                    End Sub)
-        p.Ui(Sub() f.cmdAnadirPropietario.PerformClick())
+        AnadirPropietario(f, "PROMOTORA DE PRUEBA")
         ' Without the intervention type (Estadística) the contract is not saved.
         p.Ui(Sub()
                  f.ClaseTrabajo.Text = "DIRECCION DE OBRA"
@@ -524,14 +517,7 @@ Public Class ContratosTests
         p.Valor("INSERT INTO colegiados_dorteno (ccolegiado, ccolegiadooficial, zur_pol, zur_codcolegiado) VALUES (9361, '9361', 'POL-9361', 'Z9361')")
         Dim f = Completo()
         AnadirColegiado(f, "ASEGURADO CATALANA")
-        p.Responder(Sub(b As Form)
-                        Dim s = DirectCast(b, Global.syveZo.fbusquedapro)
-                        s.cbo_busqueda0.Text = "Nombre"
-                        s.txt_busqueda0.Text = "PROMOTORA DE PRUEBA"
-                        s.Button1.PerformClick()
-                        Programa.DobleClic(s.datagrid_busqueda, 0)
-                    End Sub)
-        p.Ui(Sub() f.cmdAnadirPropietario.PerformClick())
+        AnadirPropietario(f, "PROMOTORA DE PRUEBA")
         Dim n = CLng(Contrato(f)("ncontrato"))
         ' Visar opens the Catalana Occidente (Dorteno) window; "nuevo" registers the contract.
         Dim filas = -1
