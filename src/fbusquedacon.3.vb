@@ -417,7 +417,7 @@ Partial Public Class fbusquedacon
 
             'Si la provincia es Badajoz, al tener activo el CheckRedap borrar el campo Norma 
             If oColegio = "BADAJOZ" Then
-                If CBool(FilaDestino5("cchkRedap")) = True Then FilaDestino5("NORMA") = DBNull.Value
+                If Not IsDBNull(FilaDestino5("cchkRedap")) AndAlso CBool(FilaDestino5("cchkRedap")) = True Then FilaDestino5("NORMA") = DBNull.Value
             ElseIf oColegio = "CACERES" Then
                 If Not IsDBNull(Registro("pagapromotor")) Then
                     If CBool(Registro("pagapromotor")) = True Then
@@ -941,7 +941,7 @@ Partial Public Class fbusquedacon
                 DTClientes = Nothing
 
 
-                If Registro("C_GestionCobro") Then
+                If Not IsDBNull(Registro("C_GestionCobro")) AndAlso CBool(Registro("C_GestionCobro")) Then
 
 
                 End If
@@ -1011,14 +1011,14 @@ Partial Public Class fbusquedacon
 
         ' This also runs after a successful transfer when soft failures collected in MensajeError,
         ' such as an owner insert or an observations update that returned a negative count. These
-        ' failures never stop a stage. The email dialog is offered in that case too.
+        ' failures never stop a stage. The email dialog is offered only when the transfer failed.
         If Not MensajeError = "" Then
 
             AlmacenarERROR("Incidencia-160", "Traspasando expediente: " & ExpedienteColegio & " -->  " & ExpedienteDigital & " " & CStr(HayErrorFinal) & " " & MensajeError, "Traspasar_Contrato_V2", False)
 
             ' In VB, a string that is still Nothing compares equal to "". So if no presenting
             ' member was found, no email is offered.
-            If Not codigoOficial = "" Then
+            If Not HayErrorFinal AndAlso Not codigoOficial = "" Then
 
                 Dim CorreoColegiado As String = LanzarSQL_String("SELECT [E-MAIL] FROM COLEGIADOS WHERE CCOLEGIADOOFICIAL='" & Replace(codigoOficial, "'", "''") & "'", "cn")
                 ' An address equal to the text "NULL" skips the email.
