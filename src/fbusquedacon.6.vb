@@ -69,6 +69,7 @@ Partial Public Class fbusquedacon
                 trabajo = ""
                 sMunicipio = ""
                 Emplazamiento = ""
+                estadoDigital = ""
 
 
                 If IsDBNull(RSLECTURA("CodExpediente")) = False Then
