@@ -28,7 +28,7 @@ Partial Public Class fbusquedacon
         Dim TablaEmpresas As New DataTable
         Dim objcmd As SqlCommand
         Dim fila As DataRow
-        Dim vfecha As DateTime
+        Dim vfecha As Date?
         Dim vfechaAnexo As DateTime
         Dim VListaColegios As String
         Dim s As String = ""
@@ -145,6 +145,7 @@ Partial Public Class fbusquedacon
                 vdesTipoContrato = ""
                 vcoelegiado = ""
                 vfechaAnexo = Nothing
+                vfecha = Nothing
                 vdesProvin = ""
                 s = ""
                 EsGestionCobro = ""
@@ -285,7 +286,7 @@ Partial Public Class fbusquedacon
                 'colegiado
                 If Not IsDBNull(fila!Colg) Then
                     If Not Trim(fila!Colg) = "" Then
-                        If VListaColegios = "(" & Trim(fila!ccolegiadooficial) & ") " & Trim(fila!Colg) Then
+                        If InStr(", " & VListaColegios & ", ", ", " & "(" & Trim(fila!ccolegiadooficial) & ") " & Trim(fila!Colg) & ", ") > 0 Then
 
                         Else
                             VListaColegios = VListaColegios & Vseparador & "(" & Trim(fila!ccolegiadooficial) & ") " & Trim(fila!Colg)
@@ -297,7 +298,7 @@ Partial Public Class fbusquedacon
 
                 If Not IsDBNull(fila!Prop) Then
                     If Not Trim(fila!Prop) = "" Then
-                        If vcliente = Trim(fila!Prop) Then
+                        If InStr(", " & vcliente & ", ", ", " & Trim(fila!Prop) & ", ") > 0 Then
                             'no sumar porque es la misma licencia
                         Else
                             vcliente = vcliente & Vseparador & Trim(fila!Prop)
@@ -432,7 +433,9 @@ Partial Public Class fbusquedacon
             Me.fxg_busqueda.DataSource = ds.Tables(0)
 
         Catch oError As Exception
+            Me.fxg_busqueda.DataSource = Nothing
             AlmacenarERROR("Incidencia-11", oError.Message, "fbusquedascol_LlenarGrid", False)
+            MsgBox("Incidencia: " & oError.Message, MsgBoxStyle.Critical, "GESCOAAT")
         End Try
 
         Me.Cursor = Cursors.Default
