@@ -12,7 +12,7 @@ Partial Public Class fbusquedacon
 
         If e.RowIndex >= 0 Then
             ' Copies the clicked row's codobra as the proposed new work code.
-            txtCodObra_Nuevo.Text = fxg_busqueda.Rows(e.RowIndex).Cells("codobra").Value
+            txtCodObra_Nuevo.Text = Convert.ToString(fxg_busqueda.Rows(e.RowIndex).Cells("codobra").Value)
         End If
 
     End Sub
@@ -105,7 +105,7 @@ Partial Public Class fbusquedacon
                             .Cells(xrowwindows, j) = row.Cells(j - 1).Value
                             ' Remembers the last value written so the error log shows where the
                             ' export stopped.
-                            xUltimoTextoGRID = row.Cells(j - 1).Value
+                            xUltimoTextoGRID = Convert.ToString(row.Cells(j - 1).Value)
                         Next
                     Next
                 End With
@@ -129,6 +129,17 @@ Partial Public Class fbusquedacon
 
                 ' Logs the last value copied, to locate the cell that failed.
                 AlmacenarERROR("Incidencia-196", "último campo metido: " & xUltimoTextoGRID & " --- " & ex.Message, "fbusquedacon - VolcarExcel", False)
+
+                If xls IsNot Nothing Then
+                    Try
+                        xls.DisplayAlerts = False
+                        xls.Quit()
+                    Catch
+                    End Try
+                    book = Nothing
+                    sheet = Nothing
+                    xls = Nothing
+                End If
 
                 MsgBox("Incidencia-196: No pudo generarse el Fichero de Excel")
             End Try
