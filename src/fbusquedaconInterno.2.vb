@@ -7,7 +7,7 @@ Partial Public Class fbusquedaconInterno
     Inherits System.Windows.Forms.Form
 
     Private Sub fbusquedaconInterno_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Public_form_fBusquedasContratos = Nothing
+        Public_form_fBusquedasContratosInternos = Nothing
     End Sub
     Sub cerrar()
         Public_form_fBusquedasContratosInternos = Nothing
