@@ -12,7 +12,7 @@ Partial Public Class fbusquedaconInterno
         Dim vfechaanexo As Date
         Dim vfecha_fin As Nullable(Of Date) = Nothing
         Dim vDIGITAl As Nullable(Of Date)
-        Dim VFecha As Date
+        Dim VFecha As Nullable(Of Date)
         Dim vCOMA As String
         Dim vProp As String
         Dim VCC_PARA As String
@@ -75,6 +75,7 @@ Partial Public Class fbusquedaconInterno
                 Ncontrato_CS = ""
                 Urgente = ""
                 VEstado = ""
+                vEstadoDigital = ""
                 Vnorma = ""
                 Vpre = ""
                 vClase = ""
@@ -87,6 +88,7 @@ Partial Public Class fbusquedaconInterno
                 Ayuntamiento = ""
                 vfecha_visado = Nothing
                 vfecha_fin = Nothing
+                VFecha = Nothing
                 If Not IsDBNull(uGrid2("Fechacontrato")) Then
                     VFecha = Format(uGrid2("Fechacontrato"), "dd/MM/yyyy")
                 End If
@@ -171,7 +173,7 @@ Partial Public Class fbusquedaconInterno
                 End If
                 If Not IsDBNull(uGrid2("Colg")) Then
                     If Trim(uGrid2("Colg")) <> "" Then
-                        If vProp = "(" & Trim(uGrid2("ccolegiadooficial")) & ") " & Trim(uGrid2("Colg")) Then
+                        If InStr(", " & vProp & ", ", ", (" & Trim(uGrid2("ccolegiadooficial")) & ") " & Trim(uGrid2("Colg")) & ", ") > 0 Then
                         Else
                             vProp = vProp & vCOMA & "(" & Trim(uGrid2("ccolegiadooficial")) & ") " & Trim(uGrid2("Colg"))
                         End If
@@ -180,7 +182,7 @@ Partial Public Class fbusquedaconInterno
                 End If
                 If Not IsDBNull(uGrid2("Prop")) Then
                     If Trim(uGrid2("Prop")) <> "" Then
-                        If VCC_PARA = Trim(uGrid2("Prop")) Then
+                        If InStr(", " & VCC_PARA & ", ", ", " & Trim(uGrid2("Prop")) & ", ") > 0 Then
                         Else
                             VCC_PARA = VCC_PARA & vCOMA & Trim(uGrid2("Prop"))
                         End If
@@ -360,6 +362,10 @@ Partial Public Class fbusquedaconInterno
             AbrirFormularioDatos(fxg_busqueda.Rows(e.RowIndex).Cells(1).Value)
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            If e.RowIndex >= 0 Then
+                AlmacenarERROR("Incidencia-11", ex.Message, "fbusquedaconInterno_CellDoubleClick", False)
+            End If
         End Try
     End Sub
     Private Sub AbrirFormularioDatos(ByVal indice As String)
