@@ -101,7 +101,7 @@ Public Class fbusquedapro
 
 #Region "Buscar Registros"
     Private Sub BuscarRegistros()
-        If txt_busqueda0.Text <> "" Or (txt_busqueda1.Text <> "") Or (txt_busqueda2.Text <> "") Then
+        If Trim(txt_busqueda0.Text) <> "" Or (Trim(txt_busqueda1.Text) <> "") Or (Trim(txt_busqueda2.Text) <> "") Then
             Dim SQL As String = FormarSQLBusqueda()
             LlenarGrid(SQL)
         Else
@@ -251,6 +251,8 @@ Public Class fbusquedapro
 
         Catch ex As Exception
             lbl_Resultados.Text = "¡Total resultados: 0!"
+            AlmacenarERROR("Incidencia-10", ex.Message, "fbusquedaspro_CrearRegistro_FormularioDatos", False)
+            MsgBox("No se pudo abrir la ficha del propietario: " & ex.Message)
         End Try
     End Sub
     Private Sub AbrirFormularioDatos(ByVal indice As Long)
@@ -275,7 +277,9 @@ Public Class fbusquedapro
         Me.Cursor = Cursors.WaitCursor
 
         Try
-            If (txt_busqueda0.Text <> "") Or (txt_busqueda1.Text <> "") Or (txt_busqueda2.Text <> "") Then
+            If CheckedListBusqueda.CheckedItems.Count = 0 Then
+                lbl_Resultados.Text = "Debe seleccionar al menos un campo para exportar"
+            ElseIf (txt_busqueda0.Text <> "") Or (txt_busqueda1.Text <> "") Or (txt_busqueda2.Text <> "") Then
                 LlenarExcel(FormarSQLBusquedaExcel(), "syveZo")
             Else
                 lbl_Resultados.Text = "¡Consulta demasiado extensa!, debe seleccionar al menos un criterio"
@@ -343,7 +347,7 @@ Public Class fbusquedapro
     End Sub
 
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
-        If txt_busqueda0.Text <> "" Or (txt_busqueda1.Text <> "") Or (txt_busqueda2.Text <> "") Then
+        If Trim(txt_busqueda0.Text) <> "" Or (Trim(txt_busqueda1.Text) <> "") Or (Trim(txt_busqueda2.Text) <> "") Then
             DataGrid_ImprimirEtiquetasPDF()
         Else
             lbl_Resultados.Text = "¡Consulta demasiado extensa!, debe seleccionar al menos un criterio"
@@ -364,8 +368,10 @@ Public Class fbusquedapro
             Dim consulta As String = "SELECT ' ' as NCOL, Nombre as NOMBRE_COL, Direccion, Municipio as LOCALIDAD, CP, Provincia " & tempoSQL
 
             Dim valor As String = InputBox("¿Saltar etiquetas para aprovechar huecos?", "galvaTor", 0)
-            SaltarEtiquetas = valor
-            ImprimirEtiquetasPDF(consulta, SaltarEtiquetas)
+            If valor <> "" Then
+                If Not Integer.TryParse(valor, SaltarEtiquetas) Then SaltarEtiquetas = 0
+                ImprimirEtiquetasPDF(consulta, SaltarEtiquetas)
+            End If
 
 
         Catch ex As Exception
