@@ -73,12 +73,13 @@ Partial Public Class fcolegiados
                 txtFechaCaducidad.Text = Format(G_FechaServidor_S, "dd/MM/yyyy")
 
                 Dim d As String, m As String
-                d = DateAndTime.Day(G_FechaServidor_S)
+                Dim venc As Date = DateAdd(DateInterval.Month, 1, G_FechaServidor_S)
+                Dim anyo As String = DateAndTime.Year(venc)
+                d = DateAndTime.Day(venc)
                 If d.Length = "1" Then d = "0" + d
-                ' The default expiry is the current day in the following month, with both parts
-                ' padded to two digits. Day 5 of month 3 gives "05/04/" followed by the current
-                ' year.
-                m = DateAndTime.Month(G_FechaServidor_S) + 1
+                ' The default expiry is one month after the server date, with day and month
+                ' padded to two digits: 05/03/2026 gives "05/04/2026", 15/12/2026 "15/01/2027".
+                m = DateAndTime.Month(venc)
                 If m.Length = "1" Then m = "0" + m
                 compa = G_ProvinciaColegio_Prefijo
                 ' For the college whose prefix is "CO", the expiry is always 31/12 of the current
@@ -86,8 +87,9 @@ Partial Public Class fcolegiados
                 If compa = "CO" Then
                     d = "31"
                     m = "12"
+                    anyo = DateAndTime.Year(G_FechaServidor_S)
                 End If
-                tcolegiado46.Text = "" & d & "/" & m & "/" & DateAndTime.Year(G_FechaServidor_S)
+                tcolegiado46.Text = "" & d & "/" & m & "/" & anyo
                 If datoscolegiales.GetElementsByTagName("alta").Count > 0 Then
                     Dim situacion = datoscolegiales.GetElementsByTagName("alta").Item(0).InnerText
                     ' Only "TRUE", in any case, selects OSituacion0. Any other text selects
@@ -128,6 +130,7 @@ Partial Public Class fcolegiados
                 ' or "title, year" when no school name was found.
                 For Each habi As Xml.XmlNode In habilitaciones.GetElementsByTagName("TitulacionHabilitante")
                     habilitacion.LoadXml("<fichero_intercambio xmlns:xsi=""https://www.w3.org/2001/XMLSchema-instance"" xmlns:xsd=""https://www.w3.org/2001/XMLSchema"">" + habi.InnerXml + "</fichero_intercambio>")
+                    escuela = "NULL"
                     'Titulacion habilitante
                     If habilitacion.GetElementsByTagName("cod_escuela").Count > 0 AndAlso IsNumeric(habilitacion.GetElementsByTagName("cod_escuela").Item(0).InnerText) Then escuela = LanzarSQL_String("Select nombrecodigo from Escuela_Universitaria WHERE codigo = " & habilitacion.GetElementsByTagName("cod_escuela").Item(0).InnerText, "cn")
                     If escuela <> "NULL" And habilitacion.GetElementsByTagName("cod_titulacion").Count > 0 And habilitacion.GetElementsByTagName("anyo_terminacion").Count > 0 Then
@@ -247,16 +250,19 @@ Partial Public Class fcolegiados
             OSituacion0.Checked = True
 
             Dim day As String, mes As String
-            day = DateAndTime.Day(G_FechaServidor_S)
+            Dim venc As Date = DateAdd(DateInterval.Month, 1, G_FechaServidor_S)
+            Dim anyo As String = DateAndTime.Year(venc)
+            day = DateAndTime.Day(venc)
             If day.Length = "1" Then day = "0" + day
-            mes = DateAndTime.Month(G_FechaServidor_S) + 1
+            mes = DateAndTime.Month(venc)
             If mes.Length = "1" Then mes = "0" + mes
             Dim compa As String = G_ProvinciaColegio_Prefijo
             If compa = "CO" Then
                 day = "31"
                 mes = "12"
+                anyo = DateAndTime.Year(G_FechaServidor_S)
             End If
-            tcolegiado46.Text = "" & day & "/" & mes & "/" & DateAndTime.Year(G_FechaServidor_S)
+            tcolegiado46.Text = "" & day & "/" & mes & "/" & anyo
 
             'Datos seguro RC
             If archivo.GetElementsByTagName("datos_seguro").Count > 0 Then
