@@ -3,10 +3,10 @@ Partial Public Class fcolegiados
     Inherits System.Windows.Forms.Form
 
     Private Sub Mochila_v1()
-        ' Empty or non-numeric text throws here, before the Try, so the handler below neither logs
-        ' nor reports it.
-        Dim _Cod As Long = tcolegiado0.Text
-        Dim objAplicacion As Object
+        ' Empty or non-numeric text throws when _Cod is assigned inside the Try, so the handler
+        ' below logs and reports it.
+        Dim _Cod As Long
+        Dim objAplicacion As Object = Nothing
         Dim objLibros As Object
         Dim objHoja As Object
         Dim fila As Integer
@@ -20,6 +20,7 @@ Partial Public Class fcolegiados
         columna = 1
 
         Try
+            _Cod = tcolegiado0.Text
             ruta = funcionesGenerales.NuevoFicheroTemporal("xls")
 
             objAplicacion = CreateObject("Excel.Application")
@@ -222,6 +223,9 @@ Partial Public Class fcolegiados
                 objHoja.Columns.AutoFit()
                 objAplicacion.Visible = True
             Else
+                objAplicacion.DisplayAlerts = False
+                objAplicacion.Quit()
+                objAplicacion = Nothing
                 ' This appears only when the query itself returns no rows.
                 MsgBox("No se han encontrado certificados de obra con los criterios requeridos, del colegiado " & tcolegiado2.Text, MsgBoxStyle.Information, "Certificados Obra")
             End If
@@ -230,6 +234,11 @@ Partial Public Class fcolegiados
         Catch ex As Exception
             funcionesGenerales.AlmacenarERROR("Incidencia-348", ex.Message, "fbusquedacon - imprimir_PunteoVisados", False)
             MsgBox("Ocurrio un problema al generar el listado " & vbNewLine & ex.Message)
+            If objAplicacion IsNot Nothing Then
+                objAplicacion.DisplayAlerts = False
+                objAplicacion.Quit()
+                objAplicacion = Nothing
+            End If
         End Try
 
 
