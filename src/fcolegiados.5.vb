@@ -118,6 +118,8 @@ Partial Public Class fcolegiados
                         MostrarPaneldeSociedad()
                         PanelFechaNacimiento.Visible = False
                         PanelSociedad.Visible = True
+                    Else
+                        CSocio.Checked = False
                     End If
                 End If
 
@@ -159,6 +161,7 @@ Partial Public Class fcolegiados
                     If Trim(row.Item("situacion")) = "Alta" Then
                         OSituacion0.Checked = True
                         PanelCausaBaja.Visible = False
+                        Panel1.BackColor = Color.LightSteelBlue
                     ElseIf Trim(row.Item("situacion")) = "Baja" Then
                         OSituacion1.Checked = True
                         PanelCausaBaja.Visible = True
@@ -230,17 +233,21 @@ Partial Public Class fcolegiados
                     chkNoRemesar.Checked = row.Item("NoRemesar")
                 End If
 
-                ' This flag and the three that follow are only ever set to True here; a False
+                ' This flag and the three that follow are set from the column value; a NULL
                 ' value leaves the checkbox as it was.
                 If Not IsDBNull(row.Item("cColegiadoConSaldo")) Then
                     If row.Item("cColegiadoConSaldo") Then
                         cColegiadoConSaldo.Checked = True
+                    Else
+                        cColegiadoConSaldo.Checked = False
                     End If
                 End If
 
                 If Not IsDBNull(row.Item("bonovisado")) Then
                     If row.Item("BonoVisado") Then
                         chkBonoVisado.Checked = True
+                    Else
+                        chkBonoVisado.Checked = False
                     End If
                 End If
 
@@ -248,12 +255,16 @@ Partial Public Class fcolegiados
                 If Not IsDBNull(row.Item("cconfiscal")) Then
                     If row.Item("cconfiscal") Then
                         cconfiscal.Checked = True
+                    Else
+                        cconfiscal.Checked = False
                     End If
                 End If
 
                 If Not IsDBNull(row.Item("cporreferencia")) Then
                     If row.Item("cporreferencia") Then
                         cporreferencia.Checked = True
+                    Else
+                        cporreferencia.Checked = False
                     End If
                 End If
 
