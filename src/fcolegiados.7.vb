@@ -345,7 +345,7 @@ Partial Public Class fcolegiados
             If 1 = MsgBox("Se va a eliminar al colegiado " & Trim(CStr(msfcolegiados2.Item(0, i).Value)) & "-" & Trim(msfcolegiados2.Item(1, i).Value) & " de la sociedad actual", MsgBoxStyle.OkCancel) Then
                 ' Column 3 is the hidden CCOLEGIADO from MostrarPaneldeSociedad. A result of zero
                 ' rows still counts as success and refreshes the grid.
-                If LanzarSQL("Delete FROM SOCIEDADCOLEGIADOS WHERE CodCOLEGIADO=" & CLng(msfcolegiados2.Item(3, i).Value), "cn") >= 0 Then
+                If LanzarSQL("Delete FROM SOCIEDADCOLEGIADOS WHERE CodCOLEGIADO=" & CLng(msfcolegiados2.Item(3, i).Value) & " AND CodSociedad=" & CLng(Me.tcolegiado0.Text), "cn") >= 0 Then
                     MostrarPaneldeSociedad()
                 Else
                     MsgBox("Incidencia al borrar colegiado de la sociedad, no se realizó el cambio")
@@ -429,7 +429,9 @@ Partial Public Class fcolegiados
     Private Sub cmdAgregarColegiadoaSociedad_Click(sender As System.Object, e As System.EventArgs) Handles cmdAgregarColegiadoaSociedad.Click
         ' If the share is missing or not numeric, the member gets 100 percent.
         Dim p As Integer = 100
-        If Me.txtcodcolegiado.Text <> "" Then
+        If Me.txtcodcolegiado.Text <> "" AndAlso tcolegiado0.Text = "" Then
+            MsgBox("¡Atención! debe guardar primero los datos antes de continuar agregando colegiados a esta sociedad", MsgBoxStyle.Exclamation)
+        ElseIf Me.txtcodcolegiado.Text <> "" Then
             'debemos comprobar que el colegiado que se quiere añadir existe
             Dim numerocol As Long = LanzarSQL_Long("SELECT ccolegiado FROM colegiados WHERE ccolegiadoOficial='" & Replace(Trim(txtcodcolegiado.Text), "'", "''") & "'", "cn")
             ' Zero is taken as "no member with that official code".
