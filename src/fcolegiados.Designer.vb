@@ -942,7 +942,7 @@ Partial Class fcolegiados
         Me.Label21.AutoSize = True
         Me.Label21.BackColor = System.Drawing.Color.Transparent
         Me.Label21.Font = New System.Drawing.Font("Century Gothic", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label21.Location = New System.Drawing.Point(10, 437)
+        Me.Label21.Location = New System.Drawing.Point(10, 411)
         Me.Label21.Name = "Label21"
         Me.Label21.Size = New System.Drawing.Size(34, 16)
         Me.Label21.TabIndex = 145
