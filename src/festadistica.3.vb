@@ -44,9 +44,11 @@ Partial Public Class festadistica
 
                         ' Only 50, 51 and 52 are rounded to two decimals here before the total is
                         ' recalculated, so the total uses the rounded figures.
-                        InputDecimales = miTextbox.Text
-                        InputDecimales = System.Math.Round(InputDecimales, 2)
-                        miTextbox.Text = InputDecimales
+                        If IsNumeric(miTextbox.Text) Then
+                            InputDecimales = miTextbox.Text
+                            InputDecimales = System.Math.Round(InputDecimales, 2)
+                            miTextbox.Text = InputDecimales
+                        End If
 
                         SumarSuperficie()
 
