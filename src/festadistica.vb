@@ -261,7 +261,9 @@ Partial Public Class festadistica
                 End If
 
                 '' Suma total superficies
+                Dim vModificado As Boolean = L_Modificacion
                 SumarSuperficie()
+                L_Modificacion = vModificado
 
             Next
 
@@ -381,8 +383,8 @@ Partial Public Class festadistica
         Catch ex As Exception
             AlmacenarERROR("Incidencia-105-3", ex.Message, "ESTADISTICAS - SumarSuperficie", False)
         End Try
-        ' Set after every run, on error too and when called from MostrarEstadistica. Just showing
-        ' a record therefore makes Salir ask to save.
+        ' Set after every run, on error too. MostrarEstadistica restores the previous value, so just
+        ' showing a record does not make Salir ask to save.
         L_Modificacion = True
     End Sub
 
