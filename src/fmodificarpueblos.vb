@@ -70,6 +70,9 @@ Public Class fmodificarpueblos
     Sub AbrirFormularioDatos(ByVal datos As DataGridViewRow)
         Try
             modificadoSalir = False
+            ' A null column leaves its Ori value and flag blank, not the previous row's.
+            OriProvincia = "" : OriPoblacion = "" : OriCP = "" : OriCod_municipio = "" : OriAyuntamiento = ""
+            modificadoProvincia = False : modificadoPoblacion = False : modificadoCP = False : modificadoCod_municipio = False
             TextBox1.Text = "" : TextBox2.Text = "" : TextBox3.Text = "" : TextBox4.Text = "" : TextBox5.Text = ""
             ' Clave identifies the row that Guardar updates.
             If Not IsDBNull(datos.Cells("clave").Value) Then Clave = datos.Cells("clave").Value
@@ -173,9 +176,11 @@ Public Class fmodificarpueblos
                         OriCP = TextBox3.Text
                         OriCod_municipio = TextBox4.Text
                         OriAyuntamiento = TextBox5.Text
-                        Button2.Enabled = True
+                        Button2.Enabled = False
                         Button5.Enabled = False
-                        agregarPue = False
+                        ' agregarPue stays True until Salir, so Salir takes the add branch and the
+                        ' TextChanged handlers keep save and delete disabled.
+                        agregarPue = True
                         ' This tells Salir to reload the filter combos and rerun the search before
                         ' returning to the list.
                         modificadoSalir = True
@@ -246,10 +251,10 @@ Public Class fmodificarpueblos
     Private Sub borrar()
         Try
             If MsgBox("Esta apunto de Borrar la información, ¿Esta Seguro de que quiere hacerlo?", MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
-                ' Delete is enabled only while the four fields match their Ori values, so these
-                ' text boxes still hold the loaded row's values. Every row with the same province,
-                ' town, CP and code is removed, not only the one with Clave.
-                LanzarSQL("DELETE FROM pueblos WHERE Provincia = '" & EscaparSQL(TextBox1.Text) & "' and Poblacion = '" & EscaparSQL(TextBox2.Text) & "' and CP = '" & EscaparSQL(TextBox3.Text) & "' and codigo_municipio = '" & EscaparSQL(TextBox4.Text) & "'", "cn")
+                ' Only the row with Clave, the one opened from the grid, is removed.
+                Dim cmdBorrar As New SqlClient.SqlCommand("DELETE FROM pueblos WHERE clave = @clave", cn)
+                cmdBorrar.Parameters.AddWithValue("@clave", Clave)
+                cmdBorrar.ExecuteNonQuery()
                 TextBox1.Clear() : TextBox2.Clear() : TextBox3.Clear() : TextBox4.Clear()
                 If CB_Provincia.Text <> "" And Replace(CB_Provincia.Text, " ", "") <> "" Then
                     Cursor = Cursors.WaitCursor
@@ -274,6 +279,7 @@ Public Class fmodificarpueblos
         ' While agregarPue is True the TextChanged handlers of TextBox1 to TextBox4 leave the
         ' buttons alone, so save stays enabled and delete disabled.
         agregarPue = True
+        TextBox5.Clear()
     End Sub
     ''' <summary>
     ''' Without a saved change this only returns to the list. After a save it refreshes the filters
@@ -480,11 +486,18 @@ Public Class fmodificarpueblos
     End Sub
 
     ''' <summary>
-    ''' Unlike the other fields, any change here enables save and disables delete, even when typed
-    ''' back to the loaded value.
+    ''' A value that differs from OriAyuntamiento enables save and disables delete. Typing back the
+    ''' loaded value restores delete when no other field differs.
     ''' </summary>
     Private Sub TextBox5_TextChanged(sender As Object, e As EventArgs) Handles TextBox5.TextChanged
-        Button2.Enabled = False
-        Button5.Enabled = True
+        If Not agregarPue Then
+            If TextBox5.Text <> OriAyuntamiento Then
+                Button2.Enabled = False
+                Button5.Enabled = True
+            ElseIf Not modificadoProvincia And Not modificadoPoblacion And Not modificadoCP And Not modificadoCod_municipio Then
+                Button2.Enabled = True
+                Button5.Enabled = False
+            End If
+        End If
     End Sub
 End Class
