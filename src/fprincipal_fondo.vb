@@ -409,9 +409,9 @@ Public Class fprincipal_fondo
         IEL.Visible = True
         IEL.Navigate("https://auzalan.net/views/login/login.aspx")
 
-        ' The loop ends as soon as ReadyState reaches complete or Busy turns false, so the input
-        ' fields may not exist yet when the search below runs.
-        While (IEL.ReadyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE) And IEL.Busy = True
+        ' The loop waits until ReadyState reaches complete and Busy turns false, so the input
+        ' fields exist when the search below runs.
+        While (IEL.ReadyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE) Or IEL.Busy = True
         End While
 
         ''CARGAMOS EL NUESTRO USURIO Y PASS
@@ -479,7 +479,7 @@ Public Class fprincipal_fondo
         IEL.Visible = True
         IEL.Navigate("https://formacion.auzalan.net/project/login/login.aspx")
 
-        While (IEL.ReadyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE) And IEL.Busy = True
+        While (IEL.ReadyState <> SHDocVw.tagREADYSTATE.READYSTATE_COMPLETE) Or IEL.Busy = True
         End While
 
         ''CARGAMOS EL NUESTRO USURIO Y PASS
