@@ -202,7 +202,7 @@ Partial Public Class frm_registros_generales
 
             Me.Text = "REGISTRO DE ENTRADAS FUNDACION"
             TB_Numero.Text = "RE/" & G_FechaServidor_S.Year & "-"
-            Label8.Text = "Destino"
+            Label8.Text = "Origen"
             sql2 = "SELECT * FROM Registro_Entradas_Fundacion WHERE RNumero LIKE 'RE/" & G_FechaServidor_S.Year & "-%' order by RNumero desc"
         End If
 
