@@ -19,7 +19,7 @@ Partial Public Class frm_registros_generales
                 Dim textoOtros As String = TB_Otros.Text.Replace("'", "''")
 
                 If tipo_operacion.Equals("Entrada") Then
-                    sql = "SELECT ISNULL(RENumeroEntrada,''),ISNULL(REFechaEntrada,''),ISNULL(REDocumento,''),ISNULL(REOrigen,''),ISNULL(REConceptoAsunto,''),ISNULL(RECodExpediente,''),ISNULL(RECColegiadoOficial,''),ISNULL(RECCliente,''),ISNULL(REDepartamento,''),ISNULL(RERuta,''),ISNULL(ccodigoCSV,'') from Registro_Entradas WHERE REFechaEntrada >'" & Desde.Text.ToString & " 00:00:00' AND REFechaEntrada <'" & Hasta.Text.ToString & " 23:59:59' "
+                    sql = "SELECT ISNULL(RENumeroEntrada,''),ISNULL(REFechaEntrada,''),ISNULL(REDocumento,''),ISNULL(REOrigen,''),ISNULL(REConceptoAsunto,''),ISNULL(RECodExpediente,''),ISNULL(RECColegiadoOficial,''),ISNULL(RECCliente,''),ISNULL(REDepartamento,''),ISNULL(RERuta,''),ISNULL(ccodigoCSV,'') from Registro_Entradas WHERE REFechaEntrada >='" & Desde.Text.ToString & " 00:00:00' AND REFechaEntrada < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
 
                     If Documentacion.Text <> "Todos" And Documentacion.Text <> "" Then
                         sql = sql & "AND REDocumento ='" & textoDocumento & "'"
@@ -54,7 +54,7 @@ Partial Public Class frm_registros_generales
                     sql = sql & " ORDER BY RENumeroEntrada DESC "
                 End If
                 If tipo_operacion.Equals("Entrada Agencia") Then
-                    sql = "SELECT ISNULL(RENumeroEntrada,''),ISNULL(REFechaEntrada,''),ISNULL(REDocumento,''),ISNULL(REOrigen,''),ISNULL(REConceptoAsunto,''),ISNULL(RECodExpediente,''),ISNULL(RECColegiadoOficial,''),ISNULL(RECCliente,''),ISNULL(REDepartamento,''),ISNULL(RERuta,''),ISNULL(ccodigoCSV,'') from Registro_Entradas_Agencia WHERE REFechaEntrada >'" & Desde.Text.ToString & " 00:00:00' AND REFechaEntrada <'" & Hasta.Text.ToString & " 23:59:59' "
+                    sql = "SELECT ISNULL(RENumeroEntrada,''),ISNULL(REFechaEntrada,''),ISNULL(REDocumento,''),ISNULL(REOrigen,''),ISNULL(REConceptoAsunto,''),ISNULL(RECodExpediente,''),ISNULL(RECColegiadoOficial,''),ISNULL(RECCliente,''),ISNULL(REDepartamento,''),ISNULL(RERuta,''),ISNULL(ccodigoCSV,'') from Registro_Entradas_Agencia WHERE REFechaEntrada >='" & Desde.Text.ToString & " 00:00:00' AND REFechaEntrada < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
 
                     If Documentacion.Text <> "Todos" And Documentacion.Text <> "" Then
                         sql = sql & "AND REDocumento ='" & textoDocumento & "'"
@@ -89,7 +89,7 @@ Partial Public Class frm_registros_generales
                     sql = sql & " ORDER BY RENumeroEntrada DESC "
                 End If
                 If tipo_operacion.Equals("Salida") Then
-                    sql = "SELECT ISNULL(RSNumeroSalida,''),ISNULL(RSFechaSalida,''),ISNULL(RSDocumento,''),ISNULL(RSDestinatario,''),ISNULL(RSConceptoAsunto,''),ISNULL(RSCodExpediente,''),ISNULL(RSCColegiadoOficial,''),ISNULL(RSCCliente,''),ISNULL(RSDepartamento,''),ISNULL(RSRuta,''),ISNULL(ccodigoCSV,'') from Registro_Salidas WHERE RSFechaSalida >'" & Desde.Text.ToString & " 00:00:00' AND RSFechaSalida <'" & Hasta.Text.ToString & " 23:59:59' "
+                    sql = "SELECT ISNULL(RSNumeroSalida,''),ISNULL(RSFechaSalida,''),ISNULL(RSDocumento,''),ISNULL(RSDestinatario,''),ISNULL(RSConceptoAsunto,''),ISNULL(RSCodExpediente,''),ISNULL(RSCColegiadoOficial,''),ISNULL(RSCCliente,''),ISNULL(RSDepartamento,''),ISNULL(RSRuta,''),ISNULL(ccodigoCSV,'') from Registro_Salidas WHERE RSFechaSalida >='" & Desde.Text.ToString & " 00:00:00' AND RSFechaSalida < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
                     If Documentacion.Text <> "Todos" And Documentacion.Text <> "" Then
                         sql = sql & "AND RSDocumento ='" & textoDocumento & "'"
                     End If
@@ -122,7 +122,7 @@ Partial Public Class frm_registros_generales
                     sql = sql & " ORDER BY  RSNumeroSalida DESC "
                 End If
                 If tipo_operacion.Equals("Salida Agencia") Then
-                    sql = "SELECT ISNULL(RSNumeroSalida,''),ISNULL(RSFechaSalida,''),ISNULL(RSDocumento,''),ISNULL(RSDestinatario,''),ISNULL(RSConceptoAsunto,''),ISNULL(RSCodExpediente,''),ISNULL(RSCColegiadoOficial,''),ISNULL(RSCCliente,''),ISNULL(RSDepartamento,''),ISNULL(RSRuta,''),ISNULL(ccodigoCSV,'') from Registro_Salidas_Agencia WHERE RSFechaSalida >'" & Desde.Text.ToString & " 00:00:00' AND RSFechaSalida <'" & Hasta.Text.ToString & " 23:59:59' "
+                    sql = "SELECT ISNULL(RSNumeroSalida,''),ISNULL(RSFechaSalida,''),ISNULL(RSDocumento,''),ISNULL(RSDestinatario,''),ISNULL(RSConceptoAsunto,''),ISNULL(RSCodExpediente,''),ISNULL(RSCColegiadoOficial,''),ISNULL(RSCCliente,''),ISNULL(RSDepartamento,''),ISNULL(RSRuta,''),ISNULL(ccodigoCSV,'') from Registro_Salidas_Agencia WHERE RSFechaSalida >='" & Desde.Text.ToString & " 00:00:00' AND RSFechaSalida < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
                     If Documentacion.Text <> "Todos" And Documentacion.Text <> "" Then
                         sql = sql & "AND RSDocumento ='" & textoDocumento & "'"
                     End If
@@ -155,7 +155,7 @@ Partial Public Class frm_registros_generales
                     sql = sql & " ORDER BY RSNumeroSalida DESC "
                 End If
                 If tipo_operacion.Equals("Entrada Fundacion") Then
-                    sql = "SELECT ISNULL(RNumero,''),ISNULL(RFecha,''),ISNULL(RDocumento,''),ISNULL(ROrigenDestinatario,''),ISNULL(RConceptoAsunto,''),ISNULL(RCodExpediente,''),ISNULL(RCColegiadoOficial,''),ISNULL(RCCliente,''),ISNULL(RDepartamento,''),ISNULL(RRuta,''),ISNULL(ccodigoCSV,'') from Registro_Entradas_Fundacion WHERE RFecha >'" & Desde.Text.ToString & " 00:00:00' AND RFecha <'" & Hasta.Text.ToString & " 23:59:59' "
+                    sql = "SELECT ISNULL(RNumero,''),ISNULL(RFecha,''),ISNULL(RDocumento,''),ISNULL(ROrigenDestinatario,''),ISNULL(RConceptoAsunto,''),ISNULL(RCodExpediente,''),ISNULL(RCColegiadoOficial,''),ISNULL(RCCliente,''),ISNULL(RDepartamento,''),ISNULL(RRuta,''),ISNULL(ccodigoCSV,'') from Registro_Entradas_Fundacion WHERE RFecha >='" & Desde.Text.ToString & " 00:00:00' AND RFecha < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
                     If Documentacion.Text <> "Todos" And Documentacion.Text <> "" Then
                         sql = sql & "AND RDocumento ='" & textoDocumento & "'"
                     End If
@@ -189,7 +189,7 @@ Partial Public Class frm_registros_generales
                 End If
 
                 If tipo_operacion.Equals("Salida Fundacion") Then
-                    sql = "SELECT ISNULL(RNumero,''),ISNULL(RFecha,''),ISNULL(RDocumento,''),ISNULL(ROrigenDestinatario,''),ISNULL(RConceptoAsunto,''),ISNULL(RCodExpediente,''),ISNULL(RCColegiadoOficial,''),ISNULL(RCCliente,''),ISNULL(RDepartamento,''),ISNULL(RRuta,''),ISNULL(ccodigoCSV,'') from Registro_Salidas_Fundacion WHERE RFecha >'" & Desde.Text.ToString & " 00:00:00' AND RFecha <'" & Hasta.Text.ToString & " 23:59:59' "
+                    sql = "SELECT ISNULL(RNumero,''),ISNULL(RFecha,''),ISNULL(RDocumento,''),ISNULL(ROrigenDestinatario,''),ISNULL(RConceptoAsunto,''),ISNULL(RCodExpediente,''),ISNULL(RCColegiadoOficial,''),ISNULL(RCCliente,''),ISNULL(RDepartamento,''),ISNULL(RRuta,''),ISNULL(ccodigoCSV,'') from Registro_Salidas_Fundacion WHERE RFecha >='" & Desde.Text.ToString & " 00:00:00' AND RFecha < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
                     If Documentacion.Text <> "Todos" And Documentacion.Text <> "" Then
                         sql = sql & "AND RDocumento ='" & textoDocumento & "'"
                     End If
@@ -251,6 +251,7 @@ Partial Public Class frm_registros_generales
                 L_SQL = sql
             End If
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             AlmacenarERROR("Incidencia-217", ex.Message, "Reg. Ent/Sal", False)
         End Try
     End Sub
@@ -320,6 +321,7 @@ Partial Public Class frm_registros_generales
 
             reader.Close()
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             AlmacenarERROR("Incidencia-175", ex.Message, "Reg. Ent/Sal", False)
         End Try
     End Sub
