@@ -100,7 +100,7 @@ Partial Public Class frm_registros_generales
 
             Dim msg As Integer
             ' The second button (No) is the default, so pressing Enter does not delete.
-            msg = MsgBox("¿Esta seguro que quiere ELIMINAR el registro '" + ultimo + "' ?.", vbQuestion + vbYesNo + vbCritical + vbDefaultButton2, "Eliminar Registro.")
+            msg = MsgBox("¿Esta seguro que quiere ELIMINAR el registro '" + ultimo + "' ?.", vbQuestion + vbYesNo + vbDefaultButton2, "Eliminar Registro.")
             If msg = vbYes Then
                 Carga.Connection = cn
                 Carga.CommandText = sql
@@ -123,7 +123,7 @@ Partial Public Class frm_registros_generales
         Carga.Parameters.AddWithValue("@CColegiadoOficial", TB_Ccolegiadooficial.Text.ToString)
         reader = Carga.ExecuteReader
         ' If several members share the official code, the last row wins. With no match,
-        ' TB_CColegiado keeps its previous value.
+        ' TB_CColegiado is cleared.
         While reader.Read
             TB_CColegiado.Text = reader.GetInt32(0)
             TB_NombreCol.Text = reader.GetString(1)
@@ -131,7 +131,7 @@ Partial Public Class frm_registros_generales
         End While
         If sw = False Then
             TB_NombreCol.Text = "Sin coincidencias"
-            TB_NombreCol.Text = ""
+            TB_CColegiado.Text = ""
         End If
         reader.Close()
         Carga.Parameters.Clear()
@@ -358,42 +358,42 @@ Partial Public Class frm_registros_generales
         Me.Cursor = Cursors.WaitCursor
         'Creamos la consulta sql apropiada
         If tipo_operacion = "Entrada" Then
-            ' Both bounds are strict, so entries stamped exactly at 00:00:00 on Desde or at
-            ' 23:59:59 on Hasta are left out.
+            ' The range runs from 00:00:00 on Desde up to, but not including, 00:00:00 on the
+            ' day after Hasta, so both whole days are included.
             sql = "SELECT ISNULL(RENumeroEntrada,''),ISNULL(REFechaEntrada,''),ISNULL(REDocumento,''),ISNULL(REOrigen,''),ISNULL(REConceptoAsunto,''),ISNULL(RECodExpediente,'')," & _
             "ISNULL(RECColegiadoOficial,''),ISNULL(RECCliente,'') " & _
-            "from Registro_Entradas WHERE REFechaEntrada >'" & _
-            Desde.Text.ToString & " 00:00:00' AND REFechaEntrada <'" & Hasta.Text.ToString & " 23:59:59' "
+            "from Registro_Entradas WHERE REFechaEntrada >='" & _
+            Desde.Text.ToString & " 00:00:00' AND REFechaEntrada < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
         End If
         If tipo_operacion = "Entrada Agencia" Then
             sql = "SELECT ISNULL(RENumeroEntrada,''),ISNULL(REFechaEntrada,''),ISNULL(REDocumento,''),ISNULL(REOrigen,''),ISNULL(REConceptoAsunto,''),ISNULL(RECodExpediente,'')," & _
             "ISNULL(RECColegiadoOficial,''),ISNULL(RECCliente,'') " & _
-            "from Registro_Entradas_Agencia WHERE REFechaEntrada >'" & _
-            Desde.Text.ToString & " 00:00:00' AND REFechaEntrada <'" & Hasta.Text.ToString & " 23:59:59' "
+            "from Registro_Entradas_Agencia WHERE REFechaEntrada >='" & _
+            Desde.Text.ToString & " 00:00:00' AND REFechaEntrada < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
         End If
         If tipo_operacion = "Salida" Then
             sql = "SELECT ISNULL(RSNumeroSalida,''),ISNULL(RSFechaSalida,''),ISNULL(RSDocumento,''),ISNULL(RSDestinatario,''),ISNULL(RSConceptoAsunto,''),ISNULL(RSCodExpediente,'')," & _
             "ISNULL(RSCColegiadoOficial,''),ISNULL(RSCCliente,'') " & _
-            "from Registro_Salidas WHERE RSFechaSalida >'" & _
-            Desde.Text.ToString & " 00:00:00' AND RSFechaSalida <'" & Hasta.Text.ToString & " 23:59:59' "
+            "from Registro_Salidas WHERE RSFechaSalida >='" & _
+            Desde.Text.ToString & " 00:00:00' AND RSFechaSalida < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
         End If
         If tipo_operacion = "Salida Agencia" Then
             sql = "SELECT ISNULL(RSNumeroSalida,''),ISNULL(RSFechaSalida,''),ISNULL(RSDocumento,''),ISNULL(RSDestinatario,''),ISNULL(RSConceptoAsunto,''),ISNULL(RSCodExpediente,'')," & _
             "ISNULL(RSCColegiadoOficial,''),ISNULL(RSCCliente,'') " & _
-            "from Registro_Salidas_Agencia WHERE RSFechaSalida >'" & _
-            Desde.Text.ToString & " 00:00:00' AND RSFechaSalida <'" & Hasta.Text.ToString & " 23:59:59' "
+            "from Registro_Salidas_Agencia WHERE RSFechaSalida >='" & _
+            Desde.Text.ToString & " 00:00:00' AND RSFechaSalida < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
         End If
         If tipo_operacion = "Entrada Fundacion" Then
             sql = "SELECT ISNULL(RNumero,''),ISNULL(RFecha,''),ISNULL(RDocumento,''),ISNULL(ROrigenDestinatario,''),ISNULL(RConceptoAsunto,''),ISNULL(RCodExpediente,'')," & _
             "ISNULL(RCColegiadoOficial,''),ISNULL(RCCliente,'') " & _
-            "from Registro_Entradas_Fundacion WHERE RFecha >'" & _
-            Desde.Text.ToString & " 00:00:00' AND RFecha <'" & Hasta.Text.ToString & " 23:59:59' "
+            "from Registro_Entradas_Fundacion WHERE RFecha >='" & _
+            Desde.Text.ToString & " 00:00:00' AND RFecha < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
         End If
         If tipo_operacion = "Salida Fundacion" Then
             sql = "SELECT ISNULL(RNumero,''),ISNULL(RFecha,''),ISNULL(RDocumento,''),ISNULL(ROrigenDestinatario,''),ISNULL(RConceptoAsunto,''),ISNULL(RCodExpediente,'')," & _
             "ISNULL(RCColegiadoOficial,''),ISNULL(RCCliente,'') " & _
-            "from Registro_Salidas_Fundacion WHERE RFecha >'" & _
-            Desde.Text.ToString & " 00:00:00' AND RFecha <'" & Hasta.Text.ToString & " 23:59:59' "
+            "from Registro_Salidas_Fundacion WHERE RFecha >='" & _
+            Desde.Text.ToString & " 00:00:00' AND RFecha < DATEADD(day,1,'" & Hasta.Text.ToString & " 00:00:00') "
         End If
 
         ' A non-empty query passed in replaces the date-range query built above.
