@@ -335,8 +335,7 @@ Partial Module funcionesAgentes
                         Next
 
                         ' Invoices are inserted before the collection entries that refer to them.
-                        Dad_BufferFact.Update(Dsm_BufferFact, SerieFactura)
-                        dad_remesas.Update(Dsm_remesas, "Remesas")
+                        GuardarFacturasYRemesas(Dad_BufferFact, Dsm_BufferFact, SerieFactura, dad_remesas, Dsm_remesas)
                         ' If the query returns no members, this is one below NumMinimo. For
                         ' example, the first invoice shows as 121 and the last as 120.
                         Num_maximo = numfact - 1
@@ -382,6 +381,26 @@ Partial Module funcionesAgentes
     End Sub
 
 
+
+    ''' <summary>
+    ''' Inserts the invoices, then the collection entries that refer to them, in one transaction, so a
+    ''' failure in either Update stores neither.
+    ''' </summary>
+    Public Sub GuardarFacturasYRemesas(ByVal DadFacturas As SqlDataAdapter, ByVal DsFacturas As DataSet, ByVal TablaFacturas As String, ByVal DadRemesas As SqlDataAdapter, ByVal DsRemesas As DataSet)
+        Dim TransFact As SqlTransaction = cn.BeginTransaction()
+        Try
+            DadFacturas.SelectCommand.Transaction = TransFact
+            DadFacturas.InsertCommand.Transaction = TransFact
+            DadRemesas.SelectCommand.Transaction = TransFact
+            DadRemesas.InsertCommand.Transaction = TransFact
+            DadFacturas.Update(DsFacturas, TablaFacturas)
+            DadRemesas.Update(DsRemesas, "Remesas")
+            TransFact.Commit()
+        Catch
+            TransFact.Rollback()
+            Throw
+        End Try
+    End Sub
 
     ''' <summary>
     ''' Returns the two-digit code for the known provinces. Otherwise it returns the first two
@@ -487,8 +506,8 @@ Partial Module funcionesAgentes
 
         If IsDate(fecha_Origen) Then
             fecha = CDate(fecha_Origen)
-            ' The day is taken from the first two characters of the date's string form.
-            Str_dia = Mid(CStr(fecha), 1, 2)
+            ' The day is taken from the date's day component.
+            Str_dia = fecha.Day
 
             If Len(Str_dia) < 2 Then
                 Str_dia = "0" & Str_dia
