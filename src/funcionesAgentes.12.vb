@@ -69,9 +69,9 @@ Partial Module funcionesAgentes
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
                     vErrores(UBound(vErrores)) = "Sociedad Colegial " & RtaMaestro.Item("cColegiadoOficial") & " no tiene asignado el CIF"
                 End If
-                Dim vN As String = "<nombre/>"
+                Dim vN As String = "<razon_social/>"
                 If Not IsDBNull(RtaMaestro.Item("Nombre")) Then
-                    vN = "<razon_social>" & Trim(RtaMaestro.Item("Nombre")) & "</razon_social>"
+                    vN = "<razon_social>" & System.Security.SecurityElement.Escape(Trim(RtaMaestro.Item("Nombre"))) & "</razon_social>"
                 Else
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
                     vErrores(UBound(vErrores)) = "Sociedad Colegial " & RtaMaestro.Item("cColegiadoOficial") & " no tiene asignado el nombre en su ficha VENTANILLA UNICA"
@@ -107,7 +107,7 @@ Partial Module funcionesAgentes
                 F_IntroVectorString(vDatos, vTVisita)
                 Dim vHist As String = "<notario_autorizante>_</notario_autorizante>"
                 If Not IsDBNull(RtaMaestro.Item("vuNotarioAutorizante")) Then
-                    vHist = "<notario_autorizante>" & Trim(RtaMaestro.Item("vuNotarioAutorizante")) & "</notario_autorizante>"
+                    vHist = "<notario_autorizante>" & System.Security.SecurityElement.Escape(Trim(RtaMaestro.Item("vuNotarioAutorizante"))) & "</notario_autorizante>"
                 Else
                     ReDim Preserve vAviso(UBound(vAviso) + 1)
                     vAviso(UBound(vAviso)) = "Sociedad Colegial " & RtaMaestro.Item("cColegiadoOficial") & " no tiene Notario"
@@ -133,8 +133,8 @@ Partial Module funcionesAgentes
                 ' The fiscal address and the correspondence address are always built from the same
                 ' columns, so they carry identical content. The street type is fixed to CL.
                 If Not IsDBNull(RtaMaestro.Item("vuDomicilio")) Then
-                    vDomiCo = vDomiCo & vbNewLine & "<nom_via>" & Trim(RtaMaestro.Item("vuDomicilio")) & "</nom_via>"
-                    vDomiFi = vDomiFi & vbNewLine & "<nom_via>" & Trim(RtaMaestro.Item("vuDomicilio")) & "</nom_via>"
+                    vDomiCo = vDomiCo & vbNewLine & "<nom_via>" & System.Security.SecurityElement.Escape(Trim(RtaMaestro.Item("vuDomicilio"))) & "</nom_via>"
+                    vDomiFi = vDomiFi & vbNewLine & "<nom_via>" & System.Security.SecurityElement.Escape(Trim(RtaMaestro.Item("vuDomicilio"))) & "</nom_via>"
                 Else
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
                     vErrores(UBound(vErrores)) = "Sociedad Colegial " & RtaMaestro.Item("cColegiadoOficial") & " no tiene asignado el DOMICILIO"
@@ -316,7 +316,7 @@ Partial Module funcionesAgentes
                 If Not IsDBNull(RtaMaestro.Item("vucddatos_URL")) Then
                     If RtaMaestro.Item("vucddatos_URL") Then
                         If Not IsDBNull(RtaMaestro.Item("vuWEB")) Then
-                            vTVisita = "<url>" & Trim(RtaMaestro.Item("vuWEB")) & "</url>"
+                            vTVisita = "<url>" & System.Security.SecurityElement.Escape(Trim(RtaMaestro.Item("vuWEB"))) & "</url>"
                             lWeb = True
                         End If
                     End If
@@ -357,14 +357,14 @@ Partial Module funcionesAgentes
                             ' An unsplittable administrator name records an error and omits that
                             ' element. The <Representante> block is still closed.
                             If vAp1 <> "" Then
-                                F_IntroVectorString(vDatos, "<apellidos>" & Trim(vAp1) & "</apellidos>")
+                                F_IntroVectorString(vDatos, "<apellidos>" & System.Security.SecurityElement.Escape(Trim(vAp1)) & "</apellidos>")
                             Else
                                 ReDim Preserve vErrores(UBound(vErrores) + 1)
 
                                 vErrores(UBound(vErrores)) = "El Administrador " & RtaMaestro.Item("vuAdministrador1") & " de la sociedad " & RtaMaestro.Item("NOMBRE") & " no tiene un formato de Apellido correcto"
                             End If
                             If vNom <> "" Then
-                                F_IntroVectorString(vDatos, "<nombre>" & Trim(vNom) & "</nombre>")
+                                F_IntroVectorString(vDatos, "<nombre>" & System.Security.SecurityElement.Escape(Trim(vNom)) & "</nombre>")
                             Else
                                 ReDim Preserve vErrores(UBound(vErrores) + 1)
                                 vErrores(UBound(vErrores)) = "El Administrador " & RtaMaestro.Item("vuAdministrador1") & " de la sociedad " & RtaMaestro.Item("NOMBRE") & " no tiene un formato de Nombre correcto"
@@ -381,13 +381,13 @@ Partial Module funcionesAgentes
                             vNom = SacarNombre(RtaMaestro.Item("vuAdministrador2"))
                             vAp1 = SacarApellidos(RtaMaestro.Item("vuAdministrador2"))
                             If vAp1 <> "" Then
-                                F_IntroVectorString(vDatos, "<apellidos>" & Trim(vAp1) & "</apellidos>")
+                                F_IntroVectorString(vDatos, "<apellidos>" & System.Security.SecurityElement.Escape(Trim(vAp1)) & "</apellidos>")
                             Else
                                 ReDim Preserve vErrores(UBound(vErrores) + 1)
                                 vErrores(UBound(vErrores)) = "El Administrador " & RtaMaestro.Item("vuAdministrador2") & " de la sociedad " & RtaMaestro.Item("NOMBRE") & " no tiene un formato de Apellido correcto"
                             End If
                             If vNom <> "" Then
-                                F_IntroVectorString(vDatos, "<nombre>" & Trim(vNom) & "</nombre>")
+                                F_IntroVectorString(vDatos, "<nombre>" & System.Security.SecurityElement.Escape(Trim(vNom)) & "</nombre>")
                             Else
                                 ReDim Preserve vErrores(UBound(vErrores) + 1)
                                 vErrores(UBound(vErrores)) = "El Administrador " & RtaMaestro.Item("vuAdministrador2") & " de la sociedad " & RtaMaestro.Item("NOMBRE") & " no tiene un formato de Nombre correcto"
@@ -426,14 +426,14 @@ Partial Module funcionesAgentes
                     vNom = SacarNombre(RtaSoc.Item("NOMBRE"))
                     vAp1 = SacarApellidos(RtaSoc.Item("NOMBRE"))
                     If vAp1 <> "" Then
-                        F_IntroVectorString(vDatos, "<apellidos>" & Trim(vAp1) & "</apellidos>")
+                        F_IntroVectorString(vDatos, "<apellidos>" & System.Security.SecurityElement.Escape(Trim(vAp1)) & "</apellidos>")
                     Else
                         ReDim Preserve vErrores(UBound(vErrores) + 1)
 
                         vErrores(UBound(vErrores)) = "El Colegiado " & RtaSoc.Item("NOMBRE") & " no tiene un formato de Apellido correcto"
                     End If
                     If vNom <> "" Then
-                        F_IntroVectorString(vDatos, "<nombre>" & Trim(vNom) & "</nombre>")
+                        F_IntroVectorString(vDatos, "<nombre>" & System.Security.SecurityElement.Escape(Trim(vNom)) & "</nombre>")
                     Else
                         ReDim Preserve vErrores(UBound(vErrores) + 1)
                         vErrores(UBound(vErrores)) = "El Colegiado " & RtaSoc.Item("NOMBRE") & " no tiene un formato de Nombre correcto"
@@ -471,7 +471,7 @@ Partial Module funcionesAgentes
                 ' <observaciones> carries the raw MusaatPlus text and is only added when an
                 ' insurer was found.
                 If vCia = "M" Or vCia = "O" Then
-                    F_IntroVectorString(vDatos, "<observaciones>" & RtaMaestro.Item("MusaatPlus") & "</observaciones>")
+                    F_IntroVectorString(vDatos, "<observaciones>" & System.Security.SecurityElement.Escape(RtaMaestro.Item("MusaatPlus")) & "</observaciones>")
                 End If
 
                 F_IntroVectorString(vDatos, "</datos_seguro>")
