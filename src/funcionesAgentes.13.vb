@@ -54,7 +54,7 @@ Partial Module funcionesAgentes
                 Dim f_Apellidos As String
                 f_Apellidos = "<apellidos/>"
                 If Not IsDBNull(rw.Item("vuApellidos")) Then
-                    f_Apellidos = "<apellidos>" & Trim(rw.Item("vuApellidos")) & "</apellidos>"
+                    f_Apellidos = "<apellidos>" & System.Security.SecurityElement.Escape(Trim(rw.Item("vuApellidos"))) & "</apellidos>"
                 Else
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
                     vErrores(UBound(vErrores)) = "Colegiado " & rw.Item("cColegiadoOficial") & " no tiene asignado el apellido en su ficha VENTANILLA UNICA"
@@ -63,7 +63,7 @@ Partial Module funcionesAgentes
                 Dim f_nombre As String
                 f_nombre = "<nombre/>"
                 If Not IsDBNull(rw.Item("vuNombre")) Then
-                    f_nombre = "<nombre>" & Trim(rw.Item("vuNombre")) & "</nombre>"
+                    f_nombre = "<nombre>" & System.Security.SecurityElement.Escape(Trim(rw.Item("vuNombre"))) & "</nombre>"
                 Else
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
                     vErrores(UBound(vErrores)) = "Colegiado " & rw.Item("cColegiadoOficial") & " no tiene asignado el nombre en su ficha VENTANILLA UNICA"
@@ -121,6 +121,7 @@ Partial Module funcionesAgentes
                     ElseIf f_genero = "MUJER" Or f_genero = "F" Then
                         f_genero = "<cod_sexo>F</cod_sexo>"
                     Else
+                        f_genero = "<cod_sexo/>"
                         ReDim Preserve vErrores(UBound(vErrores) + 1)
                         vErrores(UBound(vErrores)) = "Colegiado " & rw.Item("cColegiadoOficial") & " no tiene asignado un código de sexo valido"
                     End If
@@ -145,8 +146,8 @@ Partial Module funcionesAgentes
                 ' The correspondence and fiscal addresses are built in step from the same columns,
                 ' so they always carry identical content.
                 If Not IsDBNull(rw.Item("vuDomicilio")) Then
-                    f_dom_correspondencia = f_dom_correspondencia & vbCrLf & "<nom_via>" & (Trim(rw.Item("vuDomicilio"))) & "</nom_via>"
-                    f_dom_ficsl = f_dom_ficsl & vbCrLf & "<nom_via>" & (Trim(rw.Item("vuDomicilio"))) & "</nom_via>"
+                    f_dom_correspondencia = f_dom_correspondencia & vbCrLf & "<nom_via>" & System.Security.SecurityElement.Escape(Trim(rw.Item("vuDomicilio"))) & "</nom_via>"
+                    f_dom_ficsl = f_dom_ficsl & vbCrLf & "<nom_via>" & System.Security.SecurityElement.Escape(Trim(rw.Item("vuDomicilio"))) & "</nom_via>"
                 Else
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
                     vErrores(UBound(vErrores)) = "Colegiado " & rw.Item("cColegiadoOficial") & " no tiene asignado el DOMICILIO"
@@ -295,7 +296,7 @@ Partial Module funcionesAgentes
                 If Not IsDBNull(rw.Item("vucddatos_URL")) Then
                     If rw.Item("vucddatos_URL") Then
                         If Not IsDBNull(rw.Item("vuWEB")) Then
-                            f_telURL = "<url>" & Trim(rw.Item("vuWEB")) & "</url>"
+                            f_telURL = "<url>" & System.Security.SecurityElement.Escape(Trim(rw.Item("vuWEB"))) & "</url>"
                             CESION_URL = True
                         End If
                     End If
@@ -318,11 +319,11 @@ Partial Module funcionesAgentes
                 If Not IsDBNull(rw.Item("cfuncionario")) Then
                     If rw.Item("cfuncionario") Then
                         f_SitProfesional = "FU"
-                    ElseIf rw.Item("casalariado") Then
+                    ElseIf Not IsDBNull(rw.Item("casalariado")) AndAlso rw.Item("casalariado") Then
                         f_SitProfesional = "AS"
-                    ElseIf rw.Item("cliberal") Then
+                    ElseIf Not IsDBNull(rw.Item("cliberal")) AndAlso rw.Item("cliberal") Then
                         f_SitProfesional = "LI"
-                    ElseIf rw.Item("cotros") Then
+                    ElseIf Not IsDBNull(rw.Item("cotros")) AndAlso rw.Item("cotros") Then
                         f_SitProfesional = "OT"
                     End If
                 End If
@@ -466,10 +467,10 @@ Partial Module funcionesAgentes
                 f_master02xx = False
                 f_mujer = False
 
-                ' f_mujer is set only when SEXO is exactly MUJER, in any case. A SEXO of F leaves
+                ' f_mujer is set only when SEXO is MUJER or F, in any case. Any other value leaves
                 ' it False, so the gendered titles below take their other code.
                 If Not IsDBNull(rw.Item("SEXO")) Then
-                    If UCase(rw.Item("SEXO")) = "MUJER" Then
+                    If UCase(rw.Item("SEXO")) = "MUJER" Or UCase(rw.Item("SEXO")) = "F" Then
                         f_mujer = True
                     End If
                 End If
@@ -761,11 +762,11 @@ Partial Module funcionesAgentes
                         If Not IsDBNull(rw.Item("Incom_organismo")) Then
                             ' Organismo and descripcion are optional; when null they stay as empty
                             ' tags inside the entry.
-                            XML_incom_organismo = "<organismo>" & Trim(rw.Item("Incom_organismo")) & "</organismo>"
+                            XML_incom_organismo = "<organismo>" & System.Security.SecurityElement.Escape(Trim(rw.Item("Incom_organismo"))) & "</organismo>"
                         End If
                         'INCOM_descripcion
                         If Not IsDBNull(rw.Item("Incom_descripcion")) Then
-                            XML_incom_descripcion = "<descripcion>" & Trim(rw.Item("Incom_descripcion")) & "</descripcion>"
+                            XML_incom_descripcion = "<descripcion>" & System.Security.SecurityElement.Escape(Trim(rw.Item("Incom_descripcion"))) & "</descripcion>"
                         End If
 
                         If comu_XS = True Then
@@ -888,7 +889,7 @@ Partial Module funcionesAgentes
 
                         'INHAB_DESCRIPCION
                         If Not IsDBNull(rw.Item("INHAB_DESCRIPCION")) Then
-                            f_inhab_descripcion = "<descripcion>" & Trim(rw.Item("INHAB_DESCRIPCION")) & "</descripcion>"
+                            f_inhab_descripcion = "<descripcion>" & System.Security.SecurityElement.Escape(Trim(rw.Item("INHAB_DESCRIPCION"))) & "</descripcion>"
                         End If
 
                         If comu_XS = True Then
@@ -963,7 +964,7 @@ Partial Module funcionesAgentes
                 'ni la categoria/descripcion de la cobertura...
                 If f_compañia_SRC = "M" Or f_compañia_SRC = "O" Then
                     'MusaatPlus //OBLIGATORIO PARA FIXDOCS
-                    Call F_IntroVectorString(vContenido, "<compania_src_descripcion>" & rw.Item("MusaatPlus") & "</compania_src_descripcion>")
+                    Call F_IntroVectorString(vContenido, "<compania_src_descripcion>" & System.Security.SecurityElement.Escape(rw.Item("MusaatPlus")) & "</compania_src_descripcion>")
 
                     'nmusaat; para repositorio
                     'npoliza; para repositorio
