@@ -40,9 +40,9 @@ Partial Module funcionesAgentes
                     vErrores(UBound(vErrores)) = "Sociedad Colegial " & row.Item("cColegiadoOficial") & " no tiene asignado el CIF"
                 End If
                 'Nombre
-                Dim vuNombre As String = "<nombre/>"
+                Dim vuNombre As String = "<razon_social/>"
                 If Not IsDBNull(row.Item("Nombre")) Then
-                    vuNombre = "<razon_social>" & Trim(row.Item("Nombre")) & "</razon_social>"
+                    vuNombre = "<razon_social>" & System.Security.SecurityElement.Escape(Trim(row.Item("Nombre"))) & "</razon_social>"
                 Else
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
                     vErrores(UBound(vErrores)) = "Sociedad Colegial " & row.Item("cColegiadoOficial") & " no tiene asignado el nombre en su ficha VENTANILLA UNICA"
@@ -78,7 +78,7 @@ Partial Module funcionesAgentes
                 'notario
                 Dim vuNotario As String = "<notario_autorizante>_</notario_autorizante>"
                 If Not IsDBNull(row.Item("vuNotarioAutorizante")) Then
-                    vuNotario = "<notario_autorizante>" & Trim(row.Item("vuNotarioAutorizante")) & "</notario_autorizante>"
+                    vuNotario = "<notario_autorizante>" & System.Security.SecurityElement.Escape(Trim(row.Item("vuNotarioAutorizante"))) & "</notario_autorizante>"
                 Else
                     ReDim Preserve vAviso(UBound(vAviso) + 1)
                     vAviso(UBound(vAviso)) = "Sociedad Colegial " & row.Item("cColegiadoOficial") & " no tiene Notario"
@@ -101,8 +101,8 @@ Partial Module funcionesAgentes
                 VUDomfiscal = VUDomfiscal & "<direccion_fiscal>"
                 VUDomfiscal = VUDomfiscal & vbCrLf & "<cod_tipo_via>CL</cod_tipo_via>"
                 If Not IsDBNull(row.Item("vuDomicilio")) Then
-                    VUDomcorres = VUDomcorres & vbCrLf & "<nom_via>" & Trim(row.Item("vuDomicilio")) & "</nom_via>"
-                    VUDomfiscal = VUDomfiscal & vbCrLf & "<nom_via>" & Trim(row.Item("vuDomicilio")) & "</nom_via>"
+                    VUDomcorres = VUDomcorres & vbCrLf & "<nom_via>" & System.Security.SecurityElement.Escape(Trim(row.Item("vuDomicilio"))) & "</nom_via>"
+                    VUDomfiscal = VUDomfiscal & vbCrLf & "<nom_via>" & System.Security.SecurityElement.Escape(Trim(row.Item("vuDomicilio"))) & "</nom_via>"
 
                 Else
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
@@ -323,7 +323,7 @@ Partial Module funcionesAgentes
                 If Not IsDBNull(row.Item("vucddatos_URL")) Then
                     If row.Item("vucddatos_URL") Then
                         If Not IsDBNull(row.Item("vuWEB")) Then
-                            VUWeb = "<url>" & Trim(row.Item("vuWEB")) & "</url>"
+                            VUWeb = "<url>" & System.Security.SecurityElement.Escape(Trim(row.Item("vuWEB"))) & "</url>"
                             vuCesionWeb = True
                         End If
                     End If
@@ -371,13 +371,13 @@ Partial Module funcionesAgentes
                             ' If a name cannot be split, the apellidos or nombre element is left
                             ' out entirely, not sent empty, and an error is recorded.
                             If VUApeAdmin <> "" Then
-                                F_IntroVectorString(vecString, "<apellidos>" & Trim(VUApeAdmin) & "</apellidos>")
+                                F_IntroVectorString(vecString, "<apellidos>" & System.Security.SecurityElement.Escape(Trim(VUApeAdmin)) & "</apellidos>")
                             Else
                                 ReDim Preserve vErrores(UBound(vErrores) + 1)
                                 vErrores(UBound(vErrores)) = "El Administrador " & row.Item("vuAdministrador1") & " de la sociedad " & row.Item("NOMBRE") & " no tiene un formato de Apellido correcto"
                             End If
                             If VUAdmin <> "" Then
-                                F_IntroVectorString(vecString, "<nombre>" & Trim(VUAdmin) & "</nombre>")
+                                F_IntroVectorString(vecString, "<nombre>" & System.Security.SecurityElement.Escape(Trim(VUAdmin)) & "</nombre>")
                             Else
                                 ReDim Preserve vErrores(UBound(vErrores) + 1)
                                 vErrores(UBound(vErrores)) = "El Administrador " & row.Item("vuAdministrador1") & " de la sociedad " & row.Item("NOMBRE") & " no tiene un formato de Nombre correcto"
@@ -399,13 +399,13 @@ Partial Module funcionesAgentes
                             VUApeAdmin = SacarApellidos(row.Item("vuAdministrador2"))
 
                             If VUApeAdmin <> "" Then
-                                F_IntroVectorString(vecString, "<apellidos>" & Trim(VUApeAdmin) & "</apellidos>")
+                                F_IntroVectorString(vecString, "<apellidos>" & System.Security.SecurityElement.Escape(Trim(VUApeAdmin)) & "</apellidos>")
                             Else
                                 ReDim Preserve vErrores(UBound(vErrores) + 1)
                                 vErrores(UBound(vErrores)) = "El Administrador " & row.Item("vuAdministrador2") & " de la sociedad " & row.Item("NOMBRE") & " no tiene un formato de Apellido correcto"
                             End If
                             If VUAdmin <> "" Then
-                                F_IntroVectorString(vecString, "<nombre>" & Trim(VUAdmin) & "</nombre>")
+                                F_IntroVectorString(vecString, "<nombre>" & System.Security.SecurityElement.Escape(Trim(VUAdmin)) & "</nombre>")
                             Else
                                 ReDim Preserve vErrores(UBound(vErrores) + 1)
                                 vErrores(UBound(vErrores)) = "El Administrador " & row.Item("vuAdministrador2") & " de la sociedad " & row.Item("NOMBRE") & " no tiene un formato de Nombre correcto"
@@ -443,13 +443,13 @@ Partial Module funcionesAgentes
                     VUAdmin4 = SacarNombre(row4.Item("NOMBRE"))
                     VUApeAdmin4 = SacarApellidos(row4.Item("NOMBRE"))
                     If VUApeAdmin4 <> "" Then
-                        F_IntroVectorString(vecString, "<apellidos>" & Trim(VUApeAdmin4) & "</apellidos>")
+                        F_IntroVectorString(vecString, "<apellidos>" & System.Security.SecurityElement.Escape(Trim(VUApeAdmin4)) & "</apellidos>")
                     Else
                         ReDim Preserve vErrores(UBound(vErrores) + 1)
                         vErrores(UBound(vErrores)) = "El Colegiado " & row4.Item("NOMBRE") & " no tiene un formato de Apellido correcto"
                     End If
                     If VUAdmin4 <> "" Then
-                        F_IntroVectorString(vecString, "<nombre>" & Trim(VUAdmin4) & "</nombre>")
+                        F_IntroVectorString(vecString, "<nombre>" & System.Security.SecurityElement.Escape(Trim(VUAdmin4)) & "</nombre>")
 
                     Else
                         ReDim Preserve vErrores(UBound(vErrores) + 1)
@@ -508,7 +508,7 @@ Partial Module funcionesAgentes
                 ' The observaciones element carries the raw MusaatPlus text. It is only written
                 ' when a company was identified, so it never appears with N.
                 If vucompania = "M" Or vucompania = "O" Then
-                    F_IntroVectorString(vecString, "<observaciones>" & row.Item("MusaatPlus") & "</observaciones>")
+                    F_IntroVectorString(vecString, "<observaciones>" & System.Security.SecurityElement.Escape(row.Item("MusaatPlus")) & "</observaciones>")
 
                 End If
 
