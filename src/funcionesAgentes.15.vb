@@ -65,7 +65,7 @@ Partial Module funcionesAgentes
 
                 Dim apellidos As String = "<apellidos/>"
                 If Not IsDBNull(row!vuApellidos) Then
-                    apellidos = "<apellidos>" & Trim(row!vuApellidos) & "</apellidos>"
+                    apellidos = "<apellidos>" & System.Security.SecurityElement.Escape(Trim(row!vuApellidos)) & "</apellidos>"
                 Else
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
                     vErrores(UBound(vErrores)) = "Colegiado " & row!cColegiadoOficial & " no tiene asignado el apellido en su ficha VENTANILLA UNICA"
@@ -75,7 +75,7 @@ Partial Module funcionesAgentes
 
                 Dim nombre As String = "<nombre/>"
                 If Not IsDBNull(row!vuNombre) Then
-                    nombre = "<nombre>" & Trim(row!vuNombre) & "</nombre>"
+                    nombre = "<nombre>" & System.Security.SecurityElement.Escape(Trim(row!vuNombre)) & "</nombre>"
                 Else
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
                     vErrores(UBound(vErrores)) = "Colegiado " & row!cColegiadoOficial & " no tiene asignado el nombre en su ficha VENTANILLA UNICA"
@@ -140,6 +140,7 @@ Partial Module funcionesAgentes
                     Else
                         ReDim Preserve vErrores(UBound(vErrores) + 1)
                         vErrores(UBound(vErrores)) = "Colegiado " & row!cColegiadoOficial & " no tiene asignado un código de sexo valido"
+                        sexo = "<cod_sexo/>"
                     End If
                 Else
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
@@ -163,8 +164,8 @@ Partial Module funcionesAgentes
                 direccion_fiscal = direccion_fiscal & vbCrLf & "<cod_tipo_via>CL</cod_tipo_via>"
 
                 If Not IsDBNull(row!vuDomicilio) Then
-                    direccion_correspondencia = direccion_correspondencia & vbCrLf & "<nom_via>" & Trim(row!vuDomicilio) & "</nom_via>"
-                    direccion_fiscal = direccion_fiscal & vbCrLf & "<nom_via>" & Trim(row!vuDomicilio) & "</nom_via>"
+                    direccion_correspondencia = direccion_correspondencia & vbCrLf & "<nom_via>" & System.Security.SecurityElement.Escape(Trim(row!vuDomicilio)) & "</nom_via>"
+                    direccion_fiscal = direccion_fiscal & vbCrLf & "<nom_via>" & System.Security.SecurityElement.Escape(Trim(row!vuDomicilio)) & "</nom_via>"
                 Else
                     ReDim Preserve vErrores(UBound(vErrores) + 1)
                     vErrores(UBound(vErrores)) = "Colegiado " & row!cColegiadoOficial & " no tiene asignado el DOMICILIO"
@@ -311,7 +312,7 @@ Partial Module funcionesAgentes
                     Sicoge = row!vucddatos_URL
                     If Sicoge = True Then
                         If Not IsDBNull(row!vuWEB) Then
-                            WidSN = "<url>" & Trim(row!vuWEB) & "</url>"
+                            WidSN = "<url>" & System.Security.SecurityElement.Escape(Trim(row!vuWEB)) & "</url>"
                             cWidSN = True
                         End If
                     End If
@@ -330,15 +331,14 @@ Partial Module funcionesAgentes
 
                 Dim situaprofesional As String = ""
                 ' The first true flag wins, in the order FU, AS, LI, OT. None true gives an empty
-                ' element. The columns are read without an IsDBNull check, so a null here throws
-                ' and the whole call returns False.
-                If row!cfuncionario Then
+                ' element. A null flag counts as false.
+                If Not IsDBNull(row!cfuncionario) AndAlso row!cfuncionario Then
                     situaprofesional = "FU"
-                ElseIf row!casalariado Then
+                ElseIf Not IsDBNull(row!casalariado) AndAlso row!casalariado Then
                     situaprofesional = "AS"
-                ElseIf row!cliberal Then
+                ElseIf Not IsDBNull(row!cliberal) AndAlso row!cliberal Then
                     situaprofesional = "LI"
-                ElseIf row!cotros Then
+                ElseIf Not IsDBNull(row!cotros) AndAlso row!cotros Then
                     situaprofesional = "OT"
                 End If
 
@@ -470,12 +470,11 @@ Partial Module funcionesAgentes
                 Dim Codigo_titulacion As Boolean = False
                 Dim cod_escuela As String = "00"
                 Dim Grado_Inge As Boolean = False
-                ' Only the literal MUJER sets this. An F accepted by the cod_sexo check above does
-                ' not, and the male titulación codes are then chosen.
+                ' MUJER or F sets this, matching the values accepted by the cod_sexo check above.
                 Dim Mujer As Boolean = False
 
                 If Not IsDBNull(row!SEXO) Then
-                    If UCase(row!SEXO) = "MUJER" Then
+                    If UCase(row!SEXO) = "MUJER" Or UCase(row!SEXO) = "F" Then
                         Mujer = True
                     End If
                 End If
@@ -768,12 +767,12 @@ Partial Module funcionesAgentes
                         End If
 
                         If Not IsDBNull(row!Incom_organismo) Then
-                            organismo1 = "<organismo>" & Trim(row!Incom_organismo) & "</organismo>"
+                            organismo1 = "<organismo>" & System.Security.SecurityElement.Escape(Trim(row!Incom_organismo)) & "</organismo>"
 
                         End If
 
                         If Not IsDBNull(row!Incom_descripcion) Then
-                            descripcion1 = "<descripcion>" & Trim(row!Incom_descripcion) & "</descripcion>"
+                            descripcion1 = "<descripcion>" & System.Security.SecurityElement.Escape(Trim(row!Incom_descripcion)) & "</descripcion>"
                         End If
 
                         If VeamosIncom = True Then
@@ -878,7 +877,7 @@ Partial Module funcionesAgentes
                         End If
 
                         If Not IsDBNull(row!INHAB_DESCRIPCION) Then
-                            descrip2 = "<descripcion>" & Trim(row!INHAB_DESCRIPCION) & "</descripcion>"
+                            descrip2 = "<descripcion>" & System.Security.SecurityElement.Escape(Trim(row!INHAB_DESCRIPCION)) & "</descripcion>"
                         End If
 
                         If VeamosIncom = True Then
@@ -948,7 +947,7 @@ Partial Module funcionesAgentes
                 ' cannot meet DBNull.
                 If Musaat = "M" Or Musaat = "O" Then
 
-                    F_IntroVectorString(vecString, "<compania_src_descripcion>" & row!MusaatPlus & "</compania_src_descripcion>")
+                    F_IntroVectorString(vecString, "<compania_src_descripcion>" & System.Security.SecurityElement.Escape(row!MusaatPlus) & "</compania_src_descripcion>")
 
                     If Not IsDBNull(row!nmusaat) Then
                         F_IntroVectorString(vecString, "<src_numero_mutualista>" & Trim(row!nmusaat) & "</src_numero_mutualista>")
