@@ -86,7 +86,7 @@ Partial Module funcionesAgentes
             Dim fecha3 As Date = LanzarSQL_String("SELECT GETDATE()", "cn")
 
 
-            Dim fechas As String = Funcion_XsdDateTime(fecha3) & "-" & Replace(Format(fecha3, "hh:mm"), ":", "-") & ".xml"
+            Dim fechas As String = Funcion_XsdDateTime(fecha3) & "-" & Replace(Format(fecha3, "HH:mm"), ":", "-") & ".xml"
 
 
             If Not Directory.Exists(G_HistoricosDiscos & "VentanillaWS\") Then
@@ -246,8 +246,10 @@ Partial Module funcionesAgentes
 
                             If registroS!wsActualizar = "1" Then
                                 contadorAltaSociedad += 1
+                                correcto = True
                             ElseIf registroS!wsActualizar = "2" Then
                                 contadorAltaSociedad += 1
+                                correcto = True
                             End If
 
 
@@ -260,6 +262,7 @@ Partial Module funcionesAgentes
                                 If registroS!wsActualizar = "3" Then
 
                                     contadorBajaSociedad += 1
+                                    correcto = True
                                 End If
 
 
@@ -274,7 +277,6 @@ Partial Module funcionesAgentes
                     End If
                     cabeceraEnvio = "<AltaModificacionSociedad xmlns=""http://vu.cgate.es/"">"
                     finEnvioSoap = "<tipo_operacion>ALTA</tipo_operacion>" & vbCrLf & "</AltaModificacionSociedad>"
-                    correcto = True
                     paso = "paso 7"
 
                     If correcto = True Then
