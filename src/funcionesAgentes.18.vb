@@ -136,8 +136,7 @@ Partial Module funcionesAgentes
 
         Try
 
-            Dim mail As New SmtpClient()
-            Dim mensaje2 As New MailMessage()
+            Using mail As New SmtpClient(), mensaje2 As New MailMessage()
 
             mail.Credentials = New System.Net.NetworkCredential(G_MAIL_usuario, G_MAIL_password)
 
@@ -146,9 +145,6 @@ Partial Module funcionesAgentes
             mail.EnableSsl = G_MAIL_SSL
             mail.Port = G_MAIL_puerto
             mail.Host = G_MAIL_host
-
-
-            mensaje2 = New MailMessage()
 
 
             mensaje2.From = New System.Net.Mail.MailAddress(G_MAIL_email_From, "syveZo" & G_ProvinciaColegio_Prefijo)
@@ -174,6 +170,7 @@ Partial Module funcionesAgentes
             mensaje2.IsBodyHtml = True
 
             mail.Send(mensaje2)
+            End Using
 
         Catch ex As Exception
             AlmacenarERROR("Incidencia-385", ex.Message, "Enviar Email", False)
@@ -225,16 +222,12 @@ Partial Module funcionesAgentes
         'Utilizo esta fuente porque los acentos los escapan mal
         Try
 
-            Dim mail As New SmtpClient()
-            Dim mensaje As New MailMessage()
+            Using mail As New SmtpClient(), mensaje As New MailMessage()
 
             mail.Credentials = New System.Net.NetworkCredential(G_MAIL_usuario, G_MAIL_password)
             mail.EnableSsl = G_MAIL_SSL
             mail.Port = G_MAIL_puerto
             mail.Host = G_MAIL_host
-
-
-            mensaje = New MailMessage()
 
 
             mensaje.From = New System.Net.Mail.MailAddress(G_MAIL_email_From, "syveZo" & G_ProvinciaColegio_Prefijo)
@@ -258,6 +251,7 @@ Partial Module funcionesAgentes
             mensaje.IsBodyHtml = True
 
             mail.Send(mensaje)
+            End Using
         Catch ex As Exception
             AlmacenarERROR("Incidencia-273", ex.Message, "Procesar disco Ventanilla Unica WS", False)
 
