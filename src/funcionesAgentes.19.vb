@@ -5,6 +5,8 @@ Partial Module funcionesAgentes
     ''' The query must return every column read below.
     ''' </summary>
     Public Sub Imprimir_ALTA_Colegiado(ByVal query As String)
+        Dim pdfStamper As iTextSharp.text.pdf.PdfStamper = Nothing
+        Dim fsSalida As System.IO.FileStream = Nothing
         Try
 
             Dim pdftemplate As String = G_PathReportsNET + "FichaAltaColegiado_v1.pdf"
@@ -14,8 +16,8 @@ Partial Module funcionesAgentes
             Dim pdfformfields As iTextSharp.text.pdf.AcroFields
             Dim pdfReader As iTextSharp.text.pdf.PdfReader = New iTextSharp.text.pdf.PdfReader(pdftemplate)
             ' The output file is created here, before the query runs, in a new temporary path.
-            Dim pdfStamper As iTextSharp.text.pdf.PdfStamper = New iTextSharp.text.pdf.PdfStamper(pdfReader,
-          New System.IO.FileStream(newFile, IO.FileMode.Create))
+            fsSalida = New System.IO.FileStream(newFile, IO.FileMode.Create)
+            pdfStamper = New iTextSharp.text.pdf.PdfStamper(pdfReader, fsSalida)
             Dim Direccion As String
             Dim musaatplus As String
             Dim cuentasbancarias As String
@@ -62,6 +64,7 @@ Partial Module funcionesAgentes
 
             If tabla.Rows.Count = 0 Then
                 MsgBox("El Colegiado introducido no existe")
+                pdfStamper.Close()
                 Exit Sub
             End If
 
@@ -361,11 +364,12 @@ Partial Module funcionesAgentes
                             'Crear Contenido
 
                             'PROVEEDOR
+                            concepto = ""
+                            impor = 0
                             For Each temprow As DataRow In tempTabla.Rows
-                                ' concepto and impor start at "" and 0 before the outer row loop
-                                ' and are never cleared inside it. Each GRUPO line and IMPORTE
-                                ' from this month's entries is added to whatever earlier rows left
-                                ' there.
+                                ' concepto and impor are cleared just before this loop. Each GRUPO
+                                ' line and IMPORTE from this month's entries is added for the
+                                ' current row only.
                                 concepto = concepto & temprow("GRUPO") & vbCrLf
                                 ' All rows share the same MES because of the WHERE clause, so
                                 ' keeping the last one is enough.
@@ -476,6 +480,13 @@ Partial Module funcionesAgentes
 
         Catch ex As Exception
             ' Any failure shows one generic message and is logged. No partial PDF is opened.
+            If pdfStamper IsNot Nothing Then
+                Try
+                    pdfStamper.Close()
+                Catch
+                End Try
+            End If
+            If fsSalida IsNot Nothing Then fsSalida.Dispose()
             MessageBox.Show("No se pudo generar el pdf")
             AlmacenarERROR("Incidencia-25", ex.Message, "Imprimir_CertificadoPersonal", False)
         End Try
