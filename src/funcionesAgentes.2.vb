@@ -8,6 +8,8 @@ Partial Module funcionesAgentes
     ''' rows the later row's values are the ones left in the PDF.
     ''' </summary>
     Public Sub Imprimir_CertificadoPersonal(ByVal query As String)
+        Dim pdfStamper As PdfStamper = Nothing
+        Dim fsSalida As System.IO.FileStream = Nothing
         Try
             ' The path is joined with +, so G_PathReportsNET must already end with a directory
             ' separator.
@@ -18,7 +20,8 @@ Partial Module funcionesAgentes
             pdfTemplate_ = newFile
             Dim pdfReader As PdfReader = New PdfReader(pdfTemplate)
             ' The stamper writes to the new temporary file, so the template file is only read.
-            Dim pdfStamper As New PdfStamper(pdfReader, New System.IO.FileStream(pdfTemplate_, System.IO.FileMode.Create))
+            fsSalida = New System.IO.FileStream(pdfTemplate_, System.IO.FileMode.Create)
+            pdfStamper = New PdfStamper(pdfReader, fsSalida)
 
             Dim pdfFormFields As AcroFields = pdfStamper.AcroFields
             Dim tabla, tablapagos, tabladietas As DataTable
@@ -53,6 +56,7 @@ Partial Module funcionesAgentes
             ' An unknown member gets a message, and no PDF is opened.
             If tabla.Rows.Count = 0 Then
                 MsgBox("El Colegiado introducido no existe")
+                pdfStamper.Close()
                 Exit Sub
             Else
                 Dim fila As DataRow
@@ -271,6 +275,7 @@ Partial Module funcionesAgentes
                                 comandopago.Parameters.AddWithValue("@ccolegiado", fila("CColegiado"))
                                 tablapagos.Load(comandopago.ExecuteReader())
                                 Dim filapago As DataRow
+                                textobotonseleccion = "" : importemutua_ = 0
                                 For Each filapago In tablapagos.Rows
                                     textobotonseleccion = textobotonseleccion & filapago("GRUPO") & vbNewLine
                                     mespago = filapago("MES")
@@ -373,6 +378,13 @@ Partial Module funcionesAgentes
             End If
 
         Catch ex As Exception
+            If pdfStamper IsNot Nothing Then
+                Try
+                    pdfStamper.Close()
+                Catch
+                End Try
+            End If
+            If fsSalida IsNot Nothing Then fsSalida.Close()
             MessageBox.Show("No se pudo generar el pdf")
             AlmacenarERROR("Incidencia-25", ex.Message, "Imprimir_CertificadoPersonal", False)
             Exit Sub
