@@ -9,6 +9,8 @@ Partial Module funcionesAgentes
     ''' </summary>
     Public Sub Imprimir_CertificadoSociedad(ByVal query As String, ByVal vMasObservaciones As Boolean)
 
+        Dim reader As PdfReader = Nothing
+        Dim fsSalida As FileStream = Nothing
         Try
             Dim vParticipacion As Integer
 
@@ -22,8 +24,9 @@ Partial Module funcionesAgentes
             G_Path_Salida = vFichero
 
 
-            Dim reader As New PdfReader(G_Path_Modelo)
-            Dim stamper As New PdfStamper(reader, New FileStream(G_Path_Salida, FileMode.Create))
+            reader = New PdfReader(G_Path_Modelo)
+            fsSalida = New FileStream(G_Path_Salida, FileMode.Create)
+            Dim stamper As New PdfStamper(reader, fsSalida)
             Dim form As AcroFields = stamper.AcroFields
             ' These fonts are used only on the extra observations page. CP1252 covers the Spanish
             ' accented characters, and the standard Helvetica is not embedded in the file.
@@ -140,10 +143,8 @@ Partial Module funcionesAgentes
 
                         For Each vrow2 As DataRow In G_RsTemporal.Rows
 
-                            ' A null share keeps the previous value of vParticipacion, which is
-                            ' declared outside both loops. That value may come from an earlier
-                            ' partner or an earlier company row, or is 0 if no share has been read
-                            ' yet.
+                            ' A null share is printed as 0.
+                            vParticipacion = 0
                             If Not IsDBNull(vrow2("participacion")) Then vParticipacion = vrow2("participacion")
 
                             ' One line per partner, for example "50% (1234) - NAME - DNI".
@@ -334,15 +335,14 @@ Partial Module funcionesAgentes
                         content.ShowText("OBSERVACIONES:")
 
                         content.SetFontAndSize(bf, 8)
+                        content.EndText()
 
-                        vTextoBuffer = vrow("Observaciones")
+                        vTextoBuffer = vrow("Observaciones").ToString()
                         ' The rectangle runs from x 50 to 560 and y 3 to 763 with 10-point
                         ' leading. ColumnText takes the lower and upper y in either order. Go runs
                         ' once, so text that does not fit this column is not written anywhere.
                         columns.SetSimpleColumn(New Phrase(New Chunk(vTextoBuffer, FontFactory.GetFont("Helvetica", 8))), 50, 763, 560, 3, 10, Element.ALIGN_LEFT)
                         columns.Go()
-
-                        content.EndText()
 
                     Else
                         If Not IsDBNull(vrow("Observaciones")) Then
@@ -366,6 +366,9 @@ Partial Module funcionesAgentes
             ' The user only sees a generic message. The exception text goes to the error log.
             MessageBox.Show("No se pudo generar el pdf")
             funcionesGenerales.AlmacenarERROR("Incidencia-26", ex.Message, "Imprimir_CertificadoPersonal", False)
+        Finally
+            If fsSalida IsNot Nothing Then fsSalida.Dispose()
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
     End Sub
