@@ -68,7 +68,9 @@ Partial Module funcionesAgentes
         Dim textoDon As String = ""
 
         Try
-            Datos.Load(cmd.ExecuteReader)
+            Using rd As SqlClient.SqlDataReader = cmd.ExecuteReader
+                Datos.Load(rd)
+            End Using
 
             For Each row As DataRow In Datos.Rows
                 If Not IsDBNull(row("Nombre")) Then
@@ -76,6 +78,8 @@ Partial Module funcionesAgentes
 
                     NombreReal = SacarNombre(NombreCompleto)
                     Apellidos = SacarApellidos(NombreCompleto)
+
+                    textoDon = ""
 
                     If Don Then
 
