@@ -79,10 +79,9 @@ Partial Module funcionesAgentes
                             StrTitulacion0 = StrTitulacion0 & " - " & Titulacion!Escuela01
 
                             ' Mid drops the first two characters of the school value for the
-                            ' comment line. A value shorter than two characters makes the length
-                            ' negative, Mid throws, and the Catch ends the whole summary with only
-                            ' the degrees gathered so far.
-                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela01, 3, Len(Titulacion!Escuela01) - 2)
+                            ' comment line. A value of two characters or fewer leaves the line
+                            ' empty.
+                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela01, 3)
                         End If
 
                     End If
@@ -114,13 +113,15 @@ Partial Module funcionesAgentes
                             StrTitulacion1 = "Arquitecta Técnica"
                             StrComentario0 = StrTitulacion1
                         End If
+                        StrFecha0 = ""
+                        StrComentario1 = ""
                         If IsDate(Titulacion!cfechafintitulacion1) Then
                             StrTitulacion1 = StrTitulacion1 & " (" & Titulacion!cfechafintitulacion1 & ")"
                             StrFecha0 = "- Estudios finalizados en " & Year(Titulacion!cfechafintitulacion1)
                         End If
                         If Not IsDBNull(Titulacion!Escuela02) Then
                             StrTitulacion1 = StrTitulacion1 & " - " & Titulacion!Escuela02
-                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela02, 3, Len(Titulacion!Escuela02) - 2)
+                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela02, 3)
                         End If
                     End If
                 End If
@@ -146,13 +147,15 @@ Partial Module funcionesAgentes
                             StrComentario0 = StrTitulacion2
                         End If
 
+                        StrFecha0 = ""
+                        StrComentario1 = ""
                         If IsDate(Titulacion!cfechafintitulacion2) Then
                             StrTitulacion2 = StrTitulacion2 & " (" & Titulacion!cfechafintitulacion2 & ")"
                             StrFecha0 = "- Estudios finalizados en " & Year(Titulacion!cfechafintitulacion2)
                         End If
                         If Not IsDBNull(Titulacion!Escuela03) Then
                             StrTitulacion2 = StrTitulacion2 & " - " & Titulacion!Escuela03
-                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela03, 3, Len(Titulacion!Escuela03) - 2)
+                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela03, 3)
                         End If
 
 
@@ -184,13 +187,15 @@ Partial Module funcionesAgentes
                             StrComentario0 = StrTitulacion3
                         End If
 
+                        StrFecha0 = ""
+                        StrComentario1 = ""
                         If IsDate(Titulacion!vufechatitulacion1) Then
                             StrTitulacion3 = StrTitulacion3 & " (" & Titulacion!vufechatitulacion1 & ")"
                             StrFecha0 = "- Estudios finalizados en " & Year(Titulacion!vufechatitulacion1)
                         End If
                         If Not IsDBNull(Titulacion!Escuela04) Then
                             StrTitulacion3 = StrTitulacion3 & " - " & Titulacion!Escuela04
-                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela04, 3, Len(Titulacion!Escuela04) - 2)
+                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela04, 3)
                         End If
 
 
@@ -218,13 +223,15 @@ Partial Module funcionesAgentes
                             StrComentario0 = StrTitulacion4
                         End If
 
+                        StrFecha0 = ""
+                        StrComentario1 = ""
                         If IsDate(Titulacion!vufechatitulacion2) Then
                             StrTitulacion4 = StrTitulacion4 & " (" & Titulacion!vufechatitulacion2 & ")"
                             StrFecha0 = "- Estudios finalizados en " & Year(Titulacion!vufechatitulacion2)
                         End If
                         If Not IsDBNull(Titulacion!Escuela05) Then
                             StrTitulacion4 = StrTitulacion4 & " - " & Titulacion!Escuela05
-                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela05, 3, Len(Titulacion!Escuela05) - 2)
+                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela05, 3)
                         End If
 
 
@@ -254,13 +261,15 @@ Partial Module funcionesAgentes
                             StrComentario0 = StrTitulacion5
                         End If
 
+                        StrFecha0 = ""
+                        StrComentario1 = ""
                         If IsDate(Titulacion!vufechatitulacion3) Then
                             StrTitulacion5 = StrTitulacion5 & " (" & Titulacion!vufechatitulacion3 & ")"
                             StrFecha0 = "- Estudios finalizados en " & Year(Titulacion!vufechatitulacion3)
                         End If
                         If Not IsDBNull(Titulacion!Escuela06) Then
                             StrTitulacion5 = StrTitulacion5 & " - " & Titulacion!Escuela06
-                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela06, 3, Len(Titulacion!Escuela06) - 2)
+                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela06, 3)
                         End If
 
 
@@ -289,6 +298,8 @@ Partial Module funcionesAgentes
                             StrComentario0 = StrTitulacion6
                         End If
 
+                        StrFecha0 = ""
+                        StrComentario1 = ""
                         If IsDate(Titulacion!vufechatitulacion4) Then
                             StrTitulacion6 = StrTitulacion6 & " (" & Titulacion!vufechatitulacion4 & ")"
                             StrFecha0 = "- Estudios finalizados en " & Year(Titulacion!vufechatitulacion4)
@@ -296,7 +307,7 @@ Partial Module funcionesAgentes
 
                         If Not IsDBNull(Titulacion!Escuela07) Then
                             StrTitulacion6 = StrTitulacion6 & " - " & Titulacion!Escuela07
-                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela07, 3, Len(Titulacion!Escuela07) - 2)
+                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela07, 3)
                         End If
 
                     End If
@@ -323,13 +334,15 @@ Partial Module funcionesAgentes
                             StrComentario0 = StrTitulacion7
                         End If
 
+                        StrFecha0 = ""
+                        StrComentario1 = ""
                         If IsDate(Titulacion!vufechatitulacion5) Then
                             StrTitulacion7 = StrTitulacion7 & " (" & Titulacion!vufechatitulacion5 & ")"
                             StrFecha0 = "- Estudios finalizados en " & Year(Titulacion!vufechatitulacion5)
                         End If
                         If Not IsDBNull(Titulacion!Escuela08) Then
                             StrTitulacion7 = StrTitulacion7 & " - " & Titulacion!Escuela08
-                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela08, 3, Len(Titulacion!Escuela08) - 2)
+                            StrComentario1 = vbNewLine & "  " & Mid(Titulacion!Escuela08, 3)
                         End If
                     End If
                 End If
