@@ -182,6 +182,8 @@ Partial Module funcionesAgentes
                         ' line because both fees were zero or less.
                         For Each row2 As DataRow In q_ver.Rows
                             R_rows = Nothing
+                            TRemesar = False
+                            ERROR_COB = ""
                             CUOTA_COL = 0.0
                             CUOTA_COL2 = 0.0
                             If Not IsDBNull(row2("Cuota_Colegial")) Then
@@ -415,6 +417,8 @@ Partial Module funcionesAgentes
                                 End If
                             End If
                             'ponemos el total de la factura en la tabla Remesas para que pueda ser remesable.
+                            If CUOTA_COL < 0 Then CUOTA_COL = 0.0
+                            If CUOTA_COL2 < 0 And G_ProvinciaColegio_Prefijo <> "VI" Then CUOTA_COL2 = 0.0
                             T_importefinal = CUOTA_COL + CUOTA_COL2
                             If T_importefinal = 0 Then 'Si el total de la FACTURA es 0 no generamos remesa  
                                 TRemesar = False
@@ -494,11 +498,10 @@ Partial Module funcionesAgentes
                             End If
                         Next
                         ' All invoice rows are inserted in one Update after the loop, so an error
-                        ' inside the loop writes nothing. Invoices are saved before remittances,
-                        ' so a failure in the second Update leaves the invoices stored and
+                        ' inside the loop writes nothing. Invoices and remittances are saved in one
+                        ' transaction, so a failure in either Update stores neither and leaves
                         ' FechaUltimaCuotaColegial unchanged.
-                        SqlDataAdapter1.Update(dsF, NombreTablaFacturacion)
-                        SqlDataAdapter2.Update(dsR, "Remesas")
+                        GuardarFacturasYRemesas(SqlDataAdapter1, dsF, NombreTablaFacturacion, SqlDataAdapter2, dsR)
                         ' This is the last number handed out, including numbers of members who got
                         ' no line.
                         NUMFACT_FINAL = NUMFACT - 1
