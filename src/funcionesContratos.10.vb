@@ -15,6 +15,7 @@ Partial Module funcionesContratos
     Public Sub imprimir_PunteoVisados_Excel_v3(ByVal vFecha1 As String, ByVal vFecha2 As String)
         ' An entry is logged on every call, before any work is done.
         AlmacenarERROR("Incidencia-no se usa", "", "fbusquedacon - imprimir_ListadosPunteo", False)
+        Dim objetoExcel As Object = Nothing
         Try
 
             Dim vfilaActual As Integer
@@ -26,7 +27,6 @@ Partial Module funcionesContratos
             Dim vcmdAux2 As SqlCommand
             Dim vcmdAux3 As SqlCommand
 
-            Dim objetoExcel As Object
             Dim libro As Object
             Dim hoja As Object
 
@@ -62,7 +62,7 @@ Partial Module funcionesContratos
             Dim cColegiadosSoc As String
             Dim cColegiadosPorcentages As String = ""
 
-            Dim cPorcent As Integer = 0
+            Dim cPorcent As Double = 0
             Dim cColegiado As String = ""
 
             vrs = New DataTable
@@ -97,6 +97,15 @@ Partial Module funcionesContratos
             vrs.TableName = "TABLALECTURA"
 
             For Each row As DataRow In vrs.Rows
+                vNVia = ""
+                vNDireccion = ""
+                vNNumero = ""
+                vNPortal = ""
+                vNEscalera = ""
+                vNPiso = ""
+                vNPuerta = ""
+                cCodpostal = ""
+                cMunicipio = ""
 
                 If IsDBNull(row.Item("codexpediente")) = False Then
                     hoja.Cells(i, 1).value = row.Item("codexpediente")
@@ -188,8 +197,8 @@ Partial Module funcionesContratos
                 If IsDBNull(row.Item("clasetrabajo")) = False Then
                     hoja.Cells(i, 17).value = row.Item("clasetrabajo")
                 End If
-                ' Each contract takes three rows: the details row, the owners row and the members
-                ' row.
+                ' Each contract takes the details row, the owners row and one or more member
+                ' rows.
                 i = i + 1
 
 
@@ -241,10 +250,12 @@ Partial Module funcionesContratos
                 vrs1 = New DataTable
                 vrs1.Load(vcmdAux2.ExecuteReader)
                 vrs1.TableName = "TABLALECTURAaux"
+                Dim vHayFila As Boolean = False
                 For Each row1 As DataRow In vrs1.Rows
                     cestado = False
                     cestado2 = False
                     cColegiadosSoc = ""
+                    cColegiadosPorcentages = ""
                     If IsNumeric(row1.Item("porcentage")) = True Then
                         cColegiadosPorcentages = row1.Item("porcentage")
                     End If
@@ -283,8 +294,9 @@ Partial Module funcionesContratos
                                 vrs2.TableName = "TABLALECTURAaux2"
                                 cPorcent = 0
                                 cColegiado = ""
+                                cestado2 = False
                                 For Each row2 As DataRow In vrs2.Rows
-                                    If IsNumeric(row1.Item("cporcentaje" & j)) = True Then
+                                    If IsNumeric(row1.Item("cporcentaje" & j)) = True AndAlso IsNumeric(cColegiadosPorcentages) Then
                                         ' The individual's share of the whole contract is the
                                         ' member's share times the slot percentage: 50 % × 40 /
                                         ' 100 = 20 %.
@@ -298,10 +310,9 @@ Partial Module funcionesContratos
                                     End If
                                     cColegiado = cColegiado & " " & cPorcent & " %"
                                     cestado = True
-                                    ' The insurance flag is read from the member row (row1), not
-                                    ' from the individual's own record (row2).
-                                    If IsDBNull(row1.Item("conmusat")) = False Then
-                                        If row1.Item("conmusat") = True Then
+                                    cestado2 = True
+                                    If IsDBNull(row2.Item("conmusat")) = False Then
+                                        If row2.Item("conmusat") = True Then
                                             cColegiado = cColegiado & " - CON SRC"
                                         End If
                                     End If
@@ -311,12 +322,14 @@ Partial Module funcionesContratos
                                 cColegiado = cColegiado & " - SOCIEDAD: " & cColegiadosSoc
                                 vrs2 = Nothing
                                 vcmdAux3 = Nothing
-                                ' Every resolved individual writes to the same row i.
-                                If cestado = True Then
+                                ' Every resolved individual gets its own row.
+                                If cestado2 = True Then
+                                    If vHayFila Then i = i + 1
                                     hoja.Cells(i, 2).Font.Bold = True
                                     hoja.Cells(i, 2).Value = "COLEGIADO: "
                                     hoja.Cells(i, 3).Value = cColegiado
                                     cestado = True
+                                    vHayFila = True
                                 End If
                             End If
                         End If
@@ -325,9 +338,11 @@ Partial Module funcionesContratos
                     ' If no individual was resolved, the member is listed on its own.
                     If Not cestado Then
 
+                        If vHayFila Then i = i + 1
                         hoja.Cells(i, 2).Font.Bold = True
                         hoja.Cells(i, 2).Value = "COLEGIADO: "
                         hoja.Cells(i, 3).Value = cColegiadosSoc
+                        vHayFila = True
                     End If
 
                 Next
@@ -356,9 +371,19 @@ Partial Module funcionesContratos
 
         Catch ex As System.Exception
 
-            ' Errors are logged but not rethrown, so the caller gets no failure signal. An Excel
-            ' instance created before the error stays running.
+            ' Errors are logged but not rethrown, so the caller gets no failure signal. A hidden
+            ' Excel instance created before the error is quit.
             AlmacenarERROR("Incidencia-185.2", ex.Message, "fbusquedacon - imprimir_PunteoVisados", False)
+            If objetoExcel IsNot Nothing Then
+                Try
+                    If Not objetoExcel.Visible Then
+                        objetoExcel.DisplayAlerts = False
+                        objetoExcel.Quit()
+                    End If
+                Catch
+                End Try
+                objetoExcel = Nothing
+            End If
 
         End Try
 
