@@ -9,12 +9,13 @@ Partial Module funcionesContratos
     ''' headers in row 6 and one record per row from row 7.
     ''' </summary>
     Public Sub imprimir_FinalesArquitectos_CR(vFInicio As String, vFFinal As String)
+        Dim ObjetoExcel As Object = Nothing
         Try
             ' Despite their names, fila is the sheet column (1 = A) and columna is the sheet row,
             ' as Cells(columna, fila) shows. Data starts at row 7, below the headers.
             Dim fila As Integer = 1
             Dim columna As Integer = 7
-            Dim ObjetoExcel As Object = CreateObject("Excel.Application")
+            ObjetoExcel = CreateObject("Excel.Application")
             Dim ObjetoLibro As Object = ObjetoExcel.Workbooks.Add()
             Dim ObjetoHoja As Object = ObjetoLibro.ActiveSheet()
             ObjetoHoja.Cells(3, 1).Font.Bold = True
@@ -50,32 +51,35 @@ Partial Module funcionesContratos
             dt.Load(cm.ExecuteReader)
             If dt.Rows.Count = 0 Then
                 MsgBox("No existe ningún final de obra entre las fechas " & vFInicio & " y " & vFFinal & " con esas condiciones")
+                ObjetoExcel.DisplayAlerts = False
+                ObjetoExcel.Quit()
+                ObjetoExcel = Nothing
                 Exit Sub
             End If
 
-            ' A null field is skipped without advancing fila, so the values after it move one
-            ' column left on that row.
+            ' A null field leaves its cell empty, but fila still advances so the values after it
+            ' stay under their headers.
             For Each reg As DataRow In dt.Rows
                 If Not IsDBNull(reg.Item("CodVisado")) Then
                     ObjetoHoja.Cells(columna, fila).Value = reg.Item("CodVisado")
-                    fila += 1
                 End If
+                fila += 1
                 If Not IsDBNull(reg.Item("FechaCertificado")) Then
                     ObjetoHoja.Cells(columna, fila).Value = reg.Item("FechaCertificado")
-                    fila += 1
                 End If
+                fila += 1
                 If Not IsDBNull(reg.Item("cliente")) Then
                     ObjetoHoja.Cells(columna, fila).Value = reg.Item("cliente")
-                    fila += 1
                 End If
+                fila += 1
                 If Not IsDBNull(reg.Item("colegiado")) Then
                     ObjetoHoja.Cells(columna, fila).Value = reg.Item("colegiado")
-                    fila += 1
                 End If
+                fila += 1
                 If Not IsDBNull(reg.Item("AutorArquitecto")) Then
                     ObjetoHoja.Cells(columna, fila).Value = reg.Item("AutorArquitecto")
-                    fila += 1
                 End If
+                fila += 1
                 ' Back to column A on the next row.
                 fila = 1 : columna = columna + 1
             Next
@@ -90,6 +94,14 @@ Partial Module funcionesContratos
         Catch ex As Exception
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-308", "Error al crear excel" & ex.Message, "imprimir_FinalesArquitectos", False)
+            If ObjetoExcel IsNot Nothing Then
+                Try
+                    ObjetoExcel.DisplayAlerts = False
+                    ObjetoExcel.Quit()
+                Catch
+                End Try
+                ObjetoExcel = Nothing
+            End If
             Exit Sub
         End Try
     End Sub
