@@ -55,6 +55,8 @@ Partial Module funcionesContratos
     ' first.
     NCONTRATO = 0
 
+    Dim pdfR As iTextSharp.text.pdf.PdfReader = Nothing
+    Dim fsSalida As FileStream = Nothing
     ' Busco los datos del contrato
     Try
         tbl_Datos.TableName = "tablalectura"
@@ -71,9 +73,10 @@ Partial Module funcionesContratos
             Exit Sub
         End If
 
-            Dim pdfR As New iTextSharp.text.pdf.PdfReader(Report)          'definimos la fuente PDF a Escribir
+            pdfR = New iTextSharp.text.pdf.PdfReader(Report)          'definimos la fuente PDF a Escribir
             ' FileMode.Create overwrites any existing file at this path.
-            Dim pdfW As New iTextSharp.text.pdf.PdfStamper(pdfR, New FileStream(FicheroSalida, FileMode.Create))
+            fsSalida = New FileStream(FicheroSalida, FileMode.Create)
+            Dim pdfW As New iTextSharp.text.pdf.PdfStamper(pdfR, fsSalida)
             Formulario = pdfW.AcroFields
             fontRegular = iTextSharp.text.pdf.BaseFont.CreateFont(iTextSharp.text.pdf.BaseFont.HELVETICA, iTextSharp.text.pdf.BaseFont.CP1252, iTextSharp.text.pdf.BaseFont.NOT_EMBEDDED)
             fontBold = iTextSharp.text.pdf.BaseFont.CreateFont(iTextSharp.text.pdf.BaseFont.HELVETICA_BOLD, iTextSharp.text.pdf.BaseFont.CP1252, iTextSharp.text.pdf.BaseFont.NOT_EMBEDDED)
@@ -365,6 +368,11 @@ Partial Module funcionesContratos
                 contentBytes(Y).BeginText()
                 X = X - 10
                 For Each Cto_RowColegiados As DataRow In tbl_Datos.Rows
+                    If X < 40 Then
+                        X = 800 : Y = Y + 1
+                        AsegurarPagina(pdfW, contentBytes, Y)
+                        segunda = True
+                    End If
                     contentBytes(Y).SetFontAndSize(fontRegular, 7)
                     contentBytes(Y).SetTextMatrix(62, X) : contentBytes(Y).ShowText(Cto_RowColegiados("CColegiadoOficial"))
 
@@ -412,6 +420,7 @@ Partial Module funcionesContratos
                 ' page.
                 If X < 40 Then
                     X = 800 : Y = Y + 1
+                    AsegurarPagina(pdfW, contentBytes, Y)
                     segunda = True
                 End If
 
@@ -437,6 +446,7 @@ Partial Module funcionesContratos
                 For Each Cto_RowPropietarios As DataRow In tbl_Datos.Rows
                     If X < 40 Then
                         X = 800 : Y = Y + 1
+                        AsegurarPagina(pdfW, contentBytes, Y)
                         segunda = True
                     End If
 
@@ -467,6 +477,7 @@ Partial Module funcionesContratos
                 X = X - 10
                 If X < 40 Then
                     X = 800 : Y = Y + 1
+                    AsegurarPagina(pdfW, contentBytes, Y)
                     segunda = True
                 End If
                 For Each Cto_RowSQL As DataRow In tbl_Datos.Rows
@@ -502,6 +513,7 @@ Partial Module funcionesContratos
             If tbl_Datos.Rows.Count <> 0 Then
                 If X < 40 Then
                     X = 800 : Y = Y + 1
+                    AsegurarPagina(pdfW, contentBytes, Y)
                     segunda = True
                 End If
                 X = X - 10
@@ -529,6 +541,7 @@ Partial Module funcionesContratos
                 For Each Cto_RowCFO As DataRow In tbl_Datos.Rows
                     If X < 40 Then
                         X = 800 : Y = Y + 1
+                        AsegurarPagina(pdfW, contentBytes, Y)
                         segunda = True
                     End If
                     contentBytes(Y).SetFontAndSize(fontRegular, 8)
@@ -581,6 +594,7 @@ Partial Module funcionesContratos
                 X = X - 10
                 If X < 40 Then
                     X = 800 : Y = Y + 1
+                    AsegurarPagina(pdfW, contentBytes, Y)
                     segunda = True
                 End If
 
@@ -607,6 +621,7 @@ Partial Module funcionesContratos
                 For Each Cto_RowEntradas As DataRow In tbl_Datos.Rows
                     If X < 40 Then
                         X = 800 : Y = Y + 1
+                        AsegurarPagina(pdfW, contentBytes, Y)
                         segunda = True
                     End If
                     contentBytes(Y).SetFontAndSize(fontRegular, 8)
@@ -638,6 +653,7 @@ Partial Module funcionesContratos
             If tbl_Datos.Rows.Count <> 0 Then
                 If X < 40 Then
                     X = 800 : Y = Y + 1
+                    AsegurarPagina(pdfW, contentBytes, Y)
                     segunda = True
                 End If
                 X = X - 10
@@ -664,6 +680,7 @@ Partial Module funcionesContratos
                 For Each Cto_RowSalidas As DataRow In tbl_Datos.Rows
                     If X < 40 Then
                         X = 800 : Y = Y + 1
+                        AsegurarPagina(pdfW, contentBytes, Y)
                         segunda = True
                     End If
 
@@ -689,6 +706,7 @@ Partial Module funcionesContratos
             If tbl_Datos.Rows.Count <> 0 Then
                 If X < 40 Then
                     X = 800 : Y = Y + 1
+                    AsegurarPagina(pdfW, contentBytes, Y)
                     segunda = True
                 End If
                 X = X - 10
@@ -717,6 +735,7 @@ Partial Module funcionesContratos
 
                     If X < 40 Then
                         X = 800 : Y = Y + 1
+                        AsegurarPagina(pdfW, contentBytes, Y)
                         segunda = True
                     End If
 
@@ -734,8 +753,9 @@ Partial Module funcionesContratos
             End If
 
             'cerramos el texto de las páginas del PDF Final
-            contentBytes(0).EndText()
-            contentBytes(1).EndText()
+            For Each cbPagina As iTextSharp.text.pdf.PdfContentByte In contentBytes
+                If cbPagina IsNot Nothing Then cbPagina.EndText()
+            Next
             contentBytes = Nothing
             ' This has to be set before Close. It turns the filled fields into static page
             ' content.
@@ -758,10 +778,22 @@ Partial Module funcionesContratos
     Catch ex As Exception
         ' Any other failure, such as a missing template or a failed query, ends the whole sheet
         ' here and is logged as "Incidencia-268".
+        If fsSalida IsNot Nothing Then fsSalida.Close()
+        If pdfR IsNot Nothing Then pdfR.Close()
         MessageBox.Show("Incidencia al crear archivo")
         AlmacenarERROR("Incidencia-268", ex.Message, "Certificado de contrato", False)
     End Try
 
+End Sub
+
+' Prepara la capa de texto de la página Y (0 = primera), añadiéndola al final si no existe
+Private Sub AsegurarPagina(pdfW As iTextSharp.text.pdf.PdfStamper, ByRef contentBytes() As iTextSharp.text.pdf.PdfContentByte, Y As Integer)
+    If Y > UBound(contentBytes) Then ReDim Preserve contentBytes(Y)
+    If contentBytes(Y) Is Nothing Then
+        If Y + 1 > pdfW.Reader.NumberOfPages Then pdfW.InsertPage(Y + 1, pdfW.Reader.GetPageSize(Y))
+        contentBytes(Y) = pdfW.GetOverContent(Y + 1)
+        contentBytes(Y).BeginText()
+    End If
 End Sub
 
 End Module
