@@ -45,6 +45,9 @@ Partial Module funcionesContratos
         Dim hayMusaat As Boolean = False
         Dim cabeceraEscrita As Boolean = False
 
+        Dim pdfDoc As Document = Nothing
+        Dim fsPdf As FileStream = Nothing
+
         Try
 
             ' BETWEEN includes both end dates. Rows are sorted by file code, and that is the order
@@ -60,8 +63,9 @@ Partial Module funcionesContratos
             Dim fichero As String = NuevoFicheroTemporal("pdf")
 
             ' A4 page with 36-point margins on every side, which is half an inch.
-            Dim pdfDoc As New Document(PageSize.A4, 36, 36, 36, 36)
-            Dim pdfWrite As PdfWriter = PdfWriter.GetInstance(pdfDoc, New FileStream(fichero, FileMode.Create, FileAccess.Write, FileShare.None))
+            pdfDoc = New Document(PageSize.A4, 36, 36, 36, 36)
+            fsPdf = New FileStream(fichero, FileMode.Create, FileAccess.Write, FileShare.None)
+            Dim pdfWrite As PdfWriter = PdfWriter.GetInstance(pdfDoc, fsPdf)
             Dim event_Encabezado_Pie As New Encabezado_Pie()
             ' The page event is attached before Open so the header and footer are also drawn on
             ' the first page.
@@ -96,6 +100,7 @@ Partial Module funcionesContratos
                 ' of passed as a parameter.
                 vCP = LanzarSQL_String("SELECT cp FROM pueblos WHERE cp='" & Replace(row("codpos").ToString(), "'", "''") & "'", "cn")
 
+                expediente = ""
                 If Not IsDBNull(row("codexpediente")) Then
                     expediente = "EXPEDIENTE: " & row("codexpediente")
                 End If
@@ -172,6 +177,7 @@ Partial Module funcionesContratos
                     cabeceraEscrita = False
 
                     hayMusaat = False
+                    vPorcentajeColegio = 0
 
                     If IsNumeric(row2("porcentage")) Then
 
@@ -179,6 +185,7 @@ Partial Module funcionesContratos
 
                     End If
 
+                    vArgumento = ""
                     If Not IsDBNull(row2("ccolegiadooficial")) Then
                         vArgumento = "(" & row2("ccolegiadooficial") & ") "
                     End If
@@ -202,6 +209,9 @@ Partial Module funcionesContratos
                         End If
                     End If
 
+                    Dim hayMusaatColegio As Boolean = hayMusaat
+                    Dim vArgumentoColegio As String = vArgumento
+
                     ' Collaborator slots come in five column pairs, ccolegiadoK and cPorcentajeK
                     ' with K from 1 to 5; a null or zero code means the slot is empty and is
                     ' skipped.
@@ -219,6 +229,7 @@ Partial Module funcionesContratos
 
                                 For Each row3 As DataRow In rsAux3.Rows
 
+                                    vPorcentajeColaborador = 0
                                     If IsNumeric(row2("cporcentaje" & k)) Then
 
                                         ' Collaborator share is their percentage of the main
@@ -228,6 +239,7 @@ Partial Module funcionesContratos
 
                                     End If
 
+                                    vArgumento = ""
                                     If Not IsDBNull(row3("ccolegiadooficial")) Then
                                         vArgumento = "(" & row3("ccolegiadooficial") & ") "
                                     End If
@@ -284,8 +296,11 @@ Partial Module funcionesContratos
 
                     Next
 
+                    hayMusaat = hayMusaatColegio
+                    vArgumento = vArgumentoColegio
+
                     ' Fallback entry for when no collaborator entry was written for this row; it
-                    ' relies on whatever value hayMusaat holds after the collaborator loop.
+                    ' uses the main professional's coverage and text.
                     If Not cabeceraEscrita Then
                         If hayMusaat Then
                             parrafo = New Paragraph(15, expediente, Arial_8)
@@ -332,6 +347,7 @@ Partial Module funcionesContratos
             ' Only the message is logged. The exception does not reach the caller, and the PDF is
             ' not opened.
             AlmacenarERROR("Incidencia-XX", ex.Message, "fbusquedacon - imprimir_PunteoVisados", False)
+            If fsPdf IsNot Nothing Then fsPdf.Close()
         End Try
 
     End Sub
