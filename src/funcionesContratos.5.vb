@@ -70,6 +70,7 @@ Partial Module funcionesContratos
 
         Dim cmdLecturaAux As SqlClient.SqlCommand
         Dim cmdLecturaAux1 As SqlClient.SqlCommand
+        Dim flujo As FileStream = Nothing
 
 
         Try
@@ -101,7 +102,8 @@ Partial Module funcionesContratos
             Dim documento As New Document(PageSize.A4, 36, 36, 36, 36)
             ' The file is locked with FileShare.None until the document is closed, so it can only
             ' be opened after Close.
-            Dim archivo As PdfWriter = PdfWriter.GetInstance(documento, New FileStream(Salida, FileMode.Create, FileAccess.Write, FileShare.None))
+            flujo = New FileStream(Salida, FileMode.Create, FileAccess.Write, FileShare.None)
+            Dim archivo As PdfWriter = PdfWriter.GetInstance(documento, flujo)
 
             ' Agregamos el Manejador del evento
             Dim PageEventHandler As New Encabezado_Pie
@@ -173,7 +175,7 @@ Partial Module funcionesContratos
 
                 Info = ""
 
-                If Not IsDBNull(drLectura.Item("codexpediente")) Then
+                If Not IsDBNull(drLectura.Item("codvisado")) Then
                     Info = "VISADO: " & drLectura.Item("codvisado")
                 End If
 
@@ -299,6 +301,7 @@ Partial Module funcionesContratos
 
                     pasa = False
                     ConMusat = False
+                    PorcentajeSocio = 0
 
                     CadenaSocied = ""
 
@@ -307,8 +310,8 @@ Partial Module funcionesContratos
                     If Not IsDBNull(drLecturaAux.Item("ccolegiadooficial")) Then CadenaSocied = "(" & drLecturaAux.Item("ccolegiadooficial") & ") "
                     If Not IsDBNull(drLecturaAux.Item("nombre")) Then CadenaSocied = CadenaSocied & Trim(drLecturaAux.Item("nombre"))
 
-                    ' The line reads like "(123) NAME 50 %". Only a numeric porcentage updates the
-                    ' share shown here.
+                    ' The line reads like "(123) NAME 50 %". The share shown here is 0 unless
+                    ' porcentage is numeric.
                     CadenaSocied = CadenaSocied & " " & PorcentajeSocio & " %"
 
                     If Not IsDBNull(drLecturaAux.Item("conmusat")) Then
@@ -348,10 +351,8 @@ Partial Module funcionesContratos
                                     CadenaColeg = CadenaColeg & " " & PorcCalculoS2 & " %"
 
                                     Resultado = True
-                                    ' This suffix is decided by the parent row's conmusat, not by
-                                    ' the looked-up member's own column.
-                                    If Not IsDBNull(drLecturaAux.Item("conmusat")) Then
-                                        If drLecturaAux.Item("conmusat") Then
+                                    If Not IsDBNull(drLecturaAux2.Item("conmusat")) Then
+                                        If drLecturaAux2.Item("conmusat") Then
                                             CadenaColeg = CadenaColeg & " - CON SRC"
                                         End If
                                     End If
@@ -421,6 +422,7 @@ Partial Module funcionesContratos
             Process.Start(Salida)
 
         Catch ex As Exception
+            If flujo IsNot Nothing Then flujo.Close()
             funcionesGenerales.AlmacenarERROR("Incidencia-185.1", ex.Message, "fbusquedacon - imprimir_PunteoVisados", False)
         End Try
 
