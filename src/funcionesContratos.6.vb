@@ -43,13 +43,6 @@ Partial Module funcionesContratos
 
         textoSOCIEDAD = ""
         textootroscol = ""
-        CnewDireccion = ""
-        CnewVia = ""
-        CnewNumero = ""
-        CnewPortal = ""
-        CnewEscalera = ""
-        CnewPiso = ""
-        CnewPuerta = ""
         conta = 0
 
         Try
@@ -116,6 +109,13 @@ Partial Module funcionesContratos
                 vmunicipio = ""
                 vemplazamiento = ""
                 estadodigital = ""
+                CnewDireccion = ""
+                CnewVia = ""
+                CnewNumero = ""
+                CnewPortal = ""
+                CnewEscalera = ""
+                CnewPiso = ""
+                CnewPuerta = ""
 
                 'EL EMPLAZAMIENTO:
                 If Not IsDBNull(rw.Item("cnewvia")) Then CnewVia = CStr(rw.Item("cnewvia"))
@@ -217,6 +217,7 @@ Partial Module funcionesContratos
                     swconcolegiadoof = False
                     swconmusat = False
                     textoSOCIEDAD = ""
+                    porcentage = 0
 
                     If IsNumeric(fila.Item("porcentage")) Then porcentage = CDbl(fila.Item("porcentage"))
                     If Not IsDBNull(fila.Item("ccolegiadooficial")) Then textoSOCIEDAD = "(" & fila.Item("ccolegiadooficial") & ") "
@@ -256,10 +257,8 @@ Partial Module funcionesContratos
                                     If Not IsDBNull(fila2.Item("nombre")) Then textoimporte = textoimporte & Trim(CStr(fila2.Item("nombre")))
                                     textoimporte = textoimporte & " " & importesoc & " %"
                                     swconcolegiadoof = True
-                                    ' The SRC tag here comes from the company row (fila), not from
-                                    ' the partner row.
-                                    If Not IsDBNull(fila.Item("conmusat")) Then
-                                        If CBool(fila.Item("conmusat")) Then
+                                    If Not IsDBNull(fila2.Item("conmusat")) Then
+                                        If CBool(fila2.Item("conmusat")) Then
                                             textoimporte = textoimporte & " - CON SRC"
                                         End If
                                     End If
@@ -306,6 +305,7 @@ Partial Module funcionesContratos
 
         Catch ex As Exception
             AlmacenarERROR("Incidencia-185.2", ex.Message, "fbusquedacon - imprimir_PunteoVisados", False)
+            If oExcel IsNot Nothing Then oExcel.DisplayAlerts = False : oExcel.Quit()
         End Try
     End Sub
 
