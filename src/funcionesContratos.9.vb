@@ -2,6 +2,7 @@ Imports System.Data.SqlClient
 
 Partial Module funcionesContratos
     Public Sub imprimir_ListadosPunteo_Excel_V4(vFecha1 As String, vFecha2 As String, listado As String)
+        Dim objeto1 As Object = Nothing, objeto2 As Object, objeto3 As Object
         Try
             Dim fila As Integer = 0
             ' Rows 1 to 5 belong to the template header: the title is on row 3 and the column
@@ -23,13 +24,12 @@ Partial Module funcionesContratos
             Dim campo As String = ""
             Dim socColegiado As String = ""
             Dim soporcentaje As String = ""
-            Dim encontrado As Integer = 0
+            Dim encontrado As Double = 0
             Dim sprofesional4 As String = ""
             Dim campofech As String
             Dim dr1 As DataRow, dr2 As DataRow, dr3 As DataRow
             Dim dt1 As DataTable, dt2 As DataTable, dt3 As DataTable
             Dim cmd1 As SqlCommand, cmd2 As SqlCommand, cmd3 As SqlCommand
-            Dim objeto1 As Object, objeto2 As Object, objeto3 As Object
             Dim encontradoColegiado As Boolean
             Dim encontradoColegiadoCON As Boolean
             Dim cadena As String
@@ -86,6 +86,8 @@ Partial Module funcionesContratos
             ' With no contracts, the method returns before Excel is made visible.
             If dt1.Rows.Count = 0 Then
                 MsgBox("No existe ningún contrato entre las fechas " & vFecha1 & " y " & vFecha2 & " con esas condiciones")
+                objeto1.DisplayAlerts = False
+                objeto1.Quit()
                 Exit Sub
             End If
             For Each dr1 In dt1.Rows
@@ -93,7 +95,7 @@ Partial Module funcionesContratos
 
                 If Not IsDBNull(dr1("codVISADO")) Then objeto3.Cells(cfila, 2).value = dr1("codVISADO")
 
-                If listado = "VISADOS" Then
+                If listado = "VISADO" Then
                     If IsDate(dr1("fechavisado")) Then
                         objeto3.Cells(cfila, 3).value = Format(dr1("fechavisado"), "dd/MM/yyyy")
                     End If
@@ -120,6 +122,7 @@ Partial Module funcionesContratos
                 End If
 
                 objeto3.Cells(cfila, 6).Value = stipocontrato
+                via = "" : direcciontotal = "" : numero = "" : portal = "" : escalera = "" : piso = "" : puerta = "" : ccodpos = "" : cmunicipio = ""
                 If Not IsDBNull(dr1("cnewvia")) Then
                     via = dr1("cnewvia")
                 End If
@@ -213,6 +216,7 @@ Partial Module funcionesContratos
                 dt2.Load(cmd2.ExecuteReader)
                 camsociedad = ""
                 For Each dr2 In dt2.Rows
+                    camsociedad = ""
                     If Not IsDBNull(dr2("cif")) Then camsociedad = "(" & Trim(dr2("cif")) & ") "
                     If Not IsDBNull(dr2("nombre")) Then camsociedad &= Trim(dr2("nombre"))
                     If camsociedad <> "" Then
@@ -238,7 +242,7 @@ Partial Module funcionesContratos
                     encontradoColegiadoCON = False
                     socColegiado = ""
                     ' The member's own share is taken only when it is numeric.
-                    If IsNumeric(dr2("porcentage")) Then soporcentaje = dr2("porcentage")
+                    If IsNumeric(dr2("porcentage")) Then soporcentaje = dr2("porcentage") Else soporcentaje = ""
                     If Not IsDBNull(dr2("ccolegiadooficial")) Then socColegiado = "(" & dr2("ccolegiadooficial") & ") "
                     If Not IsDBNull(dr2("nombre")) Then socColegiado &= Trim(dr2("nombre"))
                     socColegiado &= " " & soporcentaje & " %"
@@ -257,15 +261,13 @@ Partial Module funcionesContratos
                                 sprofesional4 = ""
                                 For Each dr3 In dt3.Rows
                                     ' Worked example: member share 50 and slot share 33 give
-                                    ' 50 × 33 / 100 = 16.5. Because encontrado is an Integer,
-                                    ' the rounded Double is converted with round-half-to-even,
-                                    ' so 16 is shown. A 40 slot share gives exactly 20.
-                                    If IsNumeric(dr2("cporcentaje" & i)) Then encontrado = Math.Round((soporcentaje * dr2("cporcentaje" & i)) / 100, 2)
+                                    ' 50 × 33 / 100 = 16.5.
+                                    If IsNumeric(dr2("cporcentaje" & i)) AndAlso IsNumeric(soporcentaje) Then encontrado = Math.Round((soporcentaje * dr2("cporcentaje" & i)) / 100, 2)
                                     If Not IsDBNull(dr3("ccolegiadooficial")) Then sprofesional4 = "(" & dr3("ccolegiadooficial") & ") "
                                     If Not IsDBNull(dr3("nombre")) Then sprofesional4 &= Trim(dr3("nombre"))
                                     sprofesional4 = sprofesional4 & " " & encontrado & " %"
                                     encontradoColegiado = True
-                                    If Not IsDBNull(dr2("conmusat")) AndAlso dr2("conmusat") Then
+                                    If Not IsDBNull(dr3("conmusat")) AndAlso dr3("conmusat") Then
                                         sprofesional4 &= " - CON SRC"
                                     End If
                                 Next
@@ -274,10 +276,12 @@ Partial Module funcionesContratos
                                 dt3 = Nothing
                                 cmd3 = Nothing
                                 If encontradoColegiado Then
+                                    If encontradoColegiadoCON Then cfila += 1
                                     objeto3.Cells(cfila, 2).Font.Bold = True
                                     objeto3.Cells(cfila, 2).Value = "COLEGIADO: "
                                     objeto3.Cells(cfila, 3).Value = sprofesional4
                                     encontradoColegiado = True
+                                    encontradoColegiadoCON = True
                                 End If
                             End If
                         End If
@@ -345,17 +349,20 @@ Partial Module funcionesContratos
                         If Not IsDBNull(dr2("fecha")) Then objeto3.Cells(cfila, 4).Value = dr2("fecha")
                         ' A non-zero FVCCliente overrides this, so the client is looked up
                         ' instead of the member.
+                        cadenaThis = ""
                         If IsNumeric(dr2("CODCOLEGIADO")) Then cadenaThis = "Select ccolegiadooficial as codigo, nombre from colegiados where ccolegiado = " & dr2("CODCOLEGIADO")
                         If IsNumeric(dr2("FVCCliente")) Then
                             If dr2("FVCCliente") <> 0 Then cadenaThis = "Select ccliente as codigo, nombre from clientes where ccliente = " & dr2("FVCCliente")
                         End If
-                        cmd3 = New SqlCommand(cadenaThis, cn)
-                        dt3 = New DataTable()
-                        dt3.Load(cmd3.ExecuteReader)
-                        For Each dr3 In dt3.Rows
-                            If Not IsDBNull(dr3("codigo")) Then objeto3.Cells(cfila, 5).Value = "(" & dr3("codigo") & ")"
-                            If Not IsDBNull(dr3("nombre")) Then objeto3.Cells(cfila, 5).Value = " " & dr3("nombre")
-                        Next
+                        If cadenaThis <> "" Then
+                            cmd3 = New SqlCommand(cadenaThis, cn)
+                            dt3 = New DataTable()
+                            dt3.Load(cmd3.ExecuteReader)
+                            For Each dr3 In dt3.Rows
+                                If Not IsDBNull(dr3("codigo")) Then objeto3.Cells(cfila, 5).Value = "(" & dr3("codigo") & ")"
+                                If Not IsDBNull(dr3("nombre")) Then objeto3.Cells(cfila, 5).Value = If(IsDBNull(dr3("codigo")), "", "(" & dr3("codigo") & ")") & " " & dr3("nombre")
+                            Next
+                        End If
                         dt3 = Nothing
                         cmd3 = Nothing
 
@@ -418,6 +425,10 @@ Partial Module funcionesContratos
             ' Failures are shown to the user and also logged with a fixed incident code.
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-307", ex.Message, "fbusquedacon - imprimir_ListadosPunteo", False)
+            If objeto1 IsNot Nothing Then
+                objeto1.DisplayAlerts = False
+                objeto1.Quit()
+            End If
         End Try
     End Sub
 
