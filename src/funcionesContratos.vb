@@ -256,6 +256,7 @@ Partial Module funcionesContratos
             'Calculamos el año, si es un año distinto al actual comenzamos secuencia en 1
 
             For Each fila As DataRow In miTABLA.Rows
+                If IsDBNull(fila.Item(0)) Then Continue For
                 CodExpediente = fila.Item(0)
 
                 ' Characters 3-6 hold the year and characters 8-12 hold the number. For
@@ -283,7 +284,7 @@ Partial Module funcionesContratos
             miTABLA = Nothing
             cm = Nothing
 
-            If CalculoNuevoCodExpediente Is Nothing Then
+            If CalculoNuevoCodExpediente Is Nothing OrElse CalculoNuevoCodExpediente = "" Then
                 CalculoNuevoCodExpediente = "C-" & Year(G_FechaServidor_S) & "/00001"
             End If
 
