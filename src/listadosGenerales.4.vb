@@ -79,6 +79,8 @@ Partial Module listadosgenerales
         Dim importe_SUBTOTAL As Double = 0
         Dim importe_IVA As Double = 0
         Dim importe_FINAL As Double = 0
+        Dim documento As Document = Nothing
+        Dim fsPDF As FileStream = Nothing
 
         Try
             ' Any value other than "COAAT" takes the issuer data from the second set of globals.
@@ -99,8 +101,9 @@ Partial Module listadosgenerales
 
             ' The template image is added first so it forms the page background. Text written to
             ' the direct content is drawn over it.
-            Dim documento As New Document(PageSize.LETTER, 72, 72, 72, 72)
-            pdfw = PdfWriter.GetInstance(documento, New FileStream(Nombre_fichero_PDF, FileMode.Create, FileAccess.Write, FileShare.None))
+            documento = New Document(PageSize.LETTER, 72, 72, 72, 72)
+            fsPDF = New FileStream(Nombre_fichero_PDF, FileMode.Create, FileAccess.Write, FileShare.None)
+            pdfw = PdfWriter.GetInstance(documento, fsPDF)
             documento.Open()
             Dim imagen As Image
             imagen = Image.GetInstance(G_PathReportsNET & ArchivoPlantilla)
@@ -461,11 +464,9 @@ Partial Module listadosgenerales
                 ' Each line's amount and tax are rounded to cents before summing, so the footer
                 ' totals are sums of rounded values, not rounded sums.
                 importe_SUBTOTAL = importe_SUBTOTAL + Math.Round(fila("Importe"), 2)
-                importe_IVA = importe_IVA + Math.Round(fila("Importe") * fila("iva") / 100, 2)
-                ' TOTAL adds each amount and tax through Format "0.00", which rounds half away
-                ' from zero, while the two lines above use Math.Round, which rounds half to even.
-                ' A tax of 0.125 adds 0.12 to IVA but 0.13 to TOTAL, so TOTAL can differ by a cent
-                ' from SUBTOTAL + IVA - IRPF.
+                importe_IVA = importe_IVA + CDbl(Format(fila("Importe") * fila("iva") / 100, "0.00"))
+                ' TOTAL adds each amount and tax rounded the same way (Format, half away from
+                ' zero), so it matches SUBTOTAL + IVA - IRPF.
                 importe_FINAL = importe_FINAL + CDbl(Format(fila("Importe"), "0.00")) + CDbl(Format(fila("Importe") * fila("iva") / 100, "0.00"))
 
                 ' A zero-amount row shows only its concept text and does not change the
@@ -484,7 +485,7 @@ Partial Module listadosgenerales
                     pdftext.ShowTextAligned(2, cadena_temp, 460, linealleva2, 0)
 
                     ' The displayed tax and line total are formatted from the unrounded value, so
-                    ' they round half away from zero, while the IVA footer uses Math.Round.
+                    ' they round half away from zero, as the footer does.
                     Dim valorIva As Double = fila("Importe") * fila("iva") / 100
                     valeValor2 = valeValor2 + valorIva
                     cadena_temp = Format(valorIva, "##,#0.00 €")
@@ -552,6 +553,11 @@ Partial Module listadosgenerales
             ' left partly written.
             AlmacenarERROR("Incidencia-242-1", exc.Message, "Imprimir_Aviso_v1", False)
             ImprimidoCorrecto = False
+            Try
+                If documento IsNot Nothing AndAlso documento.IsOpen() Then documento.Close()
+            Catch
+            End Try
+            If fsPDF IsNot Nothing Then fsPDF.Close()
 
         End Try
 
