@@ -49,13 +49,15 @@ Partial Module listadosgenerales
         despedida = "Sin otro particular, aprovecho la ocasión para enviarte un cordial saludo,"
         firma = "Fdo.: Juan López Díaz." & vbNewLine & "- SECRETARIO -"
 
+        Dim fs As System.IO.FileStream = Nothing
         Try
 
             Dim document As New Document(PageSize.A4, 36, 36, 36, 36)
 
             ' FileShare.None keeps the file locked until document.Close, so the viewer must not be
             ' started before that.
-            Dim pdfWrite As PdfWriter = PdfWriter.GetInstance(document, New System.IO.FileStream(pathPDF, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None))
+            fs = New System.IO.FileStream(pathPDF, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None)
+            Dim pdfWrite As PdfWriter = PdfWriter.GetInstance(document, fs)
             document.Open()
 
             Dim image As Image = Image.GetInstance(G_PathReportsNET & "ModeloCarta_v1.png")
@@ -133,6 +135,7 @@ Partial Module listadosgenerales
 
         Catch ex As Exception
 
+            If fs IsNot Nothing Then fs.Close()
             MsgBox(ex.Message)
 
         End Try
@@ -151,12 +154,14 @@ Partial Module listadosgenerales
         Dim col As Integer = 0
         Dim document As Document
         Dim pdfWrite As PdfWriter
+        Dim fs As System.IO.FileStream = Nothing
         Dim cb As PdfContentByte
         Try
 
             ''//***   Empezamos con la definición del Document y del PageSize  ***\\''
             document = New Document(PageSize.A4, 0.0F, 0.0F, 10.0F, 10.0F)
-            pdfWrite = PdfWriter.GetInstance(document, New System.IO.FileStream(PathName, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None))
+            fs = New System.IO.FileStream(PathName, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None)
+            pdfWrite = PdfWriter.GetInstance(document, fs)
 
             document.Open()
             cb = pdfWrite.DirectContent
@@ -297,6 +302,8 @@ Partial Module listadosgenerales
             document.Close()
         Catch exp As Exception
             AlmacenarERROR("Incidencia-96", exp.Message, "Imprimir Etiquetas", True)
+            If fs IsNot Nothing Then fs.Close()
+            Exit Sub
 
         End Try
 
@@ -304,7 +311,7 @@ Partial Module listadosgenerales
         pdfWrite = Nothing
         document = Nothing
 
-        ' This runs even after the catch above has recorded an error.
+        ' This runs only when the catch above has not recorded an error.
         System.Diagnostics.Process.Start(PathName)
 
     End Sub
@@ -325,12 +332,14 @@ Partial Module listadosgenerales
         Dim col As Integer = 0
         Dim document As Document
         Dim pdfWrite As PdfWriter
+        Dim fs As System.IO.FileStream = Nothing
         Dim cb As PdfContentByte
         Try
 
             ''//***   Empezamos con la definición del Document y del PageSize  ***\\''
             document = New Document(PageSize.A4, 0.0F, 0.0F, 10.0F, 10.0F)
-            pdfWrite = PdfWriter.GetInstance(document, New System.IO.FileStream(PathName, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None))
+            fs = New System.IO.FileStream(PathName, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None)
+            pdfWrite = PdfWriter.GetInstance(document, fs)
 
             document.Open()
             cb = pdfWrite.DirectContent
@@ -446,6 +455,8 @@ Partial Module listadosgenerales
             document.Close()
         Catch exp As Exception
             AlmacenarERROR("Incidencia-96", exp.Message, "Imprimir Etiquetas", True)
+            If fs IsNot Nothing Then fs.Close()
+            Exit Sub
 
         End Try
 
@@ -458,6 +469,7 @@ Partial Module listadosgenerales
     End Sub
     Sub ImprimirInformePDF(query As String, img As String, Optional ByVal conexion As String = "syveZo")
 
+        Dim fs As System.IO.FileStream = Nothing
         Try
             Dim cnx As SqlConnection
 
@@ -472,7 +484,8 @@ Partial Module listadosgenerales
             pathName = NuevoFicheroTemporal("pdf")
 
             Dim document As New Document(PageSize.A4, 36, 36, 36, 36)
-            Dim pdfWrite As PdfWriter = PdfWriter.GetInstance(document, New System.IO.FileStream(pathName, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None))
+            fs = New System.IO.FileStream(pathName, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.None)
+            Dim pdfWrite As PdfWriter = PdfWriter.GetInstance(document, fs)
             document.Open()
             ' AddHeader stores a name/value pair in the document information; it is not printed on
             ' the pages.
@@ -555,6 +568,7 @@ Partial Module listadosgenerales
 
             ' The error is logged without the flag used by the label printing, and the user only
             ' sees a generic message.
+            If fs IsNot Nothing Then fs.Close()
             AlmacenarERROR("Incidencia-94", ex.Message, "INFORMES - FormarSQLparametros", False)
             MsgBox("No se puede generar el informe", MsgBoxStyle.Exclamation, "Informe PDF")
 
