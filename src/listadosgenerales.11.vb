@@ -9,14 +9,15 @@ Partial Module listadosgenerales
 
     Public Sub ImprimirSelloRegistro(ByVal strFicheroOrigen As String, ByVal strFicheroDestino As String, ByVal tipooperacion As String, ByVal CodRegistro As String, ByVal FechaRegistro2 As String)
 
+        Dim reader As PdfReader = Nothing
+        Dim stamper As PdfStamper = Nothing
+        Dim fsDestino As FileStream = Nothing
         Try
             ' CDate parses with the current culture. A date it cannot read raises an exception,
             ' which lands in the Catch, so nothing is written or opened.
             Dim fecharegistro As Date = CDate(FechaRegistro2)
             Dim FechaTexto As String = Format(fecharegistro, "dd/MM/yyyy")
 
-            Dim reader As PdfReader = Nothing
-            Dim stamper As PdfStamper = Nothing
             Dim pdfContent As PdfContentByte = Nothing
             Dim r As Rectangle = Nothing
             Dim numerototalpaginas As Integer = 0
@@ -128,7 +129,8 @@ Partial Module listadosgenerales
             r = reader.GetPageSizeWithRotation(1)
 
             ' crear el stamper: Stamp the document
-            stamper = New PdfStamper(reader, New FileStream(strFicheroDestino, FileMode.Create))
+            fsDestino = New FileStream(strFicheroDestino, FileMode.Create)
+            stamper = New PdfStamper(reader, fsDestino)
             numerototalpaginas = reader.NumberOfPages
             ' Together with the loop counter this produces, for example, "Página: 2 de 5" on the
             ' second of five pages.
@@ -152,21 +154,15 @@ Partial Module listadosgenerales
 
 
                 ' IMPRIMIR RECUADRO SELLO EN PDF
-                ' Mirar si es apaisado o vertical SI LA ALTURA DE LETRA ES MAYOR QUE EL ANCHO
-                Dim alto As Integer = Round(reader.GetPageSize(x).Height)
-                Dim ancho As Integer = Round(reader.GetPageSize(x).Width)
+                Dim alto As Integer = Round(reader.GetPageSizeWithRotation(x).Height)
+                Dim ancho As Integer = Round(reader.GetPageSizeWithRotation(x).Width)
 
                 ' The position is worked out again for every page, so the starting values above
                 ' are overwritten. Example: an A4 portrait page of 595 by 842 gives posX 430 and
                 ' posY 785, the box's lower-left corner. Córdoba's extra 30 moves it down to 755.
-                ' When width exceeds height, the two dimensions swap roles in the formula.
-                If alto > ancho Then
-                    posY = alto - 57 - LargoSuplemento
-                    posX = ancho - 165
-                Else
-                    posY = ancho - 57 - LargoSuplemento
-                    posX = alto - 165
-                End If
+                ' The sizes include the page rotation, so a landscape page uses the same formula.
+                posY = alto - 57 - LargoSuplemento
+                posX = ancho - 165
 
                 ' The over content is painted on top of the existing page content, so the page
                 ' cannot cover the stamp.
@@ -224,7 +220,7 @@ Partial Module listadosgenerales
                     pdfContent.ShowText(codVerificacion)
                     pdfContent.SetFontAndSize(Font_Helvetica, 10)
                 End If
-                pdfContent.SetTextMatrix(posX + 10, posY - 5)
+                pdfContent.SetTextMatrix(posX + 10, posY + 5 - LargoTextoSuplemento)
 
                 pdfContent.ShowText("         Página: " & x.ToString & textopaginas)
                 pdfContent.EndText()
@@ -243,6 +239,7 @@ Partial Module listadosgenerales
             Process.Start(strFicheroDestino)
 
         Catch ex As Exception
+            CerrarSello(reader, stamper, fsDestino)
             AlmacenarERROR("Incidencia-xx", ex.Message, "Registros", False)
             MsgBox("Incidencia " & ex.Message, vbOKOnly + vbCritical, "Registros")
         End Try
@@ -255,12 +252,13 @@ Partial Module listadosgenerales
     ''' </summary>
     Public Sub ImprimirSelloRegistro_old_borra_era_1_pagina(ByVal strFicheroOrigen As String, ByVal strFicheroDestino As String, ByVal tipooperacion As String, ByVal CodRegistro As String, ByVal FechaRegistro2 As String)
 
+        Dim reader As PdfReader = Nothing
+        Dim stamper As PdfStamper = Nothing
+        Dim fsDestino As FileStream = Nothing
         Try
             Dim fecharegistro As Date = CDate(FechaRegistro2)
             Dim FechaTexto As String = Format(fecharegistro, "dd/MM/yyyy")
 
-            Dim reader As PdfReader = Nothing
-            Dim stamper As PdfStamper = Nothing
             Dim pdfContent As PdfContentByte = Nothing
             Dim lectorAux As PdfReader
             Dim stamperAux As PdfStamper
@@ -369,7 +367,8 @@ Partial Module listadosgenerales
             reader = New PdfReader(strFicheroOrigen)
 
             ' crear el stamper: Stamp the document
-            stamper = New PdfStamper(reader, New FileStream(strFicheroDestino, FileMode.Create))
+            fsDestino = New FileStream(strFicheroDestino, FileMode.Create)
+            stamper = New PdfStamper(reader, fsDestino)
 
             ' trabajamos sobre la capa sobre la que se va a sobreimprimir
             pdfContent = stamper.GetOverContent(1)
@@ -423,10 +422,22 @@ Partial Module listadosgenerales
             Process.Start(strFicheroDestino)
 
         Catch ex As Exception
+            CerrarSello(reader, stamper, fsDestino)
             MsgBox("Incidencia " & ex.Message, vbOKOnly + vbCritical, "Registros")
 
         End Try
 
+    End Sub
+
+    Private Sub CerrarSello(ByVal reader As PdfReader, ByVal stamper As PdfStamper, ByVal fsDestino As FileStream)
+        If stamper IsNot Nothing Then
+            Try
+                stamper.Close()
+            Catch
+            End Try
+        End If
+        If fsDestino IsNot Nothing Then fsDestino.Dispose()
+        If reader IsNot Nothing Then reader.Close()
     End Sub
 
 
