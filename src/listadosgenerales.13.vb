@@ -55,6 +55,7 @@ Partial Module listadosgenerales
         Dim cartas5 As String = "Fdo.: Luis Moreno Vidal" & vbNewLine &
         "TESORERO"
         Dim deci As Double = 0.0
+        Dim fs As FileStream = Nothing
 
         Try
             ' Provinces not listed here keep the default account, text and signature. Within a
@@ -153,7 +154,8 @@ Partial Module listadosgenerales
                 Dim documento As Document = New Document(PageSize.A4, 36, 36, 36, 36)
                 ' FileMode.Create overwrites an earlier letter with the same name. FileShare.None
                 ' makes this fail while the file is open elsewhere.
-                Dim writer As PdfWriter = PdfWriter.GetInstance(documento, New FileStream(nomfichero, FileMode.Create, FileAccess.Write, FileShare.None))
+                fs = New FileStream(nomfichero, FileMode.Create, FileAccess.Write, FileShare.None)
+                Dim writer As PdfWriter = PdfWriter.GetInstance(documento, fs)
                 documento.Open()
                 Dim jpg1 As Image = Image.GetInstance(rutalogo)
                 ' Coordinates are in points from the bottom-left. On an 842-point-high A4 page, y
@@ -300,8 +302,10 @@ Partial Module listadosgenerales
                 documento = Nothing
             End If
         Catch ex As Exception
-            ' Errors are only shown to the user. The caller still receives nomfichero, which may
-            ' name a file that was never finished.
+            ' Errors are shown to the user. The caller receives an empty string, as no file
+            ' was finished.
+            If fs IsNot Nothing Then fs.Close()
+            nomfichero = ""
             MsgBox(ex.Message)
         End Try
         Return nomfichero
