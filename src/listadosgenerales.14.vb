@@ -70,6 +70,7 @@ Partial Module listadosgenerales
         Dim CodigoColegiado As String
         '--------------------------------constantes-----------------------------
         Dim LineaSeparadora As New LineSeparator(0.5F, 90.0F, ColorNegro, Element.ALIGN_CENTER, -5)
+        Dim fs As FileStream = Nothing
 
         Try
 
@@ -293,7 +294,7 @@ Partial Module listadosgenerales
                 ''---------------FINAL FASE2
 
                 '--------------------------creamos documento en pdf-------FASE 3
-                Dim fs As New FileStream(NOMBREARCHIVO, FileMode.Create, FileAccess.Write, FileShare.None)
+                fs = New FileStream(NOMBREARCHIVO, FileMode.Create, FileAccess.Write, FileShare.None)
                 ' A4 page (595 × 842 points) with 36-point margins on every side.
                 Dim docu As New Document(PageSize.A4, 36, 36, 36, 36)
                 Dim wri As PdfWriter = PdfWriter.GetInstance(docu, fs)
@@ -501,10 +502,12 @@ Partial Module listadosgenerales
                 docu = Nothing
             End If
         Catch ex As Exception
-            ' Any failure is logged and swallowed. The caller still gets NOMBREARCHIVO, which is
-            ' empty only if the failure came before the name was built, so a non-empty result does
-            ' not prove the file was finished.
+            ' Any failure is logged and swallowed. The caller then gets an empty NOMBREARCHIVO,
+            ' so a non-empty result means the file was finished.
+            NOMBREARCHIVO = ""
             AlmacenarERROR("Incidencia-421", ex.Message, "Imprimir CartaDevolucion", True)
+        Finally
+            If fs IsNot Nothing Then fs.Dispose()
         End Try
         Return NOMBREARCHIVO
     End Function
