@@ -50,6 +50,7 @@ Partial Module listadosgenerales
         Dim Subtotal As Double = 0
         Dim Iva As Double = 0
         Dim TotalFactura As Double = 0
+        Dim fs As System.IO.FileStream = Nothing
 
         Try
             ' recojo datos de la empresa.
@@ -74,7 +75,8 @@ Partial Module listadosgenerales
             Dim writer As iTextSharp.text.pdf.PdfWriter
             ' FileMode.Create overwrites an existing file. FileShare.None makes the open fail if
             ' another program holds the file, which lands in the Catch and skips launching.
-            writer = iTextSharp.text.pdf.PdfWriter.GetInstance(document, New System.IO.FileStream(Ftemp_Factura, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None))
+            fs = New System.IO.FileStream(Ftemp_Factura, IO.FileMode.Create, IO.FileAccess.Write, IO.FileShare.None)
+            writer = iTextSharp.text.pdf.PdfWriter.GetInstance(document, fs)
 
             Dim imagen As iTextSharp.text.Image
 
@@ -485,10 +487,10 @@ Partial Module listadosgenerales
 
                 Subtotal = Subtotal + Math.Round(row("Importe"), 2)
 
-                ' Tax is rounded per line, so the footer tax is the sum of the rounded line taxes,
-                ' not the tax on the subtotal. For example, three lines of 0.07 at 21% give 0.01
-                ' each, 0.03 in all, while 0.21 at 21% would give 0.04.
-                Iva = Iva + Math.Round((row("Importe") * row("iva")) / 100, 2)
+                ' Tax is rounded per line, half away from zero as in the total below, so the footer
+                ' tax is the sum of the rounded line taxes, not the tax on the subtotal. For example,
+                ' three lines of 0.07 at 21% give 0.01 each, 0.03 in all, while 0.21 gives 0.04.
+                Iva = Iva + CDbl(Format((row("Importe") * row("iva")) / 100, "0.00"))
 
                 ' Format rounds to two decimals and CDbl parses the result back. Both use the
                 ' current culture, so the decimal separator round-trips.
@@ -646,6 +648,7 @@ Partial Module listadosgenerales
             ' missing or incomplete.
             AlmacenarERROR("Incidencia-242-1", ex.Message, "Imprimir_Aviso_v1", False)
             LanzarFichero = False
+            If fs IsNot Nothing Then fs.Close()
         End Try
 
 
