@@ -37,6 +37,7 @@ Partial Module listadosgenerales
         Dim Tabla_DE As DataTable
         Dim Tabla_DE_2 As DataTable
         Dim Command As SqlCommand
+        Dim FlujoDestino As FileStream = Nothing
         Try
 
             Tabla = New DataTable
@@ -71,7 +72,8 @@ Partial Module listadosgenerales
                 Dim Documento As New Document(PageSize.LETTER, 72, 72, 72, 72)
                 ' FileShare.None locks the file until the writer is closed, so the viewer started
                 ' at the end can only read it after Close.
-                Dim Escritor As PdfWriter = PdfWriter.GetInstance(Documento, New FileStream(FicheroDestino, FileMode.Create, FileAccess.Write, FileShare.None))
+                FlujoDestino = New FileStream(FicheroDestino, FileMode.Create, FileAccess.Write, FileShare.None)
+                Dim Escritor As PdfWriter = PdfWriter.GetInstance(Documento, FlujoDestino)
                 Dim WordText As Paragraph
                 Dim nplantilla As Integer
                 Dim Imagen As iTextSharp.text.Image
@@ -242,6 +244,7 @@ Partial Module listadosgenerales
                         End If
                     End If
 
+                    If nPag = 0 Then
                     WordText = New Paragraph(10, " ", Arial_8)
                     ' Alignment 3 is Element.ALIGN_JUSTIFIED.
                     WordText.Alignment = 3
@@ -260,6 +263,7 @@ Partial Module listadosgenerales
                     WordText.IndentationLeft = -12
                     WordText.IndentationRight = 150
                     Documento.Add(WordText)
+                    End If
 
 
                     vSQL = "SELECT CColegiadooficial as Codigo, Nombre, Direccion, Poblacion, CP, Provincia, DNI FROM COLEGIADOS WHERE CColegiado=@CColegiado"
@@ -570,10 +574,10 @@ Partial Module listadosgenerales
                         cb.ShowText(nombre_c_dni)
                     End If
 
-                    ' vIva and vBI are overwritten on every row, so the totals block shows the
-                    ' last row's values. For example, Importe 1000 at 21 % gives vIva 210.
-                    vIva = Redondear(Fila("Importe") * Fila("iva") / 100)
-                    vBI = Fila("Importe")
+                    ' vIva and vBI add up every row, so the totals block shows the sum of all
+                    ' rows. For example, Importe 1000 at 21 % adds 210 to vIva.
+                    vIva = vIva + Redondear(Fila("Importe") * Fila("iva") / 100)
+                    vBI = vBI + Fila("Importe")
                     retencion_fuentes = Fila("IRPF")
                     ' This amount feeds the Alava footnote only: vBI 1000 with IRPF_vi 7 gives
                     ' "70.00 € ". TOTAL_LIQUIDACION is used here only as scratch.
@@ -582,6 +586,7 @@ Partial Module listadosgenerales
                         texto_fuentes_imprimir = Format(TOTAL_LIQUIDACION, "##,#0.00") + " € "
                     End If
 
+                    ya = False
                     Dim j_1 As Integer = i - 20
                     ' Up to five fee lines are read from columns suffixed 1 to 5. A line is
                     ' skipped when its concept or amount is null or the amount is 0. For example,
@@ -617,8 +622,8 @@ Partial Module listadosgenerales
                         End If
                     Next
                     ' The single Importe line is printed only while no fee line has been printed.
-                    ' ya is set only inside the fee loop and is never cleared, so after any row
-                    ' prints fee lines, later rows skip this fallback too.
+                    ' ya is cleared before each row's fee loop and set only inside it, so each
+                    ' row decides this fallback on its own fee lines.
                     If Not ya Then
 
                         ' A zero amount draws an empty string, so the row shows only its concept.
@@ -640,8 +645,9 @@ Partial Module listadosgenerales
                         End If
                     End If
 
-                    ' The next invoice row starts 25 points lower.
-                    i = i - 25
+                    ' The next invoice row starts 25 points below this row's last fee line, or 25
+                    ' points lower when it has none.
+                    i = j_1 - 5
                     nPag += 1
                     nplantilla = 0
 
@@ -689,6 +695,7 @@ Partial Module listadosgenerales
                 End Select
                 Select Case UCase(G_ProvinciaColegio)
                     Case "ALAVA"
+                        cb.EndText()
                         Dim con_fuentes As ColumnText = New ColumnText(cb)
                         WordText = New Paragraph(12, texto_fuentes + texto_fuentes_imprimir + ShowColegios, Arial_10)
                         WordText.Alignment = 3
@@ -711,6 +718,7 @@ Partial Module listadosgenerales
                         con_fuentes.AddElement(WordText)
                         con_fuentes.SetSimpleColumn(590, 90, 315, 0, 10, Element.ALIGN_BOTTOM)
                         con_fuentes.Go()
+                        cb.BeginText()
                     Case Else
                 End Select
 
@@ -766,6 +774,7 @@ Partial Module listadosgenerales
         Catch ex As Exception
             ' Prevents the viewer from opening a file that was left half-written.
             Imprimir = False
+            If FlujoDestino IsNot Nothing Then FlujoDestino.Close()
             AlmacenarERROR("Incidencia-82", ex.Message, "Imprimir_factvisados_v1", False)
         End Try
         If Imprimir = True Then
