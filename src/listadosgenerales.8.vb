@@ -67,6 +67,7 @@ Partial Module listadosgenerales
 
         Dim mFaux As Boolean = False
         Dim mTipoIVA As Double = 0
+        Dim fsDestino As FileStream = Nothing
 
         Try
             Dim tabla As New DataTable
@@ -81,7 +82,8 @@ Partial Module listadosgenerales
                 ' FileMode.Create overwrites an existing file. If the file is still open
                 ' elsewhere, opening it fails, the error is logged below and the viewer is not
                 ' launched.
-                Dim escribir As PdfWriter = PdfWriter.GetInstance(documento, New FileStream(FicheroDestino, FileMode.Create, FileAccess.Write, FileShare.None))
+                fsDestino = New FileStream(FicheroDestino, FileMode.Create, FileAccess.Write, FileShare.None)
+                Dim escribir As PdfWriter = PdfWriter.GetInstance(documento, fsDestino)
                 documento.Open()
                 ' The template name is appended straight to G_PathReportsNET, so that path must
                 ' end with a separator.
@@ -555,6 +557,7 @@ Partial Module listadosgenerales
 
                 Select Case UCase(G_ProvinciaColegio)
                     Case "ALAVA"
+                        cb.EndText()
                         Dim ctPie As ColumnText
                         ctPie = New ColumnText(cb)
                         parrafo = New Paragraph(12, mTextoPie1 + mIRPF_vi + mTextoPie3, Arial_10)
@@ -584,6 +587,7 @@ Partial Module listadosgenerales
                         ctPie.AddElement(parrafo)
                         ctPie.SetSimpleColumn(590, 90, 315, 0, 10, Element.ALIGN_BOTTOM)
                         ctPie.Go()
+                        cb.BeginText()
 
                 End Select
 
@@ -617,6 +621,8 @@ Partial Module listadosgenerales
             ' Errors are logged and not rethrown, and any partly written file is left on disk.
             vCorrecto = False
             AlmacenarERROR("Incidencia-190-1", ex.Message, "Imprimir_AvisoPropiedad_v1", False)
+        Finally
+            If fsDestino IsNot Nothing Then fsDestino.Close()
         End Try
         ' The file is opened with the system's associated viewer only after a successful build and
         ' when vImprimir is True.
