@@ -45,6 +45,7 @@ Partial Module listadosgenerales
 
         Dim vIRPFCuantia As Double
         vIRPFCuantia = 0
+        Dim fsDestino As FileStream = Nothing
 
         Try
             Dim tmpSqlComm As SqlClient.SqlCommand
@@ -71,7 +72,8 @@ Partial Module listadosgenerales
                 ' FileMode.Create replaces any existing file. FileShare.None makes this fail while
                 ' another program holds the file open; the Catch then logs the error and nothing
                 ' opens.
-                Dim writer As iTextSharp.text.pdf.PdfWriter = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, New FileStream(FicheroDestino, FileMode.Create, FileAccess.Write, FileShare.None))
+                fsDestino = New FileStream(FicheroDestino, FileMode.Create, FileAccess.Write, FileShare.None)
+                Dim writer As iTextSharp.text.pdf.PdfWriter = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, fsDestino)
 
                 Dim Texto As String
 
@@ -563,6 +565,7 @@ Partial Module listadosgenerales
                 ' made on the upper-cased name, so the stored case does not matter.
                 Select Case UCase(G_ProvinciaColegio)
                     Case "ALAVA"
+                        cb.EndText()
                         ct = New iTextSharp.text.pdf.ColumnText(cb)
                         paragraph = New iTextSharp.text.Paragraph(12, vLiteral_IRPF_Euskera, Arial_8)
                         paragraph.Alignment = iTextSharp.text.Element.ALIGN_JUSTIFIED
@@ -593,6 +596,7 @@ Partial Module listadosgenerales
                         ct.AddElement(paragraph)
                         ct.SetSimpleColumn(590, 90, 315, 0, 10, iTextSharp.text.Element.ALIGN_BOTTOM)
                         ct.Go()
+                        cb.BeginText()
                 End Select
 
                 ' This closes the text block opened by BeginText above. The document must not be
@@ -617,6 +621,7 @@ Partial Module listadosgenerales
             ' Keeping this False stops Process.Start from opening a file that was only partly
             ' written.
             vRetCorrecto = False
+            If fsDestino IsNot Nothing Then fsDestino.Close()
             AlmacenarERROR("Incidencia-190-1", ex.Message, "Imprimir_AvisoPropiedad_v1", False)
         End Try
 
