@@ -72,6 +72,7 @@ Partial Module listadosgenerales
         columna.EndText()
 
         ct.SetSimpleColumn(New Phrase(New Chunk(frase, FontFactory.GetFont("Helvetica", 8, 0))), 125, 545, 430, 525, 10, Element.ALIGN_LEFT)
+        ct.Go()
 
         mDoc.Add(ct)
         writer.Flush()
