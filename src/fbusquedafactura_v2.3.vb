@@ -198,6 +198,7 @@ Partial Public Class fbusquedafactura_v2
 
         Catch ex As Exception
             funcionesGenerales.AlmacenarERROR("Incidencia-34", ex.Message, "fbusquedafactura-LLenarDataSet", False)
+            MsgBox("La búsqueda no se completó y los resultados pueden estar incompletos: " & ex.Message)
 
         End Try
 

@@ -39,7 +39,7 @@ Partial Public Class fbusquedafactura_v2
                 "   TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                 " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
                 "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
-                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
+                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION ALL "
                 sTabla_Real = "COAATICR" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
                 Dim sIniSQL2 As String = "               " & _
@@ -47,7 +47,7 @@ Partial Public Class fbusquedafactura_v2
                 "  TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                 " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
                 "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
-                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
+                " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION ALL "
                 sTabla_Real = "COAATISS" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
                 Dim sIniSQL3 As String = "               " & _
@@ -55,7 +55,7 @@ Partial Public Class fbusquedafactura_v2
                "  TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
                "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
-               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
+               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION ALL "
                 sTabla_Real = "COAATISR" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
                 Dim sIniSQL4 As String = "               " & _
@@ -63,7 +63,7 @@ Partial Public Class fbusquedafactura_v2
                "  TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
                "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
-               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
+               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION ALL "
                 sTabla_Real = "FACTMUSAAT" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
                 Dim sIniSQL5 As String = "             " & _
@@ -71,7 +71,7 @@ Partial Public Class fbusquedafactura_v2
                "        TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
                "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
-               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
+               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION ALL "
                 sTabla_Real = "FACTMUSAATABONOS" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
                 Dim sIniSQL6 As String = "       " & _
@@ -79,7 +79,7 @@ Partial Public Class fbusquedafactura_v2
                "        TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
                "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
-               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
+               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION ALL "
                 sTabla_Real = "FACTVARIOSCUOTA" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
                 Dim sIniSQL7 As String = "        " & _
@@ -87,7 +87,7 @@ Partial Public Class fbusquedafactura_v2
                "          TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
                "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
-               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
+               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION ALL "
                 sTabla_Real = "FACTVARIOSCUOTAABONOS" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
                 Dim sIniSQL8 As String = "  " & _
@@ -95,7 +95,7 @@ Partial Public Class fbusquedafactura_v2
               "          TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
               " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
               "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
-              " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
+              " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION ALL "
                 sTabla_Real = "MUSAATGG" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
                 Dim sIniSQL9 As String = "               " & _
@@ -103,7 +103,7 @@ Partial Public Class fbusquedafactura_v2
                " TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
                "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
-               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
+               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION ALL "
                 sTabla_Real = "MUSAATGR" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
                 Dim sIniSQL10 As String = "              " & _
@@ -111,7 +111,7 @@ Partial Public Class fbusquedafactura_v2
                "TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
                "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
-               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
+               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION ALL "
                 sTabla_Real = "MUSAATPP" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
                 Dim sIniSQL11 As String = "              " & _
@@ -119,7 +119,7 @@ Partial Public Class fbusquedafactura_v2
                "  TABLA,NumFact,'Colegiado' as tipo, ccolegiadooficial as codigo, nombre, " & _
                " concepto,[Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL     , fecha,FVCFormaPago, " & _
                "FVCcontabilizada        , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
-               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION "
+               " FROM	COLEGIADOS, " & sTabla_Real & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " UNION ALL "
                 sTabla_Real = "MUSAATPR" & sEjercicio
                 sTabla_Mostrar = LanzarSQL_String("Select tablafacturasmostrar from _adm_facturaciontablas WHERE tablafacturasreal='" & sTabla_Real & "'", "cn")
                 Dim sIniSQL12 As String = "              " & _
@@ -164,7 +164,7 @@ Partial Public Class fbusquedafactura_v2
                     "[flFecha] as fecha,FLFormaPago AS FVCFormaPago," & _
                     "[FLcontabilizada] AS FVCcontabilizada        , CodExpediente 	 ,codVisado   from	COLEGIADOS, " & tablareal & " AS f LEFT JOIN CONTRATOS  ON  FLNumContrato=NCONTRATO WHERE   " & _
                     "flCodColegiado=CColegiado and f.CCliente=0 " & strSelect
-                    Iniciosql = Iniciosql & " union " & _
+                    Iniciosql = Iniciosql & " union all " & _
                                "Select '" & cbo_busqueda0.Text & "' as TABLA, FLNumFact as NumFact,'Cliente'   as tipo, CAST (c.CCliente AS NVARCHAR(15)) AS CODIGO, nombre, flconcepto as concepto,[flhonorarios] + ([flhonorarios] * [fliva]/100) - ([flhonorarios] * f.[flporcentajeirpf]/100) as TOTAL," & _
                                "[flFecha] as fecha,FLFormaPago AS FVCFormaPago," & _
                                "[FLcontabilizada] AS FVCcontabilizada        , CodExpediente 	 ,codVisado    from	CLIENTES as c, " & tablareal & " AS f LEFT JOIN CONTRATOS  ON  FLNumContrato=NCONTRATO WHERE    " & _
@@ -183,7 +183,7 @@ Partial Public Class fbusquedafactura_v2
                     Iniciosql = "SELECT '" & cbo_busqueda0.Text & "' AS TABLA, NumFact, 'Colegiado' as tipo 	  ,CCOLEGIADOOFICIAL               AS CODIGO,nombre       ,[Concepto]," & _
                                 "    [Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL       ,[Fecha]            ,FVCFormaPago,[FVCcontabilizada]         , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                                 "FROM	COLEGIADOS, " & tablareal & " AS f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE   CodColegiado=CColegiado and FVCCliente=0 " & strSelect & " " & _
-                                "UNION SELECT '" & cbo_busqueda0.Text & "' AS TABLA, NumFact, 'Cliente'   as tipo	  ,CAST (CCliente AS NVARCHAR(15)) AS CODIGO, nombre       ,[Concepto]," & _
+                                "UNION ALL SELECT '" & cbo_busqueda0.Text & "' AS TABLA, NumFact, 'Cliente'   as tipo	  ,CAST (CCliente AS NVARCHAR(15)) AS CODIGO, nombre       ,[Concepto]," & _
                                 "   [Importe] + ([Importe] * [iva]/100) - ([Importe] * f.[irpf]/100) as TOTAL       ,[Fecha]            ,FVCFormaPago,[FVCcontabilizada]         , CodExpediente 	 ,codVisado, f.pagado, f.iva, f.irpf " & _
                                 "FROM	CLIENTES, " & tablareal & " as f LEFT JOIN CONTRATOS  ON  NumContrato=NCONTRATO WHERE    FVCCliente=CCliente  and FVCCliente<>0 " & _
                                 strSelect & " ORDER BY NUMFACT desc, " & OrderBYImportes
