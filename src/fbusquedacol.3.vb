@@ -391,6 +391,8 @@ Partial Public Class fbusquedacol
                 ' strings must bring their own leading spaces.
                 funcionesGenerales.LlenarExcel(InserViene & L_Tipo_Busqueda_Combo_From & L_Tipo_Busqueda_Combo_Where & L_Tipo_Busqueda_Combo_orderby, "syveZo")
 
+            ElseIf CheckedListBusqueda.CheckedItems.Count = 0 Then
+                lbl_Resultados.Text = "Debe seleccionar al menos un campo para exportar"
             Else
                 funcionesGenerales.LlenarExcel(FormarSQLBusquedaExcel(), "syveZo")
 

@@ -168,9 +168,11 @@ Partial Public Class fbusquedacol
             Dim vsql1 As String = "SELECT CColegiadoOficial as NCOL, nombre as NOMBRE_COL, Direccion, Poblacion as LOCALIDAD, CP, Provincia " & Where & vsqlOrderBY
 
 
-            ' The number of label positions to skip on a partly used sheet. Text that cannot be
-            ' read as an Integer throws and is logged below, so no PDF is made.
-            salto = InputBox("¿Saltar etiquetas para aprovechar huecos?", "galvaTor", 0)
+            ' The number of label positions to skip on a partly used sheet. Cancel makes no PDF;
+            ' text that cannot be read as an Integer skips none.
+            Dim valor As String = InputBox("¿Saltar etiquetas para aprovechar huecos?", "galvaTor", 0)
+            If valor = "" Then Exit Try
+            If Not Integer.TryParse(valor, salto) Then salto = 0
 
             If UCase(G_ProvinciaColegio) = "TENERIFE" Then
                 ImprimirEtiquetasPDF_1270(vsql1, salto)
