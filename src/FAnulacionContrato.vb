@@ -112,8 +112,8 @@ Public Class FAnulacionContrato
                     ' (5) when both are set.
                     If IsDBNull(dra.Item("Visar")) = False Then
                         If CBool(dra.Item("Visar")) Then
-                            If CBool(dra.Item("CCTP")) Then EstadoDigital = "VISADO" : estDig = 5
-                            If CBool(dra.Item("CCHKREDAP")) Then EstadoDigital = "REGISTRADO" : estDig = 2
+                            If Not IsDBNull(dra.Item("CCTP")) AndAlso CBool(dra.Item("CCTP")) Then EstadoDigital = "VISADO" : estDig = 5
+                            If Not IsDBNull(dra.Item("CCHKREDAP")) AndAlso CBool(dra.Item("CCHKREDAP")) Then EstadoDigital = "REGISTRADO" : estDig = 2
                         End If
                     End If
                 Next
