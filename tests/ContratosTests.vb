@@ -216,6 +216,18 @@ Public Class ContratosTests
     End Sub
 
     <Fact>
+    Public Sub J25_Un_contrato_de_la_web_sin_gestion_de_cobro_se_importa()
+        ' A contract registered on the web whose c_gestioncobro was never set (NULL).
+        Extranet("INSERT INTO contratos (ncontrato, ccolegiado, codexpediente, clasetrabajo, provincia, tipo, norma, estado, cestadoexportacion, fechaaltadig, fechacontrato) VALUES (526, 1, 'W-2026/0526', 'NAVE INDUSTRIAL', 'MADRID', 'DO', 'LOE', '1', 0, '2026-11-21', '2026-11-20')")
+        Extranet("INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage) VALUES (526, 1, 100)")
+        p.Valor("UPDATE variables SET vvalorf='2026-12-01 08:00:00' WHERE vnombre='FechaUltimaMigraciongalvaTorCloud'")
+        Dim b = Busqueda()
+        p.Ui(Sub() Programa.Clic(b.cmd_buscar))
+        Assert.Equal(1L, CLng(Extranet("SELECT cestadoexportacion FROM contratos WHERE ncontrato=526")))
+        Assert.Equal("NAVE INDUSTRIAL", CStr(p.Valor("SELECT clasetrabajo FROM contratos WHERE observaciones LIKE 'galvaTor: W-2026/0526%'")))
+    End Sub
+
+    <Fact>
     Public Sub J28_Cambiar_fecha_de_entrada_y_eliminar_el_expediente()
         Dim f = Completo()
         Dim n = CLng(Contrato(f)("ncontrato"))
