@@ -205,6 +205,16 @@ Public Class FacturacionTests
         Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM remesas WHERE rlinea='COAATISS2026' AND rclavefactura=7")))
     End Sub
 
+    ' An invoice whose two lines are alike (same concept and amount): the list shows both summed.
+    <Fact>
+    Public Sub J54_Una_factura_con_dos_lineas_iguales_muestra_su_total()
+        For i = 1 To 2
+            p.Valor("INSERT INTO COAATIBB2026 (numfact, codcolegiado, concepto, importe, fecha, iva, irpf, pagado, numcontrato, fvccliente, fvcabono, fvccontabilizada) VALUES (8, 1, 'Anuncio bolsa', 50, @p0, 21, 0, 0, 0, 0, 0, 0)", Date.Today)
+        Next
+        Dim b = ListadoFacturas("Bolsa de Trabajo 2026")
+        p.Ui(Sub() Assert.Equal(121.0, CDbl(FilaDe(b, 8).Cells("Numerico1").Value)))
+    End Sub
+
     <Fact>
     Public Sub J55_Modificar_importe_y_delegacion_de_una_factura()
         p.Valor("INSERT INTO COAATIBB2026 (numfact, codcolegiado, concepto, importe, fecha, iva, irpf, pagado, numcontrato, fvccliente, fvcabono, fvccontabilizada, fvcformapago) VALUES (@p0, 1, 'Anuncio bolsa', 50, @p1, 21, 0, 0, 0, 0, 0, 0, 'Transferencia')", 3, Date.Today)
