@@ -227,6 +227,28 @@ Public Class ContratosTests
         Assert.Equal("NAVE INDUSTRIAL", CStr(p.Valor("SELECT clasetrabajo FROM contratos WHERE observaciones LIKE 'galvaTor: W-2026/0526%'")))
     End Sub
 
+    ' A contract of two members and two owners: the search lists each of them once.
+    <Fact>
+    Public Sub J25_Un_contrato_de_dos_colegiados_y_dos_propietarios_los_lista_una_vez()
+        p.Valor("INSERT INTO contratos (ncontrato, codexpediente, fechacontrato, clasetrabajo) VALUES (9701, 'C-2026/09701', '2026-03-01', 'REFORMA')")
+        p.Valor("INSERT INTO propietarios (codpropietario, nombre) VALUES (9701, 'SEGUNDA PROMOTORA SL')")
+        For Each c In {1, 2}
+            p.Valor("INSERT INTO contratoscolegiados (cncontrato, cccolegiado, porcentage) VALUES (9701, @p0, 50)", c)
+        Next
+        For Each o In {1, 9701}
+            p.Valor("INSERT INTO contratadopor (cporcontrato, cporpropietario, porcentaje) VALUES (9701, @p0, 50)", o)
+        Next
+        Dim b = Busqueda()
+        p.Ui(Sub()
+                 b.cbo_busqueda0.Text = "Expediente"
+                 b.txt_busqueda0.Text = "C-2026/09701"
+                 Programa.Clic(b.cmd_buscar)
+                 Dim fila = b.fxg_busqueda.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "C-2026/09701")
+                 Assert.Equal("(1001) PRUEBA UNO, ANA, (1002) PRUEBA DOS, LUIS", CStr(fila.Cells("Colegiados").Value))
+                 Assert.Equal("PROMOTORA DE PRUEBA SA, SEGUNDA PROMOTORA SL", CStr(fila.Cells("Propietarios").Value))
+             End Sub)
+    End Sub
+
     <Fact>
     Public Sub J28_Cambiar_fecha_de_entrada_y_eliminar_el_expediente()
         Dim f = Completo()
