@@ -25,9 +25,10 @@ Partial Public Class fcolegiados
         End If
         If DP_Correcto = False Then
             MsgBox(DP_msgError, MsgBoxStyle.Exclamation)
+            Exit Sub
         End If
+        Dim app As Object = Nothing
         Try
-            Dim app As Object
             Dim doc As Object
             Dim DP_Texto_encabezado As String = ""
             Dim DP_Texto_Tipo As String = ""
@@ -113,7 +114,8 @@ Partial Public Class fcolegiados
                 comando = Nothing
                 cmbEscuelaUniversitaria.DropDownWidth = 600
             Catch ex As Exception
-                AlmacenarERROR("Incidencia-321-2", ex.Message, "RellenarComboEscuelaUniversitaria", False)
+                AlmacenarERROR("Incidencia-321-2", ex.Message, "fcolegiados - CertificadoSRCDortenoWord", False)
+                Throw
             End Try
 
 
@@ -125,6 +127,7 @@ Partial Public Class fcolegiados
             ' Word is made visible only after every bookmark has been filled.
             app.Visible = True
         Catch ex As Exception
+            If app IsNot Nothing Then app.Quit(0)
             MsgBox("No puede abrirse el fichero: " & variables.G_PathReportsNET & "certificadoDORTENO.docx")
             AlmacenarERROR("Incidencia-231", ex.Message, "fcolegiados - ImprimirCertificadoSRC", False)
         End Try
