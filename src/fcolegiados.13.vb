@@ -15,7 +15,7 @@ Partial Public Class fcolegiados
         Dim msg As String = ""
 
         ' When both checks fail, the second message overwrites the first, so only the BAJA warning
-        ' is shown. The warning does not stop the certificate from being built.
+        ' is shown. The warning stops the certificate from being built.
         If conPREMAAT.Checked = False Then
             PASA = False : msg = "El colegiado no tiene activo PREMAAT"
         End If
@@ -26,9 +26,10 @@ Partial Public Class fcolegiados
 
         If PASA = False Then
             MsgBox(msg, MsgBoxStyle.Exclamation)
+            Exit Sub
         End If
 
-        Dim WordApp1 As Object
+        Dim WordApp1 As Object = Nothing
         Dim WordDoc1 As Object
 
         Dim presi As String = ""
@@ -185,6 +186,7 @@ Partial Public Class fcolegiados
             ' or a bookmark is missing.
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificados.docx", MsgBoxStyle.OkOnly)
             AlmacenarERROR("Incidencia-231", ex.Message, "fcolegiados - ImprimirCertificadoSRC", False)
+            If WordApp1 IsNot Nothing Then WordApp1.Quit(0)
         End Try
 
 
