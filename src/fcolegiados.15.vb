@@ -23,10 +23,10 @@ Partial Public Class fcolegiados
     ''' <summary>
     ''' Fills the bookmarks nombre, dni, fechaalta, codigocolegiado and fechahoy in
     ''' certificado_colegiacion.docx. Any error, from starting Word to a missing bookmark, lands in
-    ''' the Catch, and Word is then not made visible.
+    ''' the Catch, and Word is then quit without being shown.
     ''' </summary>
     Private Sub CertificadoColegiacion_FENVAVIA(Optional ByVal tipo As String = "")
-        Dim app As Object
+        Dim app As Object = Nothing
         Dim wBD As Object
         Dim Configuracion As String
         Dim Titulo, Subtitulo, Texto, Pie, Nombre, Apellidos As String
@@ -78,13 +78,14 @@ Partial Public Class fcolegiados
             '   OBGLIGAMOS A QUE SE VISUALICE EL DOCUMENTO WORD AL FINAL
             app.Visible = True
         Catch ex As Exception
+            If app IsNot Nothing Then app.Quit(0)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificado_colegiacion.docx")
             AlmacenarERROR("Incidencia-231", ex.Message, "fcolegiados - ImprimirCertificadoColegiacion", False)
         End Try
     End Sub
 
     Private Sub CertificadoColegiacion(Optional ByVal tipo As String = "")
-        Dim app As Object
+        Dim app As Object = Nothing
         Dim wBD As Object
         Dim Configuracion As String
         Dim Titulo, Subtitulo, Texto, Pie, Nombre, Apellidos As String
@@ -192,6 +193,7 @@ Partial Public Class fcolegiados
             '   OBGLIGAMOS A QUE SE VISUALICE EL DOCUMENTO WORD AL FINAL
             app.Visible = True
         Catch ex As Exception
+            If app IsNot Nothing Then app.Quit(0)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificados.docx")
             AlmacenarERROR("Incidencia-231", ex.Message, "fcolegiados - ImprimirCertificadoColegiacion", False)
         End Try
