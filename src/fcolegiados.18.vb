@@ -147,6 +147,10 @@ Partial Public Class fcolegiados
             ' same code.
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificado_consejo_general_v1.docx")
             AlmacenarERROR("Incidencia-428", ex.Message, "fcolegiados - Imprimir_Certificado_Consejo_General", False)
+            Try
+                If wrdAplicacion IsNot Nothing Then wrdAplicacion.quit(False)
+            Catch
+            End Try
         End Try
     End Sub
 
