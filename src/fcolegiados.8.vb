@@ -221,7 +221,7 @@ Partial Public Class fcolegiados
         fichero_plantilla = CopiaPlantilla(G_PathReportsNET & "certificado_v1.docx", "docx")
 
         Dim Doc As Object
-        Dim WordApp As Object
+        Dim WordApp As Object = Nothing
 
 
         Dim Situacion_colegiado As String
@@ -278,6 +278,7 @@ Partial Public Class fcolegiados
             End If
 
         Catch ex As Exception
+            If WordApp IsNot Nothing Then WordApp.Quit(0)
             MsgBox("No puede abrirse el fichero: " & fichero_plantilla)
             AlmacenarERROR("Incidencia-64", ex.Message, "fcolegiados - ImprimirCertificadoColegiadoGR", False)
         End Try
