@@ -61,6 +61,10 @@ Partial Public Class fcolegiados
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & sPlantilla)
             AlmacenarERROR("Incidencia-428", ex.Message, "fcolegiados - Certificado_SRC_Word", False)
+            Try
+                If wrdAplicacion IsNot Nothing Then wrdAplicacion.quit(False)
+            Catch
+            End Try
         End Try
     End Sub
 
@@ -107,6 +111,10 @@ Partial Public Class fcolegiados
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & sPlantilla)
             AlmacenarERROR("Incidencia-428", ex.Message, "fcolegiados - ImprimirCertificadoTrasladoExpedienteGR", False)
+            Try
+                If wrdAplicacion IsNot Nothing Then wrdAplicacion.quit(False)
+            Catch
+            End Try
         End Try
     End Sub
 
