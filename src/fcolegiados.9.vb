@@ -8,6 +8,7 @@ Partial Public Class fcolegiados
     ''' and OSituacion0 is checked. Each failed check shows its own message.
     ''' </summary>
     Private Sub ImprimirCertificadoColegiado(Optional tipo As String = "")
+        Dim Xaplication As Object = Nothing
         Try
 
             Dim ftitulacion As String = ""
@@ -30,7 +31,6 @@ Partial Public Class fcolegiados
                 If IsDate(tcolegiado53.Text) Then
                     Xfalta = tcolegiado53.Text
                     If OSituacion0.Checked = True Then
-                        Dim Xaplication
                         Dim Xapdocument
 
                         Dim fichero As String
@@ -86,9 +86,11 @@ Partial Public Class fcolegiados
                                     Xapdocument.Bookmarks.Item("titulo").Range.Text = ftitulacion
                                 End If
                             Case "GR", "CO"
-                                ' Only Osexo0 gives the masculine profession. Any other state,
-                                ' including neither button checked, gives "Arquitecta Técnica".
-                                If Osexo0.Checked = True Then
+                                ' A society gets no profession. Otherwise only Osexo0 gives the masculine
+                                ' one; any other state, including neither checked, gives "Arquitecta Técnica".
+                                If CSocio.Checked = True Then
+                                    Xregistro = fdni
+                                ElseIf Osexo0.Checked = True Then
                                     Xregistro = fdni & " (Arquitecto Técnico)"
                                 Else
                                     Xregistro = fdni & " (Arquitecta Técnica)"
@@ -170,6 +172,7 @@ Partial Public Class fcolegiados
                 MsgBox("¡¡¡No está Colegiado!!!", MsgBoxStyle.Exclamation, "Certificado de colegiación")
             End If
         Catch ex As Exception
+            If Xaplication IsNot Nothing Then Xaplication.Quit(0)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificado_v1.docx")
             AlmacenarERROR("Incidencia-65", ex.Message, "fcolegiados - ImprimirCertificadoColegiado", False)
         End Try
