@@ -190,6 +190,28 @@ Public Class ColegiadosTests
         Assert.Equal({"9007 77777777B Residente", "9008 88888888Y Residente"}, filas.Rows.Cast(Of DataRow)().Select(Function(r) String.Join(" ", r.ItemArray)).ToArray())
     End Sub
 
+    ' A company's partners: "+" before the company is saved asks to save it first; "x" takes the
+    ' partner out of this company only, not out of the other companies it belongs to.
+    <Fact>
+    Public Sub J03_Socios_de_una_sociedad()
+        Dim f = p.NuevoColegiado("B76543214", "9020", "SOCIOS J03 SL", Sub(n)
+                                                                           n.CSocio.Checked = True
+                                                                           n.txtcodcolegiado.Text = "1001"
+                                                                           n.cmdAgregarColegiadoaSociedad.PerformClick()
+                                                                       End Sub)
+        Dim codigo = CLng(p.Valor("SELECT ccolegiado FROM colegiados WHERE dni=@p0", "B76543214"))
+        p.Valor("INSERT INTO sociedadcolegiados (codsociedad, codcolegiado, participacion) VALUES (2, 1, 50)")
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub()
+                 f.cmdAgregarColegiadoaSociedad.PerformClick()
+                 f.msfcolegiados2.CurrentCell = f.msfcolegiados2.Rows(0).Cells(0)
+                 f.cmdBorrarColegiadoSociedad.PerformClick()
+                 f.Close()
+             End Sub)
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM sociedadcolegiados WHERE codsociedad=@p0", codigo)))
+        Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM sociedadcolegiados WHERE codsociedad=2 AND codcolegiado=1")))
+    End Sub
+
     <Fact>
     Public Sub J03_Guardar_sin_datos_obligatorios_o_con_cuenta_erronea_no_graba()
         Dim f = Incluir(Busqueda(), "44444444A").Single()
