@@ -324,6 +324,25 @@ Public Class ColegiadosTests
         End Try
     End Sub
 
+    ' Certificates of an insurance the member does not have: a warning and no certificate.
+    <Fact>
+    Public Sub J04_Sin_Catalana_ni_PREMAAT_no_hay_certificado()
+        Dim b = Busqueda()
+        Buscar(b, "PRUEBA UNO")
+        Dim f = p.Abiertos(Of Global.syveZo.fcolegiados)(Sub() Programa.DobleClic(b.datagrid_busqueda, 0)).Single()
+        Dim carpeta = Global.Microsoft.Office.Interop.Word.Application.CarpetaSalida
+        Dim antes = p.Ficheros(carpeta, "*")
+        Dim avisos = p.Modales.Count
+        p.Ui(Sub()
+                 f.CertificadoSRCDortenoWordToolStripMenuItem.PerformClick()
+                 f.CertificadoPREMAATToolStripMenuItem.PerformClick()
+                 f.Close()
+             End Sub)
+        Assert.Empty(p.Ficheros(carpeta, "*").Except(antes))
+        Assert.Contains(p.Modales.Skip(avisos), Function(m) m.Contains("no pertenece a CATALANA OCCIDENTE"))
+        Assert.Contains(p.Modales.Skip(avisos), Function(m) m.Contains("no tiene activo PREMAAT"))
+    End Sub
+
     <Fact>
     Public Sub J16_Volcar_la_busqueda_a_Excel()
         Dim b = Busqueda()
