@@ -104,6 +104,20 @@ Public Class ColegiadosJobsTests
         p.Ui(Sub() f.Close())
     End Sub
 
+    ' On a new record not yet saved the report has no member to read: a message, not a crash.
+    <Fact>
+    Public Sub J06_Informe_MUSAAT_de_una_ficha_sin_guardar()
+        Dim b = Busqueda()
+        Dim f = p.Abiertos(Of Global.syveZo.fcolegiados)(Sub()
+                                                              b.txtAnadir.Text = "13131313S"
+                                                              b.Button4.PerformClick()
+                                                          End Sub).Single()
+        p.Ui(Sub()
+                 f.MochilaToolStripMenuItem.PerformClick()
+                 f.Close()
+             End Sub)
+    End Sub
+
     <Fact>
     Public Sub J07_Carta_con_marcadores_personalizables()
         Dim f = Ficha("PRUEBA UNO")
