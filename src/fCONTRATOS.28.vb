@@ -27,8 +27,6 @@ Partial Public Class fCONTRATOS
         Try
             ' Create a new instance of the WordApplication object.
             WDApp = CreateObject("Word.Application")
-            ' Create a new instance of the WordDocument object.
-            WDoc = CreateObject("Word.Document")
             WDoc = WDApp.Documents.open(rutaFichero)
 
             WDoc.Bookmarks.Item("nExp").Range.Text = txtcodObra.Text & Chr(13) & Chr(10) & Format(G_FechaServidor_S, "dd.MM.yyyy")
