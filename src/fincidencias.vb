@@ -244,6 +244,7 @@ Public Class fincidencias
         Try
             Cadena = InputBox("Concepto de la nueva incidencia", "Nueva Incidencia")
             Cadena = Trim(Microsoft.VisualBasic.Left(Cadena, 500))
+            If Cadena = "" Then Exit Sub
             Dim sqltext As String
             Dim comandoInsertar As New SqlClient.SqlCommand("INSERT INTO ListaIncidencias (LIIncidencia) VALUES (@incidencia)", cn)
             comandoInsertar.Parameters.AddWithValue("@incidencia", Cadena & "")
@@ -418,6 +419,7 @@ Public Class fincidencias
 
     End Sub
     Private Sub GridIncidenciasDetectadas_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles GridIncidenciasDetectadas.CellEndEdit
+        vModificado = True
         If GridIncidenciasDetectadas.Rows(e.RowIndex).Cells(5).Value = "SOLUCIONADO" Then
             If Not IsDate(GridIncidenciasDetectadas.Rows(e.RowIndex).Cells(6).Value) Then
                 GridIncidenciasDetectadas.Rows(e.RowIndex).Cells(6).Value = Format(G_FechaServidor_S, "dd/MM/yyyy")
@@ -486,6 +488,7 @@ Public Class fincidencias
 
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & cadena)
+            If appWord IsNot Nothing Then appWord.Quit(False)
 
             AlmacenarERROR("Incidencia-64", ex.Message, "fincidencias - CmdImprimir_Click", False)
 
@@ -567,6 +570,8 @@ Public Class fincidencias
                     If Not IsDBNull(fila("cRutacarpeta")) Then
                         If fila("cRutacarpeta") <> "" Then
                             L_RutaExpediente_Desktop = fila("cRutacarpeta")
+                        Else
+                            L_RutaExpediente_Desktop = Microsoft.VisualBasic.Mid(L_codExpediente, 3, 4) & "\" & "C_" & Microsoft.VisualBasic.Mid(L_codExpediente, 3, 4) & "_" & Microsoft.VisualBasic.Mid(L_codExpediente, 8, 5)
                         End If
                     Else
                         L_RutaExpediente_Desktop = Microsoft.VisualBasic.Mid(L_codExpediente, 3, 4) & "\" & "C_" & Microsoft.VisualBasic.Mid(L_codExpediente, 3, 4) & "_" & Microsoft.VisualBasic.Mid(L_codExpediente, 8, 5)
@@ -639,9 +644,9 @@ Public Class fincidencias
         dt.TableName = "tablalectura"
         comando = ComandoContrato(sql)
         dt.Load(comando.ExecuteReader)
+        Dim appWord As Object = Nothing
+        Dim wrdDoc As Object = Nothing
         Try
-            Dim appWord As Object
-            Dim wrdDoc As Object
 
             appWord = CreateObject("Word.Application")
             'Load document 
@@ -686,6 +691,7 @@ Public Class fincidencias
 
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirResolucionDenegatoriaVisado", False)
             ImprimirResolucionDenegatoriaVisado = False
+            If appWord IsNot Nothing Then appWord.Quit(False)
 
         End Try
 
@@ -738,8 +744,8 @@ Public Class fincidencias
                 expediente = row(0)
                 tipotramitacion = row("clasetrabajo")
                 fechacontrato = row("fechacontrato")
-                If CBool(row("cctp")) Then cadprofesional = "Visado"
-                If CBool(row("cchkredap")) Then cadprofesional = "Registrado"
+                If Not IsDBNull(row("cctp")) AndAlso CBool(row("cctp")) Then cadprofesional = "Visado"
+                If Not IsDBNull(row("cchkredap")) AndAlso CBool(row("cchkredap")) Then cadprofesional = "Registrado"
             Next
             sql = "SELECT CIIncidencia FROM CONTRATOSINCIDENCIAS2 WHERE CIEstado='PENDIENTE' and CIContrato=@contrato"
 
