@@ -11,7 +11,7 @@ Partial Public Class frm_registros_generales
 
                 Fic.UseShellExecute = True
                 ' Column 9 holds the file name relative to G_RutaEntradaSalida.
-                Fic.FileName = G_RutaEntradaSalida & G_Busqueda.SelectedCells.Item(9).Value.ToString
+                Fic.FileName = G_RutaEntradaSalida & G_Busqueda.Rows(e.RowIndex).Cells(9).Value.ToString
                 ' Files whose names don't contain ".pdf" (case-sensitive) are silently not opened.
                 If Fic.FileName.Contains(".pdf") Then
                     Process.Start(Fic)
