@@ -228,6 +228,28 @@ Public Class AdministracionTests
     End Sub
 
     <Fact>
+    Public Sub J99_Poblacion_anadida_tras_ver_otra_no_toma_sus_datos()
+        Dim f = Nuevas(Of Global.syveZo.fmodificarpueblos)(Sub() Menu().PoblacionesToolStripMenuItem.PerformClick()).Single()
+        ' View a town, go back, add another without touching its council, save, then change its postcode.
+        Contestar(DialogResult.OK)
+        Dim guardar = p.Ui(Function()
+                               f.CB_Provincia.Text = "MADRID" : f.CB_poblacion.Text = "GETAFE"
+                               f.Button3.PerformClick()
+                               Programa.DobleClic(f.datagrid_busqueda, 0)
+                               f.Button6.PerformClick()
+                               f.btn_guardar.PerformClick()
+                               f.TextBox1.Text = "Madrid" : f.TextBox2.Text = "Pueblo J99B" : f.TextBox3.Text = "28777" : f.TextBox4.Text = "777"
+                               f.Button5.PerformClick()
+                               f.TextBox3.Text = "28778"
+                               Return f.Button5.Enabled
+                           End Function)
+        If guardar Then Contestar(DialogResult.OK) : p.Ui(Sub() f.Button5.PerformClick())
+        Assert.Equal("", CStr(p.Valor("SELECT ISNULL(ayuntamiento,'') FROM pueblos WHERE poblacion=@p0", "PUEBLO J99B")))
+        Assert.Equal("28901", CStr(p.Valor("SELECT cp FROM pueblos WHERE poblacion='GETAFE'")))
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
     Public Sub J100_Usuarios_cambiar_la_contrasena()
         Dim g = p.Abiertos(Of Global.syveZo.fGeneral_Grid)(Sub() Menu().UsuariosToolStripMenuItem.PerformClick()).Single()
         Escribir("clave j100")
