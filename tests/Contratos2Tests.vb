@@ -128,6 +128,15 @@ Public Class Contratos2Tests
     End Sub
 
     <Fact>
+    Public Sub J38_Nueva_incidencia_cancelada_no_se_guarda()
+        ConContrato("C-2026/00001", Sub(f)
+            Dim antes = CLng(p.Valor("SELECT COUNT(*) FROM listaincidencias"))
+            EnModal(Of Global.syveZo.fincidencias)(Sub() f.IncidenciasToolStripMenuItem.PerformClick(), Sub(m) m.CmdNuevo.PerformClick())
+            Assert.Equal(antes, CLng(p.Valor("SELECT COUNT(*) FROM listaincidencias")))
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub J39_Certificado_final_de_obra_guarda_fechas_y_movimiento()
         ConContrato("C-2026/00001", Sub(f)
             Dim texto As String = Nothing
@@ -147,6 +156,17 @@ Public Class Contratos2Tests
             Assert.Equal(2, CInt(p.Valor("SELECT ejecucion FROM estadistica WHERE encontrato=1")))
             Assert.Contains("Fecha Fin de Obra: 15/03/2026", CStr(p.Valor("SELECT mov_descripcion FROM contrato_movimientos WHERE mov_ncontrato=1 AND mov_denominacion='C.F.O.'")))
             p.Ui(Sub() Assert.Equal("15/03/2026", f.FechaFin.Text))
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J40_Intro_en_una_superficie_vacia_no_falla()
+        ConContrato("C-2026/00001", Sub(f)
+            EnModal(Of Global.syveZo.festadistica)(Sub() f.cmdEstadistica.PerformClick(),
+                Sub(m)
+                    m.TColegiado50.Text = ""
+                    GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(m.TColegiado50, New Object() {New KeyPressEventArgs(ChrW(Keys.Enter))})
+                End Sub)
         End Sub)
     End Sub
 
