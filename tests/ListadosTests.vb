@@ -128,6 +128,23 @@ Public Class ListadosTests
     End Sub
 
     <Fact>
+    Public Sub J76_La_busqueda_desde_hoy_lista_la_entrada_de_hoy()
+        Dim f = Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Fondo().cmdCOAATRegEntrada.PerformClick()).Single()
+        p.Ui(Sub()
+                 Dim numero = f.TB_Numero.Text
+                 f.cbo_datos.Text = "Instancia"
+                 f.txtDatos3.Text = "AYUNTAMIENTO DE PRUEBA"
+                 f.txt_datos2.Text = "ENTRADA DE HOY"
+                 f.btn_guardar.PerformClick()
+                 ' The entry bears the working date; a search from that same day lists it.
+                 f.Desde.Value = Global.syveZo.variables.G_FechaServidor_S
+                 f.buscar.PerformClick()
+                 Assert.Contains(numero, f.G_Busqueda.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub J77_Agenda_nuevo_aviso_se_lista_y_se_elimina()
         Dim g = Nuevas(Of Global.syveZo.fAgenda_grid)(Sub() Fondo().cmdUsuarios.PerformClick()).Single()
         Dim a = Nuevas(Of Global.syveZo.AvisoAgenda)(Sub() g.btn_nuevo.PerformClick()).Single()
