@@ -7,9 +7,9 @@ Partial Module funcionesAgentes
     ''' </summary>
     Sub generar_ListadoBolsaBU(ByVal tabla As String, ByVal FormularioOrigen As Object)
         FormularioOrigen.Cursor = Cursors.WaitCursor
+        Dim oExcelApp, oWorkBook, oWorkSheet As Object
         Try
             Dim apellido1 As String, apellido2 As String
-            Dim oExcelApp, oWorkBook, oWorkSheet As Object
             oExcelApp = CreateObject("Excel.Application")
             ' Workbooks.Add with a file path starts a new workbook based on that template, so the
             ' template file itself is not changed.
@@ -198,6 +198,12 @@ Partial Module funcionesAgentes
             oExcelApp = Nothing
             FormularioOrigen.Cursor = Cursors.Default
         Catch ex As Exception
+            FormularioOrigen.Cursor = Cursors.Default
+            If oExcelApp IsNot Nothing Then
+                oExcelApp.DisplayAlerts = False
+                oExcelApp.Quit()
+                oExcelApp = Nothing
+            End If
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-298", "Error al crear excel" & ex.Message, "generar_ListadoBolsa", False)
         End Try
