@@ -30,7 +30,7 @@ Partial Module funcionesAgentes
 
             Dim fechaFichero As Date
             fechaFichero = LanzarSQL_String("SELECT GETDATE()", "cn")
-            Dim nombrefichero As String = Funcion_XsdDateTime(fechaFichero) & "-" & Replace(Format(fechaFichero, "hh:mm"), ":", "-") & ".xml"
+            Dim nombrefichero As String = Funcion_XsdDateTime(fechaFichero) & "-" & Replace(Format(fechaFichero, "HH:mm"), ":", "-") & ".xml"
             If Directory.Exists(G_HistoricosDiscos & "VentanillaWS\") = False Then
                 Select Case G_ProvinciaColegio_Prefijo
                     Case "GR"
@@ -120,6 +120,7 @@ Partial Module funcionesAgentes
                             cabecera = "<AltaModificacionColegiado xmlns=" & Chr(34) & "http://vu.cgate.es/" & Chr(34) & ">"
                             fin = "<tipo_operacion>ALTA</tipo_operacion>" & vbCrLf & "</AltaModificacionColegiado>"
                             Lote = True
+                            colegiadosBaja = colegiadosBaja + 1
                             errLinea = "paso 4"
                         End If
 
@@ -146,6 +147,7 @@ Partial Module funcionesAgentes
                     controln = controln + 1
                     If Vu_MaquetarSociedadesWS(CLng(r("ccolegiado")), errRegistro, errErrores, errAvisos) = True Then
                         errLinea = "paso 6"
+                        Lote = True
                         If IsDBNull(r("SITUACION")) = False AndAlso UCase(r("SITUACION")) = "ALTA" Then
                             If IsDBNull(r("wsActualizar")) = False Then
                                 If r("wsActualizar") = "1" Then
@@ -166,7 +168,6 @@ Partial Module funcionesAgentes
                     cabecera = "<AltaModificacionSociedad xmlns=" & Chr(34) & "http://vu.cgate.es/" & Chr(34) & ">"
                     fin = "<tipo_operacion>ALTA</tipo_operacion>" & vbCrLf & "</AltaModificacionSociedad>"
 
-                    Lote = True
                     errLinea = "paso 7"
                     If Lote = True Then
                         F_VolcadoValores(G_HistoricosDiscos & "VentanillaWS\" & nombrefichero, errRegistro, OpenMode.Append, 0)
