@@ -228,8 +228,8 @@ Partial Public Class Historicos
                     vFecha = funcionesGenerales.LanzarSQL_String("SELECT GETDATE()", conexion)
                     ' The log name uses the server's GETDATE rather than the local clock. Dashes
                     ' and colons are stripped so the name has no separators, e.g. a time of
-                    ' 09:30:00 becomes 093000. The "hh" format is a 12-hour clock.
-                    vDiSal = vDiSal & Replace(Replace(funcionesAgentes.Funcion_XsdDateTime(vFecha) & "T" & Format(vFecha, "hh:mm:ss"), "-", ""), ":", "") & ".txt"
+                    ' 09:30:00 becomes 093000, on a 24-hour clock.
+                    vDiSal = vDiSal & Replace(Replace(funcionesAgentes.Funcion_XsdDateTime(vFecha) & "T" & Format(vFecha, "HH:mm:ss"), "-", ""), ":", "") & ".txt"
 
                     If vAvisos.Count > 1 Then
                         ' Warnings are appended before errors, and both go into the same
