@@ -273,6 +273,7 @@ Public Class FrmEmail_Masivo
                 End If
 
             Next
+            mySmtpClient.Dispose()
             ' File number 5 is shared with MailLOG, so each writer opens and closes it. It must be
             ' closed before MailLOG runs.
             FileOpen(5, vFicheroLogMail, OpenMode.Append)

@@ -54,13 +54,12 @@ Public Class email
     Private Function EnviarCorreo(ByVal Para As String, ByVal Copia As String) As String
         Try
             If G_MAIL_host = "" Then ConfigurarEmaildeSalida("Select * from _adm_correoelectronico")
-            Dim Smtp As New SmtpClient()
+            Using Smtp As New SmtpClient(), msg As New MailMessage()
             Smtp.Credentials = New System.Net.NetworkCredential(G_MAIL_usuario, G_MAIL_password)
             Smtp.EnableSsl = G_MAIL_SSL
             Smtp.Port = G_MAIL_puerto
             Smtp.Host = G_MAIL_host
 
-            Dim msg As New MailMessage()
             msg.From = New MailAddress(G_MAIL_email_From, "syveZo" & G_ProvinciaColegio_Prefijo)
             msg.To.Add(Para)
             If Copia <> "" Then msg.CC.Add(Copia)
@@ -75,8 +74,8 @@ Public Class email
             msg.IsBodyHtml = False
             If txtAdjunto <> "" Then msg.Attachments.Add(New Attachment(txtAdjunto))
             Smtp.Send(msg)
-            msg.Dispose()
             Return "OK"
+            End Using
         Catch ex As Exception
             AlmacenarERROR("Incidencia-410", ex.Message, "email-Envío", False)
             Return ex.Message

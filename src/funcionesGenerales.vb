@@ -2909,7 +2909,8 @@ SALIR:
                 AlmacenarERROR("Incidencia-410", ex.Message, "email-Envío")
 
             Finally
-
+                If msg IsNot Nothing Then msg.Dispose()
+                If Smtp IsNot Nothing Then Smtp.Dispose()
             End Try
         Else
             lc_RetornoEmail = "Debe indicar un correo de destino. Campo 'Para'"
