@@ -528,6 +528,22 @@ Public Class ColegiadosJobsTests
         Assert.Contains("ERROR en el sevidor: -3, Faltan los datos: apellidos", resumen)
     End Sub
 
+    ' 2) Comunicar datos ONLINE: a resident whose professional-situation flags were never set and whose
+    ' street holds an ampersand is sent, and one who left last month is counted as a baja.
+    <Fact>
+    Public Sub J19_Ventanilla_Unica_online_envia_fichas_sin_situacion_profesional_y_cuenta_las_bajas()
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, vunombre, vuapellidos, vudomicilio, situacion, acreditado, wsactualizar) VALUES (9891, '9891', 'VENTANILLA, TRES', '98910000C', 'TRES', 'VENTANILLA', 'CALLE MAYOR 1 & 3', 'Alta', 'Residente', 1)")
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, vunombre, vuapellidos, situacion, fechabaja, acreditado, wsactualizar) VALUES (9892, '9892', 'VENTANILLA, CUATRO', '98920000D', 'CUATRO', 'VENTANILLA', 'Baja', '" & Global.syveZo.variables.G_FechaServidor_S.AddMonths(-1).ToString("yyyy-MM-dd") & "', 'Residente', 1)")
+        Dim b = Busqueda()
+        p.Responder(DialogResult.OK)
+        p.Ui(Sub() b.ComunicarDatosVentanillaÚnicaToolStripMenuItem.PerformClick())
+        Dim envio = IO.File.ReadAllText(IO.Path.Combine(If(Environment.GetEnvironmentVariable("SYVEZO_WEB_OUT"), "/tmp/syveZo-web"), "vu-AltaModificacionColegiado-9891.xml"))
+        Assert.Contains("<nom_via>CALLE MAYOR 1 &amp; 3</nom_via>", envio)
+        Dim resumen = IO.File.ReadAllText(Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS\Resumen_VentanillaUnica.txt", Text.Encoding.Default)
+        Assert.Contains("- 1 Colegiados Residentes de Baja", resumen)
+        p.Valor("DELETE FROM colegiados WHERE ccolegiado IN (9891, 9892)")
+    End Sub
+
     ' Cancelling the confirmation leaves the XML of the run before as it was.
     <Fact>
     Public Sub J19_Ventanilla_Unica_cancelar_conserva_el_XML_anterior()
