@@ -544,6 +544,19 @@ Public Class ColegiadosJobsTests
         p.Valor("DELETE FROM colegiados WHERE ccolegiado IN (9891, 9892)")
     End Sub
 
+    ' 0) Generar XML with a company whose name holds an ampersand: the file stays well-formed.
+    <Fact>
+    Public Sub J19_Ventanilla_Unica_XML_con_una_sociedad_con_ampersand()
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, vusociedadvolcardatos) VALUES (9893, '9893', 'GARCIA & ASOCIADOS SL', 'B98930000', 'Alta', 1)")
+        IO.Directory.CreateDirectory(Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS")
+        Dim b = Busqueda()
+        p.Responder(DialogResult.OK)
+        p.Iniciados("explorer", 2, Sub() b.GenerarXMLVentanillaÚnicaToolStripMenuItem.PerformClick())
+        Dim doc = System.Xml.Linq.XDocument.Parse(IO.File.ReadAllText(Global.syveZo.variables.G_HistoricosDiscos & "VentanillaWS\VentanillaUnica.xml", Text.Encoding.GetEncoding("ISO-8859-1")))
+        Assert.Equal("GARCIA & ASOCIADOS SL", doc.Root.Element("lista_sociedades").Element("Sociedad").Element("razon_social").Value)
+        p.Valor("DELETE FROM colegiados WHERE ccolegiado=9893")
+    End Sub
+
     ' Cancelling the confirmation leaves the XML of the run before as it was.
     <Fact>
     Public Sub J19_Ventanilla_Unica_cancelar_conserva_el_XML_anterior()
