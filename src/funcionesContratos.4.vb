@@ -25,6 +25,7 @@ Partial Module funcionesContratos
 
         vTableAb = "FACTVARIOSCUOTAABONOS" & Year(G_FechaServidor_S)
         i = 0
+        Dim appEXCEL As Object = Nothing
 
         Try
 
@@ -58,7 +59,7 @@ Partial Module funcionesContratos
             NewFile = NuevoFicheroTemporal("xls")
 
 
-            Dim appEXCEL, libro, Hoja As Object
+            Dim libro, Hoja As Object
             appEXCEL = CreateObject("Excel.Application")
             libro = appEXCEL.Workbooks.Add()
             Hoja = libro.ActiveSheet
@@ -254,6 +255,7 @@ Partial Module funcionesContratos
             ' entry.
             MsgBox("Incidencia, no se pudo generar el listado", MsgBoxStyle.Exclamation)
             AlmacenarERROR("Incidencia-272-1", ex.Message, "fbusquedacon - imprimir_PunteoVisados", False)
+            If appEXCEL IsNot Nothing Then appEXCEL.DisplayAlerts = False : appEXCEL.Quit()
             Exit Sub
         End Try
 
