@@ -315,6 +315,19 @@ Public Class ContratosTests
     End Sub
 
     <Fact>
+    Public Sub J33_Datos_del_contrato_con_mas_movimientos_de_los_que_caben_en_dos_paginas()
+        Dim f = Completo()
+        Dim n = Contrato(f)("ncontrato")
+        ' 120 movements: more lines than the template's two pages hold.
+        p.Valor("INSERT INTO contrato_movimientos (mov_denominacion, mov_descripcion, mov_fecha, mov_ncontrato) VALUES " & String.Join(", ", Enumerable.Range(1, 120).Select(Function(i) "('MOV " & i & "', 'NOTA', '2026-03-01', @p0)")), n)
+        Dim antes = Now.AddSeconds(-1)
+        p.Ui(Sub() f.DatosContratoToolStripMenuItem.PerformClick())
+        Dim texto = TextoPdf(Escrito("*_DatosContrato.pdf", antes))
+        Assert.All(Enumerable.Range(1, 120), Sub(i) Assert.Contains("(MOV " & i & ")", texto))
+        p.Ui(Sub() f.Close())
+    End Sub
+
+    <Fact>
     Public Sub J33_Hoja_de_encargo_de_Badajoz_con_representante_sin_CIF()
         Dim f = Completo()
         ' A representative kept without a tax ID, as a contract imported from the web keeps it.
