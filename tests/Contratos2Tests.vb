@@ -429,6 +429,20 @@ Public Class Contratos2Tests
         Assert.Contains("C-2026/00001", hoja.RangeUsed().Cells().Select(Function(c) c.GetString()))
     End Sub
 
+    ' Listados > Punteo de VISADO Excel for February 2026: contract 1 (visa date 10/02/2026) with its date under FECHA VISADO.
+    <Fact>
+    Public Sub J47_Punteo_de_visado_en_Excel_pone_la_fecha_de_visado_bajo_su_titulo()
+        Dim b = Busqueda()
+        Dim antes = p.Ficheros(Excel, "*.xlsx")
+        p.Responder(Programa.Escribir("01/02/2026"))
+        p.Responder(Programa.Escribir("28/02/2026"))
+        p.Ui(Sub() b.PunteoDeVISADOExcelToolStripMenuItem.PerformClick())
+        Dim hoja = New ClosedXML.Excel.XLWorkbook(New IO.MemoryStream(Programa.Leer(p.Nuevo(Excel, "*.xlsx", antes)))).Worksheets.First()
+        Assert.Equal("FECHA VISADO", hoja.Cell(5, 3).GetString())
+        Dim fila = hoja.Column(1).CellsUsed().Single(Function(c) c.GetString() = "C-2026/00001").Address.RowNumber
+        Assert.Equal(#2/10/2026#, hoja.Cell(fila, 3).GetDateTime())
+    End Sub
+
     ' Search > Libros: the lists of order and incident books given between two dates.
     <Fact>
     Public Sub J48_Listados_de_libros_de_ordenes_y_de_incidencias()
