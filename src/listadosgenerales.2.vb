@@ -81,6 +81,7 @@ Partial Module listadosgenerales
         Dim pdfCB As PdfContentByte
         Dim doc As Document
         Dim pdfWrt As PdfWriter
+        Dim fsPdf As FileStream = Nothing
         Dim colText As ColumnText
 
         Dim bf As BaseFont
@@ -130,7 +131,7 @@ Partial Module listadosgenerales
             doc = New Document(PageSize.LETTER, 36 * 2, 36 * 2, 36 * 2, 36 * 2)
 
             ' Any existing file at p_fa is overwritten.
-            Dim fsPdf As New FileStream(p_fa, FileMode.Create, FileAccess.Write, FileShare.None)
+            fsPdf = New FileStream(p_fa, FileMode.Create, FileAccess.Write, FileShare.None)
             pdfWrt = PdfWriter.GetInstance(doc, fsPdf)
             doc.Open()
 
@@ -825,6 +826,7 @@ Partial Module listadosgenerales
             ' is not opened.
             AlmacenarERROR("Incidencia-37", excepcion.Message, "Imprimir_factura_v1", False)
             Imprimir = False
+            If fsPdf IsNot Nothing Then fsPdf.Close()
         End Try
 
         Try
