@@ -23,6 +23,7 @@ Partial Module listadosgenerales
 
         Dim doc As Document
         Dim escritor As PdfWriter
+        Dim fs As FileStream = Nothing
 
         Dim cb As PdfContentByte
         Dim bf As BaseFont
@@ -82,7 +83,8 @@ Partial Module listadosgenerales
             End If
 
             doc = New Document(PageSize.A4, 36, 36, 36, 36)
-            escritor = PdfWriter.GetInstance(doc, New FileStream(lfichero, FileMode.Create, FileAccess.Write, FileShare.None))
+            fs = New FileStream(lfichero, FileMode.Create, FileAccess.Write, FileShare.None)
+            escritor = PdfWriter.GetInstance(doc, fs)
             doc.Open()
             cb = escritor.DirectContent
             ' CP1252 covers the accented names and "Nº" printed below. Characters outside it will
@@ -147,6 +149,7 @@ Partial Module listadosgenerales
             Process.Start(lfichero)
 
         Catch ex As Exception
+            If fs IsNot Nothing Then fs.Close()
             MsgBox("Incidencia " & ex.Message, MsgBoxStyle.Critical, "Registros")
         End Try
 
