@@ -260,6 +260,27 @@ Public Class Contratos2Tests
     End Sub
 
     <Fact>
+    Public Sub J41_Aviso_con_medio_centimo_de_IVA_imprime_el_pie_como_las_lineas()
+        Dim aviso = CLng(p.Valor("SELECT ISNULL(MAX(numfact), 0) + 1 FROM AVISOS2015"))
+        p.Valor("INSERT INTO AVISOS2015 (numfact, numcontrato, codcolegiado, fvccliente, fecha, concepto, importe, iva, irpf, pagado) VALUES (@p0, 1, 1, 0, @p1, 'Copia de planos', 12.5, 21, 0, 0)", aviso, Date.Today)
+        ConContrato("C-2026/00001", Sub(f)
+            Dim carpeta = Global.syveZo.variables.G_PathReportsNET_temporales
+            Dim antes = p.Ficheros(carpeta, "*.pdf")
+            EnModal(Of Global.syveZo.C_Avisos_Facturas)(Sub() f.cmdCalcular.PerformClick(),
+                Sub(m)
+                    m.gridAvisos.Rows(0).Cells(0).Selected = True
+                    m.cmdImprimirAviso.PerformClick()
+                End Sub)
+            Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Nuevo(carpeta, "*.pdf", antes)))
+            Dim pagina = Text.Encoding.GetEncoding(1252).GetString(lector.GetPageContent(1))
+            lector.Close()
+            ' 12,50 at 21 % is a tax of 2,625: the line and the footer both show 2,63 and 15,13.
+            Assert.Equal(2, Text.RegularExpressions.Regex.Matches(pagina, "2,63 €").Count)
+            Assert.Equal(2, Text.RegularExpressions.Regex.Matches(pagina, "15,13 €").Count)
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub J42_Liquidacion_del_contrato_guarda_un_aviso_de_honorarios()
         Dim desde = CLng(p.Valor("SELECT ISNULL(MAX(id), 0) FROM logs"))
         ConContrato("C-2026/00001", Sub(f)
