@@ -344,6 +344,37 @@ Public Class Contratos2Tests
     End Sub
 
     <Fact>
+    Public Sub J43_Carta_de_reclamacion_de_un_colegio_de_Alava_en_PDF()
+        p.Valor("INSERT INTO avisoscartas (accodpropietario, acccolegiado, acncontrato, acfechaemision, acimporte, aciva, acirpf, acirpf_vi, acmodelo, acnumaviso, acimpreso, acpagado, acconceptoshonorarios1, accantidadhonorarios1) VALUES (1, 1, 2, @p0, 121, 21, 0, 0, '0', 1, 0, 0, 'HONORARIOS', 100)", Date.Today)
+        Dim id = CLng(p.Valor("SELECT MAX(id) FROM avisoscartas"))
+        ' The letter is written to temporales as C<member number>REC<id>.pdf, over any earlier one.
+        Dim carpeta = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim carta = "C*REC" & id & ".pdf"
+        For Each vieja In p.Ficheros(carpeta, carta)
+            IO.File.Delete(vieja)
+        Next
+        Dim provincia = Global.syveZo.variables.G_ProvinciaColegio
+        Global.syveZo.variables.G_ProvinciaColegio = "ALAVA"
+        Try
+            ' Listados > Cartas Reclamación Propiedad: imprimir on the letter (model 0, the invoice notice).
+            EnModal(Of Global.syveZo.C_Reclamacion_Cartas)(Sub() DirectCast(p.Principal, Global.syveZo.fPrincipal).CartasReclamaciónPropiedadToolStripMenuItem.PerformClick(),
+                Sub(c)
+                    c.midatagrid.CurrentCell = c.midatagrid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CLng(r.Cells("id").Value) = id).Cells(1)
+                    c.CmdImprimir.PerformClick()
+                End Sub)
+        Finally
+            Global.syveZo.variables.G_ProvinciaColegio = provincia
+        End Try
+        Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(p.Ficheros(carpeta, carta).Single()))
+        Dim pagina = Text.Encoding.GetEncoding(1252).GetString(lector.GetPageContent(1))
+        lector.Close()
+        ' Alava's footer (withholding and data-protection notes) is drawn outside the page's text
+        ' object: text objects (BT ... ET) do not nest.
+        Assert.Contains("Bezeroaren", pagina)
+        Assert.Matches("^(BTET)+$", String.Concat(pagina.Split(ChrW(10)).Where(Function(l) l = "BT" OrElse l = "ET")))
+    End Sub
+
+    <Fact>
     Public Sub J44_Asignar_una_tarifa_al_contrato_desde_las_normas()
         ConContrato("C-2026/00001", Sub(f)
             Dim tarifa As String = Nothing
