@@ -480,13 +480,7 @@ Partial Module funcionesAgentes
 
         Catch ex As Exception
             ' Any failure shows one generic message and is logged. No partial PDF is opened.
-            If pdfStamper IsNot Nothing Then
-                Try
-                    pdfStamper.Close()
-                Catch
-                End Try
-            End If
-            If fsSalida IsNot Nothing Then fsSalida.Dispose()
+            CerrarSello(Nothing, pdfStamper, fsSalida)
             MessageBox.Show("No se pudo generar el pdf")
             AlmacenarERROR("Incidencia-25", ex.Message, "Imprimir_CertificadoPersonal", False)
         End Try

@@ -378,13 +378,7 @@ Partial Module funcionesAgentes
             End If
 
         Catch ex As Exception
-            If pdfStamper IsNot Nothing Then
-                Try
-                    pdfStamper.Close()
-                Catch
-                End Try
-            End If
-            If fsSalida IsNot Nothing Then fsSalida.Close()
+            CerrarSello(Nothing, pdfStamper, fsSalida)
             MessageBox.Show("No se pudo generar el pdf")
             AlmacenarERROR("Incidencia-25", ex.Message, "Imprimir_CertificadoPersonal", False)
             Exit Sub

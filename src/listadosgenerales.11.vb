@@ -429,7 +429,11 @@ Partial Module listadosgenerales
 
     End Sub
 
-    Private Sub CerrarSello(ByVal reader As PdfReader, ByVal stamper As PdfStamper, ByVal fsDestino As FileStream)
+    ''' <summary>
+    ''' Releases a stamped PDF whose building failed: the stamper, its output stream and the reader,
+    ''' any of which may be Nothing.
+    ''' </summary>
+    Public Sub CerrarSello(ByVal reader As PdfReader, ByVal stamper As PdfStamper, ByVal fsDestino As FileStream)
         If stamper IsNot Nothing Then
             Try
                 stamper.Close()
