@@ -216,7 +216,7 @@ Partial Public Class fFirmaDigital
             reader.Close()
             Return True
         Catch ex As Exception
-            CerrarSellado(reader, fs)
+            CerrarSello(reader, Nothing, fs)
             AlmacenarERROR("Incidencia-81", ex.Message, "Firmador-Sellador EstamparTexto", False)
             Return False
         End Try

@@ -262,7 +262,7 @@ Partial Public Class fFirmaDigital
             reader = Nothing
             respuesta = True
         Catch ex As Exception
-            CerrarSellado(reader, fs)
+            CerrarSello(reader, Nothing, fs)
 
             Dim mErrores As String
 
@@ -417,7 +417,7 @@ Partial Public Class fFirmaDigital
             respuesta = True
 
         Catch ex As Exception
-            CerrarSellado(reader, fs)
+            CerrarSello(reader, Nothing, fs)
 
             Dim mErrores As String
 
@@ -659,7 +659,7 @@ Partial Public Class fFirmaDigital
             respuesta = True
 
         Catch ex As Exception
-            CerrarSellado(reader, fs)
+            CerrarSello(reader, Nothing, fs)
 
             Dim mErrores As String
 
@@ -678,11 +678,6 @@ Partial Public Class fFirmaDigital
         stamper = Nothing
         Return respuesta
     End Function
-
-    Private Sub CerrarSellado(ByVal reader As PdfReader, ByVal fs As FileStream)
-        If fs IsNot Nothing Then fs.Close()
-        If reader IsNot Nothing Then reader.Close()
-    End Sub
 
 #End Region
 
