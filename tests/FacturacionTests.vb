@@ -83,33 +83,41 @@ Public Class FacturacionTests
         c.SelectedIndex = c.FindStringExact(texto)
     End Sub
 
+    ' Fondo > Facturas: a Facturas Varias invoice for CLIENTE DE PRUEBA, chosen in the clients' search,
+    ' with one "Certificado colegial" line paid in one instalment; guardar then runs on the form.
+    Private Function FacturaACliente(guardar As Action(Of Global.syveZo.econ_NuevaFactura_v2)) As List(Of String)
+        Return Modal(Sub() Fondo().cmdFactS.PerformClick(),
+                     Sub(f)
+                         Dim n = DirectCast(f, Global.syveZo.econ_NuevaFactura_v2)
+                         Elegir(n.cboLineaFacturacion, "Facturas Varias 2026")
+                         n.cmdNuevoCliente.PerformClick()
+                         n.cmdMasConceptos.PerformClick()
+                         Elegir(n.cmbConcepto, "Certificado colegial")
+                         n.cmdAceptarConcepto.PerformClick()
+                         n.TabControl1.SelectedTab = n.TabFormaPago
+                         n.txttotalvenci.Text = "1"
+                         guardar(n)
+                     End Sub,
+                     Sub(b)
+                         Dim c = DirectCast(b, Global.syveZo.fbusquedacli)
+                         c.cbo_busqueda0.Text = "Nombre"
+                         c.txt_busqueda0.Text = "CLIENTE DE PRUEBA"
+                         c.Button1.PerformClick()
+                         Programa.DobleClic(c.datagrid_busqueda, 0)
+                     End Sub)
+    End Function
+
     <Fact>
     Public Sub J51_Nueva_factura_a_un_cliente_elegido_en_la_busqueda()
         Dim desde = CLng(p.Valor("SELECT ISNULL(MAX(id), 0) FROM logs"))
         Dim numero = CLng(p.Valor("SELECT MAX(numfact) FROM FACTVARIOSCUOTA2026")) + 1
         Dim mensaje As String = Nothing
         Dim pdfs = p.Ficheros(Global.syveZo.variables.G_PathReportsNET_temporales, "*.pdf")
-        Dim avisos = Modal(Sub() Fondo().cmdFactS.PerformClick(),
-                           Sub(f)
-                               Dim n = DirectCast(f, Global.syveZo.econ_NuevaFactura_v2)
-                               Elegir(n.cboLineaFacturacion, "Facturas Varias 2026")
-                               n.cmdNuevoCliente.PerformClick()
-                               n.cmdMasConceptos.PerformClick()
-                               Elegir(n.cmbConcepto, "Certificado colegial")
-                               n.cmdAceptarConcepto.PerformClick()
-                               n.TabControl1.SelectedTab = n.TabFormaPago
-                               n.txttotalvenci.Text = "1"
-                               n.cmdGuardarFactura.PerformClick()
-                               mensaje = n.lblMensajes.Text
-                               n.cmdImprimir.PerformClick()
-                           End Sub,
-                           Sub(b)
-                               Dim c = DirectCast(b, Global.syveZo.fbusquedacli)
-                               c.cbo_busqueda0.Text = "Nombre"
-                               c.txt_busqueda0.Text = "CLIENTE DE PRUEBA"
-                               c.Button1.PerformClick()
-                               Programa.DobleClic(c.datagrid_busqueda, 0)
-                           End Sub)
+        Dim avisos = FacturaACliente(Sub(n)
+                                         n.cmdGuardarFactura.PerformClick()
+                                         mensaje = n.lblMensajes.Text
+                                         n.cmdImprimir.PerformClick()
+                                     End Sub)
         Assert.True(mensaje = "Factura guardada correctamente", mensaje & " | " & String.Join(" | ", avisos))
         ' The lines' grid is formatted on opening (no Incidencia-364).
         Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM logs WHERE id>@p0 AND incidencia='Incidencia-364'", desde)))
@@ -133,28 +141,12 @@ Public Class FacturacionTests
     Public Sub J51_Vencimientos_que_no_suman_el_total_no_se_guardan()
         Dim numero = CLng(p.Valor("SELECT MAX(numfact) FROM FACTVARIOSCUOTA2026")) + 1
         Dim mensaje As String = Nothing
-        Modal(Sub() Fondo().cmdFactS.PerformClick(),
-              Sub(f)
-                  Dim n = DirectCast(f, Global.syveZo.econ_NuevaFactura_v2)
-                  Elegir(n.cboLineaFacturacion, "Facturas Varias 2026")
-                  n.cmdNuevoCliente.PerformClick()
-                  n.cmdMasConceptos.PerformClick()
-                  Elegir(n.cmbConcepto, "Certificado colegial")
-                  n.cmdAceptarConcepto.PerformClick()
-                  n.TabControl1.SelectedTab = n.TabFormaPago
-                  n.txttotalvenci.Text = "1"
-                  ' The one instalment is lowered below the invoice total (18,15).
-                  n.gridvencimientos.Rows(0).Cells(2).Value = "10"
-                  n.cmdGuardarFactura.PerformClick()
-                  mensaje = n.lblMensajes.Text
-              End Sub,
-              Sub(b)
-                  Dim c = DirectCast(b, Global.syveZo.fbusquedacli)
-                  c.cbo_busqueda0.Text = "Nombre"
-                  c.txt_busqueda0.Text = "CLIENTE DE PRUEBA"
-                  c.Button1.PerformClick()
-                  Programa.DobleClic(c.datagrid_busqueda, 0)
-              End Sub)
+        FacturaACliente(Sub(n)
+                            ' The one instalment is lowered below the invoice total (18,15).
+                            n.gridvencimientos.Rows(0).Cells(2).Value = "10"
+                            n.cmdGuardarFactura.PerformClick()
+                            mensaje = n.lblMensajes.Text
+                        End Sub)
         Assert.Equal("La suma de los vencimientos no coincide con el total de la factura", mensaje)
         Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM FACTVARIOSCUOTA2026 WHERE numfact=@p0", numero)))
     End Sub
