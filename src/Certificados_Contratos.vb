@@ -2055,10 +2055,7 @@ Public Class Certificados_Contratos
 
             End If
         Catch ex As Exception
-            If miexcel IsNot Nothing Then
-                miexcel.DisplayAlerts = False
-                miexcel.Quit()
-            End If
+            CerrarExcel(miexcel)
             AlmacenarERROR("Incidencia-203", ex.Message, "fbusquedacon - imprimir_PunteoVisados", False)
         End Try
 

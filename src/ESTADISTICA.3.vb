@@ -386,16 +386,7 @@ Partial Public Class ESTADISTICA
         Catch ex As Exception
             ' Any SQL, COM or conversion error ends the report here and is logged.
             funcionesGenerales.AlmacenarERROR("Incidencia-xxx", ex.Message, "Estadistica - Resumen_Tipo_Intervencion_Y_Tipo_Obra", True)
-            If excel IsNot Nothing Then
-                Try
-                    excel.DisplayAlerts = False
-                    excel.Quit()
-                Catch
-                End Try
-                hoja = Nothing
-                libro = Nothing
-                excel = Nothing
-            End If
+            CerrarExcel(excel)
         End Try
 
 

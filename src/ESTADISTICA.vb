@@ -385,15 +385,7 @@ Partial Public Class ESTADISTICA
 
             ' Any failure in the Excel automation or in a query lands here. The user sees one
             ' generic message, and only ex.Message is logged under this incident code.
-            If app1 IsNot Nothing Then
-                Try
-                    app1.DisplayAlerts = False
-                    app1.Quit()
-                Catch
-                End Try
-                Libro1 = Nothing
-                app1 = Nothing
-            End If
+            CerrarExcel(app1)
             MsgBox("Incidencia al generar informe")
             AlmacenarERROR("Incidencia-256", ex.Message, " EstadísticaMemoriaAnual", False)
 

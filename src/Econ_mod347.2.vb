@@ -904,11 +904,7 @@ Partial Public Class econ_mod347
             ' Any exception inside the Try ends here with this same message, whether it came from
             ' a failed query, a missing sheet or Excel itself. The exception text is logged under
             ' the "Incidencia-cc2" key.
-            If ap IsNot Nothing Then
-                ap.DisplayAlerts = False
-                ap.Quit()
-                ap = Nothing
-            End If
+            CerrarExcel(ap)
             Me.Cursor = Cursors.Default
             MsgBox("No puede abrirse el fichero: " & nombrearchivo)
             Call funcionesGenerales.AlmacenarERROR("Incidencia-cc2", ex.Message, "econ_mod347 - CmdImprimir_Click", False)

@@ -275,11 +275,7 @@ Partial Public Class ESTADISTICA
         Catch ex As Exception
 
             AlmacenarERROR("Incidencia-408", ex.Message, "Estadistica", True)
-            If xlapp IsNot Nothing Then
-                xlapp.DisplayAlerts = False
-                xlapp.Quit()
-                xlapp = Nothing
-            End If
+            CerrarExcel(xlapp)
 
         End Try
 

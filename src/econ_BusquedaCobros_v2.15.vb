@@ -194,11 +194,7 @@ Partial Public Class econ_BusquedaCobros_v2
             Catch ex As Exception
                 ' Errors are logged and not rethrown. The cursor is still reset below.
                 AlmacenarERROR("Incidencia-196", ex.Message, "ListadoLibroIncidencias - VolcarExcel", False)
-                If xlsActual IsNot Nothing Then
-                    xlsActual.DisplayAlerts = False
-                    xlsActual.Quit()
-                    xlsActual = Nothing
-                End If
+                CerrarExcel(xlsActual)
             End Try
         Else
             MsgBox("No hay resultados")

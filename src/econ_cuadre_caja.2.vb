@@ -884,13 +884,7 @@ Partial Public Class econ_cuadre_caja
             ' Parse, query and Excel errors all end here, with the same message to the user and
             ' the exception text logged.
             Me.Cursor = Windows.Forms.Cursors.Default
-            If xapp IsNot Nothing Then
-                Try
-                    xapp.DisplayAlerts = False
-                    xapp.Quit()
-                Catch
-                End Try
-            End If
+            CerrarExcel(xapp)
             MsgBox("No puede abrirse el fichero: " & lcxlsx)
             funcionesGenerales.AlmacenarERROR("Incidencia-cc1", ex.Message, "econ_cuadre_Caja - CmdImprimir_Click", False)
         End Try

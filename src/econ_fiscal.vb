@@ -235,11 +235,7 @@ Public Class econ_fiscal
             Me.Cursor = Cursors.Default
             ' Failures in parsing, queries or Excel all land here with this same message. The
             ' details go only to the stored error.
-            If app IsNot Nothing Then
-                app.DisplayAlerts = False
-                app.Quit()
-                app = Nothing
-            End If
+            CerrarExcel(app)
             MsgBox("No puede abrirse el fichero: " & plantilla)
             AlmacenarERROR("Incidencia-cc1", ex.Message, "econ_fiscal - CmdImprimir_Click", False)
         End Try

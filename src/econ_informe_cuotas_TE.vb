@@ -450,10 +450,7 @@ Public Class econ_informe_cuotas_TE
             Me.Cursor = Cursors.Default
             MsgBox("No puede abrirse el fichero: " & pathPlantilla & ex.Message)
             funcionesGenerales.AlmacenarERROR("Incidencia-cc1", CStr(ex.Message), "econ_cuadre_Caja - CmdImprimir_Click", False)
-            If oExcel IsNot Nothing Then
-                oExcel.DisplayAlerts = False
-                oExcel.Quit()
-            End If
+            CerrarExcel(oExcel)
         End Try
 
     End Sub

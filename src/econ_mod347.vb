@@ -706,11 +706,7 @@ Partial Public Class econ_mod347
             ' Any failure ends up here: a bad year, a missing year table, a database error or an
             ' Excel error. The message always names the template copy path, and only ex.Message is
             ' logged.
-            If appExcel IsNot Nothing Then
-                appExcel.DisplayAlerts = False
-                appExcel.Quit()
-                appExcel = Nothing
-            End If
+            CerrarExcel(appExcel)
             Me.Cursor = Cursors.Default
             MsgBox("No puede abrirse el fichero: " & NOMFILE)
             funcionesGenerales.AlmacenarERROR("Incidencia-cc2", ex.Message, "econ_mod347 - CmdImprimir_Click", False)

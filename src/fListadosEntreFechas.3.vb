@@ -357,11 +357,7 @@ Partial Public Class fListadosEntreFechas
 
 
         Catch ex As Exception
-            If excelApp IsNot Nothing Then
-                excelApp.DisplayAlerts = False
-                excelApp.Quit()
-                excelApp = Nothing
-            End If
+            CerrarExcel(excelApp)
             MsgBox(ex.Message)
             AlmacenarERROR("Incidencia-23", ex.Message, "Flistadosentrefechas-Flistado_x_NumRemesa", False)
         End Try

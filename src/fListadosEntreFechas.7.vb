@@ -221,14 +221,7 @@ Partial Public Class fListadosEntreFechas
             ObjetoExcel.Visible = True
         Catch ex As Exception
             AlmacenarERROR("Incidencia-130", ex.Message, "fListadosEntreFechas- movimientoscolegiados", False)
-            If ObjetoExcel IsNot Nothing Then
-                Try
-                    ObjetoExcel.DisplayAlerts = False
-                    ObjetoExcel.Quit()
-                Catch
-                End Try
-                ObjetoExcel = Nothing
-            End If
+            CerrarExcel(ObjetoExcel)
         End Try
 
     End Sub

@@ -87,10 +87,7 @@ Partial Public Class fListadosEntreFechas
             End If
 
         Catch ex As Exception
-            If excelApp IsNot Nothing Then
-                excelApp.DisplayAlerts = False
-                excelApp.Quit()
-            End If
+            CerrarExcel(excelApp)
             AlmacenarERROR("Incidencia-XX", ex.Message, "fListadosEntreFechas - GeneraListadoMovimientoColegiados", False)
         End Try
     End Sub

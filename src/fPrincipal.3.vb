@@ -254,10 +254,7 @@ Partial Public Class fPrincipal
 
         Catch ex As Exception
             FormularioOrigen.Cursor = Cursors.Default
-            If appXL IsNot Nothing Then
-                appXL.DisplayAlerts = False
-                appXL.Quit()
-            End If
+            CerrarExcel(appXL)
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-298", "Error al crear excel" & ex.Message, "generar_ListadoBolsaCO", False)
         End Try

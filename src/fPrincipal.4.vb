@@ -97,11 +97,7 @@ Partial Public Class fPrincipal
             i = Nothing
 
         Catch ex As Exception
-            If i IsNot Nothing Then
-                i.DisplayAlerts = False
-                i.Quit()
-                i = Nothing
-            End If
+            CerrarExcel(i)
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-298", "Error al crear excel" & ex.Message, "generar_ListadoBolsaTE", False)
         Finally

@@ -135,11 +135,7 @@ Partial Public Class fPrincipal
 
         Catch ex As Exception
 
-            If xlApp IsNot Nothing Then
-                xlApp.DisplayAlerts = False
-                xlApp.Quit()
-                xlApp = Nothing
-            End If
+            CerrarExcel(xlApp)
             FormularioOrigen.Cursor = Cursors.Default
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-298", "Error al crear excel" & ex.Message, "generar_ListadoBolsaTE", False)

@@ -110,11 +110,7 @@ Partial Public Class fPrincipal
             FormularioOrigen.Cursor = Cursors.Default
         Catch ex As Exception
             FormularioOrigen.Cursor = Cursors.Default
-            If oExcel IsNot Nothing Then
-                oExcel.DisplayAlerts = False
-                oExcel.Quit()
-                oExcel = Nothing
-            End If
+            CerrarExcel(oExcel)
             MsgBox("Error al crear excel " & ex.Message)
             funcionesGenerales.AlmacenarERROR("Incidencia-298", "Error al crear excel" & ex.Message, "generar_ListadoBolsaTE", False)
         End Try

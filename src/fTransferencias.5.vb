@@ -219,13 +219,7 @@ Partial Public Class fTransferencias
             ' The exception is not rethrown. An Excel instance that was already started is
             ' closed without saving.
             funcionesGenerales.AlmacenarERROR("Incidencia-soporte", ex.Message, "fTransferencias - TransferenciasExcel", False)
-            If xlRemesas IsNot Nothing Then
-                Try
-                    xlRemesas.DisplayAlerts = False
-                    xlRemesas.Quit()
-                Catch
-                End Try
-            End If
+            CerrarExcel(xlRemesas)
         End Try
     End Sub
 

@@ -80,13 +80,7 @@ Partial Public Class fbusquedacol
         Catch ex As Exception
 
             AlmacenarERROR("Incidencia-262", "Error generando Excel: " & Err.Description, "LlenarExcel", False)
-            If Excel IsNot Nothing Then
-                Try
-                    Excel.DisplayAlerts = False
-                    Excel.Quit()
-                Catch
-                End Try
-            End If
+            CerrarExcel(Excel)
             MsgBox("No se puede generar el informe en Excel")
 
 

@@ -130,16 +130,7 @@ Partial Public Class fbusquedacon
                 ' Logs the last value copied, to locate the cell that failed.
                 AlmacenarERROR("Incidencia-196", "último campo metido: " & xUltimoTextoGRID & " --- " & ex.Message, "fbusquedacon - VolcarExcel", False)
 
-                If xls IsNot Nothing Then
-                    Try
-                        xls.DisplayAlerts = False
-                        xls.Quit()
-                    Catch
-                    End Try
-                    book = Nothing
-                    sheet = Nothing
-                    xls = Nothing
-                End If
+                CerrarExcel(xls)
 
                 MsgBox("Incidencia-196: No pudo generarse el Fichero de Excel")
             End Try

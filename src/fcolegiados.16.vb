@@ -234,11 +234,7 @@ Partial Public Class fcolegiados
         Catch ex As Exception
             funcionesGenerales.AlmacenarERROR("Incidencia-348", ex.Message, "fbusquedacon - imprimir_PunteoVisados", False)
             MsgBox("Ocurrio un problema al generar el listado " & vbNewLine & ex.Message)
-            If objAplicacion IsNot Nothing Then
-                objAplicacion.DisplayAlerts = False
-                objAplicacion.Quit()
-                objAplicacion = Nothing
-            End If
+            CerrarExcel(objAplicacion)
         End Try
 
 

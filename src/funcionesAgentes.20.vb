@@ -199,11 +199,7 @@ Partial Module funcionesAgentes
             FormularioOrigen.Cursor = Cursors.Default
         Catch ex As Exception
             FormularioOrigen.Cursor = Cursors.Default
-            If oExcelApp IsNot Nothing Then
-                oExcelApp.DisplayAlerts = False
-                oExcelApp.Quit()
-                oExcelApp = Nothing
-            End If
+            CerrarExcel(oExcelApp)
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-298", "Error al crear excel" & ex.Message, "generar_ListadoBolsa", False)
         End Try

@@ -94,14 +94,7 @@ Partial Module funcionesContratos
         Catch ex As Exception
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-308", "Error al crear excel" & ex.Message, "imprimir_FinalesArquitectos", False)
-            If ObjetoExcel IsNot Nothing Then
-                Try
-                    ObjetoExcel.DisplayAlerts = False
-                    ObjetoExcel.Quit()
-                Catch
-                End Try
-                ObjetoExcel = Nothing
-            End If
+            CerrarExcel(ObjetoExcel)
             Exit Sub
         End Try
     End Sub

@@ -255,7 +255,7 @@ Partial Module funcionesContratos
             ' entry.
             MsgBox("Incidencia, no se pudo generar el listado", MsgBoxStyle.Exclamation)
             AlmacenarERROR("Incidencia-272-1", ex.Message, "fbusquedacon - imprimir_PunteoVisados", False)
-            If appEXCEL IsNot Nothing Then appEXCEL.DisplayAlerts = False : appEXCEL.Quit()
+            CerrarExcel(appEXCEL)
             Exit Sub
         End Try
 

@@ -305,7 +305,7 @@ Partial Module funcionesContratos
 
         Catch ex As Exception
             AlmacenarERROR("Incidencia-185.2", ex.Message, "fbusquedacon - imprimir_PunteoVisados", False)
-            If oExcel IsNot Nothing Then oExcel.DisplayAlerts = False : oExcel.Quit()
+            CerrarExcel(oExcel)
         End Try
     End Sub
 

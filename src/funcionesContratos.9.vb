@@ -425,10 +425,7 @@ Partial Module funcionesContratos
             ' Failures are shown to the user and also logged with a fixed incident code.
             MsgBox("Error al crear excel " & ex.Message)
             AlmacenarERROR("Incidencia-307", ex.Message, "fbusquedacon - imprimir_ListadosPunteo", False)
-            If objeto1 IsNot Nothing Then
-                objeto1.DisplayAlerts = False
-                objeto1.Quit()
-            End If
+            CerrarExcel(objeto1)
         End Try
     End Sub
 

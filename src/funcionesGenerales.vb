@@ -1261,6 +1261,20 @@ Module funcionesGenerales
         CalcularModulo = Resto
     End Function
 
+    ''' <summary>
+    ''' Quits an Excel that a failed export left open, without asking to save, and clears the
+    ''' reference. app may be Nothing.
+    ''' </summary>
+    Public Sub CerrarExcel(ByRef app As Object)
+        If app Is Nothing Then Exit Sub
+        Try
+            app.DisplayAlerts = False
+            app.Quit()
+        Catch
+        End Try
+        app = Nothing
+    End Sub
+
     Sub LlenarExcel(query, Optional conexion = "syveZo")
 
         Dim letraColumna As String
