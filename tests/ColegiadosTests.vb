@@ -94,7 +94,7 @@ Public Class ColegiadosTests
         Assert.Equal({"00000001R", "00000003A"}, t.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("CIF"))).OrderBy(Function(s) s).ToArray())
     End Sub
 
-    ' Issue 3: what the record's save writes (SqlDataAdapter + SqlCommandBuilder) the search reads back.
+    ' What the record's save writes (SqlDataAdapter + SqlCommandBuilder) the search reads back.
     <Fact>
     Public Sub Un_colegiado_guardado_lo_encuentra_la_busqueda()
         p.NuevoColegiado("11111111H", "9001", "GUARDADO PRUEBA, MARIA")
