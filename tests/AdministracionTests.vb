@@ -337,12 +337,12 @@ Public Class AdministracionTests
 
     <Fact>
     Public Sub J103_Cambio_de_la_fecha_de_operaciones()
-        Dim hoy = CDate(Global.syveZo.variables.G_FechaServidor_S)
+        Dim hoy = Global.syveZo.variables.G_FechaServidor_S
         Dim avisos = p.Modales.Count
         Try
             Escribir(hoy.AddDays(-3).ToString("dd/MM/yyyy"))
             p.Ui(Sub() Menu().CambioFechaDeOperacionesToolStripMenuItem.PerformClick())
-            Assert.Equal(hoy.AddDays(-3), CDate(Global.syveZo.variables.G_FechaServidor_S))
+            Assert.Equal(hoy.AddDays(-3), Global.syveZo.variables.G_FechaServidor_S)
             ' While the working date differs from the server's, the timer warns.
             p.Ui(Sub()
                      Assert.True(Menu().Timer1.Enabled)
@@ -361,7 +361,7 @@ Public Class AdministracionTests
             ' The timer stays on after the date is set back; the other tests run with it off, as the program starts.
             p.Ui(Sub() Menu().Timer1.Enabled = False)
         End Try
-        Assert.Equal(hoy, CDate(Global.syveZo.variables.G_FechaServidor_S))
+        Assert.Equal(hoy, Global.syveZo.variables.G_FechaServidor_S)
     End Sub
 
     <Fact>

@@ -17,8 +17,8 @@ Public Class ArranqueTests
         Dim hoy = CDate(p.Valor("SELECT GETDATE()")).Date
         Assert.Equal(CStr(Variable("NombreColegio", "vvalors")), Global.syveZo.variables.G_NombreColegio)
         Assert.Equal(CStr(Variable("ProvinciaColegio", "vvalors")), Global.syveZo.variables.G_ProvinciaColegio)
-        Assert.Equal(CDbl(Variable("IVA", "vvalord")), CDbl(Global.syveZo.variables.G_IVA))
-        Assert.Equal(hoy, CDate(Global.syveZo.variables.G_FechaServidor_S))
+        Assert.Equal(CDbl(Variable("IVA", "vvalord")), Global.syveZo.variables.G_IVA)
+        Assert.Equal(hoy, Global.syveZo.variables.G_FechaServidor_S)
         Assert.Equal("Administrador", Global.syveZo.variables.G_Usuario_Nombre)
         Assert.True(Global.syveZo.variables.G_Nivel_Administrador)
         ' Folders hang from the program's folder, where the templates are.

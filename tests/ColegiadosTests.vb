@@ -112,7 +112,7 @@ Public Class ColegiadosTests
         p.Ui(Sub()
                  Assert.Equal("22222222J", f.MDngalvaTordo.Text)
                  Assert.True(f.EsNUEVO)
-                 Assert.Equal(CDate(Global.syveZo.variables.G_FechaServidor_S), CDate(f.tcolegiado53.Text))
+                 Assert.Equal(Global.syveZo.variables.G_FechaServidor_S, CDate(f.tcolegiado53.Text))
                  Assert.False(b.Visible)
              End Sub)
         ' Colegiado > Nuevo on a record asks for the NIF and does the same.

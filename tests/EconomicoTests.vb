@@ -27,7 +27,7 @@ Public Class EconomicoTests
     ' The program's working date, where its forms take their default dates from.
     Private Shared ReadOnly Property Hoy As Date
         Get
-            Return CDate(Global.syveZo.variables.G_FechaServidor_S).Date
+            Return Global.syveZo.variables.G_FechaServidor_S.Date
         End Get
     End Property
 

@@ -103,7 +103,7 @@ Public Class ListadosTests
              End Sub)
         ' Then the COAAT register.
         Dim f = Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Fondo().cmdCOAATRegEntrada.PerformClick()).Single()
-        Dim anio = CDate(Global.syveZo.variables.G_FechaServidor_S).Year
+        Dim anio = Global.syveZo.variables.G_FechaServidor_S.Year
         Dim numeros As New List(Of String)
         For Each asunto In {"SOLICITUD DE VISADO", "ALEGACIONES"}
             p.Ui(Sub()
@@ -245,7 +245,7 @@ Public Class ListadosTests
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, acreditado, situacion, fechacolegiado) VALUES (9831, '9831', 'ALTA ESTADILLO, EVA', '98310000A', 'Residente', 'Alta', @p0)", New Date(2016, 3, 15))
         p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, acreditado, situacion, fechacolegiado, fechabaja) VALUES (9832, '9832', 'BAJA ESTADILLO, JOSE', '98320000B', 'No Residente', 'Baja', @p0, @p1)", New Date(2001, 1, 1), New Date(2016, 3, 20))
         Dim libros As List(Of String) = Nothing, resumen As List(Of String) = Nothing
-        Dim mes = CDate(Global.syveZo.variables.G_FechaServidor_S).AddMonths(-1)
+        Dim mes = Global.syveZo.variables.G_FechaServidor_S.AddMonths(-1)
         Dim b = p.Ui(Function()
                          Fondo().cmdColegiados.PerformClick()
                          Return Global.syveZo.variables.Public_form_fBusquedasColegiados

@@ -163,7 +163,7 @@ Public Class Programa
             End SyncLock
             Dim ventana = f
             atendiendo.Add(ventana)
-            Dim destino As Control = If(Principal, CType(ventana, Control))
+            Dim destino As Control = If(Principal, ventana)
             destino.BeginInvoke(New MethodInvoker(
                 Sub()
                     Try
