@@ -309,12 +309,12 @@ Public Class AdministracionTests
              End Sub)
         Assert.Equal(9, CInt(p.Valor("SELECT prioridad FROM _adm_correoelectronico WHERE mail_email_from='j101@localhost'")))
         ' ...and deleted again (the program sends through every account it finds).
-        Dim c2 = p.Abiertos(Of Global.syveZo.fGeneral_Grid)(Sub() Menu().CuentasEmailToolStripMenuItem.PerformClick()).Single()
+        Dim cuentas = p.Abiertos(Of Global.syveZo.fGeneral_Grid)(Sub() Menu().CuentasEmailToolStripMenuItem.PerformClick()).Single()
         p.Ui(Sub()
-                 Dim tabla = DirectCast(DirectCast(c2.midatagrid.DataSource, BindingSource).DataSource, DataTable)
+                 Dim tabla = DirectCast(DirectCast(cuentas.midatagrid.DataSource, BindingSource).DataSource, DataTable)
                  tabla.Select("mail_email_from='j101@localhost'").Single().Delete()
-                 c2.btn_guardar.PerformClick()
-                 c2.Close()
+                 cuentas.btn_guardar.PerformClick()
+                 cuentas.Close()
              End Sub)
         Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM _adm_correoelectronico WHERE mail_email_from='j101@localhost'")))
         ' Ruta click Once: the folder the program runs from.

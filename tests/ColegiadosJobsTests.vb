@@ -342,9 +342,9 @@ Public Class ColegiadosJobsTests
                  sms.txtContenido.Text = "Texto del SMS J14"
                  sms.cmdSMS.PerformClick()
              End Sub)
-        Dim sms1 = IO.File.ReadAllText(p.Nuevo(web, "sms-*.txt", enviados))
-        Assert.Contains("Destinatario: 0034600000001", sms1)
-        Assert.Contains("Texto: Texto del SMS J14", sms1)
+        Dim textoSms = IO.File.ReadAllText(p.Nuevo(web, "sms-*.txt", enviados))
+        Assert.Contains("Destinatario: 0034600000001", textoSms)
+        Assert.Contains("Texto: Texto del SMS J14", textoSms)
         Dim estado = CStr(p.Valor("SELECT estado FROM historicosms WHERE mensaje='Texto del SMS J14' AND cod='1001'"))
         Assert.StartsWith("OK ID:", estado)
         Assert.Contains(p.Modales, Function(m) m.Contains("SMS enviado: " & estado))

@@ -118,9 +118,9 @@ Public Class Contratos2Tests
             ' Opened again, the contract's pending incidences go to the Word letter.
             EnModal(Of Global.syveZo.fincidencias)(Sub() f.IncidenciasToolStripMenuItem.PerformClick(), Sub(m) m.CmdImprimir.PerformClick())
             Dim t = p.Tabla("SELECT ciincidencia, ciestado, ciresponsable FROM contratosincidencias2 WHERE cicontrato=1")
-            Dim r0 = t.Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("ciincidencia")) = "FALTA LA HOJA DE ENCARGO")
-            Assert.Equal("PENDIENTE", CStr(r0("ciestado")))
-            Assert.Equal("Administrador", CStr(r0("ciresponsable")))
+            Dim incidencia = t.Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("ciincidencia")) = "FALTA LA HOJA DE ENCARGO")
+            Assert.Equal("PENDIENTE", CStr(incidencia("ciestado")))
+            Assert.Equal("Administrador", CStr(incidencia("ciresponsable")))
             Dim texto = TextoDocx(p.Nuevo(Word, "*.docx", antes))
             Assert.Contains("Su expediente C-2026/00001", texto)
             Assert.Contains("FALTA LA HOJA DE ENCARGO", texto)

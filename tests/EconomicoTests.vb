@@ -280,10 +280,10 @@ Public Class EconomicoTests
         End Try
         Comprobar()
         Assert.Equal(2, lineas.Length)
-        Dim l1 = lineas(0).Split(";"c), l2 = lineas(1).Split(";"c)
+        Dim banco = lineas(0).Split(";"c), socio = lineas(1).Split(";"c)
         ' Columns: account; date; debit; credit; concept (25 characters, no ';'); entry.
-        Assert.Equal({"57200001", "80,25", "", "COBRO-J67", "7"}, {l1(0), l1(2), l1(3), l1(4), l1(5)})
-        Assert.Equal({"430000001", "", "80,25", "COBRO J67", "7"}, {l2(0), l2(2), l2(3), l2(4), l2(5)})
+        Assert.Equal({"57200001", "80,25", "", "COBRO-J67", "7"}, {banco(0), banco(2), banco(3), banco(4), banco(5)})
+        Assert.Equal({"430000001", "", "80,25", "COBRO J67", "7"}, {socio(0), socio(2), socio(3), socio(4), socio(5)})
     End Sub
 
     ' Answers Mono's file dialog: the file name in its box, then its Open button.

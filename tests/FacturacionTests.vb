@@ -521,12 +521,12 @@ Public Class FacturacionTests
         Assert.True(CBool(r("rdevolucionpendiente")))
         Assert.Equal(numero, CLng(r("rnumremesadevolucion")))
         Assert.Equal(Date.Today, CDate(r("rfechadevolucion")).Date)
-        Dim m2 = p.Tabla("SELECT rorigen, rimporte, rnumremesadevolucion, rcuentasalida, rcuentacontablebanco, rtipoorigen FROM remesas WHERE rconcepto1='DEVOLUCION BANCO 7'").Rows.Cast(Of DataRow)().Single()
-        Assert.Equal(2L, CLng(m2("rorigen")))
-        Assert.Equal(30.5D, CDec(m2("rimporte")))
-        Assert.Equal(numero + 1, CLng(m2("rnumremesadevolucion")))
-        Assert.Equal("COLEGIO1", CStr(m2("rcuentasalida")))
-        Assert.Equal("57200001", CStr(m2("rcuentacontablebanco")))
+        Dim manual = p.Tabla("SELECT rorigen, rimporte, rnumremesadevolucion, rcuentasalida, rcuentacontablebanco, rtipoorigen FROM remesas WHERE rconcepto1='DEVOLUCION BANCO 7'").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(2L, CLng(manual("rorigen")))
+        Assert.Equal(30.5D, CDec(manual("rimporte")))
+        Assert.Equal(numero + 1, CLng(manual("rnumremesadevolucion")))
+        Assert.Equal("COLEGIO1", CStr(manual("rcuentasalida")))
+        Assert.Equal("57200001", CStr(manual("rcuentacontablebanco")))
     End Sub
 
     <Fact>
