@@ -697,9 +697,9 @@ Namespace Global.Microsoft.Office.Interop.Excel
                     Case 2, XlHAlign.xlHAlignLeft : a = ClosedXML.Excel.XLAlignmentHorizontalValues.Left
                     Case 3, XlHAlign.xlHAlignCenter : a = ClosedXML.Excel.XLAlignmentHorizontalValues.Center
                     Case 4, XlHAlign.xlHAlignRight : a = ClosedXML.Excel.XLAlignmentHorizontalValues.Right
-                    Case 5 : a = ClosedXML.Excel.XLAlignmentHorizontalValues.Fill
+                    Case XlHAlign.xlHAlignFill : a = ClosedXML.Excel.XLAlignmentHorizontalValues.Fill
                     Case 6, XlHAlign.xlHAlignJustify : a = ClosedXML.Excel.XLAlignmentHorizontalValues.Justify
-                    Case 7 : a = ClosedXML.Excel.XLAlignmentHorizontalValues.CenterContinuous
+                    Case XlHAlign.xlHAlignCenterAcrossSelection : a = ClosedXML.Excel.XLAlignmentHorizontalValues.CenterContinuous
                     Case XlHAlign.xlHAlignDistributed : a = ClosedXML.Excel.XLAlignmentHorizontalValues.Distributed
                     Case Else : a = ClosedXML.Excel.XLAlignmentHorizontalValues.General
                 End Select
