@@ -227,8 +227,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
 
         ' Read through a stream, so a workbook whose name ends in .xls (but holds .xlsx) opens too.
         Friend Shared Function Leer(ruta As String) As ClosedXML.Excel.XLWorkbook
-            Dim datos = System.IO.File.ReadAllBytes(ruta)
-            Return New ClosedXML.Excel.XLWorkbook(New System.IO.MemoryStream(datos))
+            Return New ClosedXML.Excel.XLWorkbook(New System.IO.MemoryStream(System.IO.File.ReadAllBytes(ruta)))
         End Function
 
         Public Property Name As String
@@ -800,8 +799,7 @@ Namespace Global.Microsoft.Office.Interop.Excel
 
         Public Sub BorderAround(Optional LineStyle As Object = Nothing, Optional Weight As Object = Nothing, Optional ColorIndex As Object = Nothing, Optional Color As Object = Nothing)
             Dim b = Hoja.Range(Fila1, Col1, Fila2, Col2).Style.Border
-            Dim estilo = Excel.Borders.Linea(If(LineStyle, XlLineStyle.xlContinuous), Weight)
-            b.OutsideBorder = estilo
+            b.OutsideBorder = Excel.Borders.Linea(If(LineStyle, XlLineStyle.xlContinuous), Weight)
             If Color IsNot Nothing Then b.OutsideBorderColor = Application.Color(Color)
             Cambiado()
         End Sub

@@ -361,8 +361,7 @@ Namespace Global.Microsoft.Office.Interop.Word
         End Property
 
         Public Sub Delete()
-            Dim r = Range
-            r.Quitar()
+            Range.Quitar()
         End Sub
     End Class
 
