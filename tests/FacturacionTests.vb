@@ -235,8 +235,7 @@ Public Class FacturacionTests
 
     ' A double-click on a grid cell of the given column, the way the grid raises it.
     Private Shared Sub DobleClic(grid As DataGridView, fila As Integer, columna As Integer)
-        Dim metodo = GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        metodo.Invoke(grid, New Object() {New DataGridViewCellEventArgs(columna, fila)})
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, New Object() {New DataGridViewCellEventArgs(columna, fila)})
     End Sub
 
     ' fondo "cobros" opens the receivables search (modal); a search by one criterion.

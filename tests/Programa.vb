@@ -322,8 +322,7 @@ Public Class Programa
 
     ''' <summary>Double-clicks a grid row the way the grid raises it.</summary>
     Public Shared Sub DobleClic(grid As DataGridView, fila As Integer)
-        Dim metodo = GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        metodo.Invoke(grid, New Object() {New DataGridViewCellEventArgs(0, fila)})
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, New Object() {New DataGridViewCellEventArgs(0, fila)})
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
