@@ -239,11 +239,7 @@ Public Class ColegiadosTests
         Dim carpeta = Global.Microsoft.Office.Interop.Word.Application.CarpetaSalida
         Dim antes = p.Ficheros(carpeta, "*")
         p.Ui(Sub() f.CertificadoDeColegiaciónToolStripMenuItem.PerformClick())
-        Dim nuevo = p.Nuevo(carpeta, "*.docx", antes)
-        Dim texto As String
-        Using doc = DocumentFormat.OpenXml.Packaging.WordprocessingDocument.Open(nuevo, False)
-            texto = doc.MainDocumentPart.Document.Body.InnerText
-        End Using
+        Dim texto = Programa.TextoWord(p.Nuevo(carpeta, "*.docx", antes))
         Assert.Contains("ANA PRUEBA UNO", texto)
         Assert.Contains("con el número 1001", texto)
         Assert.Contains(Global.syveZo.variables.G_FechaServidor_S_larga, texto)

@@ -293,8 +293,7 @@ Public Class ListadosTests
                                   f.Button4.PerformClick()
                               End Sub, "Disco_Consejo_*.txt")
         ' Contract 1, visado 10/02/2026, one line in the disk named after the two dates.
-        Dim disco = IO.Directory.GetFiles(Global.syveZo.variables.G_HistoricosDiscos.Replace("\", "/") & "Consejo", "Disco_Consejo_20260201_20260301*.txt").Single()
-        Dim lineas = IO.File.ReadAllLines(disco)
+        Dim lineas = IO.File.ReadAllLines(Disco("Consejo", "Disco_Consejo_20260201_20260301*.txt"))
         Assert.Equal(1, lineas.Length)
         Assert.StartsWith("C-2026/00001" & "10/02/2026", lineas(0))
         p.Ui(Sub() f.Close())
