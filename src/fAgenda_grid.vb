@@ -36,7 +36,7 @@ Public Class fAgenda_grid
       If PrimeraVez = True Then
         SQL = "SELECT Distinct FechaAviso as Fecha, Para, TituloAviso as Titulo, Observaciones, Pendiente, id" & _
                " FROM Agenda_Avisos " & _
-               ", usuarios WHERE FechaAviso <= '" & CDate(G_FechaServidor_S).ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and Pendiente='1'"
+               ", usuarios WHERE FechaAviso <= '" & G_FechaServidor_S.ToString("yyyy-MM-ddTHH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and Pendiente='1'"
         SQL1 = " and (Para='" & Replace(cmbPara.Text, "'", "''") & "' or Para='Todos' or Para='" & Replace(dpto, "'", "''") & "') "
       Else
         SQL = "SELECT Distinct FechaAviso as Fecha, Para, TituloAviso as Titulo, Observaciones, Pendiente, id" & _

@@ -46,7 +46,7 @@ Partial Public Class fCONTRATOS
     Private Sub RECARGAR_CONTRATO()
         Dim frm As New fCONTRATOS
         frm.MdiParent = variables.FORM_PRINCIPAL
-        If frm.MostrarContrato("SELECT * FROM CONTRATOS WHERE NCONTRATO=" & CStr(CLng(L_ncontrato))) Then
+        If frm.MostrarContrato("SELECT * FROM CONTRATOS WHERE NCONTRATO=" & CStr(L_ncontrato)) Then
             Close()
             frm.Show()
         End If

@@ -248,7 +248,7 @@ Partial Public Class fPrincipal
     Private Sub CartasReclamaciónPropiedadToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CartasReclamaciónPropiedadToolStripMenuItem.Click
         Dim F_VerReclamacion As New C_Reclamacion_Cartas
         F_VerReclamacion.CmbImpreso.Text = "Todos"
-        F_VerReclamacion.DtpFfin.Text = CDate(G_FechaServidor_S).AddDays(360)
+        F_VerReclamacion.DtpFfin.Text = G_FechaServidor_S.AddDays(360)
         F_VerReclamacion.ShowDialog()
     End Sub
 
