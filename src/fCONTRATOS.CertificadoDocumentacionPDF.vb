@@ -405,7 +405,7 @@ Partial Public Class fCONTRATOS
         Dim cantidad As String
         Dim otraPosicion As String
         Dim cantidadCorrecta As Boolean = True
-        Dim pocision As Integer
+        Dim posicion As Integer
         Dim numcopias As Integer
         '
         numcopias = 1
@@ -418,7 +418,7 @@ Partial Public Class fCONTRATOS
             ' IsNumeric also accepts decimals and exponents. CType rounds them to an Integer, and
             ' it throws for values outside Integer range. Zero and negative values pass through
             ' unchanged.
-            pocision = CType(otraPosicion, Integer)
+            posicion = CType(otraPosicion, Integer)
         Else
             cantidadCorrecta = False
         End If
@@ -434,7 +434,7 @@ Partial Public Class fCONTRATOS
         '
         If cantidadCorrecta = True Then
             '
-            ImprimirEtiquetasPDF(pocision, numcopias)
+            ImprimirEtiquetasPDF(posicion, numcopias)
             '
         End If
         '

@@ -593,12 +593,12 @@ Partial Public Class fCONTRATOSInterno
         Dim row As DataRow
         Dim m_ As Double
         Dim mIp As Double
-        Dim procentaje_invi As Double
+        Dim porcentaje_invi As Double
         Dim importe_max_pct As Double
 
         m_ = 0
         mIp = 0 'valor de busqueda
-        procentaje_invi = 0 'valor a buscar
+        porcentaje_invi = 0 'valor a buscar
         importe_max_pct = 0 'campo donde buscar
 
         Try
@@ -606,7 +606,7 @@ Partial Public Class fCONTRATOSInterno
             sqltable.Load(Cmd2.ExecuteReader())
 
             For Each row In sqltable.Rows
-                procentaje_invi = CDbl(row(0))
+                porcentaje_invi = CDbl(row(0))
                 importe_max_pct = CDbl(row(1))
 
                 If sup_o_pres <= importe_max_pct Then
@@ -618,7 +618,7 @@ Partial Public Class fCONTRATOSInterno
             AlmacenarERROR("Incidencia-156", ex.Message, "fContratos", False)
         End Try
 
-        Return procentaje_invi
+        Return porcentaje_invi
 
     End Function
 End Class

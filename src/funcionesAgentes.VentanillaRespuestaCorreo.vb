@@ -89,11 +89,11 @@ Partial Module funcionesAgentes
 
                 da.Fill(ds, "colegiados")
 
-                Dim sqlCmdBulider As SqlCommandBuilder
+                Dim sqlCmdBuilder As SqlCommandBuilder
                 ' SqlCommandBuilder can only build the UPDATE if the SELECT returns the table's
                 ' key columns.
-                sqlCmdBulider = New SqlCommandBuilder(da)
-                da.UpdateCommand = sqlCmdBulider.GetUpdateCommand()
+                sqlCmdBuilder = New SqlCommandBuilder(da)
+                da.UpdateCommand = sqlCmdBuilder.GetUpdateCommand()
 
                 Dim workRowP As DataRow
                 ' If no row matches codigo, this throws and wsActualizar keeps its current value.
