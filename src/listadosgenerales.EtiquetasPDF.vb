@@ -120,8 +120,7 @@ Partial Module listadosgenerales
             Next
 
             textoPDF = New Paragraph(15, firma, Arial_12)
-            ' 1 is the centred alignment.
-            textoPDF.Alignment = 1
+            textoPDF.Alignment = Alineacion.Centrado
             document.Add(textoPDF)
 
             pdfWrite.Flush()
