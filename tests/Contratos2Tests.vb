@@ -12,9 +12,9 @@ Public Class Contratos2Tests
         Return p.Principal.MdiChildren.OfType(Of Global.syveZo.fprincipal_fondo)().First()
     End Function
 
-    ' Raises a grid's cell event (OnCellClick, OnCellDoubleClick...) on a row, as a click does.
-    Private Shared Sub Celda(grid As DataGridView, evento As String, fila As Integer, Optional columna As Integer = 0)
-        GetType(DataGridView).GetMethod(evento, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, New Object() {New DataGridViewCellEventArgs(columna, fila)})
+    ' Raises a grid's cell event (OnCellClick...) on a row's first cell, as a click does.
+    Private Shared Sub Celda(grid As DataGridView, evento As String, fila As Integer)
+        GetType(DataGridView).GetMethod(evento, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, New Object() {New DataGridViewCellEventArgs(0, fila)})
     End Sub
 
     ' fondo "contratos" opens the contract search.
@@ -113,7 +113,7 @@ Public Class Contratos2Tests
             EnModal(Of Global.syveZo.fincidencias)(Sub() f.IncidenciasToolStripMenuItem.PerformClick(),
                 Sub(m)
                     Dim fila = m.GridIncidencias.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "FALTA LA HOJA DE ENCARGO")
-                    Celda(m.GridIncidencias, "OnCellDoubleClick", fila.Index, 1)
+                    Programa.DobleClic(m.GridIncidencias, fila.Index, 1)
                 End Sub)
             ' Opened again, the contract's pending incidences go to the Word letter.
             EnModal(Of Global.syveZo.fincidencias)(Sub() f.IncidenciasToolStripMenuItem.PerformClick(), Sub(m) m.CmdImprimir.PerformClick())

@@ -233,11 +233,6 @@ Public Class FacturacionTests
         Assert.Equal("2", CStr(fila("departamento")))
     End Sub
 
-    ' A double-click on a grid cell of the given column, the way the grid raises it.
-    Private Shared Sub DobleClic(grid As DataGridView, fila As Integer, columna As Integer)
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, New Object() {New DataGridViewCellEventArgs(columna, fila)})
-    End Sub
-
     ' fondo "cobros" opens the receivables search (modal); a search by one criterion.
     Private Shared Sub BuscarCobros(c As Global.syveZo.econ_BusquedaCobros_v2, campo As String, valor As String)
         c.cbo_busqueda0.Text = campo
@@ -258,7 +253,7 @@ Public Class FacturacionTests
                                BuscarCobros(c, "Concepto", "BB26/5/")
                                filas = c.DGridRemesas.Rows.Count
                                c.VolcarBúsquedaActualAExcelToolStripMenuItem.PerformClick()
-                               DobleClic(c.DGridRemesas, 0, 1)
+                               Programa.DobleClic(c.DGridRemesas, 0, 1)
                            End Sub,
                            Sub(g)
                                Dim cobro = DirectCast(g, Global.syveZo.econ_Cobros_v2)

@@ -320,9 +320,9 @@ Public Class Programa
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(control, New Object() {EventArgs.Empty})
     End Sub
 
-    ''' <summary>Double-clicks a grid row the way the grid raises it.</summary>
-    Public Shared Sub DobleClic(grid As DataGridView, fila As Integer)
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, New Object() {New DataGridViewCellEventArgs(0, fila)})
+    ''' <summary>Double-clicks a grid row (in the given column, the first by default) the way the grid raises it.</summary>
+    Public Shared Sub DobleClic(grid As DataGridView, fila As Integer, Optional columna As Integer = 0)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, New Object() {New DataGridViewCellEventArgs(columna, fila)})
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
