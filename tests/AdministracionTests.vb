@@ -71,15 +71,6 @@ Public Class AdministracionTests
         Despues(Sub(v) v.DialogResult = resultado)
     End Sub
 
-    ' Windows of a type (MDI or not) that a step opened.
-    Private Function Nuevas(Of T As Form)(paso As Action) As List(Of T)
-        Return p.Ui(Function()
-                        Dim antes = Application.OpenForms.OfType(Of T)().ToList()
-                        paso()
-                        Return Application.OpenForms.OfType(Of T)().Where(Function(f) Not antes.Contains(f)).ToList()
-                    End Function)
-    End Function
-
     ' A query on the web database (cnExtranet), on the program's thread.
     Private Function Web(sql As String) As DataTable
         Return p.Ui(Function()
@@ -198,7 +189,7 @@ Public Class AdministracionTests
 
     <Fact>
     Public Sub J99_Poblaciones_agregar_buscar_modificar_y_borrar()
-        Dim f = Nuevas(Of Global.syveZo.fmodificarpueblos)(Sub() Menu().PoblacionesToolStripMenuItem.PerformClick()).Single()
+        Dim f = p.Nuevas(Of Global.syveZo.fmodificarpueblos)(Sub() Menu().PoblacionesToolStripMenuItem.PerformClick()).Single()
         Contestar(DialogResult.OK)
         p.Ui(Sub()
                  f.btn_guardar.PerformClick()
@@ -229,7 +220,7 @@ Public Class AdministracionTests
 
     <Fact>
     Public Sub J99_Poblacion_anadida_tras_ver_otra_no_toma_sus_datos()
-        Dim f = Nuevas(Of Global.syveZo.fmodificarpueblos)(Sub() Menu().PoblacionesToolStripMenuItem.PerformClick()).Single()
+        Dim f = p.Nuevas(Of Global.syveZo.fmodificarpueblos)(Sub() Menu().PoblacionesToolStripMenuItem.PerformClick()).Single()
         ' View a town, go back, add another without touching its council, save, then change its postcode.
         Contestar(DialogResult.OK)
         Dim guardar = p.Ui(Function()
@@ -366,7 +357,7 @@ Public Class AdministracionTests
 
     <Fact>
     Public Sub J104_Historico_SMS_errores_y_log()
-        Dim sms = Nuevas(Of Global.syveZo.HistoricoSMS)(Sub() Menu().SMSToolStripMenuItem.PerformClick()).Single()
+        Dim sms = p.Nuevas(Of Global.syveZo.HistoricoSMS)(Sub() Menu().SMSToolStripMenuItem.PerformClick()).Single()
         p.Ui(Sub()
                  Dim filas = DirectCast(sms.gridSMS.DataSource, DataTable)
                  Assert.Contains(filas.Rows.Cast(Of DataRow)(), Function(r) CStr(r("mensaje")) = "Su visado está listo" AndAlso CStr(r("movil")) = "600000001")
@@ -375,7 +366,7 @@ Public Class AdministracionTests
         ' An error the program logs is listed by Errores y Accesos and by the full log.
         p.Ui(Sub() Global.syveZo.funcionesGenerales.AlmacenarERROR("Incidencia-J104", "Error de prueba J104", "AdministracionTests"))
         For Each opcion In {Menu().ErroresYAccesosToolStripMenuItem, Menu().VerLogToolStripMenuItem}
-            Dim log = Nuevas(Of Global.syveZo.fSQL)(Sub() opcion.PerformClick()).Single()
+            Dim log = p.Nuevas(Of Global.syveZo.fSQL)(Sub() opcion.PerformClick()).Single()
             p.Ui(Sub()
                      log.txtFiltro.Text = "J104"
                      log.cmdBuscar.PerformClick()
@@ -509,7 +500,7 @@ Public Class AdministracionTests
 
     <Fact>
     Public Sub J112_Cursos_nuevo_guardar_buscar_y_abrir()
-        Dim b = Nuevas(Of Global.syveZo.fbusquedacur)(Sub() Menu().CursosToolStripMenuItem.PerformClick()).Single()
+        Dim b = p.Nuevas(Of Global.syveZo.fbusquedacur)(Sub() Menu().CursosToolStripMenuItem.PerformClick()).Single()
         Dim f = p.Abiertos(Of Global.syveZo.fFormacion)(Sub() Programa.Clic(b.cmdNuevo)).Single()
         Dim codigo = p.Ui(Function()
                               f.NombreCurso.Text = "CURSO J112 DE PREVENCION"

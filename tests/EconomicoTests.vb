@@ -59,7 +59,7 @@ Public Class EconomicoTests
                         d.BeginInvoke(New MethodInvoker(
                             Sub()
                                 Try
-                                    Activar(d)
+                                    Programa.Activar(d)
                                     accion(d)
                                 Catch ex As Exception
                                     errorDialogo = ex
@@ -69,12 +69,6 @@ Public Class EconomicoTests
                     End Sub)
     End Sub
     Private errorDialogo As Exception
-
-    ' A window manager activates a window when it opens; under Xvfb there is none, so Mono never
-    ' raises Activated, where several of these forms load their data. The tests do what it would.
-    Private Shared Sub Activar(f As Form)
-        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {EventArgs.Empty})
-    End Sub
 
     Private Sub Comprobar()
         If errorDialogo IsNot Nothing Then Throw New Exception("Error en el diálogo: " & errorDialogo.Message, errorDialogo)

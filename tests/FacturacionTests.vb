@@ -287,11 +287,6 @@ Public Class FacturacionTests
         End Using
     End Function
 
-    ' What the window manager does when a window comes back to the front (Xvfb has none).
-    Private Shared Sub Activar(f As Form)
-        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {EventArgs.Empty})
-    End Sub
-
     ' The member picker (fbusquedacol) opened over a window: search by name, double-click the first row.
     Private Shared Function ElegirColegiado(nombre As String) As Action(Of Form)
         Return Sub(f)
@@ -313,7 +308,7 @@ Public Class FacturacionTests
                            Sub(g)
                                Dim c = DirectCast(g, Global.syveZo.econ_CobroSinFactura_v2)
                                c.cmdNuevoColegiado.PerformClick()
-                               Activar(c) ' back from the picker the window is activated again and takes the member
+                               Programa.Activar(c) ' back from the picker the window is activated again and takes the member
                                c.txtConceptoGeneral.Text = "Fotocopias"
                                c.TabControl1.SelectedTab = c.TabFormaPago
                                c.txttotalvenci.Text = "1 2" ' a space typed between digits (the box lets spaces through)

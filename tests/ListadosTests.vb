@@ -23,15 +23,6 @@ Public Class ListadosTests
         Return DirectCast(p.Principal, Global.syveZo.fPrincipal)
     End Function
 
-    ' Windows of a type (MDI or not) that a step opened.
-    Private Function Nuevas(Of T As Form)(paso As Action) As List(Of T)
-        Return p.Ui(Function()
-                        Dim antes = Application.OpenForms.OfType(Of T)().ToList()
-                        paso()
-                        Return Application.OpenForms.OfType(Of T)().Where(Function(f) Not antes.Contains(f)).ToList()
-                    End Function)
-    End Function
-
     ' Mono here has no program to open a web page, a folder or a file with (the desktop's "open"):
     ' Process.Start of one fails with Win32Exception ("Cannot find the specified file"). A step that
     ' ends by opening one either succeeds or fails there; the work before it is done.
@@ -88,7 +79,7 @@ Public Class ListadosTests
     <Fact>
     Public Sub J76_Registro_de_entradas_de_la_Fundacion_y_del_COAAT_guarda_numera_y_busca()
         ' Fundación > Registro > Entradas: two entries in a row, each listed after saving.
-        Dim fundacion = Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Menu().EntradasToolStripMenuItem2.PerformClick()).Single()
+        Dim fundacion = p.Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Menu().EntradasToolStripMenuItem2.PerformClick()).Single()
         For Each asunto In {"DONACION", "CONVENIO"}
             p.Ui(Sub()
                      fundacion.cbo_datos.Text = "Instancia"
@@ -102,7 +93,7 @@ Public Class ListadosTests
                  fundacion.Close()
              End Sub)
         ' Then the COAAT register.
-        Dim f = Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Fondo().cmdCOAATRegEntrada.PerformClick()).Single()
+        Dim f = p.Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Fondo().cmdCOAATRegEntrada.PerformClick()).Single()
         Dim anio = Global.syveZo.variables.G_FechaServidor_S.Year
         Dim numeros As New List(Of String)
         For Each asunto In {"SOLICITUD DE VISADO", "ALEGACIONES"}
@@ -129,7 +120,7 @@ Public Class ListadosTests
 
     <Fact>
     Public Sub J76_La_busqueda_desde_hoy_lista_la_entrada_de_hoy()
-        Dim f = Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Fondo().cmdCOAATRegEntrada.PerformClick()).Single()
+        Dim f = p.Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Fondo().cmdCOAATRegEntrada.PerformClick()).Single()
         p.Ui(Sub()
                  Dim numero = f.TB_Numero.Text
                  f.cbo_datos.Text = "Instancia"
@@ -146,8 +137,8 @@ Public Class ListadosTests
 
     <Fact>
     Public Sub J77_Agenda_nuevo_aviso_se_lista_y_se_elimina()
-        Dim g = Nuevas(Of Global.syveZo.fAgenda_grid)(Sub() Fondo().cmdUsuarios.PerformClick()).Single()
-        Dim a = Nuevas(Of Global.syveZo.AvisoAgenda)(Sub() g.btn_nuevo.PerformClick()).Single()
+        Dim g = p.Nuevas(Of Global.syveZo.fAgenda_grid)(Sub() Fondo().cmdUsuarios.PerformClick()).Single()
+        Dim a = p.Nuevas(Of Global.syveZo.AvisoAgenda)(Sub() g.btn_nuevo.PerformClick()).Single()
         p.Ui(Sub()
                  Assert.Equal(Global.syveZo.variables.G_Login_S, a.cmbPara.Text)
                  a.txtTitulo.Text = "LLAMAR A PRUEBA"
@@ -160,7 +151,7 @@ Public Class ListadosTests
         Assert.True(CBool(fila("pendiente")))
         ' The grid lists it (pending, for this user, up to today); its double-click opens it to edit and delete.
         Dim filaGrid = p.Ui(Function() g.midatagrid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells("Titulo").Value) = "LLAMAR A PRUEBA").Index)
-        Dim m = Nuevas(Of Global.syveZo.AvisoAgenda)(Sub() Programa.DobleClic(g.midatagrid, filaGrid)).Single()
+        Dim m = p.Nuevas(Of Global.syveZo.AvisoAgenda)(Sub() Programa.DobleClic(g.midatagrid, filaGrid)).Single()
         p.Responder(DialogResult.OK)
         p.Ui(Sub()
                  Assert.Equal("Modificar Aviso", m.Text)
@@ -194,7 +185,7 @@ Public Class ListadosTests
 
     <Fact>
     Public Sub J80_La_ayuda_de_un_formulario_abre_su_pagina()
-        Dim f = Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Fondo().cmdCOAATRegSalida.PerformClick()).Single()
+        Dim f = p.Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() Fondo().cmdCOAATRegSalida.PerformClick()).Single()
         Abriendo(Sub() f.Button1.PerformClick(), "frm_registros_generales.Button1_Click")
         p.Ui(Sub() f.Close())
         ' Remesas > Ayuda generar cuotas colegiales opens the fees' help page (here it fails there: no viewer).
@@ -510,7 +501,7 @@ Public Class ListadosTests
     <Fact>
     Public Sub J93_Informe_de_una_consulta_guardada_en_Excel_y_PDF()
         p.Valor("INSERT INTO aux_busqueda_compleja_sql (consulta_nombre, consulta_sql, imagen, parametro1, consulta_bdd) VALUES ('COLEGIADO POR NUMERO', 'SELECT ccolegiadooficial, nombre FROM colegiados WHERE ccolegiadooficial=''@''', 'EncabezadoGeneralColegio_v1.jpg', 'Número de colegiado', 'syveZo')")
-        Dim f = Nuevas(Of Global.syveZo.FrmInformes)(Sub() Menu().InformesToolStripMenuItem.PerformClick()).Single()
+        Dim f = p.Nuevas(Of Global.syveZo.FrmInformes)(Sub() Menu().InformesToolStripMenuItem.PerformClick()).Single()
         Dim fila = p.Ui(Function() f.GridConsultas.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(0).Value) = "COLEGIADO POR NUMERO").Index)
         p.Ui(Sub()
                  f.GridConsultas.ClearSelection()
@@ -562,7 +553,7 @@ Public Class ListadosTests
         IO.Directory.CreateDirectory(correo)
         Dim antes = IO.Directory.GetFiles(correo, "*.eml")
         IO.File.WriteAllText(carpeta & "C00001001.pdf", "%PDF-1.4 carta")
-        Dim f = Nuevas(Of Global.syveZo.FrmEmail_Masivo)(Sub() Menu().EnvioEmailsMasivosToolStripMenuItem.PerformClick()).Single()
+        Dim f = p.Nuevas(Of Global.syveZo.FrmEmail_Masivo)(Sub() Menu().EnvioEmailsMasivosToolStripMenuItem.PerformClick()).Single()
         Dim destinatarios As New List(Of String)
         p.Ui(Sub()
                  Dim fila = f.DGEmailMasivo.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "C00001001.pdf")
@@ -594,7 +585,7 @@ Public Class ListadosTests
         Dim carpeta = Global.syveZo.variables.G_Carpeta_EMAIL_Masivo.Replace("\", "/")
         IO.Directory.CreateDirectory(carpeta)
         IO.File.WriteAllText(carpeta & "C00001001.pdf", "%PDF-1.4 carta")
-        Dim f = Nuevas(Of Global.syveZo.FrmEmail_Masivo)(Sub() Menu().EnvioEmailsMasivosToolStripMenuItem.PerformClick()).Single()
+        Dim f = p.Nuevas(Of Global.syveZo.FrmEmail_Masivo)(Sub() Menu().EnvioEmailsMasivosToolStripMenuItem.PerformClick()).Single()
         p.Ui(Sub()
                  Dim fila = f.DGEmailMasivo.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "C00001001.pdf")
                  fila.Cells(0).Value = False

@@ -260,6 +260,21 @@ Public Class Programa
                   End Function)
     End Function
 
+    ''' <summary>The windows of a type, MDI or not, opened by a step.</summary>
+    Public Function Nuevas(Of T As Form)(paso As Action) As List(Of T)
+        Return Ui(Function()
+                      Dim antes = Application.OpenForms.OfType(Of T)().ToList()
+                      paso()
+                      Return Application.OpenForms.OfType(Of T)().Where(Function(f) Not antes.Contains(f)).ToList()
+                  End Function)
+    End Function
+
+    ''' <summary>A window manager activates a window when it opens or comes back to the front; under Xvfb
+    ''' there is none, so Mono never raises Activated, where several forms load their data. This does what it would.</summary>
+    Public Shared Sub Activar(f As Form)
+        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {EventArgs.Empty})
+    End Sub
+
     Public Function Ficheros(carpeta As String, patron As String) As String()
         Return If(IO.Directory.Exists(carpeta), IO.Directory.GetFiles(carpeta, patron), New String() {})
     End Function
