@@ -96,15 +96,6 @@ Public Class Contratos2Tests
         End Get
     End Property
 
-    ' The text of a .docx the Word stand-in saved.
-    Private Shared Function TextoDocx(ruta As String) As String
-        Using z = IO.Compression.ZipFile.OpenRead(ruta)
-            Using r As New IO.StreamReader(z.GetEntry("word/document.xml").Open())
-                Return Text.RegularExpressions.Regex.Replace(r.ReadToEnd(), "<[^>]+>", "")
-            End Using
-        End Using
-    End Function
-
     <Fact>
     Public Sub J38_Anotar_una_incidencia_al_contrato_e_imprimirla()
         ConContrato("C-2026/00001", Sub(f)
@@ -121,7 +112,7 @@ Public Class Contratos2Tests
             Dim incidencia = t.Rows.Cast(Of DataRow)().Single(Function(r) CStr(r("ciincidencia")) = "FALTA LA HOJA DE ENCARGO")
             Assert.Equal("PENDIENTE", CStr(incidencia("ciestado")))
             Assert.Equal("Administrador", CStr(incidencia("ciresponsable")))
-            Dim texto = TextoDocx(p.Nuevo(Word, "*.docx", antes))
+            Dim texto = Programa.TextoDocx(p.Nuevo(Word, "*.docx", antes))
             Assert.Contains("Su expediente C-2026/00001", texto)
             Assert.Contains("FALTA LA HOJA DE ENCARGO", texto)
         End Sub)

@@ -423,21 +423,12 @@ Public Class ContratosTests
                  f.Close()
              End Sub)
     End Sub
-    ' The text of a Word document written by the Word stand-in (OpenXml, whatever its extension).
-    Private Shared Function TextoDocx(fichero As String) As String
-        Using z As New IO.Compression.ZipArchive(IO.File.OpenRead(fichero))
-            Using r As New IO.StreamReader(z.GetEntry("word/document.xml").Open())
-                Return System.Text.RegularExpressions.Regex.Replace(r.ReadToEnd(), "<[^>]+>", "")
-            End Using
-        End Using
-    End Function
-
     <Fact>
     Public Sub J32_Oficio_al_ayuntamiento_en_Word()
         Dim f = Completo()
         Dim antes = Now.AddSeconds(-1)
         p.Ui(Sub() f.OficioAyuntamientoToolStripMenuItem.PerformClick())
-        Dim texto = TextoDocx(Escrito("OficioAyto.doc", antes))
+        Dim texto = Programa.TextoDocx(Escrito("OficioAyto.doc", antes))
         Assert.Contains("DIRECCION DE OBRA", texto)
         Assert.Contains("MAYOR", texto)
         Assert.Contains("(1001) PRUEBA UNO, ANA", texto)
@@ -482,7 +473,7 @@ Public Class ContratosTests
         Dim antes = Now.AddSeconds(-1)
         p.Ui(Sub() g.RenunciasToolStripMenuItem.PerformClick())
         For Each carta In {"*RenunciaPromotor1.docx", "RenunciaAyto.docx"}
-            Assert.Contains("PRUEBA UNO y ", TextoDocx(Escrito(carta, antes)))
+            Assert.Contains("PRUEBA UNO y ", Programa.TextoDocx(Escrito(carta, antes)))
         Next
         Dim prefijo = Global.syveZo.variables.G_ProvinciaColegio_Prefijo
         Try
@@ -491,13 +482,13 @@ Public Class ContratosTests
         Finally
             Global.syveZo.variables.G_ProvinciaColegio_Prefijo = prefijo
         End Try
-        Assert.Contains("B, MADRID", TextoDocx(Escrito("*RenunciaCliente1.docx", antes)))
+        Assert.Contains("B, MADRID", Programa.TextoDocx(Escrito("*RenunciaCliente1.docx", antes)))
         antes = Now.AddSeconds(-1)
         p.Responder(AddressOf Programa.Aceptar)
         p.Responder(AddressOf Programa.Aceptar)
         p.Ui(Sub() g.ReanudaciónDeObrasToolStripMenuItem.PerformClick())
         For Each carta In {"ReanudacionobraAyto.docx", "ReanudacionobraInspeccionTrabajo1.docx", "ReanudacionobraAparejadores1.docx"}
-            Assert.Contains("PRUEBA UNO y ", TextoDocx(Escrito(carta, antes)))
+            Assert.Contains("PRUEBA UNO y ", Programa.TextoDocx(Escrito(carta, antes)))
         Next
         p.Ui(Sub() g.Close())
         Dim f = Completo()

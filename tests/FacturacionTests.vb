@@ -278,15 +278,6 @@ Public Class FacturacionTests
         Assert.Equal(121D, CDec(r("rimporte")))
     End Sub
 
-    ' The text of a .docx (its main part without the markup).
-    Private Shared Function TextoDocx(fichero As String) As String
-        Using zip = IO.Compression.ZipFile.OpenRead(fichero)
-            Using lector As New IO.StreamReader(zip.GetEntry("word/document.xml").Open())
-                Return Text.RegularExpressions.Regex.Replace(lector.ReadToEnd(), "<[^>]+>", "")
-            End Using
-        End Using
-    End Function
-
     ' The member picker (fbusquedacol) opened over a window: search by name, double-click the first row.
     Private Shared Function ElegirColegiado(nombre As String) As Action(Of Form)
         Return Sub(f)
@@ -330,7 +321,7 @@ Public Class FacturacionTests
         Assert.True(CBool(r("rpagado")))
         Assert.Equal("COLEGIO1", CStr(r("rcuentasalida")))
         ' Imprimir Cobro fills the receipt template in Word.
-        Dim recibo = TextoDocx(p.Nuevo(carpeta, "*.docx", antes))
+        Dim recibo = Programa.TextoDocx(p.Nuevo(carpeta, "*.docx", antes))
         Assert.Contains("PRUEBA DOS, LUIS", recibo)
         Assert.Contains("Fotocopias", recibo)
         Assert.Contains("25,00", recibo)

@@ -275,6 +275,15 @@ Public Class Programa
         GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {EventArgs.Empty})
     End Sub
 
+    ''' <summary>The text of a Word document the Word stand-in saved (OpenXml, whatever its extension), its main part without the markup.</summary>
+    Public Shared Function TextoDocx(fichero As String) As String
+        Using z = IO.Compression.ZipFile.OpenRead(fichero)
+            Using r As New IO.StreamReader(z.GetEntry("word/document.xml").Open())
+                Return Text.RegularExpressions.Regex.Replace(r.ReadToEnd(), "<[^>]+>", "")
+            End Using
+        End Using
+    End Function
+
     Public Function Ficheros(carpeta As String, patron As String) As String()
         Return If(IO.Directory.Exists(carpeta), IO.Directory.GetFiles(carpeta, patron), New String() {})
     End Function
