@@ -153,8 +153,7 @@ Partial Module cont_funciones
         Catch ex As Exception
             MessageBox.Show("no funciona: " & ex.Message)
         Finally
-            If fs IsNot Nothing Then fs.Close()
-            If reader IsNot Nothing Then reader.Close()
+            CerrarSello(reader, Nothing, fs)
         End Try
 
     End Sub

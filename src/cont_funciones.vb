@@ -284,8 +284,7 @@ Partial Module cont_funciones
             System.Diagnostics.Process.Start(strNombreTemporal)
 
         Catch ex As Exception
-            If fsDestino IsNot Nothing Then fsDestino.Close()
-            If pdfReadera IsNot Nothing Then pdfReadera.Close()
+            CerrarSello(pdfReadera, Nothing, fsDestino)
             ' On any failure the user only sees this message. The temporary file may already exist
             ' but be incomplete, and nothing is opened.
             MessageBox.Show("no funciona: " & ex.Message)

@@ -337,8 +337,7 @@ Partial Public Class fFirmaDigital
 
         Catch ex As Exception
             resultado = False
-            If fsSellado IsNot Nothing Then fsSellado.Close()
-            If PdfReader1 IsNot Nothing Then PdfReader1.Close()
+            CerrarSello(PdfReader1, Nothing, fsSellado)
             Select Case ex.Message
                 ' This is matched by exact exception text, and any other message is shown as it
                 ' is.
@@ -491,8 +490,7 @@ Partial Public Class fFirmaDigital
 
         Catch ex As Exception
             resultado = False
-            If fsSellado IsNot Nothing Then fsSellado.Close()
-            If PdfReader1 IsNot Nothing Then PdfReader1.Close()
+            CerrarSello(PdfReader1, Nothing, fsSellado)
             Select Case ex.Message
                 Case "PdfReader not opened with owner password"
                     MsgBox("El documento no puede ser firmado, probablemente esté protegido contra escritura", MsgBoxStyle.Critical)

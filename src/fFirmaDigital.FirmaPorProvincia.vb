@@ -61,8 +61,7 @@ Partial Public Class fFirmaDigital
 
             Return True
         Catch ex As Exception
-            If reader IsNot Nothing Then reader.Close()
-            If fs IsNot Nothing Then fs.Dispose()
+            CerrarSello(reader, Nothing, fs)
             Dim CadenaDevuelta As String = ex.Message 'Este va a ser el mensaje a Almacenar
             Burgos_agregarMarcaAguaImagen_Registro = False
             ' The exact iTextSharp message text marks a PDF protected by an owner password. Any

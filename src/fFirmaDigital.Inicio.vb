@@ -116,8 +116,7 @@ Partial Public Class fFirmaDigital
             lblMensaje.Text = "¡¡¡ERROR AL FIRMAR!!!"
             lblMensaje.Visible = True
             lblMensaje.BackColor = Color.Red
-            If fin IsNot Nothing Then fin.Dispose()
-            If reader IsNot Nothing Then reader.Close()
+            CerrarSello(reader, Nothing, fin)
             If fin IsNot Nothing AndAlso File.Exists(FicheroFirmado) Then File.Delete(FicheroFirmado)
             AlmacenarERROR("Incidencia-97", ex.Message, "fFirmaDigital_Load", False)
             Return False

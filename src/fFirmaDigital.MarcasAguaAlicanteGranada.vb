@@ -195,8 +195,7 @@ Partial Public Class fFirmaDigital
             ' stamper's Close.
             Alicante_agregarMarcaAgua = True
         Catch ex As Exception
-            If fsSellado IsNot Nothing Then fsSellado.Close()
-            If rDoc IsNot Nothing Then rDoc.Close()
+            CerrarSello(rDoc, Nothing, fsSellado)
             Alicante_agregarMarcaAgua = False
             Dim err As String = ex.Message
             ' This is matched on the exact exception text; any other wording shows the raw
@@ -405,8 +404,7 @@ Partial Public Class fFirmaDigital
             rDoc.Close()
             GR_agregarMarcaAgua = True
         Catch ex As Exception
-            If fsSellado IsNot Nothing Then fsSellado.Close()
-            If rDoc IsNot Nothing Then rDoc.Close()
+            CerrarSello(rDoc, Nothing, fsSellado)
             GR_agregarMarcaAgua = False
             Dim err As String = ex.Message
             If err = "PdfReader not opened with owner password" Then
@@ -598,8 +596,7 @@ Partial Public Class fFirmaDigital
             rDoc.Close()
             BZ_LE_agregarMarcaAgua = True
         Catch ex As Exception
-            If fsSellado IsNot Nothing Then fsSellado.Close()
-            If rDoc IsNot Nothing Then rDoc.Close()
+            CerrarSello(rDoc, Nothing, fsSellado)
             BZ_LE_agregarMarcaAgua = False
             Dim err As String = ex.Message
             If err = "PdfReader not opened with owner password" Then

@@ -209,8 +209,7 @@ Partial Public Class fFirmaDigital
             ' This code identifies this layout in the log. The two vertical layouts share
             ' "Incidencia-174".
             AlmacenarERROR("Incidencia-174-2", ex.Message, "Firmador-Sellador", False)
-            If doc IsNot Nothing Then doc.Close()
-            If pdfReader2 IsNot Nothing Then pdfReader2.Close()
+            CerrarSello(pdfReader2, Nothing, doc)
         End Try
 
         pdfStamper2 = Nothing
@@ -347,8 +346,7 @@ Partial Public Class fFirmaDigital
             End If
 
             AlmacenarERROR("Incidencia-174", ex.Message, "Firmador-Sellador", False)
-            If doc IsNot Nothing Then doc.Close()
-            If pdfReader2 IsNot Nothing Then pdfReader2.Close()
+            CerrarSello(pdfReader2, Nothing, doc)
         End Try
 
         pdfStamper2 = Nothing
@@ -474,8 +472,7 @@ Partial Public Class fFirmaDigital
             ' This logs under the same code as the previous layout, so the log cannot tell the two
             ' apart.
             AlmacenarERROR("Incidencia-174", ex.Message, "Firmador-Sellador", False)
-            If doc IsNot Nothing Then doc.Close()
-            If pdfReader2 IsNot Nothing Then pdfReader2.Close()
+            CerrarSello(pdfReader2, Nothing, doc)
         End Try
 
         pdfStamper2 = Nothing

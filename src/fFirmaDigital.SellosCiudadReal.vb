@@ -308,8 +308,7 @@ Partial Public Class fFirmaDigital
             ' Logged after the message box, so the log entry waits until the user closes it.
             AlmacenarERROR("Incidencia-303", dex.Message, "Firmador-Sellador", False)
         Finally
-            If strFicheroS IsNot Nothing Then strFicheroS.Close()
-            If pfirma IsNot Nothing Then pfirma.Close()
+            CerrarSello(pfirma, Nothing, strFicheroS)
         End Try
         pFirmaS = Nothing
         pfirma = Nothing
@@ -586,8 +585,7 @@ Partial Public Class fFirmaDigital
             End Select
             AlmacenarERROR("Incidencia-304", dex.Message, "Firmador-Sellador", False)
         Finally
-            If strFicheroS IsNot Nothing Then strFicheroS.Close()
-            If pfirma IsNot Nothing Then pfirma.Close()
+            CerrarSello(pfirma, Nothing, strFicheroS)
         End Try
         pFirmaS = Nothing
         pfirma = Nothing
@@ -925,8 +923,7 @@ Partial Public Class fFirmaDigital
             End Select
             AlmacenarERROR("Incidencia-167", dex.Message, "Firmador-Sellador", False)
         Finally
-            If strFicheroS IsNot Nothing Then strFicheroS.Close()
-            If pfirma IsNot Nothing Then pfirma.Close()
+            CerrarSello(pfirma, Nothing, strFicheroS)
         End Try
         pFirmaS = Nothing
         pfirma = Nothing

@@ -367,8 +367,7 @@ Partial Module funcionesAgentes
             MessageBox.Show("No se pudo generar el pdf")
             funcionesGenerales.AlmacenarERROR("Incidencia-26", ex.Message, "Imprimir_CertificadoPersonal", False)
         Finally
-            If fsSalida IsNot Nothing Then fsSalida.Dispose()
-            If reader IsNot Nothing Then reader.Close()
+            CerrarSello(reader, Nothing, fsSalida)
         End Try
 
     End Sub

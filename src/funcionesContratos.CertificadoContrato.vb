@@ -778,8 +778,7 @@ Partial Module funcionesContratos
     Catch ex As Exception
         ' Any other failure, such as a missing template or a failed query, ends the whole sheet
         ' here and is logged as "Incidencia-268".
-        If fsSalida IsNot Nothing Then fsSalida.Close()
-        If pdfR IsNot Nothing Then pdfR.Close()
+        CerrarSello(pdfR, Nothing, fsSalida)
         MessageBox.Show("Incidencia al crear archivo")
         AlmacenarERROR("Incidencia-268", ex.Message, "Certificado de contrato", False)
     End Try
