@@ -223,9 +223,7 @@ Partial Public Class fcolegiados
                 objHoja.Columns.AutoFit()
                 objAplicacion.Visible = True
             Else
-                objAplicacion.DisplayAlerts = False
-                objAplicacion.Quit()
-                objAplicacion = Nothing
+                CerrarExcel(objAplicacion)
                 ' This appears only when the query itself returns no rows.
                 MsgBox("No se han encontrado certificados de obra con los criterios requeridos, del colegiado " & tcolegiado2.Text, MsgBoxStyle.Information, "Certificados Obra")
             End If

@@ -51,9 +51,7 @@ Partial Module funcionesContratos
             dt.Load(cm.ExecuteReader)
             If dt.Rows.Count = 0 Then
                 MsgBox("No existe ningún final de obra entre las fechas " & vFInicio & " y " & vFFinal & " con esas condiciones")
-                ObjetoExcel.DisplayAlerts = False
-                ObjetoExcel.Quit()
-                ObjetoExcel = Nothing
+                CerrarExcel(ObjetoExcel)
                 Exit Sub
             End If
 

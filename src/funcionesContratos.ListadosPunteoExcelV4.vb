@@ -86,8 +86,7 @@ Partial Module funcionesContratos
             ' With no contracts, the method returns before Excel is made visible.
             If dt1.Rows.Count = 0 Then
                 MsgBox("No existe ningún contrato entre las fechas " & vFecha1 & " y " & vFecha2 & " con esas condiciones")
-                objeto1.DisplayAlerts = False
-                objeto1.Quit()
+                CerrarExcel(objeto1)
                 Exit Sub
             End If
             For Each dr1 In dt1.Rows
