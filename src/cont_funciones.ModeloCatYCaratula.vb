@@ -139,7 +139,7 @@ Partial Module cont_funciones
 
             MsgBox("Ocurrió incidencia: " & ex.Message)
             AlmacenarERROR("Incidencia-323-2", ex.Message, "LO_imprimir CAT - contFunciones", False)
-            If oApp IsNot Nothing Then oApp.Quit(False)
+            CerrarWord(oApp)
 
         End Try
     End Sub

@@ -725,7 +725,7 @@ Public Class econ_CobroSinFactura_v2
 
 
         Catch ex As Exception
-            If wordApp IsNot Nothing Then wordApp.Quit(False)
+            CerrarWord(wordApp)
             MsgBox("No puede abrirse el fichero: " & variables.G_PathReportsNET & "cobro_sin_factura.docx")
             AlmacenarERROR("Incidencia-cobro1", ex.Message, "econ_cobrosinfactura - Imprimir Cobro sin factura", False)
 

@@ -93,7 +93,7 @@ Partial Public Class fCONTRATOS
             AlmacenarERROR("Incidencia-357-2", ex.Message, "certificado_documentacion", False)
             MsgBox("No puede abrirse el fichero: " + rutaFichero)
             WDoc.close()
-            If WDApp IsNot Nothing Then WDApp.Quit(False)
+            CerrarWord(WDApp)
         End Try
     End Sub
 

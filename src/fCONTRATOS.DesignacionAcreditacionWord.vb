@@ -86,7 +86,7 @@ Partial Public Class fCONTRATOS
         Catch objException As Exception
             ' Any error in the Try, including a bookmark missing from the template, reaches this
             ' message.
-            If aplicacionWord IsNot Nothing Then aplicacionWord.Quit(False)
+            CerrarWord(aplicacionWord)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "designacion_ayto.doc")
             AlmacenarERROR("Incidencia-141", objException.Message, "fContratos - ImprimirDesignacionGR", False)
         End Try
@@ -160,7 +160,7 @@ Partial Public Class fCONTRATOS
 
 
         Catch objException As Exception
-            If aplicacionWord IsNot Nothing Then aplicacionWord.Quit(False)
+            CerrarWord(aplicacionWord)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "acreditacionCFO.doc")
             AlmacenarERROR("Incidencia-148-11", objException.Message, "fContratos - AcreditacionCFO", False)
         End Try

@@ -96,7 +96,7 @@ Partial Public Class fCONTRATOS
             wrdApp.Visible = True
 
         Catch ex As Exception
-            If wrdApp IsNot Nothing Then wrdApp.Quit(False)
+            CerrarWord(wrdApp)
             AlmacenarERROR("Incidencia-309", ex.Message, "FContratos_Confirmación", False)
         End Try
 

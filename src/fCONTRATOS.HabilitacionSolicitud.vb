@@ -86,7 +86,7 @@ Partial Public Class fCONTRATOS
             appWord.quit()
 
         Catch ex As Exception
-            If appWord IsNot Nothing Then appWord.Quit(False)
+            CerrarWord(appWord)
             MsgBox("No puede abrirse el fichero: " + G_PathReportsNET & "ComunicacionRecepcionSolicitudVisado.docx")
             AlmacenarERROR("Incidencia-296-2", ex.Message, "fContratos - ComunicacionRecepcionSolicitudVisado", False)
             IsCorrecto = False

@@ -62,7 +62,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "libro_ordenes.doc")
             AlmacenarERROR("Incidencia-143", ex.Message, "fContratos - LibroOrdenes", False)
-            If wApp IsNot Nothing Then wApp.Quit(False)
+            CerrarWord(wApp)
         End Try
     End Sub
     Private Sub LibroOrdenesPDF(ByVal rutafichero As String)

@@ -247,7 +247,7 @@ Partial Public Class fCONTRATOS
                 app.Visible = True
 
             Catch ex As Exception
-                If app IsNot Nothing Then app.Quit(False)
+                CerrarWord(app)
                 MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificados.docx")
                 AlmacenarERROR("Incidencia-231", ex.Message, "fcolegiados - ImprimirCertificadoSRC", False)
             End Try

@@ -367,7 +367,7 @@ Partial Public Class fCONTRATOS
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "SolicitudHabilitacion.doc")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - imprimirSolicitudHabilitacion", False)
             vContinuar = False
-            If word IsNot Nothing Then word.Quit(False)
+            CerrarWord(word)
         End Try
 
         Return vContinuar

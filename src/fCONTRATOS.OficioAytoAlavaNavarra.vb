@@ -120,7 +120,7 @@ Partial Public Class fCONTRATOS
             ' oficio_ayto.doc whatever rutafichero was.
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "oficio_ayto.doc")
             funcionesGenerales.AlmacenarERROR("Incidencia-294", ex.Message, "fContratos - CartaAyuntamiento", False)
-            If F_DOC IsNot Nothing Then F_DOC.Quit(False)
+            CerrarWord(F_DOC)
             Exit Sub
         End Try
 
@@ -216,7 +216,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "oficio_ayto.doc")
             funcionesGenerales.AlmacenarERROR("Incidencia-138", ex.Message, "fContratos - CartaAyuntamientoNavarra", False)
-            If F_DOC IsNot Nothing Then F_DOC.Quit(False)
+            CerrarWord(F_DOC)
             Exit Sub
         End Try
 

@@ -104,7 +104,7 @@ Partial Public Class fCONTRATOS
 			MsgBox("No puede abrirse el fichero: " & variables.G_PathReportsNET & "oficio_ayto.doc")
 			' Any failure, including a bookmark missing from the template, ends here.
 			AlmacenarERROR("Incidencia-140", ex.Message, "fContratos .", False)
-			If wApp IsNot Nothing Then wApp.Quit(False)
+			CerrarWord(wApp)
 		End Try
 
 	End Sub

@@ -80,7 +80,7 @@ Partial Public Class fCONTRATOS
             appWord.quit
 
         Catch ex As Exception
-            If appWord IsNot Nothing Then appWord.Quit(False)
+            CerrarWord(appWord)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "ResolucionOtorgamientoVisado.docx")
             AlmacenarERROR("Incidencia-198", ex.Message, "fContratos - ImprimirResolucionOtorgamientoVisado", False)
             resultado = False

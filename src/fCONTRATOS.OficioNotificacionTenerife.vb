@@ -246,7 +246,7 @@ Partial Public Class fCONTRATOS
 
             ' The same message appears whatever step failed, not only when the file cannot be
             ' opened.
-            If App IsNot Nothing Then App.Quit(False)
+            CerrarWord(App)
             MsgBox("No puede abrirse el fichero: " & rutafichero)
             AlmacenarERROR("Incidencia-319", ex.Message, "fContratos - OficioNotificacionTE", False)
         End Try

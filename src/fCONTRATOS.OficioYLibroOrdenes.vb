@@ -202,7 +202,7 @@ Partial Public Class fCONTRATOS
             ' Word is shown and not closed, so the user can review and edit the saved document.
             miPalabra.Visible = True
         Catch ex As Exception
-            If miPalabra IsNot Nothing Then miPalabra.Quit(False)
+            CerrarWord(miPalabra)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "LibrOrdenes.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - LibroOrdenesHU", False)
         End Try

@@ -135,7 +135,7 @@ Partial Public Class fCONTRATOS
             newExcel.Visible = True
 
         Catch ex As Exception
-            If newExcel IsNot Nothing Then newExcel.Quit(False)
+            CerrarWord(newExcel)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "oficio_ayto.doc")
             funcionesGenerales.AlmacenarERROR("Incidencia-138", ex.Message, "fContratos - CartaAyuntamientoNavarra", False)
         End Try

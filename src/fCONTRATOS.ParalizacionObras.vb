@@ -219,7 +219,7 @@ Partial Public Class fCONTRATOS
             appWord.quit()
         Catch ex As Exception
             ' Any failure in the block ends here, not only a failure to open the template.
-            If appWord IsNot Nothing Then appWord.Quit(False)
+            CerrarWord(appWord)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "Paralizacionobracoade.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaRALVOLIX", False)
             ImprimirRenunciaRALVOLIX = False

@@ -166,7 +166,7 @@ Partial Public Class fCONTRATOS
             ' The real message goes only to the error log.
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "ReanudacionobraAparejadores.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirReanudacionColegiado", False)
-            If W_APP IsNot Nothing Then W_APP.quit(False)
+            CerrarWord(W_APP)
             rc = False
         End Try
         Return rc

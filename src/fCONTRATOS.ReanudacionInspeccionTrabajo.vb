@@ -151,7 +151,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "ReanudacionPromotor.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirReanudacionPromotor", False)
-            If oWord IsNot Nothing Then oWord.quit(False)
+            CerrarWord(oWord)
 
             ' Any failure, including a missing bookmark, makes the function return False.
             Return False

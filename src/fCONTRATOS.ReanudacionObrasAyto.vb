@@ -285,7 +285,7 @@ Partial Public Class fCONTRATOS
             ' template. The function then returns False.
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "ReanudacionobraAyto.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirReanudacionAyto", False)
-            If ObjWord IsNot Nothing Then ObjWord.quit(False)
+            CerrarWord(ObjWord)
             ResultadoB = False
         End Try
         ImprimirReanudacionAyto = ResultadoB

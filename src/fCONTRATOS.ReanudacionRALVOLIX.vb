@@ -167,7 +167,7 @@ Partial Public Class fCONTRATOS
 
 
         Catch ex As Exception
-            If wA IsNot Nothing Then wA.Quit(False)
+            CerrarWord(wA)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "Reanudacionobracoade.docx")
             ' Failures from the copy, the database reads or the bookmarks all end here.
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirReanudacionRALVOLIX", False)

@@ -188,7 +188,7 @@ Partial Public Class fCONTRATOS
 
 
         Catch ex As Exception
-            If wApp IsNot Nothing Then wApp.Quit(False)
+            CerrarWord(wApp)
             MsgBox("No pude generarse el fichero de Renuncias " & modelo & vbCrLf & "Asegurese de que está cerrado")
             AlmacenarERROR("Incidencia-402", ex.Message, "fContratos - ImprimirRenuncias", False)
             devolver = False

@@ -156,7 +156,7 @@ Partial Public Class fCONTRATOS
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaAyto.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaAyto", False)
             ImprimirRenunciaAyto = False
-            If wrdApp IsNot Nothing Then wrdApp.quit(False)
+            CerrarWord(wrdApp)
         End Try
     End Function
 

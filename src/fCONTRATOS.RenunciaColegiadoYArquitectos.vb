@@ -164,7 +164,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaColegiado.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaColegiado", False)
-            If appWord IsNot Nothing Then appWord.quit(False)
+            CerrarWord(appWord)
             Return False
         End Try
 
@@ -301,7 +301,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaAyto.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaAyto", False)
-            If appWord IsNot Nothing Then appWord.quit(False)
+            CerrarWord(appWord)
             Return False
         End Try
 

@@ -184,7 +184,7 @@ Partial Public Class fCONTRATOS
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaPromotor.docx")
             AlmacenarERROR("Incidencia-XX", e.Message, "fContratos - ImprimirRenunciaPromotor")
             ImprimirRenunciaInspeccionTrabajo = False
-            If apli IsNot Nothing Then apli.quit(False)
+            CerrarWord(apli)
         End Try
 
 

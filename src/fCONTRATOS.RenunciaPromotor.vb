@@ -177,7 +177,7 @@ Partial Public Class fCONTRATOS
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaPromotor.docx")
             funcionesGenerales.AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaPromotor", False)
-            If wdApp IsNot Nothing Then wdApp.Quit(False)
+            CerrarWord(wdApp)
             RET = False
         End Try
         Return RET

@@ -104,7 +104,7 @@ Partial Public Class fCONTRATOS
             objWord.quit()
 
         Catch ex As Exception
-            If objWord IsNot Nothing Then objWord.Quit(False)
+            CerrarWord(objWord)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaColegiado.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaColegiado", False)
             ImprimirRenunciaColegiado_BORRAR = False
@@ -223,7 +223,7 @@ Partial Public Class fCONTRATOS
             objWord.quit()
 
         Catch ex As Exception
-            If objWord IsNot Nothing Then objWord.Quit(False)
+            CerrarWord(objWord)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaAyto.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaAyto", False)
             ImprimirRenunciaAyto_BORRAR = False

@@ -149,7 +149,7 @@ Partial Public Class fCONTRATOS
             wrdDoc.close()
             appWord.quit()
         Catch ex As Exception
-            If appWord IsNot Nothing Then appWord.Quit(False)
+            CerrarWord(appWord)
             ' Any error inside the Try, such as Word, a bookmark or the query failing, lands here,
             ' and the message always names the template file.
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaPromotor.docx")
@@ -286,7 +286,7 @@ Partial Public Class fCONTRATOS
             wrdDoc.close()
             appWord.quit()
         Catch ex As Exception
-            If appWord IsNot Nothing Then appWord.Quit(False)
+            CerrarWord(appWord)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "RenunciaPromotor.docx")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirRenunciaPromotor", False)
 

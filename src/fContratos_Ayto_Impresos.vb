@@ -160,7 +160,7 @@ Partial Public Class fCONTRATOS
             objetoWord.quit()
 
         Catch ex As Exception
-            If objetoWord IsNot Nothing Then objetoWord.Quit(False)
+            CerrarWord(objetoWord)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "InicioObras.doc")
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - imprimirSolicitudHabilitacion", False)
             ResultadoAccion = False

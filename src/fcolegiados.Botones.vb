@@ -278,7 +278,7 @@ Partial Public Class fcolegiados
             End If
 
         Catch ex As Exception
-            If WordApp IsNot Nothing Then WordApp.Quit(0)
+            CerrarWord(WordApp)
             MsgBox("No puede abrirse el fichero: " & fichero_plantilla)
             AlmacenarERROR("Incidencia-64", ex.Message, "fcolegiados - ImprimirCertificadoColegiadoGR", False)
         End Try

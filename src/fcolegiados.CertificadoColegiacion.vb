@@ -78,7 +78,7 @@ Partial Public Class fcolegiados
             '   OBGLIGAMOS A QUE SE VISUALICE EL DOCUMENTO WORD AL FINAL
             app.Visible = True
         Catch ex As Exception
-            If app IsNot Nothing Then app.Quit(0)
+            CerrarWord(app)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificado_colegiacion.docx")
             AlmacenarERROR("Incidencia-231", ex.Message, "fcolegiados - ImprimirCertificadoColegiacion", False)
         End Try
@@ -193,7 +193,7 @@ Partial Public Class fcolegiados
             '   OBGLIGAMOS A QUE SE VISUALICE EL DOCUMENTO WORD AL FINAL
             app.Visible = True
         Catch ex As Exception
-            If app IsNot Nothing Then app.Quit(0)
+            CerrarWord(app)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificados.docx")
             AlmacenarERROR("Incidencia-231", ex.Message, "fcolegiados - ImprimirCertificadoColegiacion", False)
         End Try

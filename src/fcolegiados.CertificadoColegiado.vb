@@ -172,7 +172,7 @@ Partial Public Class fcolegiados
                 MsgBox("¡¡¡No está Colegiado!!!", MsgBoxStyle.Exclamation, "Certificado de colegiación")
             End If
         Catch ex As Exception
-            If Xaplication IsNot Nothing Then Xaplication.Quit(0)
+            CerrarWord(Xaplication)
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificado_v1.docx")
             AlmacenarERROR("Incidencia-65", ex.Message, "fcolegiados - ImprimirCertificadoColegiado", False)
         End Try

@@ -148,7 +148,7 @@ Partial Public Class fcolegiados
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificado_consejo_general_v1.docx")
             AlmacenarERROR("Incidencia-428", ex.Message, "fcolegiados - Imprimir_Certificado_Consejo_General", False)
             Try
-                If wrdAplicacion IsNot Nothing Then wrdAplicacion.quit(False)
+                CerrarWord(wrdAplicacion)
             Catch
             End Try
         End Try

@@ -186,7 +186,7 @@ Partial Public Class fcolegiados
             ' or a bookmark is missing.
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & "certificados.docx", MsgBoxStyle.OkOnly)
             AlmacenarERROR("Incidencia-231", ex.Message, "fcolegiados - ImprimirCertificadoSRC", False)
-            If WordApp1 IsNot Nothing Then WordApp1.Quit(0)
+            CerrarWord(WordApp1)
         End Try
 
 

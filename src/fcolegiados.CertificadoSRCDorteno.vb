@@ -127,7 +127,7 @@ Partial Public Class fcolegiados
             ' Word is made visible only after every bookmark has been filled.
             app.Visible = True
         Catch ex As Exception
-            If app IsNot Nothing Then app.Quit(0)
+            CerrarWord(app)
             MsgBox("No puede abrirse el fichero: " & variables.G_PathReportsNET & "certificadoDORTENO.docx")
             AlmacenarERROR("Incidencia-231", ex.Message, "fcolegiados - ImprimirCertificadoSRC", False)
         End Try

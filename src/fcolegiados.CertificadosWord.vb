@@ -62,7 +62,7 @@ Partial Public Class fcolegiados
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & sPlantilla)
             AlmacenarERROR("Incidencia-428", ex.Message, "fcolegiados - Certificado_SRC_Word", False)
             Try
-                If wrdAplicacion IsNot Nothing Then wrdAplicacion.quit(False)
+                CerrarWord(wrdAplicacion)
             Catch
             End Try
         End Try
@@ -112,7 +112,7 @@ Partial Public Class fcolegiados
             MsgBox("No puede abrirse el fichero: " & G_PathReportsNET & sPlantilla)
             AlmacenarERROR("Incidencia-428", ex.Message, "fcolegiados - ImprimirCertificadoTrasladoExpedienteGR", False)
             Try
-                If wrdAplicacion IsNot Nothing Then wrdAplicacion.quit(False)
+                CerrarWord(wrdAplicacion)
             Catch
             End Try
         End Try

@@ -488,7 +488,7 @@ Public Class fincidencias
 
         Catch ex As Exception
             MsgBox("No puede abrirse el fichero: " & cadena)
-            If appWord IsNot Nothing Then appWord.Quit(False)
+            CerrarWord(appWord)
 
             AlmacenarERROR("Incidencia-64", ex.Message, "fincidencias - CmdImprimir_Click", False)
 
@@ -691,7 +691,7 @@ Public Class fincidencias
 
             AlmacenarERROR("Incidencia-XX", ex.Message, "fContratos - ImprimirResolucionDenegatoriaVisado", False)
             ImprimirResolucionDenegatoriaVisado = False
-            If appWord IsNot Nothing Then appWord.Quit(False)
+            CerrarWord(appWord)
 
         End Try
 

@@ -1275,6 +1275,13 @@ Module funcionesGenerales
         app = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Quits a Word that a failed document left open, without saving it. app may be Nothing.
+    ''' </summary>
+    Public Sub CerrarWord(ByVal app As Object)
+        If app IsNot Nothing Then app.Quit(False)
+    End Sub
+
     Sub LlenarExcel(query, Optional conexion = "syveZo")
 
         Dim letraColumna As String
