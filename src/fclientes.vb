@@ -142,7 +142,7 @@ Public Class fclientes
         Me.Cursor = Cursors.WaitCursor
         MSG = MsgBox("¿Quiere borrar realmente?", MsgBoxStyle.YesNo)
         If MSG = vbYes Then
-            MSG = "Delete from clientes where ccliente=" & txtdatos1.Text
+            MSG = "Delete from clientes where ccliente='" & Replace(txtdatos1.Text, "'", "''") & "'"
             RES = funcionesGenerales.LanzarSQL(MSG, "cn")
             If RES > 0 Then
                 Me.Close()
@@ -232,7 +232,7 @@ Public Class fclientes
 
                     Cuenta = LanzarSQL_Long("Select Max(ccliente) from clientes", "cn") + 1
                 Else
-                    RES = "SELECT * FROM clienteS where ccliente=" & txtdatos1.Text
+                    RES = "SELECT * FROM clienteS where ccliente='" & Replace(txtdatos1.Text, "'", "''") & "'"
 
                 End If
 

@@ -186,4 +186,33 @@ Public Class PropietariosClientesTests
              End Sub)
         Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM clientes WHERE dni=@p0", "B13579248")))
     End Sub
+
+    ' An existing client: a change is saved on its row, its Registro lists its entries, and Eliminar deletes it.
+    <Fact>
+    Public Sub J24_Un_cliente_existente_se_guarda_lista_sus_entradas_y_se_borra()
+        p.Valor("INSERT INTO clientes (ccliente, nombre, dni, direccion, cp, localidad, provincia, cuentacontabledeudor, cuentacontableacreedor, esprofesor, esalumno) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, 0, 0)",
+                903, "CLIENTE EXISTENTE SL", "B24681357", "CALLE CLIENTE 11", "28001", "MADRID", "MADRID", "430100097", "410100097")
+        p.Valor("INSERT INTO registro_entradas (renumeroentrada, refechaentrada, reccliente, reconceptoasunto) VALUES (@p0, @p1, @p2, @p3)", "RE/CLIENTE-1", Date.Today, 903, "ENTRADA DEL CLIENTE")
+        Dim b = BusquedaClientes()
+        Dim f = p.Abiertos(Of Global.syveZo.fclientes)(Sub()
+                                                            b.cbo_busqueda0.Text = "Nombre"
+                                                            b.txt_busqueda0.Text = "CLIENTE EXISTENTE"
+                                                            b.Button1.PerformClick()
+                                                            Programa.DobleClic(b.datagrid_busqueda, 0)
+                                                        End Sub).Single()
+        p.Ui(Sub()
+                 f.txtdatos9.Text = "910000097"
+                 f.btn_guardar.PerformClick()
+                 Assert.Equal("Guardado Correctamente", f.label.Text)
+             End Sub)
+        Assert.Equal("910000097", CStr(p.Valor("SELECT movil FROM clientes WHERE ccliente=@p0", 903)))
+        Dim r = p.Nuevas(Of Global.syveZo.frm_registros_generales)(Sub() f.RegistroEntradasCOAATToolStripMenuItem.PerformClick()).Single()
+        p.Ui(Sub()
+                 Assert.Equal({"ENTRADA DEL CLIENTE"}, r.G_Busqueda.Rows.Cast(Of DataGridViewRow)().Where(Function(x) Not x.IsNewRow).Select(Function(x) CStr(x.Cells(4).Value)).ToArray())
+                 r.Close()
+             End Sub)
+        p.Responder(DialogResult.Yes)
+        p.Ui(Sub() f.Button1.PerformClick())
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM clientes WHERE ccliente=@p0", 903)))
+    End Sub
 End Class
