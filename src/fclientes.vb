@@ -480,7 +480,7 @@ Public Class fclientes
 
         Dim SQL As String
 
-        SQL = " WHERE RECCliente='" & txtdatos1.Text & "'"
+        SQL = " WHERE RECCliente='" & Replace(txtdatos1.Text, "'", "''") & "'"
         Dim FRM As frm_registros_generales = New frm_registros_generales("Entrada", SQL)
         FRM.TB_ccliente.Text = txtdatos1.Text
         FRM.Bloqueo_Busqueda = True
@@ -493,7 +493,7 @@ Public Class fclientes
     Private Sub RegistroSalidasCOAATToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegistroSalidasCOAATToolStripMenuItem.Click
         Dim SQL As String
 
-        SQL = " WHERE RSCCliente='" & txtdatos1.Text & "'"
+        SQL = " WHERE RSCCliente='" & Replace(txtdatos1.Text, "'", "''") & "'"
         Dim FRM As frm_registros_generales = New frm_registros_generales("Salida", SQL)
         FRM.TB_ccliente.Text = txtdatos1.Text
         FRM.Bloqueo_Busqueda = True
@@ -505,7 +505,7 @@ Public Class fclientes
     Private Sub RegistroEntradasAGENCIAToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegistroEntradasAGENCIAToolStripMenuItem.Click
         Dim SQL As String
 
-        SQL = " WHERE RECCliente='" & txtdatos1.Text & "'"
+        SQL = " WHERE RECCliente='" & Replace(txtdatos1.Text, "'", "''") & "'"
         Dim FRM As frm_registros_generales = New frm_registros_generales("Entrada Agencia", SQL)
         FRM.TB_ccliente.Text = txtdatos1.Text
         FRM.Bloqueo_Busqueda = True
@@ -517,7 +517,7 @@ Public Class fclientes
     Private Sub RegistroSalidasAGENCIAToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegistroSalidasAGENCIAToolStripMenuItem.Click
         Dim SQL As String
 
-        SQL = " WHERE RSCCliente='" & txtdatos1.Text & "'"
+        SQL = " WHERE RSCCliente='" & Replace(txtdatos1.Text, "'", "''") & "'"
         Dim FRM As frm_registros_generales = New frm_registros_generales("Salida Agencia", SQL)
         FRM.TB_ccliente.Text = txtdatos1.Text
         FRM.Show()
@@ -549,7 +549,7 @@ Public Class fclientes
 
     Private Sub RegistroEntradasFUNDACIONToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegistroEntradasFUNDACIONToolStripMenuItem.Click
 
-        Dim FRM As frm_registros_generales = New frm_registros_generales("Entrada Fundacion", " WHERE RCCliente='" & txtdatos1.Text & "'")
+        Dim FRM As frm_registros_generales = New frm_registros_generales("Entrada Fundacion", " WHERE RCCliente='" & Replace(txtdatos1.Text, "'", "''") & "'")
         FRM.TB_ccliente.Text = txtdatos1.Text
         FRM.Bloqueo_Busqueda = True
         FRM.Show()
@@ -558,7 +558,7 @@ Public Class fclientes
     End Sub
 
     Private Sub RegistroSalidasFUNDACIONToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RegistroSalidasFUNDACIONToolStripMenuItem.Click
-        Dim FRM As frm_registros_generales = New frm_registros_generales("Salida Fundacion", " WHERE RCCliente='" & txtdatos1.Text & "'")
+        Dim FRM As frm_registros_generales = New frm_registros_generales("Salida Fundacion", " WHERE RCCliente='" & Replace(txtdatos1.Text, "'", "''") & "'")
         FRM.TB_ccliente.Text = txtdatos1.Text
         FRM.Bloqueo_Busqueda = True
         FRM.Show()
