@@ -142,8 +142,14 @@ Public Class fclientes
         Me.Cursor = Cursors.WaitCursor
         MSG = MsgBox("¿Quiere borrar realmente?", MsgBoxStyle.YesNo)
         If MSG = vbYes Then
-            MSG = "Delete from clientes where ccliente='" & Replace(txtdatos1.Text, "'", "''") & "'"
-            RES = funcionesGenerales.LanzarSQL(MSG, "cn")
+            Dim CMD As New SqlCommand("Delete from clientes where ccliente=@ccliente", cn)
+            CMD.Parameters.AddWithValue("@ccliente", txtdatos1.Text)
+            Try
+                RES = CMD.ExecuteNonQuery
+            Catch ex As Exception
+                RES = -2
+                AlmacenarERROR("Incidencia-8", CMD.CommandText & " error " & ex.Message, "fclientes.Eliminarcliente")
+            End Try
             If RES > 0 Then
                 Me.Close()
             Else
@@ -232,11 +238,12 @@ Public Class fclientes
 
                     Cuenta = LanzarSQL_Long("Select Max(ccliente) from clientes", "cn") + 1
                 Else
-                    RES = "SELECT * FROM clienteS where ccliente='" & Replace(txtdatos1.Text, "'", "''") & "'"
+                    RES = "SELECT * FROM clienteS where ccliente=@ccliente"
 
                 End If
 
                 MiComando = New SqlDataAdapter(RES, cn)
+                MiComando.SelectCommand.Parameters.AddWithValue("@ccliente", txtdatos1.Text)
                 MiComando.Fill(MiDataSet, "TABLA")
 
                 Dim micommandbuilder As SqlCommandBuilder
