@@ -101,7 +101,7 @@ Partial Public Class econ_BusquedaCobros_v2
     Private Sub CargarRecibosDevueltosMARCADOSDeFUNDACIÓNSerieDToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles CargarRecibosDevueltosMARCADOSDeFUNDACIÓNSerieDToolStripMenuItem.Click, ToolStripMenuItem24.Click
 
         Dim dataset2 As New DataSet
-        Dim strselectCab As String = "Select * from Remesas where RDevolucionPendiente  = 1 AND (anulado IS NULL OR anulado = 0) and rpendiente= and RTIPOORIGEN='COBRO' AND RCuentaSalida='COLEGIO3' AND RLINEA LIKE '%RECIBOS_FUNDACION%'"
+        Dim strselectCab As String = "Select * from Remesas where RDevolucionPendiente  = 1 AND (anulado IS NULL OR anulado = 0) and rpendiente=1 and RTIPOORIGEN='COBRO' AND RCuentaSalida='COLEGIO3' AND RLINEA LIKE '%RECIBOS_FUNDACION%'"
 
         Dim COBROdataAdapter As New SqlDataAdapter(strselectCab, cn)
         COBROdataAdapter.Fill(dataset2, "ACTUALIZO")

@@ -350,8 +350,8 @@ Public Class FacturacionTests
     End Sub
 
     ' A direct-debit receivable that the bank returned; marked (rpendiente) or not.
-    Private Function Devuelto(linea As String, concepto As String, marcado As Boolean) As Long
-        Dim clave = Recibo(linea, concepto, 48.4D, Date.Today.AddMonths(-1))
+    Private Function Devuelto(linea As String, concepto As String, marcado As Boolean, Optional cuenta As String = "COLEGIO1") As Long
+        Dim clave = Recibo(linea, concepto, 48.4D, Date.Today.AddMonths(-1), cuenta)
         p.Valor("UPDATE remesas SET rnumremesa=7, rdevolucion=1, rdevolucionpendiente=1, rpendiente=@p1 WHERE rclave=@p0", clave, marcado)
         Return clave
     End Function
@@ -376,6 +376,18 @@ Public Class FacturacionTests
         Assert.Contains("Se pasarón 1 recibos devueltos a pendientes de remesar.", String.Join(" | ", avisos))
         Assert.True(CBool(p.Valor("SELECT anulado FROM remesas WHERE rclave=@p0", otro)))
         Assert.Equal(48.4D, CDec(p.Valor("SELECT rimporte FROM remesas WHERE rconcepto1='SS26/51/1-bis'")))
+    End Sub
+
+    <Fact>
+    Public Sub J59_Recibos_devueltos_marcados_de_la_fundacion()
+        Dim marcado = Devuelto("RECIBOS_FUNDACION", "RF26/54/1", True, "COLEGIO3")
+        Dim otro = Devuelto("RECIBOS_FUNDACION", "RF26/55/1", False, "COLEGIO3")
+        Dim avisos = Modal(Sub() Fondo().cmdCobros.PerformClick(),
+                           Sub(f) DirectCast(f, Global.syveZo.econ_BusquedaCobros_v2).ToolStripMenuItem24.PerformClick())
+        Assert.Contains("Se pasarón 1 recibos devueltos a pendientes de remesar.", String.Join(" | ", avisos))
+        Assert.True(CBool(p.Valor("SELECT anulado FROM remesas WHERE rclave=@p0", marcado)))
+        Assert.Equal(48.4D, CDec(p.Valor("SELECT rimporte FROM remesas WHERE rconcepto1='RF26/54/1-bis' AND rcuentasalida='COLEGIO3'")))
+        Assert.False(CBool(p.Valor("SELECT anulado FROM remesas WHERE rclave=@p0", otro)))
     End Sub
 
     <Fact>
