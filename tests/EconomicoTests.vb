@@ -436,6 +436,28 @@ Public Class EconomicoTests
     End Sub
 
     <Fact>
+    Public Sub J71_Fichero_fiscal_de_finales_de_un_ejercicio_al_siguiente()
+        ' The series of 2025 that the base rows lack, as each year has them.
+        For Each serie In {"COAATISS", "COAATISR", "MUSAATAS", "MUSAATASR", "MUSAATZZ", "MUSAATZR", "MUSAATEE", "MUSAATER", "MUSAATPP", "MUSAATPR", "MUSAATGG", "MUSAATGR"}
+            p.Valor("CREATE TABLE " & serie & "2025 (numfact int, codcolegiado int, concepto nvarchar(255), importe decimal(18,2), iva decimal(18,2), fecha datetime, numfactcompleto nvarchar(20))")
+        Next
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, situacion, cconfiscal) VALUES (7102, '7102', 'FISCAL J71, LUIS', '71000002X', 'Alta', 1)")
+        p.Valor("INSERT INTO FACTVARIOSCUOTA2025 (numfact, codcolegiado, concepto, importe, iva, fecha, numfactcompleto) VALUES (7102, 7102, 'CUOTA DICIEMBRE', 100, 21, '2025-12-30', 'VC25/')")
+        p.Valor("INSERT INTO FACTVARIOSCUOTA2026 (numfact, codcolegiado, concepto, importe, iva, fecha, numfactcompleto) VALUES (7103, 7102, 'CUOTA ENERO', 50, 21, '2026-01-02', 'VC26/')")
+        Dim filas As List(Of String()) = Nothing
+        EnDialogo(Sub(f)
+                      Dim m = DirectCast(f, Global.syveZo.econ_fiscal)
+                      m.finicio.Text = "30/12/2025"
+                      m.ffin.Text = "02/01/2026"
+                      filas = HojaNueva(Sub() m.cmdgenerar.PerformClick())
+                      m.Close()
+                  End Sub)
+        p.Ui(Sub() Menu().FicheroFiscalidadColegiadosToolStripMenuItem.PerformClick())
+        Comprobar()
+        Assert.Equal({"VC25/7102", "VC26/7103"}, filas.Where(Function(r) r(1) = "7102").Select(Function(r) r(4)).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub J72_Libro_de_facturas_emitidas()
         p.Valor("INSERT INTO COAATISS2026 (numfact, codcolegiado, fvccliente, concepto, importe, iva, irpf, fecha) VALUES (7201, 0, 1, 'SERVICIO J72', 200, 21, 15, @p0)", Hoy)
         Dim filas As List(Of String()) = Nothing
