@@ -31,9 +31,10 @@ Partial Public Class econ_mod347
         nombreFIchero = NuevoNombreFicheroTemporal("txt")
         REgistro = "COAAT"
         AVISOS(0) = "-------------------------AVISOS-----------------------------"
+        Dim myExcel As Object = Nothing
         Try
             If (System.IO.File.Exists(fichero) = True) Then
-                Dim myExcel = CreateObject("Excel.Application")
+                myExcel = CreateObject("Excel.Application")
                 Dim workbook = myExcel.Workbooks.open(fichero)
                 Dim worksheet = myExcel.Worksheets(1)
 
@@ -116,12 +117,13 @@ Partial Public Class econ_mod347
                 workbook.Close()
                 workbook = Nothing
                 worksheet = Nothing
-                myExcel = Nothing
+                CerrarExcel(myExcel)
                 Process.Start(nombreFIchero)
             Else
                 MsgBox("Fichero " & fichero & " no se encuentra", MsgBoxStyle.Exclamation)
             End If
         Catch ex As Exception
+            CerrarExcel(myExcel)
             AlmacenarERROR("Incidencia-403", ex.Message, "econ_mod347 - LEER EXCEL", True)
         End Try
 
