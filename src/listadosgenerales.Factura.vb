@@ -303,6 +303,7 @@ Partial Module listadosgenerales
 
                     imp_forma_pago_dir = ""
                     For Each row2 As DataRow In oDt2.Rows
+                        imp_forma_pago_dir = ""
                         If Not IsDBNull(row2("Rformapago")) Then
                             If row2("Rformapago") = "Cargo Cuenta Bancaria" Then
                                 ' A bank charge is dated by creation, any other method by payment

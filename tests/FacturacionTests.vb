@@ -207,6 +207,24 @@ Public Class FacturacionTests
         p.Ui(Sub() Assert.Equal(121.0, CDbl(FilaDe(b, 8).Cells("Numerico1").Value)))
     End Sub
 
+    ' An invoice collected in two remittances, the second still with no payment method: the payment
+    ' text of the first stands once.
+    <Fact>
+    Public Sub J54_Una_factura_con_un_cobro_sin_forma_de_pago_no_repite_la_del_anterior()
+        p.Valor("INSERT INTO COAATIBB2026 (numfact, codcolegiado, concepto, importe, fecha, iva, irpf, pagado, numcontrato, fvccliente, fvcabono, fvccontabilizada) VALUES (9, 1, 'Anuncio bolsa', 50, @p0, 21, 0, 0, 0, 0, 0, 0)", Date.Today)
+        p.Valor("INSERT INTO remesas (rclavefactura, rlinea, rorigen, rimporte, rpagado, rformapago, rfechapago) VALUES (9, 'COAATIBB2026', 1, 30, 1, 'Transferencia', @p0)", Date.Today)
+        p.Valor("INSERT INTO remesas (rclavefactura, rlinea, rorigen, rimporte, rpagado) VALUES (9, 'COAATIBB2026', 1, 30.5, 0)")
+        Dim b = ListadoFacturas("Bolsa de Trabajo 2026")
+        Dim pdfs = p.Ficheros(Global.syveZo.variables.G_PathReportsNET_temporales, "*.pdf")
+        p.Ui(Sub()
+                 b.datagrid_busqueda.CurrentCell = FilaDe(b, 9).Cells("Texto3")
+                 b.cmdImprimirPDF.PerformClick()
+             End Sub)
+        Dim nuevos = p.Ficheros(Global.syveZo.variables.G_PathReportsNET_temporales, "*.pdf").Except(pdfs).ToList()
+        Assert.NotEmpty(nuevos)
+        Assert.All(nuevos, Sub(f) Assert.Equal(1, Text.RegularExpressions.Regex.Matches(TextoPdf(f), "Transferencia").Count))
+    End Sub
+
     <Fact>
     Public Sub J55_Modificar_importe_y_delegacion_de_una_factura()
         p.Valor("INSERT INTO COAATIBB2026 (numfact, codcolegiado, concepto, importe, fecha, iva, irpf, pagado, numcontrato, fvccliente, fvcabono, fvccontabilizada, fvcformapago) VALUES (@p0, 1, 'Anuncio bolsa', 50, @p1, 21, 0, 0, 0, 0, 0, 0, 'Transferencia')", 3, Date.Today)
