@@ -190,9 +190,7 @@ Partial Public Class C_LIQUIDACIONES
                 End If
 
                 If FormContrato.cchkUrgente.Checked Then
-                    ' The urgent supplement is set from G_SuplementoGestionCobro, the same global
-                    ' used for collection management.
-                    vSuplementoUrgente = G_SuplementoGestionCobro
+                    vSuplementoUrgente = G_GestionesUrgentes
                 Else
                     vSuplementoUrgente = 0
                 End If

@@ -297,6 +297,28 @@ Public Class Contratos2Tests
         End Sub)
     End Sub
 
+    ' Granada's fee of an urgent contract: the urgency supplement is the urgent-procedures rate.
+    <Fact>
+    Public Sub J42_Tarifa_de_Granada_de_un_contrato_urgente_toma_el_suplemento_de_urgencia()
+        Dim provincia = Global.syveZo.variables.G_ProvinciaColegio
+        Global.syveZo.variables.G_ProvinciaColegio = "GRANADA"
+        Try
+            ConContrato("C-2026/00001", Sub(f)
+                Dim urgente As Object = Nothing
+                p.Ui(Sub() f.cchkUrgente.Checked = True)
+                EnModal(Of Global.syveZo.C_LIQUIDACIONES)(Sub() f.cmdLiquidaciones.PerformClick(),
+                    Sub(m)
+                        m.cmdNuevoAvisoFactura.PerformClick()
+                        m.Button3.PerformClick()
+                        urgente = GetType(Global.syveZo.C_LIQUIDACIONES).GetField("vSuplementoUrgente", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m)
+                    End Sub)
+                Assert.Equal(Global.syveZo.variables.G_GestionesUrgentes, CDbl(urgente))
+            End Sub)
+        Finally
+            Global.syveZo.variables.G_ProvinciaColegio = provincia
+        End Try
+    End Sub
+
     <Fact>
     Public Sub J43_Carta_de_reclamacion_a_la_propiedad_en_PDF()
         ConContrato("C-2026/00001", Sub(f)
