@@ -293,6 +293,8 @@ Partial Public Class econ_NuevaFactura
             Try
                 dt.Load(cmd.ExecuteReader())
                 cadena = "No se ha encontrado ningún contrato"
+                priv_codContrato = 0
+                priv_Norma = ""
                 For Each row As DataRow In dt.Rows
                     cadena = ""
                     ' Expedient and visa are combined with OR, so several contracts can match. The
