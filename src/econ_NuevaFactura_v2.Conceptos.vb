@@ -396,6 +396,9 @@ Partial Public Class econ_NuevaFactura_v2
                 ' Cargamos los datos ya tenemos cargarda la tabla en memoria y simulamos un registro actual
                 ' ------------------------------------------------------------------------------------------
                 num_contrato = "No se ha encontrado ningún contrato"
+                priv_codContrato = 0
+                priv_Norma = ""
+                TipoObra = ""
                 For Each dr As DataRow In dt.Rows
                     num_contrato = ""
                     priv_codContrato = dr.Item("ncontrato")

@@ -151,6 +151,24 @@ Public Class FacturacionTests
         Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM FACTVARIOSCUOTA2026 WHERE numfact=@p0", numero)))
     End Sub
 
+    <Fact>
+    Public Sub J51_Un_contrato_no_encontrado_no_deja_el_anterior_en_la_factura()
+        Dim numero = CLng(p.Valor("SELECT MAX(numfact) FROM FACTVARIOSCUOTA2026")) + 1
+        Dim hallado As String = Nothing
+        FacturaACliente(Sub(n)
+                            n.TabControl1.SelectedTab = n.tabContrato
+                            n.tncontrato.Text = "1"
+                            n.cmdBuscarContrato.PerformClick()
+                            hallado = n.lblExpediente.Text
+                            n.tncontrato.Text = "999999"
+                            n.cmdBuscarContrato.PerformClick()
+                            n.TabControl1.SelectedTab = n.TabFormaPago
+                            n.cmdGuardarFactura.PerformClick()
+                        End Sub)
+        Assert.Contains("CodExpediente", hallado)
+        Assert.Equal(0L, CLng(p.Valor("SELECT numcontrato FROM FACTVARIOSCUOTA2026 WHERE numfact=@p0", numero)))
+    End Sub
+
     ' fondo "Listado Fact" (COAAT): the invoice list, searched on one series with no criterion.
     Private Function ListadoFacturas(serie As String) As Global.syveZo.fbusquedafactura_v2
         Return p.Ui(Function()
