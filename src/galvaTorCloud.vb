@@ -1,9 +1,9 @@
 Public Class galvaTorCloud
 
     ''' <summary>
-    ''' Runs every time the form is activated, not only when it is first shown.
+    ''' Runs each time the form is shown, not when it is only activated again.
     ''' </summary>
-    Private Sub galvaTorCloud_Activated(sender As System.Object, e As System.EventArgs) Handles MyBase.Activated
+    Private Sub galvaTorCloud_Activated(sender As System.Object, e As System.EventArgs) Handles MyBase.Shown
         Dim sql As String
         Try
             ' The two added columns must exist before binding so that they sit at indexes 0 and 1,
@@ -40,6 +40,7 @@ Public Class galvaTorCloud
     Private Sub Grid_Crear()
         'Column3 - Añadir Check 
         Dim Column3 As String = "IMPORTAR"
+        If DataGridView1.Columns.Contains(Column3) Then Exit Sub
         Dim checkColumn As New DataGridViewCheckBoxColumn()
         checkColumn.Name = Column3
         checkColumn.HeaderText = Column3

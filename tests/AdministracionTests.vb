@@ -156,7 +156,7 @@ Public Class AdministracionTests
         Dim listados As New List(Of String)
         EnDialogo(Sub(f)
                       Dim g = DirectCast(f, Global.syveZo.galvaTorCloud)
-                      ' The list loads when the window is activated (Xvfb has no window manager to do it).
+                      ' The list loads when the window is shown; a window manager then activates it (Xvfb has none to do it).
                       GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, New Object() {EventArgs.Empty})
                       For Each fila As DataGridViewRow In g.DataGridView1.Rows
                           If Not fila.IsNewRow Then listados.Add(CStr(fila.Cells("CodExpediente").Value) & "=" & CStr(fila.Cells(1).Value))
@@ -174,6 +174,26 @@ Public Class AdministracionTests
         Assert.Equal("TOLEDO", CStr(importados.Rows(1)("provincia")))
         ' The imported numbers would become the last contract number of other tests.
         p.Valor("DELETE FROM contratos WHERE ncontrato IN (38000, 38001)")
+    End Sub
+
+    <Fact>
+    Public Sub J97_La_lista_no_se_rehace_al_volver_a_la_ventana_ni_al_abrirla_otra_vez()
+        Dim vistas As New List(Of String)
+        For vez = 1 To 2
+            EnDialogo(Sub(f)
+                          Dim g = DirectCast(f, Global.syveZo.galvaTorCloud)
+                          Programa.Activar(g)
+                          g.DataGridView1.Rows(0).Cells(0).Value = False
+                          ' Back to the window, as when a message box over it closes: the unticked row stays so.
+                          Programa.Activar(g)
+                          vistas.Add(g.DataGridView1.Columns.Count & " " & CStr(g.DataGridView1.Rows(0).Cells(0).Value) & " " & CStr(g.DataGridView1.Rows(0).Cells(10).Value))
+                          g.Close()
+                      End Sub)
+            p.Ui(Sub() Menu().ImportarContratosGalvaTorCloudToolStripMenuItem.PerformClick())
+        Next
+        Assert.Equal(2, vistas.Count)
+        Assert.StartsWith("11 False ", vistas(0))
+        Assert.Equal(vistas(0), vistas(1))
     End Sub
 
     <Fact>
