@@ -155,8 +155,8 @@ Partial Public Class fcolegiados
             For Each Fila As DataRow In tabla.Rows
 
                 'nuevos campos
-                If Not IsDBNull(Fila("usuario")) Then galvaTor_usuario = Fila("usuario")
-                If Not IsDBNull(Fila("clave")) Then galvaTor_password = Fila("clave")
+                If Not IsDBNull(Fila("usuario")) Then galvaTor_usuario = Uri.EscapeDataString(Fila("usuario"))
+                If Not IsDBNull(Fila("clave")) Then galvaTor_password = Uri.EscapeDataString(Fila("clave"))
 
             Next
             tabla = Nothing
