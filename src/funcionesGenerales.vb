@@ -1262,7 +1262,7 @@ Module funcionesGenerales
     End Function
 
     ''' <summary>
-    ''' Quits an Excel that a failed export left open, without asking to save, and clears the
+    ''' Quits an Excel that an export or import has ended or failed with, without asking to save, and clears the
     ''' reference. app may be Nothing.
     ''' </summary>
     Public Sub CerrarExcel(ByRef app As Object)
