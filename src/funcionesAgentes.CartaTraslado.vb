@@ -48,7 +48,7 @@ Partial Module funcionesAgentes
             Case "GRANADA" : Para5 = "Importante: Este certificado tendrá una validez de treinta días naturales. Si en el periodo de vigencia del presente certificado, las condiciones de colegiación variaran respecto de las que existen en el momento de la emisión, este certificado quedará sin validez." : Para0 = "D. ANDRÉS GIL ROMERO" : Para0_b = ", ARQUITECTO TÉCNICO, SECRETARIO DEL COLEGIO OFICIAL DE APAREJADORES Y ARQUITECTOS TÉCNICOS DE " & UCase(G_ProvinciaColegio) & ", DEL QUE ES PRESIDENTE D. TOMÁS PEÑA SOLER,"
             Case "NAVARRA" : Para0 = "DON FERNANDO OLIVER CASAS" : Para0_b = ", SECRETARIO DEL COLEGIO OFICIAL DE APAREJADORES Y ARQUITECTOS TÉCNICOS E INGENIEROS DE EDIFICACIÓN DE NAVARRA, DEL QUE ES PRESIDENTE DON RAFAEL BLANCO DIEZ"
             Case "CORDOBA" : Para0 = "DON ALBERTO MORA GARRIDO" : Para0_b = ", ARQUITECTO TÉCNICO, SECRETARIO DEL COLEGIO OFICIAL DE APAREJADORES Y ARQUITECTOS TÉCNICOS DE " & UCase(G_ProvinciaColegio)
-            Case "LEON" : Firma2 = "Dª. CARMEN SANZ RÍOS, SECRETARIA DEL COLEGIO OFICIAL DE APAREJADORES, ARQUITÉCTOS TÉCNICOS DE LEÓN."
+            Case "LEON" : Para0 = "Dª. CARMEN SANZ RÍOS" : Para0_b = ", SECRETARIA DEL COLEGIO OFICIAL DE APAREJADORES, ARQUITÉCTOS TÉCNICOS DE LEÓN"
             ' Provinces without their own case get a blank line in place of the signatory's name.
             Case Else : Para0 = "D. ____________" : Para0_b = ", ARQUITECTO TÉCNICO, SECRETARIO DEL COLEGIO OFICIAL DE APAREJADORES Y ARQUITECTOS TÉCNICOS DE " & UCase(G_ProvinciaColegio) & ","
         End Select

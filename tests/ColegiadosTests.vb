@@ -315,6 +315,17 @@ Public Class ColegiadosTests
             Assert.True(protegidos.Count = 1, String.Join(" | ", p.Modales))
             Assert.Contains("PRESENTAR EN EL AYUNTAMIENTO", Text.Encoding.GetEncoding(1252).GetString(protegidos(0).GetPageContent(1)))
             p.Ui(Sub() nueva.Close())
+            ' In León: the Traslado Expediente PDF names its secretary on the certifying line.
+            Global.syveZo.variables.G_ProvinciaColegio = "LEON"
+            nueva = abrir()
+            pdfs = p.Ficheros(temporales, "*.pdf")
+            p.Responder(Programa.Escribir("GRANADA"))
+            p.Responder(Programa.Escribir("-"))
+            p.Ui(Sub() nueva.CertificadoTrasladoExpedienteToolStripMenuItem.PerformClick())
+            protegidos = p.Ficheros(temporales, "*.pdf").Except(pdfs).Select(Function(r) New iTextSharp.text.pdf.PdfReader(Programa.Leer(r))).Where(Function(l) l.IsEncrypted()).ToList()
+            Assert.True(protegidos.Count = 1, String.Join(" | ", p.Modales))
+            Assert.Contains("CARMEN SANZ", Text.Encoding.GetEncoding(1252).GetString(protegidos(0).GetPageContent(1)))
+            p.Ui(Sub() nueva.Close())
         Finally
             Global.syveZo.variables.G_ProvinciaColegio = provincia
         End Try
