@@ -114,7 +114,8 @@ Partial Public Class fcolegiados
             FechaTexto = UCase(G_ProvinciaColegio)
             ' This Select is keyed on the full province name in upper case, while the one above
             ' uses the prefix. Both must match for the title and the body to agree. Only the exact
-            ' upper-case names "ALICANTE", "HUESCA" and "CORDOBA" are matched here.
+            ' upper-case names "ALICANTE", "HUESCA" and "CORDOBA" have a wording of their own;
+            ' every other college gets the current-law wording with its own name.
             Select Case FechaTexto
 
                 Case "ALICANTE"
@@ -146,6 +147,9 @@ Partial Public Class fcolegiados
                     "número de mutualista " & tcolegiado33.Text & "." & vbCrLf & vbCrLf &
                     "     Y para que conste y surta los efectos oportunos ante ____________, expido el " &
                     "presente certificado en " & G_ProvinciaColegio & " a " & G_FechaServidor_S_larga
+
+                Case Else
+                    titulo1 = "Que " & texto1 & ", pertenece a la PREVISION MUTUA DE APAREJADORES Y ARQUITECTOS TECNICOS M.P.S. (P.R.E.M.A.A.T.) con el número de mutualista " & tcolegiado33.Text & ", siendo esta una Mutualidad de Previsión Social que tiene carácter complementario y alternativo al sistema público de la Seguridad Social, de conformidad con lo establecido en el artículo 43.1 de la Ley 20/2015 de 14 de julio de Ordenación, Supervisión y Solvencia de las entidades aseguradoras y reaseguradoras y en la disposición adicional decimoctava del Texto Refundido de la Ley General de la Seguridad Social aprobado por el Real Decreto Legislativo 8/2015 de 30 de octubre, hallándose al día de hoy al corriente en su pago. " & vbCrLf & "Y para que así conste donde proceda y a petición del interesado, expido la presente en " & G_ProvinciaColegio & " a " & G_FechaServidor_S_larga
 
             End Select
 

@@ -257,6 +257,12 @@ Public Class ColegiadosTests
                                        f.CertificadoSRCDortenoWordToolStripMenuItem.PerformClick()
                                    End Sub)
         Assert.Contains("Colegiado Nº 1001", texto)
+        ' Certificado PREMAAT Word, for a mutualist: the certification with the mutualist's number.
+        texto = TextoWord(carpeta, Sub()
+                                       f.conPREMAAT.Checked = True : f.tcolegiado33.Text = "55667"
+                                       f.CertificadoPREMAATToolStripMenuItem.PerformClick()
+                                   End Sub)
+        Assert.Contains("número de mutualista 55667", texto)
         ' Certificado SRC Word and Traslado Expediente Word fill their templates in the temporary folder
         ' (Mono then has no viewer to show them).
         Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
