@@ -369,7 +369,8 @@ Partial Public Class fCONTRATOS
                 End If
             End If
         End If
-        Dim ruta As String = NombreFichero_FECHAS("_DatosContrato.pdf", rutaPLANTILLA & "\")
+        ' With no folder for the contract the path stays empty, and the PDF is a temporary file.
+        Dim ruta As String = If(rutaPLANTILLA = "", "", NombreFichero_FECHAS("_DatosContrato.pdf", rutaPLANTILLA & "\"))
         F_Certificado_x_codcontrato(L_codExpediente, ruta)
 
     End Sub

@@ -312,6 +312,17 @@ Public Class ContratosTests
         Dim pdf = Escrito("*_DatosContrato.pdf", antes)
         Assert.Contains("(" & cod & ")", TextoPdf(pdf))
         p.Ui(Sub() f.Close())
+        ' A paper contract with no folder of its own: the PDF is a temporary file.
+        p.Valor("UPDATE contratos SET crutacarpeta='' WHERE codexpediente=@p0", cod)
+        f = Abrir(cod)
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim previos = p.Ficheros(temporales, "*.pdf")
+        p.Ui(Sub() f.DatosContratoToolStripMenuItem.PerformClick())
+        ' The PDF and the copy of its first page that is shown.
+        Dim nuevos = p.Ficheros(temporales, "*.pdf").Except(previos).ToArray()
+        Assert.Equal(2, nuevos.Length)
+        Assert.All(nuevos, Sub(n) Assert.Contains("(" & cod & ")", TextoPdf(n)))
+        p.Ui(Sub() f.Close())
     End Sub
 
     <Fact>
