@@ -19,11 +19,9 @@ Partial Module funcionesContratos
         titulo = "LISTADO DE PUNTEO DE FACTURACIÓN (LINEAS F Y FR) DESDE: " & vFecha1 & " HASTA " & vFecha2
         Dim vTable As String
 
-        ' Both table names take the year of G_FechaServidor_S, not the year of vFecha1 or vFecha2.
-        vTable = "FACTVARIOSCUOTA" & Year(G_FechaServidor_S)
+        ' Each year from that of vFecha1 to that of vFecha2 has its own invoice and credit-note table.
         Dim vTableAb As String
 
-        vTableAb = "FACTVARIOSCUOTAABONOS" & Year(G_FechaServidor_S)
         i = 0
         Dim appEXCEL As Object = Nothing
 
@@ -31,9 +29,13 @@ Partial Module funcionesContratos
 
             ' The literal tablaOrigen column tags each row with its source table. It feeds the
             ' section break and the remesas lookup. ORDER BY tablaOrigen puts invoice rows before
-            ' credit-note rows, because the invoice table name is a prefix of the credit-note
-            ' table name.
-            sInstruccion = "SELECT '" & vTable & "' as tablaOrigen, NUMFACT, fecha, CODCOLEGIADO,[FVCCliente], sum(IMPORTE) AS TOTAL,  pagado, FVCcontabilizada,FVCformapago,numcontrato " &
+            ' credit-note rows, because after FACTVARIOSCUOTA the year's digits sort before
+            ' ABONOS.
+            sInstruccion = ""
+            For anio As Integer = Year(CDate(vFecha1)) To Year(CDate(vFecha2))
+                vTable = "FACTVARIOSCUOTA" & anio
+                vTableAb = "FACTVARIOSCUOTAABONOS" & anio
+                sInstruccion = sInstruccion & If(sInstruccion = "", "", "UNION ") & "SELECT '" & vTable & "' as tablaOrigen, NUMFACT, fecha, CODCOLEGIADO,[FVCCliente], sum(IMPORTE) AS TOTAL,  pagado, FVCcontabilizada,FVCformapago,numcontrato " &
                 " FROM  " & vTable &
                 " WHERE   fecha between @fecha1 and @fecha2" &
                 " GROUP BY NUMFACT,fecha,CODCOLEGIADO,[FVCCliente],  pagado, FVCcontabilizada,FVCformapago,numcontrato " &
@@ -41,7 +43,9 @@ Partial Module funcionesContratos
             "SELECT '" & vTableAb & "' as tablaOrigen, NUMFACT, fecha, CODCOLEGIADO,[FVCCliente], sum(IMPORTE) AS TOTAL,  pagado, FVCcontabilizada,FVCformapago,numcontrato " &
                 " FROM  " & vTableAb &
                 " WHERE   fecha between @fecha1 and @fecha2" &
-                " GROUP BY NUMFACT,fecha,CODCOLEGIADO,[FVCCliente],  pagado, FVCcontabilizada,FVCformapago,numcontrato ORDER BY tablaOrigen, numfact asc"
+                " GROUP BY NUMFACT,fecha,CODCOLEGIADO,[FVCCliente],  pagado, FVCcontabilizada,FVCformapago,numcontrato "
+            Next
+            sInstruccion = sInstruccion & "ORDER BY tablaOrigen, numfact asc"
 
             Dim vL As Boolean
             Dim sLinea As String
@@ -83,9 +87,10 @@ Partial Module funcionesContratos
             nFila = 3
 
             For Each rL In dtLista.Rows
-                ' The heading row goes in once, when tablaOrigen changes after the first data row.
-                ' If only credit notes fall in the range, they start at row 3 with no heading.
-                If nFila > 3 And sLinea <> rL("tablaOrigen") Then
+                ' The heading row goes in once, when the rows pass from invoices to credit notes
+                ' after the first data row. If only credit notes fall in the range, they start at
+                ' row 3 with no heading.
+                If nFila > 3 And InStr(sLinea, "ABONOS") = 0 And InStr(rL("tablaOrigen"), "ABONOS") > 0 Then
                     Hoja.Cells(nFila, 1).value = "FACTURACION ABONOS"
                     Hoja.Cells(nFila, 1).font.bold = True
                     nFila = nFila + 1

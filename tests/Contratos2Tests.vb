@@ -508,6 +508,20 @@ Public Class Contratos2Tests
         Assert.Equal(#2/10/2026#, hoja.Cell(fila, 3).GetDateTime())
     End Sub
 
+    ' Listados > Punteo de FACTURACIÓN from December 2025 to March 2026: the invoices of both years' tables, in order.
+    <Fact>
+    Public Sub J47_Punteo_de_facturacion_de_dos_anos()
+        p.Valor("INSERT INTO FACTVARIOSCUOTA2025 (numfact, codcolegiado, concepto, importe, fecha, iva, pagado, numcontrato, fvccliente) VALUES (7, 1, 'Certificado colegial', 15, '2025-12-15', 21, 0, 0, 0)")
+        Dim b = Busqueda()
+        Dim carpeta = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim antes = p.Ficheros(carpeta, "*.xls")
+        p.Responder(Programa.Escribir("01/12/2025"))
+        p.Responder(Programa.Escribir("31/03/2026"))
+        p.Ui(Sub() b.PunteoDeFACTURACIÓNPDFToolStripMenuItem.PerformClick())
+        Dim hoja = New ClosedXML.Excel.XLWorkbook(New IO.MemoryStream(Programa.Leer(p.Nuevo(carpeta, "*.xls", antes)))).Worksheets.First()
+        Assert.Equal({"7", "1"}, hoja.Column(1).CellsUsed().Skip(2).Select(Function(c) c.GetString()).ToArray())
+    End Sub
+
     ' Search > Libros: the lists of order and incident books given between two dates.
     <Fact>
     Public Sub J48_Listados_de_libros_de_ordenes_y_de_incidencias()
