@@ -51,14 +51,17 @@ Partial Public Class fListadosEntreFechas
             miHojaExcel.Cell("B2").Style.Font.Bold = True
             miHojaExcel.Cell("B2").Style.Font.FontColor = XLColor.White
             miHojaExcel.Cell("B2").Value = "INFORME MOVIMIENTOS COLEGIALES    " & dtpMovIni.Value.Date & " - " & dtpMovFin.Value.Date
+            ' The bounds are whole days, whatever clock time the pickers hold: from midnight of the
+            ' first day to the last instant of the last day.
+            dtpMovIni.Value = dtpMovIni.Value.Date
+            dtpMovFin.Value = dtpMovFin.Value.Date.AddDays(1).AddMilliseconds(-3)
 
             ' F_Bloque is incremented before each row is written, so the first count lands on row
             ' 4. That matches the B4 and F4 start of the bold and border ranges below.
             F_Bloque = 3
 
             ' COUNT always returns exactly one row, even when nothing matches, so Rows(0).Item(0)
-            ' exists for every count row below. The end bound is the full picker value including
-            ' its time of day, not the end of that day.
+            ' exists for every count row below.
             miSQL = "select count(NContrato) from contratos where FechaContrato >= '" & dtpMovIni.Value & "' and FechaContrato <= '" & dtpMovFin.Value & "'"
             Dim DatosC1 As New SqlCommand(miSQL, cn)
             dt.Load(DatosC1.ExecuteReader())

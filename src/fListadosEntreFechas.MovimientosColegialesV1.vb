@@ -46,6 +46,10 @@ Partial Public Class fListadosEntreFechas
             ' .Date sets the time to midnight, so VB's Date-to-String conversion prints only the
             ' date, in the current culture's format.
             hoja.Cell("B2").Value = "INFORME MOVIMIENTOS COLEGIALES    " & dtpMovIni.Value.Date & " - " & dtpMovFin.Value.Date
+            ' The bounds are whole days, whatever clock time the pickers hold: from midnight of the
+            ' first day to the last instant of the last day.
+            dtpMovIni.Value = dtpMovIni.Value.Date
+            dtpMovFin.Value = dtpMovFin.Value.Date.AddDays(1).AddMilliseconds(-3)
 
             '-------------------------------------------------------------------------------------------------------------------------------'
             '----------------------------------------------- CALCULO DE PRODUCCION -> SALIDA EXCEL ----------------------------------------'
@@ -350,11 +354,10 @@ Partial Public Class fListadosEntreFechas
             ' left out.
             sqltexto = "select count(clave) from Contrato_Movimientos where mov_fecha >= @FechaIni and mov_fecha <= @FechaFin and mov_denominacion = 'ACTA DE APROBACIÓN'"
             cm = New SqlCommand(sqltexto, cn)
-            ' Only this query truncates its bounds to the day with .Date. Every other query passes
-            ' the pickers' full value, time of day included, and all bounds are inclusive at both
-            ' ends.
+            ' Like every other query, it takes the whole days set above, and all bounds are
+            ' inclusive at both ends.
             cm.Parameters.AddWithValue("@FechaIni", dtpMovIni.Value.Date)
-            cm.Parameters.AddWithValue("@FechaFin", dtpMovFin.Value.Date)
+            cm.Parameters.AddWithValue("@FechaFin", dtpMovFin.Value)
             dt = New DataTable
             dt.Load(cm.ExecuteReader)
             Fila = Fila + 1

@@ -289,6 +289,28 @@ Public Class ListadosTests
         Assert.StartsWith("C-2026/00001" & "10/02/2026", lineas(0))
         p.Ui(Sub() f.Close())
     End Sub
+    <Fact>
+    Public Sub J83_Informe_movimientos_colegiales_cuenta_los_dias_enteros()
+        Dim b = p.Ui(Function()
+                         Fondo().cmdContratos.PerformClick()
+                         Return Global.syveZo.variables.Public_form_fBusquedasContratos
+                     End Function)
+        Dim f = p.Ui(Function()
+                         b.InformeMovimientosColegialesToolStripMenuItem.PerformClick()
+                         Return p.Principal.MdiChildren.OfType(Of Global.syveZo.fListadosEntreFechas)().Single()
+                     End Function)
+        ' Days picked while the pickers keep a clock time; contract 1 came in on 02/02/2026.
+        Dim libros = Escritos(Sub()
+                                  f.dtpMovIni.Value = New Date(2026, 2, 2, 10, 0, 0)
+                                  f.dtpMovFin.Value = New Date(2026, 2, 10, 10, 0, 0)
+                                  f.PIMCcmdAceptar.PerformClick()
+                              End Sub, "*.xlsx")
+        Dim entradas = CLng(p.Valor("SELECT COUNT(*) FROM contratos WHERE fechacontrato >= '2026-02-02' AND fechacontrato < '2026-02-11'"))
+        Assert.True(entradas > 0)
+        Assert.Equal(CDbl(entradas), Hojas(libros.Single()).Worksheets.First().Cell("F4").GetDouble())
+        p.Ui(Sub() f.Close())
+    End Sub
+
     ' Historico > disks (Fomento, MUSAAT, Catalana) open a Historicos window for the month chosen.
     Private Function Historico(menu As Func(Of Global.syveZo.fbusquedacon, ToolStripMenuItem), mes As Integer, anio As Integer) As Global.syveZo.Historicos
         Dim b = p.Ui(Function()
