@@ -1262,8 +1262,8 @@ Module funcionesGenerales
     End Function
 
     ''' <summary>
-    ''' Quits an Excel that an export or import has ended or failed with, without asking to save, and clears the
-    ''' reference. app may be Nothing.
+    ''' Quits an Excel that an export or import has ended or failed with, without asking to
+    ''' save, and clears the reference. app may be Nothing.
     ''' </summary>
     Public Sub CerrarExcel(ByRef app As Object)
         If app Is Nothing Then Exit Sub

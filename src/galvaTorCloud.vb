@@ -3,7 +3,7 @@ Public Class galvaTorCloud
     ''' <summary>
     ''' Runs each time the form is shown, not when it is only activated again.
     ''' </summary>
-    Private Sub galvaTorCloud_Activated(sender As System.Object, e As System.EventArgs) Handles MyBase.Shown
+    Private Sub galvaTorCloud_Shown(sender As System.Object, e As System.EventArgs) Handles MyBase.Shown
         Dim sql As String
         Try
             ' The two added columns must exist before binding so that they sit at indexes 0 and 1,

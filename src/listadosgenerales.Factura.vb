@@ -301,7 +301,6 @@ Partial Module listadosgenerales
 
                     Dim imp_forma_pago_dir As String
 
-                    imp_forma_pago_dir = ""
                     For Each row2 As DataRow In oDt2.Rows
                         imp_forma_pago_dir = ""
                         If Not IsDBNull(row2("Rformapago")) Then
