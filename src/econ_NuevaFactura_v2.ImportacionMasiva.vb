@@ -168,7 +168,8 @@ Partial Public Class econ_NuevaFactura_v2
                     Dim sqlDescrip As String
                     sqlDescrip = "select concepto from " + F_TablaFacturas + " where numfact=" + CStr(NumFact) + " and importe=0"
                     conceptovar = LanzarSQL_String(sqlDescrip, "cn")
-                    If conceptovar <> "NULL" And row.Item("FVCFORMAPAGO") <> "Pendiente" Then
+                    ' A line that leaves the payment method blank takes the first line's.
+                    If conceptovar <> "NULL" And row.Item("FVCFORMAPAGO") & "" <> "Pendiente" Then
                         ' Single quotes are doubled so the values cannot end the SQL literal
                         ' early.
                         LanzarSQL("update remesas set rconcepto1='" & Replace(row.Item("NumFactCompleto") & "", "'", "''") & NumFact & "/1-" & Replace(conceptovar, "'", "''") & "' where rlinea='" & F_TablaFacturas & "' and rclavefactura=" & NumFact & " and rfechacreacion='" & G_FechaServidor_S & "'", "cn")
@@ -336,7 +337,7 @@ Partial Public Class econ_NuevaFactura_v2
                 Dim sqlDescrip As String
                 sqlDescrip = "select concepto from " + F_TablaFacturas + " where numfact=" + CStr(NumFact) + " and importe=0"
                 conceptovar = LanzarSQL_String(sqlDescrip, "cn")
-                If conceptovar <> "NULL" And row.Item("FVCFORMAPAGO") <> "Pendiente" Then
+                If conceptovar <> "NULL" And row.Item("FVCFORMAPAGO") & "" <> "Pendiente" Then
                     LanzarSQL("update remesas set rconcepto1='" & Replace(row.Item("NumFactCompleto") & "", "'", "''") & NumFact & "/1-" & Replace(conceptovar, "'", "''") & "' where rlinea='" & F_TablaFacturas & "' and rclavefactura=" & NumFact & " and rfechacreacion='" & G_FechaServidor_S & "'", "cn")
 
                 End If

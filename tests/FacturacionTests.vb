@@ -738,6 +738,33 @@ Public Class FacturacionTests
         Assert.Equal("RC26/" & primera + 1 & "/1-Curso de marzo", CStr(cobros.Rows(1)("rconcepto1")))
     End Sub
 
+    ' An invoice of two lines whose second line leaves the payment method to the first: both lines
+    ' and the one collection are stored, and the import ends.
+    <Fact>
+    Public Sub J52_Una_factura_con_la_forma_de_pago_solo_en_su_primera_linea_se_importa_entera()
+        Dim csv = IO.Path.Combine(p.Salida, "facturas_j52_dos_lineas.csv")
+        IO.Directory.CreateDirectory(p.Salida)
+        IO.File.WriteAllLines(csv, {
+            "Factura;Cod.Colegiado;Cod.Cliente;Cod.Concepto;BASE;IVA;IRPF;Linea;Fact.Rectificada;ConceptoGeneral;FormaPago;ImporteCobro;Pagado;FechaCobro;Contrato",
+            "1;1002;;2;15;21;0;RECIBOS_COLEGIO2026;;;1;163,35;N;;",
+            "1;1002;;3;120;21;0;RECIBOS_COLEGIO2026;;;;;;;"}, Text.Encoding.Default)
+        Dim primera = CLng(p.Valor("SELECT ISNULL(MAX(numfact), 0) FROM RECIBOS_COLEGIO2026")) + 1
+        Dim importado As String = Nothing
+        Modal(Sub() Fondo().cmdFactS.PerformClick(),
+              Sub(f)
+                  Dim n = DirectCast(f, Global.syveZo.econ_NuevaFactura_v2)
+                  n.TabControl1.SelectedTab = n.tabFacturadoListas
+                  n.txt_Pathexcel.Text = csv
+                  n.cmdValidarExcel.PerformClick()
+                  n.cmdImportarExcel.PerformClick()
+                  importado = n.TXTMENSAJES.Text
+              End Sub)
+        Assert.Contains("Ultima factura insertada: " & primera, importado)
+        Assert.Equal(2L, CLng(p.Valor("SELECT COUNT(*) FROM RECIBOS_COLEGIO2026 WHERE numfact>=@p0", primera)))
+        Dim cobro = p.Tabla("SELECT rclavefactura, rimporte FROM remesas WHERE rlinea='RECIBOS_COLEGIO2026' AND rclavefactura>=@p0", primera).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(163.35D, CDec(cobro("rimporte")))
+    End Sub
+
     <Fact>
     Public Sub J53_Una_factura_con_cuota_SRC_se_comunica_a_MUSAAT()
         ' Only members insured with MUSAAT (its basic or plus policy) are reported.
