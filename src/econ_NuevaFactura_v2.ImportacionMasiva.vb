@@ -11,7 +11,8 @@ Partial Public Class econ_NuevaFactura_v2
     ''' <summary>
     ''' Imports the ExcelGENERICO rows as invoice lines, giving each group of consecutive sheet rows
     ''' the next invoice number. The first line of each invoice with a non-zero amount that is not
-    ''' "Pendiente" also creates a remesas record.
+    ''' "Pendiente" also creates a remesas record. The whole import is one transaction, so a failure
+    ''' leaves none of its invoices or remesas saved.
     ''' </summary>
     Private Sub Importar_Excel_masiva()
         Dim CF As New DataSet
@@ -33,6 +34,7 @@ Partial Public Class econ_NuevaFactura_v2
         Dim scb_CABECERA As SqlCommandBuilder
         Dim row As DataRow
         Dim column As DataColumn
+        Dim TransImportacion As SqlTransaction = Nothing
         Try
             sql = "Select [NumFact],[CodColegiado],[Concepto],[Importe],[Fecha],[RemesaElectronica],[iva],[pagado],[NumContrato],[Irpf],[FVCformapago],[FVCcontabilizada],[FVCCliente],[FVCSubcuenta],[FVCAbono],[FVCCuentaContable],fvcrectificada, departamento, proyecto, incluir347 from " + F_TablaFacturas
             DA_CF = New SqlDataAdapter(sql, cn)
@@ -47,8 +49,14 @@ Partial Public Class econ_NuevaFactura_v2
             DA_CABECERA.InsertCommand = scb_CABECERA.GetInsertCommand
 
             Nregistro = 0
-            ' New invoice numbers continue from the highest number already in the table.
-            NumFact = LanzarSQL_Long("select max(numfact) from " + F_TablaFacturas, "cn")
+            TransImportacion = cn.BeginTransaction()
+            DA_CF.SelectCommand.Transaction = TransImportacion
+            DA_CF.InsertCommand.Transaction = TransImportacion
+            DA_CABECERA.SelectCommand.Transaction = TransImportacion
+            DA_CABECERA.InsertCommand.Transaction = TransImportacion
+            ' New invoice numbers continue from the highest number already in the table. The table
+            ' stays locked until the import ends, so no other invoice can take these numbers.
+            NumFact = Val(LanzarSQL_Importacion("select max(numfact) from " + F_TablaFacturas + " with (tablockx, holdlock)", TransImportacion))
             For Each row In myDataSetGENERICOExcel.Tables("ExcelGENERICO").Rows
                 Nregistro = Nregistro + 1
                 NewRow = CF.Tables("TABLA1").Rows.Add()
@@ -109,7 +117,7 @@ Partial Public Class econ_NuevaFactura_v2
                         NewRow_cabecera.Item("rtipoorigen") = row.Item("Rtipoorigen")
                         If row.Item("CodColegiado") <> 0 Then
                             NewRow_cabecera.Item("rorigen") = row.Item("CodColegiado")
-                            NewRow_cabecera.Item("rorigenoficial") = LanzarSQL_String("select ccolegiadooficial from colegiados where ccolegiado=" & CStr(CLng(row.Item("CodColegiado"))), "cn")
+                            NewRow_cabecera.Item("rorigenoficial") = LanzarSQL_Importacion("select ccolegiadooficial from colegiados where ccolegiado=" & CStr(CLng(row.Item("CodColegiado"))), TransImportacion)
                             NewRow_cabecera.Item("Rcliente") = 0
                         Else
                             NewRow_cabecera.Item("rorigen") = 0
@@ -126,7 +134,7 @@ Partial Public Class econ_NuevaFactura_v2
                             NewRow_cabecera.Item("Rcliente") = row.Item("FVCCliente")
                         Else
                             NewRow_cabecera.Item("rorigen") = row.Item("CodColegiado")
-                            NewRow_cabecera.Item("rorigenoficial") = LanzarSQL_String("select ccolegiadooficial from colegiados where ccolegiado=" & CStr(CLng(row.Item("CodColegiado"))), "cn")
+                            NewRow_cabecera.Item("rorigenoficial") = LanzarSQL_Importacion("select ccolegiadooficial from colegiados where ccolegiado=" & CStr(CLng(row.Item("CodColegiado"))), TransImportacion)
                             NewRow_cabecera.Item("Rcliente") = 0
                         End If
 
@@ -155,8 +163,8 @@ Partial Public Class econ_NuevaFactura_v2
                     End If
                 End If
                 ' Each sheet row is written to the database at once, because the description
-                ' lookup below reads earlier lines of the same invoice back from the table. With
-                ' no transaction, rows saved before a failure stay saved.
+                ' lookup below reads earlier lines of the same invoice back from the table. They
+                ' are written inside the import's transaction, so a failure leaves none saved.
                 DA_CF.Update(CF, "TABLA1")
 
                 ' From the second line onwards, the zero-amount line's concepto is appended to the
@@ -167,19 +175,20 @@ Partial Public Class econ_NuevaFactura_v2
                     Dim conceptovar As String = ""
                     Dim sqlDescrip As String
                     sqlDescrip = "select concepto from " + F_TablaFacturas + " where numfact=" + CStr(NumFact) + " and importe=0"
-                    conceptovar = LanzarSQL_String(sqlDescrip, "cn")
+                    conceptovar = LanzarSQL_Importacion(sqlDescrip, TransImportacion)
                     ' A line that leaves the payment method blank takes the first line's.
                     If conceptovar <> "NULL" And row.Item("FVCFORMAPAGO") & "" <> "Pendiente" Then
                         ' Single quotes are doubled so the values cannot end the SQL literal
                         ' early.
-                        LanzarSQL("update remesas set rconcepto1='" & Replace(row.Item("NumFactCompleto") & "", "'", "''") & NumFact & "/1-" & Replace(conceptovar, "'", "''") & "' where rlinea='" & F_TablaFacturas & "' and rclavefactura=" & NumFact & " and rfechacreacion='" & G_FechaServidor_S & "'", "cn")
+                        LanzarSQL_Importacion("update remesas set rconcepto1='" & Replace(row.Item("NumFactCompleto") & "", "'", "''") & NumFact & "/1-" & Replace(conceptovar, "'", "''") & "' where rlinea='" & F_TablaFacturas & "' and rclavefactura=" & NumFact & " and rfechacreacion='" & G_FechaServidor_S & "'", TransImportacion)
                     End If
 
                 End If
             Next
+            TransImportacion.Commit()
 
             ' The button is disabled only after a full run. After an error it stays enabled, and
-            ' running it again would re-import rows that were already saved.
+            ' as nothing was saved the file can be imported again.
             cmdImportarExcel.Enabled = False
             cmdImportarExcel.BackColor = G_colorBotonesDeshabilitado
             campoactual = "TODOS INSERTADOS"
@@ -195,6 +204,7 @@ Partial Public Class econ_NuevaFactura_v2
             AlmacenarERROR("Incidencia-380", "csv de facturas:  " + TXTMENSAJES.Text, "Facturas", False)
 
         Catch ex As Exception
+            If TransImportacion IsNot Nothing AndAlso TransImportacion.Connection IsNot Nothing Then TransImportacion.Rollback()
             MsgBox("Incidencia-74" + vbCrLf + "En el campo: " + campoactual)
             AlmacenarERROR("Incidencia-74" + vbCrLf + "En el campo: " + campoactual, ex.Message, "ListadosFacturas - cmdImportarExcel_Click", False)
             Exit Sub
@@ -225,6 +235,7 @@ Partial Public Class econ_NuevaFactura_v2
         Dim scb_CABECERA As SqlCommandBuilder
         Dim row As DataRow
         Dim column As DataColumn
+        Dim TransImportacion As SqlTransaction = Nothing
         Try
             sql = "Select [NumFact],[CodColegiado],[Concepto],[Importe],[Fecha],[RemesaElectronica],[iva],[pagado],[NumContrato],[Irpf],[FVCformapago],[FVCcontabilizada],[FVCCliente],[FVCSubcuenta],[FVCAbono],[FVCCuentaContable],fvcrectificada, departamento, proyecto, incluir347 from " + F_TablaFacturas
             DA_CF = New SqlDataAdapter(sql, cn)
@@ -239,7 +250,12 @@ Partial Public Class econ_NuevaFactura_v2
             DA_CABECERA.InsertCommand = scb_CABECERA.GetInsertCommand
 
             Nregistro = 0
-            NumFact = LanzarSQL_Long("select max(numfact) from " + F_TablaFacturas, "cn")
+            TransImportacion = cn.BeginTransaction()
+            DA_CF.SelectCommand.Transaction = TransImportacion
+            DA_CF.InsertCommand.Transaction = TransImportacion
+            DA_CABECERA.SelectCommand.Transaction = TransImportacion
+            DA_CABECERA.InsertCommand.Transaction = TransImportacion
+            NumFact = Val(LanzarSQL_Importacion("select max(numfact) from " + F_TablaFacturas + " with (tablockx, holdlock)", TransImportacion))
             For Each row In myDataSetGENERICOExcel.Tables("ExcelGENERICO").Rows
                 Nregistro = Nregistro + 1
                 NewRow = CF.Tables("TABLA1").Rows.Add()
@@ -290,7 +306,7 @@ Partial Public Class econ_NuevaFactura_v2
                     NewRow_cabecera.Item("rtipoorigen") = row.Item("Rtipoorigen")
                     If row.Item("CodColegiado") <> 0 Then
                         NewRow_cabecera.Item("rorigen") = row.Item("CodColegiado")
-                        NewRow_cabecera.Item("rorigenoficial") = LanzarSQL_String("select ccolegiadooficial from colegiados where ccolegiado=" & CStr(CLng(row.Item("CodColegiado"))), "cn")
+                        NewRow_cabecera.Item("rorigenoficial") = LanzarSQL_Importacion("select ccolegiadooficial from colegiados where ccolegiado=" & CStr(CLng(row.Item("CodColegiado"))), TransImportacion)
                         NewRow_cabecera.Item("Rcliente") = 0
                     Else
                         NewRow_cabecera.Item("rorigen") = 0
@@ -304,7 +320,7 @@ Partial Public Class econ_NuevaFactura_v2
                         NewRow_cabecera.Item("Rcliente") = row.Item("FVCCliente")
                     Else
                         NewRow_cabecera.Item("rorigen") = row.Item("CodColegiado")
-                        NewRow_cabecera.Item("rorigenoficial") = LanzarSQL_String("select ccolegiadooficial from colegiados where ccolegiado=" & CStr(CLng(row.Item("CodColegiado"))), "cn")
+                        NewRow_cabecera.Item("rorigenoficial") = LanzarSQL_Importacion("select ccolegiadooficial from colegiados where ccolegiado=" & CStr(CLng(row.Item("CodColegiado"))), TransImportacion)
                         NewRow_cabecera.Item("Rcliente") = 0
                     End If
 
@@ -336,13 +352,13 @@ Partial Public Class econ_NuevaFactura_v2
                 Dim conceptovar As String = ""
                 Dim sqlDescrip As String
                 sqlDescrip = "select concepto from " + F_TablaFacturas + " where numfact=" + CStr(NumFact) + " and importe=0"
-                conceptovar = LanzarSQL_String(sqlDescrip, "cn")
+                conceptovar = LanzarSQL_Importacion(sqlDescrip, TransImportacion)
                 If conceptovar <> "NULL" And row.Item("FVCFORMAPAGO") & "" <> "Pendiente" Then
-                    LanzarSQL("update remesas set rconcepto1='" & Replace(row.Item("NumFactCompleto") & "", "'", "''") & NumFact & "/1-" & Replace(conceptovar, "'", "''") & "' where rlinea='" & F_TablaFacturas & "' and rclavefactura=" & NumFact & " and rfechacreacion='" & G_FechaServidor_S & "'", "cn")
+                    LanzarSQL_Importacion("update remesas set rconcepto1='" & Replace(row.Item("NumFactCompleto") & "", "'", "''") & NumFact & "/1-" & Replace(conceptovar, "'", "''") & "' where rlinea='" & F_TablaFacturas & "' and rclavefactura=" & NumFact & " and rfechacreacion='" & G_FechaServidor_S & "'", TransImportacion)
 
                 End If
             Next
-
+            TransImportacion.Commit()
 
             cmdImportarExcel.Enabled = False
             cmdImportarExcel.BackColor = G_colorBotonesDeshabilitado
@@ -352,10 +368,27 @@ Partial Public Class econ_NuevaFactura_v2
             TXTMENSAJES.Text = "----------------" + vbCrLf + TXTMENSAJES.Text
             TXTMENSAJES.Text = vbCrLf + TXTMENSAJES.Text
         Catch ex As Exception
+            If TransImportacion IsNot Nothing AndAlso TransImportacion.Connection IsNot Nothing Then TransImportacion.Rollback()
             MsgBox("Incidencia-74" + vbCrLf + "En el campo: " + campoactual)
             AlmacenarERROR("Incidencia-74" + vbCrLf + "En el campo: " + campoactual, ex.Message, "ListadosFacturas - cmdImportarExcel_Click", False)
             Exit Sub
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Runs one statement of the import inside its transaction and returns, as LanzarSQL_String
+    ''' does, the first column of the last row read, or "NULL". An error is raised to the import.
+    ''' </summary>
+    Private Function LanzarSQL_Importacion(ByVal query As String, ByVal trans As SqlTransaction) As String
+        Dim dtResultadoSQL As New DataTable
+        Dim cmdlanzarSQL As New SqlCommand(query, cn, trans)
+        LanzarSQL_Importacion = "NULL"
+        dtResultadoSQL.Load(cmdlanzarSQL.ExecuteReader)
+        For Each row As DataRow In dtResultadoSQL.Rows
+            If Not IsDBNull(row(0)) Then
+                LanzarSQL_Importacion = CStr(row(0))
+            End If
+        Next
+    End Function
 
 End Class
