@@ -37,7 +37,7 @@ Partial Public Class econ_NuevaFactura
                     ' The next number is the highest numfact already in this line's real table
                     ' plus one. For example, if the highest is 57, this invoice becomes 58. Each
                     ' billing line keeps its own sequence because each maps to its own table.
-                    priv_NumFactura = LanzarSQL_Long("select max(numfact) from " & priv_TablaFacturasReal, "cn") + 1
+                    priv_NumFactura = Val(New SqlClient.SqlCommand("select max(numfact) from " & priv_TablaFacturasReal, cn).ExecuteScalar() & "") + 1
                 Next
                 dt = Nothing
                 cmd = Nothing
@@ -54,6 +54,8 @@ Partial Public Class econ_NuevaFactura
                 cmdNuevoColegiado.BackColor = G_colorBotonesNormal
                 cmdQuitarColegiado.BackColor = G_colorBotonesNormal
             Catch ex As Exception
+                ' No number is kept, so the save that asked for it stops instead of using an old one.
+                priv_NumFactura = 0
                 AlmacenarERROR("Incidencia-42", consulta & ex.Message, "FuncionesGenerales-LanzarSQL_String", False)
             End Try
 
@@ -454,8 +456,10 @@ Partial Public Class econ_NuevaFactura
                 Dim consulta As String
                 ' The number is recomputed here, just before inserting, so invoices saved
                 ' elsewhere since it was first shown are counted. The saved lines take this value,
-                ' not the NumFact stored in TablaTemporal when each concept was added.
+                ' not the NumFact stored in TablaTemporal when each concept was added. When it
+                ' cannot be read, nothing is saved.
                 CalcularNumeroFactura()
+                If priv_NumFactura = 0 Then Throw New Exception("No se pudo calcular el número de factura")
                 '-------------------------------------------
                 resumenfactura = G_FechaServidor_S
                 '---------------
