@@ -111,10 +111,11 @@ Partial Module listadosgenerales
 
         FP = FormaPago
 
-        If Left(FormaPago, 13) = "Transferencia" Then
+        If Left(FormaPago, 13) = "Transferencia" And InStr(FormaPago, ":") > 0 Then
             PartesFP = FormaPago.Split(":".ToCharArray())
-            ' Expects "Transferencia: <bank>", and a colon must follow. The text after the first
-            ' colon, trimmed and with quotes doubled, is matched against gbbanco.
+            ' Only "Transferencia: <bank>" names a bank; a transfer text with no colon is returned
+            ' as given. The text after the first colon, trimmed and with quotes doubled, is
+            ' matched against gbbanco.
             CuentaBanco = funcionesGenerales.LanzarSQL_String("Select gbcuenta from bancos where gbbanco='" & Replace(Trim(PartesFP(1)), "'", "''") & "'", "cn")
             ' A lookup result of "NULL" means no account, and the text is then returned as given.
             If CuentaBanco <> "NULL" Then
