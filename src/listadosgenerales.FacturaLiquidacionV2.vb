@@ -371,10 +371,10 @@ Partial Module listadosgenerales
                         End If
                         ' The credit total (TOTAL ABONOS) is fee plus VAT/IGIC minus
                         ' withholding. With a fee of 1,000.00 at 21% VAT and 15% IRPF, that is
-                        ' 1000 + 210 - 150 = 1060. The value is reassigned for each invoice
-                        ' row, not accumulated, and only FLhonorarios feeds it; the breakdown
-                        ' amounts never do.
-                        SumaTotalSuplidos = Redondear(filaFactura("FLhonorarios") + SumaIVA_Concepto1 - SumaIVA_Concepto5)
+                        ' 1000 + 210 - 150 = 1060. Like the charge total, it accumulates across
+                        ' invoice rows, and only FLhonorarios feeds it; the breakdown amounts
+                        ' never do.
+                        SumaTotalSuplidos = Redondear(SumaTotalSuplidos + filaFactura("FLhonorarios") + SumaIVA_Concepto1 - SumaIVA_Concepto5)
                         MostrarHonorarios = True
                     End If
 
