@@ -49,7 +49,7 @@ Partial Public Class econ_NuevaFactura_v2
                     ' The next number is the highest numfact in the real invoice table plus one.
                     ' For example, a maximum of 1234 gives 1235, and the label shows
                     ' numFactCompleto followed by 1235.
-                    priv_NumFactura = funcionesGenerales.LanzarSQL_Long("select max(numfact) from " & priv_TablaFacturasReal, "cn") + 1
+                    priv_NumFactura = Val(New SqlClient.SqlCommand("select max(numfact) from " & priv_TablaFacturasReal, cn).ExecuteScalar() & "") + 1
                 Next
 
                 MyDt = Nothing
@@ -67,8 +67,10 @@ Partial Public Class econ_NuevaFactura_v2
                 cmdQuitarColegiado.BackColor = G_colorBotonesNormal
 
             Catch ex As Exception
-                ' When the lookup fails, only the error is recorded, and the buttons stay in their
-                ' previous state.
+                ' When the lookup fails, the error is recorded and the buttons stay in their
+                ' previous state. No number is kept, so the save that asked for it stops instead
+                ' of using an old one.
+                priv_NumFactura = 0
                 AlmacenarERROR("Incidencia-42", Mycmb & ex.Message, "FuncionesGenerales-LanzarSQL_String", False)
             End Try
         End If

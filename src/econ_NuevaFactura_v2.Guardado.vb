@@ -179,6 +179,8 @@ Partial Public Class econ_NuevaFactura_v2
         If salir Then
             Try
                 CalcularNumeroFactura()
+                ' When the number cannot be read, nothing is saved.
+                If priv_NumFactura = 0 Then Throw New Exception("No se pudo calcular el número de factura")
                 '''''''''
                 'CREAMOS NUEVA FACTURA
                 '''''''''
