@@ -98,15 +98,17 @@ Public Class AvisoAgenda
 
                 If Me.Text = "Modificar Aviso" Then
 
-                    sql = "UPDATE Agenda_Avisos SET FechaAviso='" & fecha & "',TituloAviso='" & titulo.Replace("'", "''") & "',Observaciones='" & obsev.Replace("'", "''") & "',Para='" & para.Replace("'", "''") & "',Pendiente='" & pen & "'  WHERE id='" & IdAviso & "'"
+                    sql = "UPDATE Agenda_Avisos SET FechaAviso=@fecha,TituloAviso='" & titulo.Replace("'", "''") & "',Observaciones='" & obsev.Replace("'", "''") & "',Para='" & para.Replace("'", "''") & "',Pendiente='" & pen & "'  WHERE id='" & IdAviso & "'"
                 Else
 
-                    sql = "INSERT INTO Agenda_Avisos (FechaAviso,TituloAviso,Observaciones,Para,Pendiente)VALUES ('" & fecha & "','" & titulo.Replace("'", "''") & "','" & obsev.Replace("'", "''") & "','" & para.Replace("'", "''") & "','" & pen & "')"
+                    sql = "INSERT INTO Agenda_Avisos (FechaAviso,TituloAviso,Observaciones,Para,Pendiente)VALUES (@fecha,'" & titulo.Replace("'", "''") & "','" & obsev.Replace("'", "''") & "','" & para.Replace("'", "''") & "','" & pen & "')"
                 End If
 
-                ' A result of zero or more counts as saved, while deleting requires more than
-                ' zero.
-                If LanzarSQL(sql, "cn") >= 0 Then
+                ' The date goes as a parameter, so the server reads it whatever its date order. A
+                ' result of zero or more counts as saved, while deleting requires more than zero.
+                Dim cmd As New SqlClient.SqlCommand(sql, cn)
+                cmd.Parameters.AddWithValue("@fecha", fecha)
+                If cmd.ExecuteNonQuery() >= 0 Then
                     fAgenda_grid.CargarGrid()
                     Me.Close()
 
@@ -117,7 +119,8 @@ Public Class AvisoAgenda
                 MsgBox("Introduzca los campos obligatorios")
             End If
         Catch ex As Exception
-
+            AlmacenarERROR("Incidencia-191-9", ex.Message, "AvisoAgenda - btn_guardar_Click", False)
+            MsgBox("No se ha podido guardar el aviso")
         End Try
      
 
