@@ -186,7 +186,9 @@ Partial Public Class Historicos
                 MsgBox("Seleccione un mes concreto.", vbInformation, "ERROR")
             End If
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            AlmacenarERROR("Incidencia-291", ex.Message, "ProcesoDorteno", False)
+            MsgBox("No se generaron los discos de Catalana: " & ex.Message, vbExclamation, "ERROR")
         End Try
     End Sub
 #End Region
@@ -320,14 +322,17 @@ Partial Public Class Historicos
             Me.Cursor = Cursors.Default
             cambiarPanel()
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            AlmacenarERROR("Incidencia-292", ex.Message, "CargaFinalizacion", False)
+            MsgBox("No se cargó el histórico de MUSAAT: " & ex.Message, vbExclamation, "ERROR")
         End Try
     End Sub
 
     Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
-        ' The history is loaded and the panel advanced before the output files are created.
+        ' The history is loaded and the panel advanced before the output files are created, and
+        ' these are created only once the month's history has been stored.
         CargaFinalizacion()
-        CrearDiscosMusaat()
+        If almacenado Then CrearDiscosMusaat() Else MsgBox("No se guardó el histórico de MUSAAT del mes; no se crean los discos.", vbExclamation, "ERROR")
     End Sub
 
     Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
