@@ -72,8 +72,8 @@ Public Class galvaTorCloud
     End Sub
 
     ''' <summary>
-    ''' Copies every pending contract from cnExtranet into Contratos on cn with one multi-row
-    ''' INSERT. Returns False after showing the error.
+    ''' Copies the pending contracts ticked in the list from cnExtranet into Contratos on cn with
+    ''' one multi-row INSERT, then marks them as exported. Returns False after showing the error.
     ''' </summary>
     Private Function traspaso(ByVal idorigen) As Boolean
 
@@ -101,14 +101,23 @@ Public Class galvaTorCloud
             Dim SQLInsert As String = ""
 
             SQLInsert = "INSERT INTO Contratos (CodExpediente, ClaseTrabajo, Provincia, NCONTRATO) VALUES "
-            ' dato is both the parameter-name suffix and the NCONTRATO value; for example, the
-            ' third row uses @codexpediente38002 and NCONTRATO 38002.
-            Dim dato As Long = 38000
+            ' dato is both the parameter-name suffix and the NCONTRATO value, from 38000 or from the
+            ' number after the last contract when that is higher; for example, with contracts up to
+            ' 38001 the third row uses @codexpediente38004 and NCONTRATO 38004.
+            Dim primero As Long = Math.Max(38000, LanzarSQL_Long("Select Max(NCONTRATO) from CONTRATOS", "cn") + 1)
+            Dim dato As Long = primero
+            ' Only the contracts ticked in the list are copied, and then marked as exported.
+            Dim marcados As New List(Of String)
+            For Each fila As DataGridViewRow In DataGridView1.Rows
+                If fila.Cells(0).Value = True Then marcados.Add(CStr(fila.Cells("ncontrato").Value))
+            Next
+            Dim copiados As New List(Of Object)
             Dim miFila As DataRow
             For Each miFila In Query.Rows
-                ' Only rows after the first, which uses 38000, get a leading comma. With no
-                ' pending rows the statement ends at VALUES and fails.
-                If dato > 38000 Then SQLInsert = SQLInsert & ","
+                If Not marcados.Contains(CStr(miFila("ncontrato"))) Then Continue For
+                ' Only rows after the first get a leading comma. With no ticked pending rows the
+                ' statement ends at VALUES and fails.
+                If dato > primero Then SQLInsert = SQLInsert & ","
                 SQLInsert = SQLInsert & "(@codexpediente" & dato & ","
                 objcn.Parameters.AddWithValue("@codexpediente" & dato, miFila("codexpediente").ToString())
                 SQLInsert = SQLInsert & "@clasetrabajo" & dato & ","
@@ -116,6 +125,7 @@ Public Class galvaTorCloud
                 SQLInsert = SQLInsert & "@provincia" & dato & ","
                 objcn.Parameters.AddWithValue("@provincia" & dato, miFila("Provincia").ToString())
                 SQLInsert = SQLInsert & dato & ")"
+                copiados.Add(miFila("ncontrato"))
                 dato = dato + 1
             Next
 
@@ -123,6 +133,12 @@ Public Class galvaTorCloud
             objcn.CommandText = SQLInsert
 
             objcn.ExecuteNonQuery()
+            ' Marked on the web, the copied contracts are no longer pending, so a later run leaves them out.
+            For Each ncontrato As Object In copiados
+                WSQL = New SqlClient.SqlCommand("UPDATE CONTRATOS SET cestadoexportacion=1 WHERE ncontrato=@ncontrato", cnExtranet)
+                WSQL.Parameters.AddWithValue("@ncontrato", ncontrato)
+                WSQL.ExecuteNonQuery()
+            Next
             traspaso = True
 
         Catch ex As Exception

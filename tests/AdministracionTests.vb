@@ -174,6 +174,8 @@ Public Class AdministracionTests
         Assert.Equal("TOLEDO", CStr(importados.Rows(1)("provincia")))
         ' The imported numbers would become the last contract number of other tests.
         p.Valor("DELETE FROM contratos WHERE ncontrato IN (38000, 38001)")
+        ' The import marks the web's contracts as exported; other tests list them as pending.
+        PendientesEnLaWeb()
     End Sub
 
     <Fact>
@@ -194,6 +196,61 @@ Public Class AdministracionTests
         Assert.Equal(2, vistas.Count)
         Assert.StartsWith("11 False ", vistas(0))
         Assert.Equal(vistas(0), vistas(1))
+    End Sub
+
+    ' The web's contracts 501 and 502 pending import again, and the program's copies of them gone.
+    Private Sub PendientesEnLaWeb()
+        p.Ui(Sub()
+                 Dim cmd As New SqlClient.SqlCommand("UPDATE contratos SET cestadoexportacion=0 WHERE ncontrato IN (501, 502)", Global.syveZo.variables.cnExtranet)
+                 cmd.ExecuteNonQuery()
+             End Sub)
+        p.Valor("DELETE FROM contratos WHERE codexpediente LIKE 'W-2026/05%'")
+    End Sub
+
+    ' Opens the import window, ticks the contracts named (by web number) and unticks the rest, then imports.
+    Private Sub Importar(ParamArray marcados() As String)
+        EnDialogo(Sub(f)
+                      Dim g = DirectCast(f, Global.syveZo.galvaTorCloud)
+                      Programa.Activar(g)
+                      For Each fila As DataGridViewRow In g.DataGridView1.Rows
+                          If Not fila.IsNewRow Then fila.Cells(0).Value = marcados.Contains(CStr(fila.Cells(10).Value))
+                      Next
+                      g.Button2.PerformClick()
+                      g.Close()
+                  End Sub)
+        p.Ui(Sub() Menu().ImportarContratosGalvaTorCloudToolStripMenuItem.PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub J97_Importar_solo_los_marcados_y_una_sola_vez()
+        PendientesEnLaWeb()
+        Try
+            ' Only 501 is ticked: 502 stays pending on the web; a second import, with both ticked, brings 502 alone.
+            Importar("501")
+            Assert.Equal({"W-2026/0501"}, p.Tabla("SELECT codexpediente FROM contratos WHERE codexpediente LIKE 'W-2026/05%'").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+            Assert.Equal({"501 1", "502 0"}, Web("SELECT ncontrato, cestadoexportacion FROM contratos WHERE ncontrato IN (501, 502) ORDER BY ncontrato").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0)) & " " & CStr(r(1))).ToArray())
+            Importar("501", "502")
+            Assert.Equal({"W-2026/0501", "W-2026/0502"}, p.Tabla("SELECT codexpediente FROM contratos WHERE codexpediente LIKE 'W-2026/05%' ORDER BY codexpediente").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+        Finally
+            PendientesEnLaWeb()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J97_Importar_no_reusa_un_numero_de_contrato_ocupado()
+        PendientesEnLaWeb()
+        ' Contract 38000 already exists: the imported ones take the numbers after it.
+        p.Valor("INSERT INTO contratos (ncontrato, codexpediente) VALUES (38000, 'C-J97/38000')")
+        Try
+            Importar("501", "502")
+            Dim importados = p.Tabla("SELECT ncontrato FROM contratos WHERE codexpediente LIKE 'W-2026/05%'").Rows.Cast(Of DataRow)().Select(Function(r) CLng(r(0))).ToArray()
+            Assert.Equal(2, importados.Length)
+            Assert.All(importados, Sub(n) Assert.True(n > 38000))
+            Assert.Equal("C-J97/38000", CStr(p.Valor("SELECT codexpediente FROM contratos WHERE ncontrato=38000")))
+        Finally
+            p.Valor("DELETE FROM contratos WHERE ncontrato=38000")
+            PendientesEnLaWeb()
+        End Try
     End Sub
 
     <Fact>
