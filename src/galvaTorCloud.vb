@@ -174,9 +174,9 @@ Public Class galvaTorCloud
             pSQLaCopiar = "SELECT ClaseTrabajo,  Provincia FROM CONTRATOS WHERE NCONTRATO=@ncontrato"
 
             da = New System.Data.SqlClient.SqlDataAdapter(pSQLaCopiar, cnExtranet)
-            ' Grid row 1 is the second row. ncontrato is the ninth query column, shifted past the
-            ' two added columns: 2 + 8 = 10.
-            da.SelectCommand.Parameters.AddWithValue("@ncontrato", DataGridView1.Rows(1).Cells(10).Value)
+            ' The contract is the grid's current row. ncontrato is the ninth query column, shifted
+            ' past the two added columns: 2 + 8 = 10.
+            da.SelectCommand.Parameters.AddWithValue("@ncontrato", DataGridView1.CurrentRow.Cells(10).Value)
             da.Fill(Table1)
 
             'OBTENCION DE DESTINO
