@@ -520,6 +520,9 @@ Public Class econ_mod182
                     End If
                     tablalectura1 = Nothing
                     myCommand2 = Nothing
+                    ' A client has no sociedad column, so it gets the type a member without
+                    ' one gets, "F", not the type of the last member written above.
+                    cestado = funcionesGenerales.PonerrellenocadIzq("F", 8, "0")
                     importe = Fila1.Item("importe") + importe1
                     importe = Math.Round(importe, 2, MidpointRounding.ToEven)
                     numeroimportebaja = importe * 100

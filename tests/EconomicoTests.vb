@@ -375,6 +375,28 @@ Public Class EconomicoTests
         Assert.StartsWith("21822025" & Global.syveZo.variables.G_CIFColegio & "69000001X" & Space(9) & "DONANTE J69, ROSA".PadRight(40) & "28I000000000000025025 0000000F", detalle)
     End Sub
 
+    ' In the AEAT file the clients come after the members: a client after a company member is still type F.
+    <Fact>
+    Public Sub J69_Modelo_182_un_cliente_tras_una_sociedad_es_persona_fisica()
+        p.Valor("INSERT INTO colegiados (ccolegiado, ccolegiadooficial, nombre, dni, cp, situacion, sociedad) VALUES (6902, '6902', 'SOCIEDAD J69 SL', 'B69000002', '28006', 'Alta', 1)")
+        p.Valor("INSERT INTO clientes (ccliente, nombre, dni, cp) VALUES (6903, 'CLIENTE J69, PEDRO', '69000003X', '28007')")
+        p.Valor("INSERT INTO COAATICC2025 (numfact, codcolegiado, concepto, importe, fecha) VALUES (6902, 6902, 'CUOTA J69', 100, '2025-04-02')")
+        p.Valor("INSERT INTO COAATICC2025 (numfact, fvccliente, concepto, importe, fecha) VALUES (6903, 6903, 'DONATIVO J69', 40, '2025-04-03')")
+        Dim fichero = Global.syveZo.variables.G_HistoricosDiscos & "modelo182.txt"
+        If IO.File.Exists(fichero) Then IO.File.Delete(fichero)
+        EnDialogo(Sub(f)
+                      Dim m = DirectCast(f, Global.syveZo.econ_mod182)
+                      m.CmdListadoTXT.PerformClick()
+                      m.Close()
+                  End Sub)
+        Contestar(DialogResult.OK) ' no viewer for the text file here
+        p.Ui(Sub() Menu().DeclaraciónInformativa182ToolStripMenuItem.PerformClick())
+        Comprobar()
+        Dim lineas = IO.File.ReadAllLines(fichero)
+        Assert.Contains("28I000000000000010000 0000000J", lineas.Single(Function(l) l.Contains("B69000002")))
+        Assert.Contains("CLIENTE J69, PEDRO".PadRight(40) & "28I000000000000004000 0000000F", lineas.Single(Function(l) l.Contains("69000003X")))
+    End Sub
+
     Private Shared Function TextoPdf(ruta As String) As String
         Dim lector As New iTextSharp.text.pdf.PdfReader(ruta)
         Try
