@@ -428,25 +428,25 @@ Public Class fclientes
     Private Sub buscar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         funcionesGenerales.Abrir_Form_Busquedas_Clientes()
     End Sub
-    Private Sub SalirToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalirToolStripMenuItem2.Click
+    Private Sub SalirToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.Close()
     End Sub
 
     Private Sub Label14_Click(sender As System.Object, e As System.EventArgs) Handles Label14.Click
 
     End Sub
-    Private Sub NuevoToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs) Handles NuevoToolStripMenuItem.Click
+    Private Sub NuevoToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs)
         Nuevocliente()
     End Sub
 
-    Private Sub EliminarToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles EliminarToolStripMenuItem.Click
+    Private Sub EliminarToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs)
         Eliminarcliente()
     End Sub
 
     Private Sub BuscarToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles BuscarToolStripMenuItem.Click
         funcionesGenerales.Abrir_Form_Busquedas_Clientes()
     End Sub
-    Private Sub GuardarToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs) Handles GuardarToolStripMenuItem.Click
+    Private Sub GuardarToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs)
         Almacenar()
     End Sub
 

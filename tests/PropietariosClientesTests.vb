@@ -215,4 +215,28 @@ Public Class PropietariosClientesTests
         p.Ui(Sub() f.Button1.PerformClick())
         Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM clientes WHERE ccliente=@p0", 903)))
     End Sub
+
+    ' An existing client opened from the search by its name.
+    Private Function AbrirCliente(codigo As Integer, nombre As String, dni As String) As Global.syveZo.fclientes
+        p.Valor("INSERT INTO clientes (ccliente, nombre, dni, direccion, cp, localidad, provincia, cuentacontabledeudor, cuentacontableacreedor, esprofesor, esalumno) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, 0, 0)",
+                codigo, nombre, dni, "CALLE CLIENTE 12", "28001", "MADRID", "MADRID", "430100096", "410100096")
+        Dim b = BusquedaClientes()
+        Return p.Abiertos(Of Global.syveZo.fclientes)(Sub()
+                                                          b.cbo_busqueda0.Text = "Nombre"
+                                                          b.txt_busqueda0.Text = nombre
+                                                          b.Button1.PerformClick()
+                                                          Programa.DobleClic(b.datagrid_busqueda, 0)
+                                                      End Sub).Single()
+    End Function
+
+    ' Cliente > Eliminar asks once and deletes the client once.
+    <Fact>
+    Public Sub J24_Eliminar_del_menu_pregunta_una_sola_vez()
+        Dim f = AbrirCliente(904, "CLIENTE MENU BORRAR SL", "B24681358")
+        Dim antes = p.Modales.Count
+        p.Responder(DialogResult.Yes)
+        p.Ui(Sub() f.EliminarToolStripMenuItem.PerformClick())
+        Assert.Equal(1, p.Modales.Skip(antes).Count(Function(m) m.Contains("borrar realmente")))
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM clientes WHERE ccliente=@p0", 904)))
+    End Sub
 End Class
