@@ -715,8 +715,8 @@ Public Class fDevoluciones
                 lineaByte = encoding.GetBytes(linea)
                 ReDim a(0)
                 ' Each line is turned into bytes with the detected encoding and read back as
-                ' UTF-8. With no byte order mark, the ASCII encoding writes every character above
-                ' 127 as "?", so those characters do not survive.
+                ' UTF-8. The reader takes a file with no byte order mark as UTF-8 as well, so
+                ' accented characters survive either way.
                 a(0) = System.Text.Encoding.UTF8.GetString(lineaByte)
                 linea = sr.ReadLine()
                 Do Until linea Is Nothing
@@ -742,12 +742,12 @@ Public Class fDevoluciones
     Function GetFileEncoding(ByVal buffer As Byte()) As System.Text.Encoding
         Dim enc As System.Text.Encoding = System.Text.Encoding.[Default]
 
-        ' EF BB BF is the UTF-8 byte order mark. Any other start is treated as ASCII, never as the
-        ' default assigned above.
+        ' EF BB BF is the UTF-8 byte order mark. Any other start is treated as UTF-8 without that
+        ' mark, the way the StreamReader reads it, never as the default assigned above.
         If buffer(0) = &HEFS And buffer(1) = &HBBS And buffer(2) = &HBFS Then
             enc = System.Text.Encoding.UTF8
         Else
-            enc = System.Text.Encoding.ASCII
+            enc = New System.Text.UTF8Encoding(False)
         End If
 
         Return enc

@@ -518,6 +518,26 @@ Public Class FacturacionTests
         Assert.Equal(numero, CLng(r("rnumremesadevolucion")))
     End Sub
 
+    ' Corregir Codificación de Fichero on a file: its copy with the suffix _Arreglado.
+    Private Function Corregido(ruta As String) As String()
+        Modal(Sub() Fondo().cmdCobros.PerformClick(),
+              Sub(f) DirectCast(f, Global.syveZo.econ_BusquedaCobros_v2).ProcesarDiscosSEPAXMLDeDevolucionesToolStripMenuItem.PerformClick(),
+              Sub(g)
+                  DirectCast(g, Global.syveZo.fDevoluciones).CorregirCodificaciónDeFicheroToolStripMenuItem.PerformClick()
+                  g.Close()
+              End Sub,
+              ElegirFichero(ruta))
+        Return IO.File.ReadAllLines(ruta.Substring(0, ruta.Length - 4) & "_Arreglado.xml")
+    End Function
+
+    <Fact>
+    Public Sub J60_Corregir_un_fichero_sin_marca_de_orden_conserva_los_acentos()
+        Dim ruta = IO.Path.Combine(p.Salida, "devoluciones_acentos.xml")
+        IO.Directory.CreateDirectory(p.Salida)
+        IO.File.WriteAllText(ruta, "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbCrLf & "<Dbtr><Nm>PEÑA IBÁÑEZ, JOSÉ</Nm></Dbtr>" & vbCrLf)
+        Assert.Equal({"<?xml version=""1.0"" encoding=""UTF-8""?>", "<Dbtr><Nm>PEÑA IBÁÑEZ, JOSÉ</Nm></Dbtr>"}, Corregido(ruta))
+    End Sub
+
     <Fact>
     Public Sub J61_Remesa_de_devoluciones_manuales()
         Dim clave = Recibo("COAATIBB2026", "BB26/61/1", 60.5D, Date.Today.AddDays(-20))
