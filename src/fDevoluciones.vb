@@ -730,7 +730,8 @@ Public Class fDevoluciones
                 ' "devol.x9d" becomes "devol_Arreglado.xml". A name without a four-character
                 ' extension loses real characters.
                 Dim ficheroSalidaCorregido As String = Mid(nombreFichero, 1, nombreFichero.Count - 4) & "_Arreglado.xml"
-                F_VolcadoValores(ficheroSalidaCorregido, a, OpenMode.Append, 0)
+                ' Output replaces the copy that an earlier correction of the same file left.
+                F_VolcadoValores(ficheroSalidaCorregido, a, OpenMode.Output, 0)
                 ' These run only after the copy has been written.
                 txt_busqueda0.Text = ""
                 MsgBox("Fichero modificado se creo una copia con el sufijo: _Arreglado, vuelva a seleccionar el fichero.")

@@ -539,6 +539,15 @@ Public Class FacturacionTests
     End Sub
 
     <Fact>
+    Public Sub J60_Corregir_dos_veces_el_mismo_fichero_deja_una_sola_copia()
+        Dim ruta = IO.Path.Combine(p.Salida, "devoluciones_dos_veces.xml")
+        IO.Directory.CreateDirectory(p.Salida)
+        IO.File.WriteAllText(ruta, "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbCrLf & "<Dbtr><Nm>PRUEBA UNO, ANA</Nm></Dbtr>" & vbCrLf)
+        Corregido(ruta)
+        Assert.Equal({"<?xml version=""1.0"" encoding=""UTF-8""?>", "<Dbtr><Nm>PRUEBA UNO, ANA</Nm></Dbtr>"}, Corregido(ruta))
+    End Sub
+
+    <Fact>
     Public Sub J61_Remesa_de_devoluciones_manuales()
         Dim clave = Recibo("COAATIBB2026", "BB26/61/1", 60.5D, Date.Today.AddDays(-20))
         Dim numero = CLng(p.Valor("SELECT ISNULL(MAX(rnumremesadevolucion), 0) FROM remesas")) + 1
