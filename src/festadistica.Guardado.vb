@@ -459,8 +459,8 @@ Partial Public Class festadistica
 
                 ' Going through a Double drops thousands separators, and Replace turns the
                 ' culture's decimal comma into a point for the SQL literal. For example,
-                ' "1.234,50" becomes 1234.5, then "1234,5", then "1234.5". Non-numeric text here
-                ' throws and lands in the Catch.
+                ' "1.234,50" becomes 1234.5, then "1234,5", then "1234.5". Non-numeric surface or
+                ' budget text here throws and lands in the Catch.
                 ValorMoneda = TColegiado49.Text
                 SuperficieBase = ValorMoneda
                 SuperficieBase = SuperficieBase.Replace(",", ".")
@@ -469,9 +469,17 @@ Partial Public Class festadistica
                 PresupuestoBase = ValorMoneda
                 PresupuestoBase = PresupuestoBase.Replace(",", ".")
 
-                ValorMoneda = TColegiado66.Text
-                PEMSeguridadBase = ValorMoneda
-                PEMSeguridadBase = PEMSeguridadBase.Replace(",", ".")
+                ' A non-numeric safety budget, an empty box included, is saved as 0, and the box
+                ' is reset to match, as the volume below.
+                If IsNumeric(TColegiado66.Text) Then
+                    ValorMoneda = TColegiado66.Text
+                    PEMSeguridadBase = ValorMoneda
+                    PEMSeguridadBase = PEMSeguridadBase.Replace(",", ".")
+                Else
+                    ValorMoneda = 0
+                    TColegiado66.Text = 0
+                    PEMSeguridadBase = "0"
+                End If
 
                 ' A non-numeric volume is saved as 0, and the box is reset to match.
                 If IsNumeric(Volumen.Text) Then

@@ -188,6 +188,36 @@ Public Class Contratos2Tests
     End Sub
 
     <Fact>
+    Public Sub J40_Hoja_de_estadistica_con_el_PEM_de_seguridad_vacio_guarda_el_contrato()
+        Dim intervencion = p.Valor("SELECT tipointervencionprofesional FROM estadistica WHERE encontrato=1")
+        Dim pem = p.Valor("SELECT pemseguridad FROM contratos WHERE ncontrato=1")
+        Try
+            ConContrato("C-2026/00001", Sub(f)
+                Dim texto As String = Nothing
+                EnModal(Of Global.syveZo.festadistica)(Sub() f.cmdEstadistica.PerformClick(),
+                    Sub(m)
+                        ' Intervention 01 opens the safety budget, which the user empties.
+                        m.TColegiado37.Text = "01"
+                        m.TColegiado50.Text = "250" : m.TColegiado51.Text = "50" : m.TColegiado52.Text = "0"
+                        m.TColegiado55.Text = "300" : m.TColegiado57.Text = "0"
+                        m.TColegiado54.Text = "3" : m.TColegiado47.Text = "1" : m.TColegiado46.Text = "A"
+                        m.Volumen.Text = "960"
+                        m.TColegiado66.Text = ""
+                        m.CmdGuardar.PerformClick()
+                        texto = m.LblMensaje.Text
+                    End Sub)
+                Assert.Equal("Guardado Correctamente", texto)
+                Dim c = p.Tabla("SELECT volumen, pemseguridad FROM contratos WHERE ncontrato=1").Rows(0)
+                Assert.Equal(960.0, CDbl(c("volumen")))
+                Assert.Equal(0.0, CDbl(c("pemseguridad")))
+            End Sub)
+        Finally
+            p.Valor("UPDATE estadistica SET tipointervencionprofesional=@p0 WHERE encontrato=1", intervencion)
+            p.Valor("UPDATE contratos SET pemseguridad=@p0 WHERE ncontrato=1", pem)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub J41_Aviso_de_gastos_del_contrato_se_guarda_y_se_imprime()
         Dim desde = CLng(p.Valor("SELECT ISNULL(MAX(id), 0) FROM logs"))
         ConContrato("C-2026/00001", Sub(f)
