@@ -161,7 +161,7 @@ Partial Module cont_funciones
                     fields.SetField("DP1", columna.Item("DestinoPrincipal"))
                 End If
                 If Not IsDBNull(columna.Item("ClasePromotor")) Then
-                    fields.SetField("DP1", columna.Item("ClasePromotor"))
+                    fields.SetField("TP", columna.Item("ClasePromotor"))
                 End If
                 If Not IsDBNull(columna.Item("SuperTotal")) Then
                     fields.SetField("ST1", columna.Item("SuperTotal"))

@@ -278,6 +278,30 @@ Public Class ContratosTests
         Return escritos(0)
     End Function
 
+    ' The text the pages show of a filled and flattened PDF: the streams of the form XObjects their
+    ' resources name (each flattened field is one), nested ones too; an earlier value of a field
+    ' that was written again is in the file but not among these.
+    Private Shared Function TextoPaginas(fichero As String) As String
+        Dim lector As New iTextSharp.text.pdf.PdfReader(Programa.Leer(fichero))
+        Dim texto As New System.Text.StringBuilder
+        Dim pendientes As New Stack(Of iTextSharp.text.pdf.PdfDictionary)
+        For i = 1 To lector.NumberOfPages
+            pendientes.Push(lector.GetPageN(i).GetAsDict(iTextSharp.text.pdf.PdfName.Resources))
+        Next
+        While pendientes.Count > 0
+            Dim xobjetos = pendientes.Pop()?.GetAsDict(iTextSharp.text.pdf.PdfName.Xobject)
+            If xobjetos Is Nothing Then Continue While
+            For Each nombre In xobjetos.Keys
+                Dim flujo = TryCast(iTextSharp.text.pdf.PdfReader.GetPdfObject(xobjetos.Get(nombre)), iTextSharp.text.pdf.PrStream)
+                If flujo Is Nothing Then Continue For
+                texto.Append(System.Text.Encoding.GetEncoding(28591).GetString(iTextSharp.text.pdf.PdfReader.GetStreamBytes(flujo)))
+                pendientes.Push(flujo.GetAsDict(iTextSharp.text.pdf.PdfName.Resources))
+            Next
+        End While
+        lector.Close()
+        Return texto.ToString()
+    End Function
+
     ' The PDF's text: its streams, inflated where compressed (iTextSharp writes FlateDecode).
     Private Shared Function TextoPdf(fichero As String) As String
         Dim latin = System.Text.Encoding.GetEncoding(28591)
@@ -355,6 +379,24 @@ Public Class ContratosTests
         Dim texto = TextoPdf(p.Nuevo(temporales, "*.pdf", antes))
         Assert.Contains("REPRESENTANTE SIN CIF", texto)
         Assert.Contains("DIRECCION DE OBRA", texto)
+        p.Ui(Sub() f.Close())
+    End Sub
+    <Fact>
+    Public Sub J33_Hoja_de_encargo_de_Navarra_con_destino_principal_y_clase_de_promotor()
+        Dim f = Completo()
+        ' Main use 21 and promoter class Q: each goes to its own box of the note.
+        p.Valor("UPDATE estadistica SET destinoprincipal=21, clasepromotor='Q' WHERE encontrato=@p0", CLng(Contrato(f)("ncontrato")))
+        Dim temporales = Global.syveZo.variables.G_PathReportsNET_temporales
+        Dim antes = p.Ficheros(temporales, "*.pdf")
+        CambiarColegio("NAVARRA")
+        Try
+            p.Ui(Sub() f.HojaDeEncargoToolStripMenuItem.PerformClick())
+        Finally
+            CambiarColegio("MADRID")
+        End Try
+        Dim texto = TextoPaginas(p.Nuevo(temporales, "*.pdf", antes))
+        Assert.Contains("(21)", texto)
+        Assert.Contains("(Q)", texto)
         p.Ui(Sub() f.Close())
     End Sub
     <Fact>
