@@ -320,6 +320,16 @@ Partial Public Class fCONTRATOSInterno
                     End If
                 End If
                 If qfv = True Then
+                    ' The Albacete fee routine reads a contract form, so the values it reads are
+                    ' handed to it on one, as SUB_ComprobarDorteno hands this contract to Dorteno.
+                    Dim Forigen As New fCONTRATOS
+                    Forigen.cchkRedap.Checked = cchkRedap.Checked
+                    Forigen.Cctp.Checked = Cctp.Checked
+                    Forigen.L_TipoIntervencion = L_TipoIntervencion
+                    Forigen.L_TipoOBRA = L_TipoOBRA
+                    Forigen.SUPERFICIE.Text = SUPERFICIE.Text
+                    L_Norma = CALCULAR_TARIFA_ALBACETE_2017(Forigen, tabla_normas)
+                    Forigen.Dispose()
                     If EsDigital = False Then
                         L_Total = L_Norma * G_SuplementoNODigital
                     End If
