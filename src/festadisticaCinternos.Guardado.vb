@@ -488,13 +488,18 @@ Partial Public Class festadisticaCinternos
                 'convertir el numero
                 Presupuesto = CStr(superficies)
                 Presupuesto = Presupuesto.Replace(",", ".")
-                ' TColegiado66 is not checked above; non-numeric text throws here and the save
-                ' ends in the catch block.
-                superficies = TColegiado66.Text
+                ' TColegiado66 is not checked above, so a non-numeric safety budget, an empty box
+                ' included, is saved as 0 and the box is reset to match, as the volume below.
+                If IsNumeric(TColegiado66.Text) Then
+                    superficies = TColegiado66.Text
 
-                'convertir el numero
-                Pemseguridad = CStr(superficies)
-                Pemseguridad = Pemseguridad.Replace(",", ".")
+                    'convertir el numero
+                    Pemseguridad = CStr(superficies)
+                    Pemseguridad = Pemseguridad.Replace(",", ".")
+                Else
+                    TColegiado66.Text = 0
+                    Pemseguridad = "0"
+                End If
 
                 ' An invalid volume is saved as 0 and the screen is reset to 0, so form and
                 ' database agree.
