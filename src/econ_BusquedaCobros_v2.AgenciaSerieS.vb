@@ -34,6 +34,10 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Dim i As Integer = 0
 
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each fila As DataRow In ds.Tables("ACTUALIZO").Rows
 
             fila("anulado") = 1
@@ -44,7 +48,7 @@ Partial Public Class econ_BusquedaCobros_v2
             ' The copy has RNumRemesa 0 and the server date, so the batch assignment can pick it
             ' up later. The instalment number moves on, e.g. 2 becomes 3. A decimal comma in the
             ' amount becomes a dot for the SQL literal, e.g. 125,50 becomes 125.50.
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 fila.RejectChanges()
                 i -= 1
 
@@ -55,6 +59,8 @@ Partial Public Class econ_BusquedaCobros_v2
         ' Copies are inserted one by one as each row is visited. The cancellation of the originals
         ' is only written here, in one batch, after the loop.
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
         If i > 0 Then
             MsgBox("Se pasarón " & i & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
@@ -88,6 +94,10 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Dim i As Integer = 0
 
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each fila As DataRow In ds.Tables("ACTUALIZO").Rows
 
             fila("anulado") = 1
@@ -95,7 +105,7 @@ Partial Public Class econ_BusquedaCobros_v2
             fila("RPENDIENTE") = 0
             i += 1
 
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'" & TextoLiteralSQL(fila("rtipoorigen")) & "'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento")) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'" & TextoLiteralSQL(fila("rtipoorigen")) & "'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento")) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 fila.RejectChanges()
                 i -= 1
             End If
@@ -104,6 +114,8 @@ Partial Public Class econ_BusquedaCobros_v2
         ' This must run before the second query. It clears rpendiente on the first-pass rows, so
         ' any row that also matches the second filter is not copied twice.
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
         ' The second pass filters on origin type instead of line text. Its copies are inserted
         ' without Rlinea.
@@ -122,6 +134,10 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Dim vencimiento
 
+        transRemesa = cn.BeginTransaction()
+        da2.SelectCommand.Transaction = transRemesa
+        da2.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each fila As DataRow In ds2.Tables("ACTUALIZO").Rows
 
             fila("anulado") = 1
@@ -139,7 +155,7 @@ Partial Public Class econ_BusquedaCobros_v2
             ' together.
             i += 1
 
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'" & TextoLiteralSQL(fila("rtipoorigen")) & "'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'Cargo Cuenta Bancaria',1," & vencimiento & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'" & TextoLiteralSQL(fila("rtipoorigen")) & "'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'Cargo Cuenta Bancaria',1," & vencimiento & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 fila.RejectChanges()
                 i -= 1
 
@@ -147,6 +163,8 @@ Partial Public Class econ_BusquedaCobros_v2
         Next
 
         da2.Update(ds2, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
 
         If i > 0 Then
@@ -198,6 +216,10 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Dim i As Integer = 0
 
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each fila As DataRow In ds.Tables("ACTUALIZO").Rows
 
             fila("anulado") = 1
@@ -206,7 +228,7 @@ Partial Public Class econ_BusquedaCobros_v2
             i += 1
 
             ' The copy moves to the next instalment and is tied to account COLEGIO1.
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")") < 0 Then
                 fila.RejectChanges()
                 i -= 1
 
@@ -214,6 +236,8 @@ Partial Public Class econ_BusquedaCobros_v2
         Next
 
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
         If i > 0 Then
             MsgBox("Se pasarón " & i & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
@@ -246,6 +270,10 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Dim i As Integer = 0
 
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each fila As DataRow In ds.Tables("ACTUALIZO").Rows
 
             fila("anulado") = 1
@@ -253,7 +281,7 @@ Partial Public Class econ_BusquedaCobros_v2
             fila("RPENDIENTE") = 0
             i += 1
 
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'" & TextoLiteralSQL(fila("rtipoorigen")) & "'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento")) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'" & TextoLiteralSQL(fila("rtipoorigen")) & "'," & fila("rorigen") & ",'" & TextoLiteralSQL(fila("rorigenoficial")) & "','" & G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & TextoLiteralSQL(fila("rconcepto1")) & "-bis'," & fila("rcliente") & ",0,'" & TextoLiteralSQL(fila("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento")) & ",0,0,0,0,'COLEGIO1'" & ")") < 0 Then
                 fila.RejectChanges()
                 i -= 1
 
@@ -262,6 +290,8 @@ Partial Public Class econ_BusquedaCobros_v2
         Next
 
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
         If i > 0 Then
             MsgBox("Se pasarón " & i & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")

@@ -26,6 +26,10 @@ Partial Public Class econ_BusquedaCobros_v2
         da2.InsertCommand = cb2.GetInsertCommand()
         da2.UpdateCommand = cb2.GetUpdateCommand()
         Dim iContador As Integer = 0
+        transRemesa = cn.BeginTransaction()
+        da2.SelectCommand.Transaction = transRemesa
+        da2.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each dr2 As DataRow In dsRemesa.Tables("ACTUALIZO").Rows
 
             dr2("anulado") = 1
@@ -46,6 +50,8 @@ Partial Public Class econ_BusquedaCobros_v2
         ' The SqlCommandBuilder update command writes back the anulado and pending flags changed
         ' in the loop.
         da2.Update(dsRemesa, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If iContador > 0 Then
             MsgBox("Se pasarón " & iContador & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else
@@ -67,6 +73,10 @@ Partial Public Class econ_BusquedaCobros_v2
         da2.InsertCommand = cb2.GetInsertCommand()
         da2.UpdateCommand = cb2.GetUpdateCommand()
         Dim iContador As Integer = 0
+        transRemesa = cn.BeginTransaction()
+        da2.SelectCommand.Transaction = transRemesa
+        da2.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each dr2 As DataRow In dsRemesa.Tables("ACTUALIZO").Rows
 
             dr2("anulado") = 1
@@ -81,6 +91,8 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Next
         da2.Update(dsRemesa, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         ' Second pass for rows whose RTipoOrigen is 'COAATIBB'. Their copies are inserted without
         ' Rlinea.
         Dim cadSQL2 As String = "Select * from Remesas where RDevolucionPendiente  = 1 AND (anulado IS NULL OR anulado = 0) and rpendiente=1 AND RCuentaSalida='COLEGIO1' AND rtipoorigen='COAATIBB'"
@@ -89,6 +101,10 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim cb3 As New SqlCommandBuilder(da3)
         da3.InsertCommand = cb3.GetInsertCommand()
         da3.UpdateCommand = cb3.GetUpdateCommand()
+        transRemesa = cn.BeginTransaction()
+        da3.SelectCommand.Transaction = transRemesa
+        da3.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each dr2 As DataRow In dsRemesa2.Tables("ACTUALIZO").Rows
 
             dr2("anulado") = 1
@@ -113,6 +129,8 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Next
         da3.Update(dsRemesa2, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If iContador > 0 Then
             MsgBox("Se pasarón " & iContador & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else
@@ -239,6 +257,10 @@ Partial Public Class econ_BusquedaCobros_v2
         da2.InsertCommand = cb2.GetInsertCommand()
         da2.UpdateCommand = cb2.GetUpdateCommand()
         Dim iContador As Integer = 0
+        transRemesa = cn.BeginTransaction()
+        da2.SelectCommand.Transaction = transRemesa
+        da2.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each dr2 As DataRow In dsRemesa.Tables("ACTUALIZO").Rows
 
             dr2("anulado") = 1
@@ -253,6 +275,8 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Next
         da2.Update(dsRemesa, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If iContador > 0 Then
             MsgBox("Se pasarón " & iContador & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else
@@ -262,6 +286,7 @@ Partial Public Class econ_BusquedaCobros_v2
 
     Private Function LanzarSQLConParametros(conexion As SqlConnection, cadSQL As String, ParamArray valores() As Object) As Integer
         Using cmd As New SqlCommand(cadSQL, conexion)
+            cmd.Transaction = transRemesa
             For i As Integer = 0 To valores.Length - 1
                 cmd.Parameters.AddWithValue("@p" & i, If(valores(i), DBNull.Value))
             Next

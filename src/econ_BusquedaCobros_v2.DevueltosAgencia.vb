@@ -21,6 +21,10 @@ Partial Public Class econ_BusquedaCobros_v2
         da.UpdateCommand = cb.GetUpdateCommand
 
         Dim cont = 0
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each row As DataRow In ds.Tables("ACTUALIZO").Rows
             'remesamos el recibo anulado al cliente
             row("anulado") = 1
@@ -34,15 +38,16 @@ Partial Public Class econ_BusquedaCobros_v2
             ' clave, origen and cliente values go in unquoted, so they must be numeric and not
             ' null. The copy keeps client and amount, takes the next instalment (3 becomes 4) and
             ' adds "-bis" to the concept.
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 row.RejectChanges()
                 cont -= 1
             End If
         Next row
-        ' The new receipts are already inserted one by one above. The originals only drop out of
-        ' the query's filter once this update saves them, so running again before it succeeds
-        ' selects them again.
+        ' The new receipts inserted one by one above and this update of the originals are
+        ' committed together, so a failure in either leaves neither and running again starts over.
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         ' This stays zero when no returned receipt was moved.
         If cont > 0 Then
             MsgBox("Se pasarón " & cont & " recibos devueltos a pendientes de remesar.", vbInformation, "Remesa")
@@ -63,6 +68,10 @@ Partial Public Class econ_BusquedaCobros_v2
         da.UpdateCommand = cb.GetUpdateCommand
 
         Dim cont = 0
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each row As DataRow In ds.Tables("ACTUALIZO").Rows
             'remesamos el recibo anulado al cliente
             row("anulado") = 1
@@ -70,13 +79,15 @@ Partial Public Class econ_BusquedaCobros_v2
             row("RPENDIENTE") = 0
 
             cont += 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 row.RejectChanges()
                 cont -= 1
             End If
         Next row
         ' As above, the originals leave the filter only once this update is saved.
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If cont > 0 Then
             MsgBox("Se pasarón " & cont & " recibos devueltos a pendientes de remesar.", vbInformation, "Remesa")
         Else
@@ -98,6 +109,10 @@ Partial Public Class econ_BusquedaCobros_v2
         da.UpdateCommand = cb.GetUpdateCommand
 
         Dim cont = 0
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each row As DataRow In ds.Tables("ACTUALIZO").Rows
             'remesamos el recibo anulado al cliente
             row("anulado") = 1
@@ -105,13 +120,15 @@ Partial Public Class econ_BusquedaCobros_v2
             row("RPENDIENTE") = 0
 
             cont += 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 row.RejectChanges()
                 cont -= 1
             End If
         Next row
         ' As above, the originals leave the filter only once this update is saved.
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If cont > 0 Then
             MsgBox("Se pasarón " & cont & " recibos devueltos a pendientes de remesar.", vbInformation, "Remesa")
         Else
@@ -132,6 +149,10 @@ Partial Public Class econ_BusquedaCobros_v2
         da.UpdateCommand = cb.GetUpdateCommand
 
         Dim cont = 0
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each row As DataRow In ds.Tables("ACTUALIZO").Rows
             'remesamos el recibo anulado al cliente
             row("anulado") = 1
@@ -139,13 +160,15 @@ Partial Public Class econ_BusquedaCobros_v2
             row("RPENDIENTE") = 0
 
             cont += 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 row.RejectChanges()
                 cont -= 1
             End If
         Next row
         ' As above, the originals leave the filter only once this update is saved.
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If cont > 0 Then
             MsgBox("Se pasarón " & cont & " recibos devueltos a pendientes de remesar.", vbInformation, "Remesa")
         Else
@@ -165,6 +188,10 @@ Partial Public Class econ_BusquedaCobros_v2
         da.UpdateCommand = cb.GetUpdateCommand
 
         Dim cont = 0
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each row As DataRow In ds.Tables("ACTUALIZO").Rows
             'remesamos el recibo anulado al cliente
             row("anulado") = 1
@@ -172,13 +199,15 @@ Partial Public Class econ_BusquedaCobros_v2
             row("RPENDIENTE") = 0
 
             cont += 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & row("rclavefactura") & ",'COBRO'," & row("rorigen") & ",'" & Replace(row("rorigenoficial").ToString(), "'", "''") & "','" & G_FechaServidor_S & "'," & Replace(row("rimporte"), ",", ".") & ",'" & Replace(row("rconcepto1").ToString(), "'", "''") & "-bis'," & row("rcliente") & ",0,'" & Replace(row("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(row("rnum_vencimiento")), 1, row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 row.RejectChanges()
                 cont -= 1
             End If
         Next row
         ' As above, the originals leave the filter only once this update is saved.
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If cont > 0 Then
             MsgBox("Se pasarón " & cont & " recibos devueltos a pendientes de remesar.", vbInformation, "Remesa")
         Else

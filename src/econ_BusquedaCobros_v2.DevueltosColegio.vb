@@ -28,15 +28,19 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
+        transRemesa = cn.BeginTransaction()
+        DACT.SelectCommand.Transaction = transRemesa
+        DACT.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             ' The original is voided and its returned-pending and pending flags are cleared, so
             ' later runs of this query no longer select it. These changes stay in the DataSet
-            ' until DACT.Update, while each follow-up insert goes to the database at once. An
-            ' exception between the two leaves the new rows written and the originals unchanged.
+            ' until DACT.Update, and each follow-up insert is committed with them, so an exception
+            ' between the two leaves neither the new rows nor the changed originals.
             DrDet("anulado") = 1
             DrDet("rdevolucionpendiente") = 0
             DrDet("RPENDIENTE") = 0
-            ' Counts the row; the count is taken back below if LanzarSQL reports a failure, so the
+            ' Counts the row; the count is taken back below if the insert reports a failure, so the
             ' message reports rows moved.
             INSERTADOS = INSERTADOS + 1
             ' Text values have each single quote doubled so they fit inside the SQL literals. The
@@ -45,10 +49,10 @@ Partial Public Class econ_BusquedaCobros_v2
             ' Rnum_vencimiento goes up by one, so 2 becomes 3. RNumRemesa, rpagado, anulado and
             ' Rcobrocontabilizado start at 0. rcuentasalida repeats the account from the SELECT,
             ' so the new row waits for the next remittance on the same account as the original.
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")") < 0 Then
 
                 DrDet.RejectChanges()
                 INSERTADOS = INSERTADOS - 1
@@ -57,6 +61,8 @@ Partial Public Class econ_BusquedaCobros_v2
         ' Writes, in one call, the voiding of every original whose follow-up was inserted, after
         ' the loop has run.
         DACT.Update(DS, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         ' Zero means no row was moved, so nothing was voided or inserted.
         If INSERTADOS > 0 Then
             MsgBox("Se pasarón " & INSERTADOS & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
@@ -84,21 +90,27 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
+        transRemesa = cn.BeginTransaction()
+        DACT.SelectCommand.Transaction = transRemesa
+        DACT.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             DrDet("anulado") = 1
             DrDet("rdevolucionpendiente") = 0
             DrDet("RPENDIENTE") = 0
             INSERTADOS = INSERTADOS + 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")") < 0 Then
 
                 DrDet.RejectChanges()
                 INSERTADOS = INSERTADOS - 1
             End If
         Next
         DACT.Update(DS, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If INSERTADOS > 0 Then
             MsgBox("Se pasarón " & INSERTADOS & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else
@@ -124,21 +136,27 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
+        transRemesa = cn.BeginTransaction()
+        DACT.SelectCommand.Transaction = transRemesa
+        DACT.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             DrDet("anulado") = 1
             DrDet("rdevolucionpendiente") = 0
             DrDet("RPENDIENTE") = 0
             INSERTADOS = INSERTADOS + 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")") < 0 Then
 
                 DrDet.RejectChanges()
                 INSERTADOS = INSERTADOS - 1
             End If
         Next
         DACT.Update(DS, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If INSERTADOS > 0 Then
             MsgBox("Se pasarón " & INSERTADOS & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else
@@ -164,21 +182,27 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
+        transRemesa = cn.BeginTransaction()
+        DACT.SelectCommand.Transaction = transRemesa
+        DACT.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             DrDet("anulado") = 1
             DrDet("rdevolucionpendiente") = 0
             DrDet("RPENDIENTE") = 0
             INSERTADOS = INSERTADOS + 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO1'" & ")") < 0 Then
 
                 DrDet.RejectChanges()
                 INSERTADOS = INSERTADOS - 1
             End If
         Next
         DACT.Update(DS, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If INSERTADOS > 0 Then
             MsgBox("Se pasarón " & INSERTADOS & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else
@@ -204,21 +228,27 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
+        transRemesa = cn.BeginTransaction()
+        DACT.SelectCommand.Transaction = transRemesa
+        DACT.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             DrDet("anulado") = 1
             DrDet("rdevolucionpendiente") = 0
             DrDet("RPENDIENTE") = 0
             INSERTADOS = INSERTADOS + 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
 
                 DrDet.RejectChanges()
                 INSERTADOS = INSERTADOS - 1
             End If
         Next
         DACT.Update(DS, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If INSERTADOS > 0 Then
             MsgBox("Se pasarón " & INSERTADOS & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else
@@ -244,21 +274,27 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
+        transRemesa = cn.BeginTransaction()
+        DACT.SelectCommand.Transaction = transRemesa
+        DACT.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             DrDet("anulado") = 1
             DrDet("rdevolucionpendiente") = 0
             DrDet("RPENDIENTE") = 0
             INSERTADOS = INSERTADOS + 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" _
                              & DrDet("rclavefactura") & ",'COBRO'," & DrDet("rorigen") & ",'" & Replace(DrDet("rorigenoficial").ToString(), "'", "''") _
                              & "','" & G_FechaServidor_S & "'," & Replace(DrDet("rimporte"), ",", ".") _
-                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                             & ",'" & Replace(DrDet("rconcepto1").ToString(), "'", "''") & "-bis'," & DrDet("rcliente") & ",0,'" & Replace(DrDet("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(DrDet("rnum_vencimiento")), 1, DrDet("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
 
                 DrDet.RejectChanges()
                 INSERTADOS = INSERTADOS - 1
             End If
         Next
         DACT.Update(DS, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If INSERTADOS > 0 Then
             MsgBox("Se pasarón " & INSERTADOS & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else

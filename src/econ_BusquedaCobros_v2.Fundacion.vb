@@ -68,6 +68,10 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim i As Integer
         i = 0
         Dim fila As DataRow
+        transRemesa = cn.BeginTransaction()
+        COBROdataAdapter.SelectCommand.Transaction = transRemesa
+        COBROdataAdapter.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each fila In dataset2.Tables("ACTUALIZO").Rows
             ' Cancels the original and clears its returned and pending flags. It stays for history
             ' but is no longer selected here or treated as pending.
@@ -80,14 +84,16 @@ Partial Public Class econ_BusquedaCobros_v2
             ' "-bis" on the concept, next due number (2 becomes 3), remittance 0 and bank-debit
             ' payment. RNumRemesa 0 lets the numbering menus pick it up. Commas in the amount
             ' become dots, so "12,50" is sent as 12.50. Quotes in text fields are doubled.
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO3'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO3'" & ")") < 0 Then
                 fila.RejectChanges()
                 i = i - 1
             End If
         Next
-        ' Originals are written only after every copy is inserted. If the loop throws partway,
-        ' earlier copies exist while their originals are still flagged as returned.
+        ' Originals are written only after every copy is inserted, and both are committed
+        ' together. If the loop throws partway, neither the earlier copies nor the originals change.
         COBROdataAdapter.Update(dataset2, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         Dim mystring As String
         If i > 0 Then
             mystring = "Se pasarón " & i & " recibos devueltos a pendientes de remesar."
@@ -112,18 +118,24 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim i As Integer
         i = 0
         Dim fila As DataRow
+        transRemesa = cn.BeginTransaction()
+        COBROdataAdapter.SelectCommand.Transaction = transRemesa
+        COBROdataAdapter.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each fila In dataset2.Tables("ACTUALIZO").Rows
             fila("anulado") = 1
             ' Unlike the other two re-queue menus, this one leaves RDevolucionPendiente as it is
             ' and sets RPENDIENTE to 1.
             fila("rpendiente") = 1
             i = i + 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO3'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO3'" & ")") < 0 Then
                 fila.RejectChanges()
                 i = i - 1
             End If
         Next
         COBROdataAdapter.Update(dataset2, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         Dim mystring As String
         If i > 0 Then
             mystring = "Se pasarón " & i & " recibos devueltos a pendientes de remesar."
@@ -166,17 +178,23 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim i As Integer
         i = 0
         Dim fila As DataRow
+        transRemesa = cn.BeginTransaction()
+        COBROdataAdapter.SelectCommand.Transaction = transRemesa
+        COBROdataAdapter.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each fila In dataset2.Tables("ACTUALIZO").Rows
             fila("anulado") = 1
             fila("rdevolucionpendiente") = 0
             fila("RPENDIENTE") = 0
             i = i + 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO3'" & ")", "cn") < 0 Then
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) values (" & fila("rclavefactura") & ",'COBRO'," & fila("rorigen") & ",'" & Replace(fila("rorigenoficial").ToString(), "'", "''") & "','" & variables.G_FechaServidor_S & "'," & Replace(fila("rimporte"), ",", ".") & ",'" & Replace(fila("rconcepto1").ToString(), "'", "''") & "-bis'," & fila("rcliente") & ",0,'" & Replace(fila("rlinea").ToString(), "'", "''") & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(fila("rnum_vencimiento")), 1, fila("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO3'" & ")") < 0 Then
                 fila.RejectChanges()
                 i = i - 1
             End If
         Next
         COBROdataAdapter.Update(dataset2, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         Dim mystring As String
         If i > 0 Then
             mystring = "Se pasarón " & i & " recibos devueltos a pendientes de remesar."

@@ -25,25 +25,31 @@ Partial Public Class econ_BusquedaCobros_v2
         adprecibANUL.InsertCommand = comrem.GetInsertCommand()
         adprecibANUL.UpdateCommand = comrem.GetUpdateCommand()
         Dim nport As Integer = 0
+        transRemesa = cn.BeginTransaction()
+        adprecibANUL.SelectCommand.Transaction = transRemesa
+        adprecibANUL.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each Row As DataRow In dtsremesa.Tables("ACTUALIZO").Rows
             Row("anulado") = 1
             Row("rdevolucionpendiente") = 0
             Row("RPENDIENTE") = 0
             nport += 1
             ' Each copy is inserted straight away, but the originals are only marked as cancelled
-            ' by the Update after the loop. If that Update throws, the copies stay while their
-            ' originals still read as pending returns.
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            ' by the Update after the loop. Both are committed together, so if that Update throws
+            ' no copy stays.
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row("rclavefactura") & ",'" & Texto_SQL(Row("rtipoorigen")) & "'," & Row("rorigen") & ",'" & Texto_SQL(Row("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row("rimporte"), ",", ".") & ",'" & Texto_SQL(Row("rconcepto1")) & "-bis'," & Row("rcliente") &
-                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento")) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento")) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 Row.RejectChanges()
                 nport -= 1
             End If
         Next
         adprecibANUL.Update(dtsremesa, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
         ' This pass runs only after the first Update has saved anulado = 1. Rows that match both
         ' filters are therefore already excluded, and moving that Update below this Select would
@@ -56,6 +62,10 @@ Partial Public Class econ_BusquedaCobros_v2
         comrem2 = New SqlClient.SqlCommandBuilder(adprecib2)
         adprecib2.InsertCommand = comrem2.GetInsertCommand()
         adprecib2.UpdateCommand = comrem2.GetUpdateCommand()
+        transRemesa = cn.BeginTransaction()
+        adprecib2.SelectCommand.Transaction = transRemesa
+        adprecib2.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each Row2 As DataRow In dt2.Tables("ACTUALIZO").Rows
             Dim NUMvenc As Object
             Row2("anulado") = 1
@@ -70,17 +80,19 @@ Partial Public Class econ_BusquedaCobros_v2
             End If
             nport += 1
             ' This insert does not write Rlinea, so copies made in this pass have no line text.
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row2("rclavefactura") & ",'" & Texto_SQL(Row2("rtipoorigen")) & "'," & Row2("rorigen") & ",'" & Texto_SQL(Row2("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row2("rimporte"), ",", ".") & ",'" & Texto_SQL(Row2("rconcepto1")) & "-bis'," & Row2("rcliente") &
-                      ",0,'Cargo Cuenta Bancaria',1," & NUMvenc & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                      ",0,'Cargo Cuenta Bancaria',1," & NUMvenc & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 Row2.RejectChanges()
                 nport -= 1
             End If
         Next
         adprecib2.Update(dt2, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
         ' nport counts the copies made by both passes.
         If nport > 0 Then
@@ -102,6 +114,10 @@ Partial Public Class econ_BusquedaCobros_v2
         adprecibANUL.InsertCommand = comrem.GetInsertCommand()
         adprecibANUL.UpdateCommand = comrem.GetUpdateCommand()
         Dim nport As Integer = 0
+        transRemesa = cn.BeginTransaction()
+        adprecibANUL.SelectCommand.Transaction = transRemesa
+        adprecibANUL.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each Row As DataRow In dtsremesa.Tables("ACTUALIZO").Rows
 
             ' Only anulado changes on the original. rpendiente is written back as 1 and
@@ -110,17 +126,19 @@ Partial Public Class econ_BusquedaCobros_v2
             Row("anulado") = 1
             Row("rpendiente") = 1
             nport += 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row("rclavefactura") & ",'COBRO'," & Row("rorigen") & ",'" & Texto_SQL(Row("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row("rimporte"), ",", ".") & ",'" & Texto_SQL(Row("rconcepto1")) & "-bis'," & Row("rcliente") &
-                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 Row.RejectChanges()
                 nport -= 1
             End If
         Next
         adprecibANUL.Update(dtsremesa, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
         If nport > 0 Then
             MsgBox("Se pasarón " & nport & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
@@ -143,23 +161,29 @@ Partial Public Class econ_BusquedaCobros_v2
         adprecibANUL.InsertCommand = comrem.GetInsertCommand()
         adprecibANUL.UpdateCommand = comrem.GetUpdateCommand()
         Dim nport As Integer = 0
+        transRemesa = cn.BeginTransaction()
+        adprecibANUL.SelectCommand.Transaction = transRemesa
+        adprecibANUL.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each Row As DataRow In dtsremesa.Tables("ACTUALIZO").Rows
 
             Row("anulado") = 1
             Row("rpendiente") = 1
             nport += 1
 
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row("rclavefactura") & ",'COBRO'," & Row("rorigen") & ",'" & Texto_SQL(Row("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row("rimporte"), ",", ".") & ",'" & Texto_SQL(Row("rconcepto1")) & "-bis'," & Row("rcliente") &
-                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 Row.RejectChanges()
                 nport -= 1
             End If
         Next
         adprecibANUL.Update(dtsremesa, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
         If nport > 0 Then
             MsgBox("Se pasarón " & nport & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
@@ -182,23 +206,29 @@ Partial Public Class econ_BusquedaCobros_v2
         adprecibANUL.InsertCommand = comrem.GetInsertCommand()
         adprecibANUL.UpdateCommand = comrem.GetUpdateCommand()
         Dim nport As Integer = 0
+        transRemesa = cn.BeginTransaction()
+        adprecibANUL.SelectCommand.Transaction = transRemesa
+        adprecibANUL.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each Row As DataRow In dtsremesa.Tables("ACTUALIZO").Rows
 
             Row("anulado") = 1
             Row("rpendiente") = 1
             nport += 1
 
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row("rclavefactura") & ",'COBRO'," & Row("rorigen") & ",'" & Texto_SQL(Row("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row("rimporte"), ",", ".") & ",'" & Texto_SQL(Row("rconcepto1")) & "-bis'," & Row("rcliente") &
-                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 Row.RejectChanges()
                 nport -= 1
             End If
         Next
         adprecibANUL.Update(dtsremesa, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
         If nport > 0 Then
             MsgBox("Se pasarón " & nport & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
@@ -218,21 +248,27 @@ Partial Public Class econ_BusquedaCobros_v2
         adprecibANUL.InsertCommand = comrem.GetInsertCommand()
         adprecibANUL.UpdateCommand = comrem.GetUpdateCommand()
         Dim nport As Integer = 0
+        transRemesa = cn.BeginTransaction()
+        adprecibANUL.SelectCommand.Transaction = transRemesa
+        adprecibANUL.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each Row As DataRow In dtsremesa.Tables("ACTUALIZO").Rows
             Row("anulado") = 1
             Row("rpendiente") = 1
             nport += 1
-            If LanzarSQL("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
+            If EjecutarInsercionRemesa("insert into remesas ( RclaveFactura, RTipoOrigen, ROrigen, ROrigenOficial, RFechaCreacion, " &
                       "RImporte, Rconcepto1, Rcliente, RNumRemesa, Rlinea, Rformapago, Rremesaelectronica, " &
                       "Rnum_vencimiento,Rcobrocontabilizado, anulado, abono, rpagado, rcuentasalida) " &
                       "values (" & Row("rclavefactura") & ",'COBRO'," & Row("rorigen") & ",'" & Texto_SQL(Row("rorigenoficial")) &
                       "','" & G_FechaServidor_S & "'," & Replace(Row("rimporte"), ",", ".") & ",'" & Texto_SQL(Row("rconcepto1")) & "-bis'," & Row("rcliente") &
-                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")", "cn") < 0 Then
+                      ",0,'" & Texto_SQL(Row("rlinea")) & "','Cargo Cuenta Bancaria',1," & If(IsDBNull(Row("rnum_vencimiento")), 1, Row("rnum_vencimiento") + 1) & ",0,0,0,0,'COLEGIO2'" & ")") < 0 Then
                 Row.RejectChanges()
                 nport -= 1
             End If
         Next
         adprecibANUL.Update(dtsremesa, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
         If nport > 0 Then
             MsgBox("Se pasarón " & nport & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")

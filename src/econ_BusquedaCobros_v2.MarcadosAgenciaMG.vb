@@ -34,11 +34,15 @@ Partial Public Class econ_BusquedaCobros_v2
         da.InsertCommand = cb.GetInsertCommand()
         da.UpdateCommand = cb.GetUpdateCommand()
         Dim y As Integer = 0
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each r As DataRow In ds.Tables("ACTUALIZO").Rows
             r("anulado") = 1
             r("rpendiente") = 1
             y = y + 1
-            If (LanzarSQL("insert into remesas ( " _
+            If (EjecutarInsercionRemesa("insert into remesas ( " _
                         & "RclaveFactura, " _
                         & "RTipoOrigen, " _
                         & "ROrigen, " _
@@ -74,7 +78,7 @@ Partial Public Class econ_BusquedaCobros_v2
                         & If(IsDBNull(r("rnum_vencimiento")), 1, r("rnum_vencimiento") + 1) _
                         & "," _
                         & "0,0,0,0,'COLEGIO1'" _
-                        & ")", "cn") < 0) Then
+                        & ")") < 0) Then
                 r.RejectChanges()
                 y = y - 1
             End If
@@ -83,6 +87,8 @@ Partial Public Class econ_BusquedaCobros_v2
         ' were already inserted one by one inside the loop, so by this point the new receipts
         ' exist before their originals are marked cancelled.
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If y > 0 Then
             MsgBox("Se pasarón " & y & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else
@@ -105,6 +111,10 @@ Partial Public Class econ_BusquedaCobros_v2
         da.InsertCommand = cb.GetInsertCommand()
         da.UpdateCommand = cb.GetUpdateCommand()
         Dim n As Integer = 0
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each r As DataRow In ds.Tables("ACTUALIZO").Rows
             r("anulado") = 1
             ' Clearing RDevolucionPendiente and RPENDIENTE, together with anulado = 1, takes the
@@ -112,7 +122,7 @@ Partial Public Class econ_BusquedaCobros_v2
             r("rdevolucionpendiente") = 0
             r("RPENDIENTE") = 0
             n = n + 1
-            If (LanzarSQL("insert into remesas ( " _
+            If (EjecutarInsercionRemesa("insert into remesas ( " _
                         & "RclaveFactura, " _
                         & "RTipoOrigen, " _
                         & "ROrigen, " _
@@ -147,7 +157,7 @@ Partial Public Class econ_BusquedaCobros_v2
                         & "1," _
                         & If(IsDBNull(r("rnum_vencimiento")), 1, r("rnum_vencimiento")) _
                         & ",0,0,0,0,'COLEGIO2'" _
-                        & ")", "cn") < 0) Then
+                        & ")") < 0) Then
                 r.RejectChanges()
                 n = n - 1
             End If
@@ -155,6 +165,8 @@ Partial Public Class econ_BusquedaCobros_v2
         ' This must run before the second query is filled. Otherwise rows matched by both RLINEA
         ' and RTIPOORIGEN would still look pending and be copied a second time.
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
 
         ' Pass 2 catches returned receipts of this type whose RLINEA does not contain the marker
@@ -168,6 +180,10 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim Rnum_vencimiento
         da2.InsertCommand = cb2.GetInsertCommand()
         da2.UpdateCommand = cb2.GetUpdateCommand()
+        transRemesa = cn.BeginTransaction()
+        da2.SelectCommand.Transaction = transRemesa
+        da2.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each row As DataRow In ds2.Tables("ACTUALIZO").Rows
             row("anulado") = 1
             row("rdevolucionpendiente") = 0
@@ -183,7 +199,7 @@ Partial Public Class econ_BusquedaCobros_v2
             n = n + 1
             ' Unlike pass 1, this INSERT leaves out Rlinea, so the copy gets whatever the table
             ' supplies for that column.
-            If (LanzarSQL("insert into remesas ( " _
+            If (EjecutarInsercionRemesa("insert into remesas ( " _
                         & "RclaveFactura, " _
                         & "RTipoOrigen, " _
                         & "ROrigen, " _
@@ -214,13 +230,15 @@ Partial Public Class econ_BusquedaCobros_v2
                         & "1," _
                         & Rnum_vencimiento _
                         & ",0,0,0,0,'COLEGIO2'" _
-                        & ")", "cn") < 0) Then
+                        & ")") < 0) Then
                 row.RejectChanges()
                 n = n - 1
             End If
 
         Next
         da2.Update(ds2, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If n > 0 Then
             MsgBox("Se pasarón " & n & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else
@@ -241,12 +259,16 @@ Partial Public Class econ_BusquedaCobros_v2
         da.InsertCommand = cb.GetInsertCommand()
         da.UpdateCommand = cb.GetUpdateCommand()
         Dim n As Integer = 0
+        transRemesa = cn.BeginTransaction()
+        da.SelectCommand.Transaction = transRemesa
+        da.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each r As DataRow In ds.Tables("ACTUALIZO").Rows
             r("anulado") = 1
             r("rdevolucionpendiente") = 0
             r("RPENDIENTE") = 0
             n = n + 1
-            If (LanzarSQL("insert into remesas ( " _
+            If (EjecutarInsercionRemesa("insert into remesas ( " _
                         & "RclaveFactura, " _
                         & "RTipoOrigen, " _
                         & "ROrigen, " _
@@ -281,7 +303,7 @@ Partial Public Class econ_BusquedaCobros_v2
                         & "1," _
                         & If(IsDBNull(r("rnum_vencimiento")), 1, r("rnum_vencimiento")) _
                         & ",0,0,0,0,'COLEGIO2'" _
-                        & ")", "cn") < 0) Then
+                        & ")") < 0) Then
                 r.RejectChanges()
                 n = n - 1
             End If
@@ -289,6 +311,8 @@ Partial Public Class econ_BusquedaCobros_v2
         ' Must be written before the second query for the same reason as in the FACTMUSAAT action:
         ' otherwise rows already handled would be copied again.
         da.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
 
         v_sql = "Select * from Remesas where RDevolucionPendiente  = 1 " _
@@ -300,6 +324,10 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim Rnum_vencimiento
         da2.InsertCommand = cb2.GetInsertCommand()
         da2.UpdateCommand = cb2.GetUpdateCommand()
+        transRemesa = cn.BeginTransaction()
+        da2.SelectCommand.Transaction = transRemesa
+        da2.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each row As DataRow In ds2.Tables("ACTUALIZO").Rows
             row("anulado") = 1
             row("rdevolucionpendiente") = 0
@@ -312,7 +340,7 @@ Partial Public Class econ_BusquedaCobros_v2
                 Rnum_vencimiento = row("rnum_vencimiento")
             End If
             n = n + 1
-            If (LanzarSQL("insert into remesas ( " _
+            If (EjecutarInsercionRemesa("insert into remesas ( " _
                         & "RclaveFactura, " _
                         & "RTipoOrigen, " _
                         & "ROrigen, " _
@@ -343,12 +371,14 @@ Partial Public Class econ_BusquedaCobros_v2
                         & "1," _
                         & Rnum_vencimiento _
                         & ",0,0,0,0,'COLEGIO2'" _
-                        & ")", "cn") < 0) Then
+                        & ")") < 0) Then
                 row.RejectChanges()
                 n = n - 1
             End If
         Next
         da2.Update(ds2, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
         If n > 0 Then
             MsgBox("Se pasarón " & n & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         Else

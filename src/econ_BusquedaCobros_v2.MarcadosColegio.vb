@@ -81,6 +81,10 @@ Partial Public Class econ_BusquedaCobros_v2
         daOrdenesPago2.InsertCommand = cb2.GetInsertCommand
         daOrdenesPago2.UpdateCommand = cb2.GetUpdateCommand
 
+        transRemesa = cn.BeginTransaction()
+        daOrdenesPago2.SelectCommand.Transaction = transRemesa
+        daOrdenesPago2.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each r As DataRow In OrdenesPago2.Tables("ACTUALIZO").Rows
             r("anulado") = 1
 
@@ -102,6 +106,8 @@ Partial Public Class econ_BusquedaCobros_v2
         Next
 
         daOrdenesPago2.Update(OrdenesPago2, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
 
         ' nr sums the copies made by both passes, so zero means no returned receipt was moved.
@@ -137,6 +143,10 @@ Partial Public Class econ_BusquedaCobros_v2
         daOrdenesPago.UpdateCommand = cb.GetUpdateCommand
 
         nr = 0
+        transRemesa = cn.BeginTransaction()
+        daOrdenesPago.SelectCommand.Transaction = transRemesa
+        daOrdenesPago.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each r As DataRow In OrdenesPago.Tables("ACTUALIZO").Rows
             r("anulado") = 1
             r("rdevolucionpendiente") = 0
@@ -152,6 +162,8 @@ Partial Public Class econ_BusquedaCobros_v2
         Next
 
         daOrdenesPago.Update(OrdenesPago, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
 
         SQL = "Select * from Remesas where RDevolucionPendiente  = 1 AND (anulado IS NULL OR anulado = 0) and rpendiente=1 AND RCuentaSalida='COLEGIO1' AND rtipoorigen='COAATISS'"
@@ -163,6 +175,10 @@ Partial Public Class econ_BusquedaCobros_v2
         daOrdenesPago2.InsertCommand = cb2.GetInsertCommand
         daOrdenesPago2.UpdateCommand = cb2.GetUpdateCommand
 
+        transRemesa = cn.BeginTransaction()
+        daOrdenesPago2.SelectCommand.Transaction = transRemesa
+        daOrdenesPago2.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each r As DataRow In OrdenesPago2.Tables("ACTUALIZO").Rows
             r("anulado") = 1
 
@@ -182,6 +198,8 @@ Partial Public Class econ_BusquedaCobros_v2
         Next
 
         daOrdenesPago2.Update(OrdenesPago2, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
 
         If nr > 0 Then
@@ -216,6 +234,10 @@ Partial Public Class econ_BusquedaCobros_v2
         daOrdenesPago.UpdateCommand = cb.GetUpdateCommand
 
         nr = 0
+        transRemesa = cn.BeginTransaction()
+        daOrdenesPago.SelectCommand.Transaction = transRemesa
+        daOrdenesPago.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each r As DataRow In OrdenesPago.Tables("ACTUALIZO").Rows
             r("anulado") = 1
             r("rdevolucionpendiente") = 0
@@ -231,6 +253,8 @@ Partial Public Class econ_BusquedaCobros_v2
         Next
 
         daOrdenesPago.Update(OrdenesPago, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
 
         SQL = "Select * from Remesas where RDevolucionPendiente  = 1 AND (anulado IS NULL OR anulado = 0) and rpendiente=1 AND RCuentaSalida='COLEGIO1' AND rtipoorigen='COAATICC'"
@@ -242,6 +266,10 @@ Partial Public Class econ_BusquedaCobros_v2
         daOrdenesPago2.InsertCommand = cb2.GetInsertCommand
         daOrdenesPago2.UpdateCommand = cb2.GetUpdateCommand
 
+        transRemesa = cn.BeginTransaction()
+        daOrdenesPago2.SelectCommand.Transaction = transRemesa
+        daOrdenesPago2.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each r As DataRow In OrdenesPago2.Tables("ACTUALIZO").Rows
             r("anulado") = 1
 
@@ -261,6 +289,8 @@ Partial Public Class econ_BusquedaCobros_v2
         Next
 
         daOrdenesPago2.Update(OrdenesPago2, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
 
         If nr > 0 Then
@@ -271,8 +301,8 @@ Partial Public Class econ_BusquedaCobros_v2
     End Sub
 
     ''' <summary>
-    ''' Runs one parameterised statement on the form's connection and returns the affected row
-    ''' count, or -1 if it fails.
+    ''' Runs one statement, with its values as @p0, @p1... if any, on the form's connection within
+    ''' transRemesa, and returns the affected row count, or -1 if it fails.
     ''' </summary>
     Private Function EjecutarInsercionRemesa(ByVal sentencia As String, ByVal ParamArray valores() As Object) As Integer
         Using cmd As New SqlClient.SqlCommand(sentencia, cn)

@@ -19,6 +19,10 @@ Partial Public Class econ_BusquedaCobros_v2
         DataAdapter_SQLFRaz.UpdateCommand = cmdinsert1.GetUpdateCommand()
         Dim i As Integer = 0
         Dim row As DataRow
+        transRemesa = cn.BeginTransaction()
+        DataAdapter_SQLFRaz.SelectCommand.Transaction = transRemesa
+        DataAdapter_SQLFRaz.UpdateCommand.Transaction = transRemesa
+        Using transRemesa
         For Each row In ds.Tables("ACTUALIZO").Rows
 
             row("anulado") = 1
@@ -26,7 +30,7 @@ Partial Public Class econ_BusquedaCobros_v2
 
             i += 1
 
-            If funcionesGenerales.LanzarSQL("insert into remesas ( " & _
+            If EjecutarInsercionRemesa("insert into remesas ( " & _
                                                                "RclaveFactura, " & _
                                                                "RTipoOrigen, " & _
                                                                "ROrigen, " & _
@@ -64,13 +68,15 @@ Partial Public Class econ_BusquedaCobros_v2
                                                                "0," & _
                                                                "0," & _
                                                                "'COLEGIO1'" & _
-                                                               ")", "cn") < 0 Then
+                                                               ")") < 0 Then
                 row.RejectChanges()
                 i -= 1
             End If
         Next
 
         DataAdapter_SQLFRaz.Update(ds, "ACTUALIZO")
+            transRemesa.Commit()
+        End Using
 
         If i > 0 Then
             MsgBox("Se pasarón " & i & " recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")

@@ -450,6 +450,45 @@ Public Class FacturacionTests
         Assert.True(CBool(r("rdevolucionpendiente")))
     End Sub
 
+    <Fact>
+    Public Sub J59_Remesar_devueltos_que_falla_a_medias_no_deja_copias()
+        ' The FACTVARIOSCUOTA (COLEGIO1) and MUSAATPP (COLEGIO2) items: two returned receipts each, the
+        ' second with no amount.
+        Dim clics As New List(Of Action(Of Global.syveZo.econ_BusquedaCobros_v2)) From {
+            Sub(f) f.CargarRecibosDevueltosNORRAVIAToolStripMenuItem.PerformClick(),
+            Sub(f) f.ToolStripMenuItem8.PerformClick()}
+        Dim lineas = {"FACTVARIOSCUOTA2026", "MUSAATPP2026"}
+        Dim cuentas = {"COLEGIO1", "COLEGIO2"}
+        For k = 0 To 1
+            Dim clic = clics(k)
+            Dim primero = Devuelto(lineas(k), "DV26/5" & k & "/1", False, cuentas(k))
+            Dim sinImporte = Devuelto(lineas(k), "DV26/5" & k & "/2", False, cuentas(k))
+            p.Valor("UPDATE remesas SET rimporte=NULL WHERE rclave=@p0", sinImporte)
+            ' The run fails on the receipt with no amount, after the first one's copy was made.
+            Dim fallo As Exception = Nothing
+            Modal(Sub() Fondo().cmdCobros.PerformClick(),
+                  Sub(f)
+                      Try
+                          clic(DirectCast(f, Global.syveZo.econ_BusquedaCobros_v2))
+                      Catch ex As Exception
+                          fallo = ex
+                      End Try
+                  End Sub)
+            Assert.NotNull(fallo)
+            ' Nothing of it stays: no copy, and the first receipt is still a returned one.
+            Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM remesas WHERE rconcepto1=@p0", "DV26/5" & k & "/1-bis")))
+            Dim r = p.Tabla("SELECT anulado, rdevolucionpendiente FROM remesas WHERE rclave=@p0", primero).Rows(0)
+            Assert.False(CBool(r("anulado")))
+            Assert.True(CBool(r("rdevolucionpendiente")))
+            ' Run again once the amount is there: each receipt gets one copy.
+            p.Valor("UPDATE remesas SET rimporte=48.4 WHERE rclave=@p0", sinImporte)
+            Dim avisos = Modal(Sub() Fondo().cmdCobros.PerformClick(), Sub(f) clic(DirectCast(f, Global.syveZo.econ_BusquedaCobros_v2)))
+            Assert.Contains("Se pasarón 2 recibos devueltos a pendientes de remesar.", String.Join(" | ", avisos))
+            Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM remesas WHERE rconcepto1=@p0", "DV26/5" & k & "/1-bis")))
+            Assert.Equal(1L, CLng(p.Valor("SELECT COUNT(*) FROM remesas WHERE rconcepto1=@p0", "DV26/5" & k & "/2-bis")))
+        Next
+    End Sub
+
     Private Shared Function Controles(f As Control) As List(Of Control)
         Dim todos As New List(Of Control)
         Dim pila As New Stack(Of Control)(f.Controls.Cast(Of Control)())
