@@ -34,9 +34,7 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Dim i As Integer = 0
 
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each fila As DataRow In ds.Tables("ACTUALIZO").Rows
 
@@ -94,9 +92,7 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Dim i As Integer = 0
 
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each fila As DataRow In ds.Tables("ACTUALIZO").Rows
 
@@ -134,9 +130,7 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Dim vencimiento
 
-        transRemesa = cn.BeginTransaction()
-        da2.SelectCommand.Transaction = transRemesa
-        da2.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da2)
         Using transRemesa
         For Each fila As DataRow In ds2.Tables("ACTUALIZO").Rows
 
@@ -216,9 +210,7 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Dim i As Integer = 0
 
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each fila As DataRow In ds.Tables("ACTUALIZO").Rows
 
@@ -270,9 +262,7 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Dim i As Integer = 0
 
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each fila As DataRow In ds.Tables("ACTUALIZO").Rows
 

@@ -26,9 +26,7 @@ Partial Public Class econ_BusquedaCobros_v2
         da2.InsertCommand = cb2.GetInsertCommand()
         da2.UpdateCommand = cb2.GetUpdateCommand()
         Dim iContador As Integer = 0
-        transRemesa = cn.BeginTransaction()
-        da2.SelectCommand.Transaction = transRemesa
-        da2.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da2)
         Using transRemesa
         For Each dr2 As DataRow In dsRemesa.Tables("ACTUALIZO").Rows
 
@@ -73,9 +71,7 @@ Partial Public Class econ_BusquedaCobros_v2
         da2.InsertCommand = cb2.GetInsertCommand()
         da2.UpdateCommand = cb2.GetUpdateCommand()
         Dim iContador As Integer = 0
-        transRemesa = cn.BeginTransaction()
-        da2.SelectCommand.Transaction = transRemesa
-        da2.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da2)
         Using transRemesa
         For Each dr2 As DataRow In dsRemesa.Tables("ACTUALIZO").Rows
 
@@ -101,9 +97,7 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim cb3 As New SqlCommandBuilder(da3)
         da3.InsertCommand = cb3.GetInsertCommand()
         da3.UpdateCommand = cb3.GetUpdateCommand()
-        transRemesa = cn.BeginTransaction()
-        da3.SelectCommand.Transaction = transRemesa
-        da3.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da3)
         Using transRemesa
         For Each dr2 As DataRow In dsRemesa2.Tables("ACTUALIZO").Rows
 
@@ -257,9 +251,7 @@ Partial Public Class econ_BusquedaCobros_v2
         da2.InsertCommand = cb2.GetInsertCommand()
         da2.UpdateCommand = cb2.GetUpdateCommand()
         Dim iContador As Integer = 0
-        transRemesa = cn.BeginTransaction()
-        da2.SelectCommand.Transaction = transRemesa
-        da2.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da2)
         Using transRemesa
         For Each dr2 As DataRow In dsRemesa.Tables("ACTUALIZO").Rows
 

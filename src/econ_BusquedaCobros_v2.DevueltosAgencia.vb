@@ -21,9 +21,7 @@ Partial Public Class econ_BusquedaCobros_v2
         da.UpdateCommand = cb.GetUpdateCommand
 
         Dim cont = 0
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each row As DataRow In ds.Tables("ACTUALIZO").Rows
             'remesamos el recibo anulado al cliente
@@ -68,9 +66,7 @@ Partial Public Class econ_BusquedaCobros_v2
         da.UpdateCommand = cb.GetUpdateCommand
 
         Dim cont = 0
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each row As DataRow In ds.Tables("ACTUALIZO").Rows
             'remesamos el recibo anulado al cliente
@@ -109,9 +105,7 @@ Partial Public Class econ_BusquedaCobros_v2
         da.UpdateCommand = cb.GetUpdateCommand
 
         Dim cont = 0
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each row As DataRow In ds.Tables("ACTUALIZO").Rows
             'remesamos el recibo anulado al cliente
@@ -149,9 +143,7 @@ Partial Public Class econ_BusquedaCobros_v2
         da.UpdateCommand = cb.GetUpdateCommand
 
         Dim cont = 0
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each row As DataRow In ds.Tables("ACTUALIZO").Rows
             'remesamos el recibo anulado al cliente
@@ -188,9 +180,7 @@ Partial Public Class econ_BusquedaCobros_v2
         da.UpdateCommand = cb.GetUpdateCommand
 
         Dim cont = 0
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each row As DataRow In ds.Tables("ACTUALIZO").Rows
             'remesamos el recibo anulado al cliente

@@ -28,9 +28,7 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
-        transRemesa = cn.BeginTransaction()
-        DACT.SelectCommand.Transaction = transRemesa
-        DACT.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(DACT)
         Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             ' The original is voided and its returned-pending and pending flags are cleared, so
@@ -90,9 +88,7 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
-        transRemesa = cn.BeginTransaction()
-        DACT.SelectCommand.Transaction = transRemesa
-        DACT.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(DACT)
         Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             DrDet("anulado") = 1
@@ -136,9 +132,7 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
-        transRemesa = cn.BeginTransaction()
-        DACT.SelectCommand.Transaction = transRemesa
-        DACT.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(DACT)
         Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             DrDet("anulado") = 1
@@ -182,9 +176,7 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
-        transRemesa = cn.BeginTransaction()
-        DACT.SelectCommand.Transaction = transRemesa
-        DACT.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(DACT)
         Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             DrDet("anulado") = 1
@@ -228,9 +220,7 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
-        transRemesa = cn.BeginTransaction()
-        DACT.SelectCommand.Transaction = transRemesa
-        DACT.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(DACT)
         Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             DrDet("anulado") = 1
@@ -274,9 +264,7 @@ Partial Public Class econ_BusquedaCobros_v2
         DACT.UpdateCommand = cb.GetUpdateCommand()
         Dim INSERTADOS As Integer = 0
 
-        transRemesa = cn.BeginTransaction()
-        DACT.SelectCommand.Transaction = transRemesa
-        DACT.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(DACT)
         Using transRemesa
         For Each DrDet In DS.Tables("ACTUALIZO").Rows
             DrDet("anulado") = 1

@@ -68,9 +68,7 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim i As Integer
         i = 0
         Dim fila As DataRow
-        transRemesa = cn.BeginTransaction()
-        COBROdataAdapter.SelectCommand.Transaction = transRemesa
-        COBROdataAdapter.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(COBROdataAdapter)
         Using transRemesa
         For Each fila In dataset2.Tables("ACTUALIZO").Rows
             ' Cancels the original and clears its returned and pending flags. It stays for history
@@ -118,9 +116,7 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim i As Integer
         i = 0
         Dim fila As DataRow
-        transRemesa = cn.BeginTransaction()
-        COBROdataAdapter.SelectCommand.Transaction = transRemesa
-        COBROdataAdapter.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(COBROdataAdapter)
         Using transRemesa
         For Each fila In dataset2.Tables("ACTUALIZO").Rows
             fila("anulado") = 1
@@ -178,9 +174,7 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim i As Integer
         i = 0
         Dim fila As DataRow
-        transRemesa = cn.BeginTransaction()
-        COBROdataAdapter.SelectCommand.Transaction = transRemesa
-        COBROdataAdapter.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(COBROdataAdapter)
         Using transRemesa
         For Each fila In dataset2.Tables("ACTUALIZO").Rows
             fila("anulado") = 1

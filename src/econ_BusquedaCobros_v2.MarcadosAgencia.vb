@@ -25,9 +25,7 @@ Partial Public Class econ_BusquedaCobros_v2
         adprecibANUL.InsertCommand = comrem.GetInsertCommand()
         adprecibANUL.UpdateCommand = comrem.GetUpdateCommand()
         Dim nport As Integer = 0
-        transRemesa = cn.BeginTransaction()
-        adprecibANUL.SelectCommand.Transaction = transRemesa
-        adprecibANUL.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(adprecibANUL)
         Using transRemesa
         For Each Row As DataRow In dtsremesa.Tables("ACTUALIZO").Rows
             Row("anulado") = 1
@@ -62,9 +60,7 @@ Partial Public Class econ_BusquedaCobros_v2
         comrem2 = New SqlClient.SqlCommandBuilder(adprecib2)
         adprecib2.InsertCommand = comrem2.GetInsertCommand()
         adprecib2.UpdateCommand = comrem2.GetUpdateCommand()
-        transRemesa = cn.BeginTransaction()
-        adprecib2.SelectCommand.Transaction = transRemesa
-        adprecib2.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(adprecib2)
         Using transRemesa
         For Each Row2 As DataRow In dt2.Tables("ACTUALIZO").Rows
             Dim NUMvenc As Object
@@ -114,9 +110,7 @@ Partial Public Class econ_BusquedaCobros_v2
         adprecibANUL.InsertCommand = comrem.GetInsertCommand()
         adprecibANUL.UpdateCommand = comrem.GetUpdateCommand()
         Dim nport As Integer = 0
-        transRemesa = cn.BeginTransaction()
-        adprecibANUL.SelectCommand.Transaction = transRemesa
-        adprecibANUL.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(adprecibANUL)
         Using transRemesa
         For Each Row As DataRow In dtsremesa.Tables("ACTUALIZO").Rows
 
@@ -161,9 +155,7 @@ Partial Public Class econ_BusquedaCobros_v2
         adprecibANUL.InsertCommand = comrem.GetInsertCommand()
         adprecibANUL.UpdateCommand = comrem.GetUpdateCommand()
         Dim nport As Integer = 0
-        transRemesa = cn.BeginTransaction()
-        adprecibANUL.SelectCommand.Transaction = transRemesa
-        adprecibANUL.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(adprecibANUL)
         Using transRemesa
         For Each Row As DataRow In dtsremesa.Tables("ACTUALIZO").Rows
 
@@ -206,9 +198,7 @@ Partial Public Class econ_BusquedaCobros_v2
         adprecibANUL.InsertCommand = comrem.GetInsertCommand()
         adprecibANUL.UpdateCommand = comrem.GetUpdateCommand()
         Dim nport As Integer = 0
-        transRemesa = cn.BeginTransaction()
-        adprecibANUL.SelectCommand.Transaction = transRemesa
-        adprecibANUL.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(adprecibANUL)
         Using transRemesa
         For Each Row As DataRow In dtsremesa.Tables("ACTUALIZO").Rows
 
@@ -248,9 +238,7 @@ Partial Public Class econ_BusquedaCobros_v2
         adprecibANUL.InsertCommand = comrem.GetInsertCommand()
         adprecibANUL.UpdateCommand = comrem.GetUpdateCommand()
         Dim nport As Integer = 0
-        transRemesa = cn.BeginTransaction()
-        adprecibANUL.SelectCommand.Transaction = transRemesa
-        adprecibANUL.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(adprecibANUL)
         Using transRemesa
         For Each Row As DataRow In dtsremesa.Tables("ACTUALIZO").Rows
             Row("anulado") = 1

@@ -34,9 +34,7 @@ Partial Public Class econ_BusquedaCobros_v2
         da.InsertCommand = cb.GetInsertCommand()
         da.UpdateCommand = cb.GetUpdateCommand()
         Dim y As Integer = 0
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each r As DataRow In ds.Tables("ACTUALIZO").Rows
             r("anulado") = 1
@@ -111,9 +109,7 @@ Partial Public Class econ_BusquedaCobros_v2
         da.InsertCommand = cb.GetInsertCommand()
         da.UpdateCommand = cb.GetUpdateCommand()
         Dim n As Integer = 0
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each r As DataRow In ds.Tables("ACTUALIZO").Rows
             r("anulado") = 1
@@ -180,9 +176,7 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim Rnum_vencimiento
         da2.InsertCommand = cb2.GetInsertCommand()
         da2.UpdateCommand = cb2.GetUpdateCommand()
-        transRemesa = cn.BeginTransaction()
-        da2.SelectCommand.Transaction = transRemesa
-        da2.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da2)
         Using transRemesa
         For Each row As DataRow In ds2.Tables("ACTUALIZO").Rows
             row("anulado") = 1
@@ -259,9 +253,7 @@ Partial Public Class econ_BusquedaCobros_v2
         da.InsertCommand = cb.GetInsertCommand()
         da.UpdateCommand = cb.GetUpdateCommand()
         Dim n As Integer = 0
-        transRemesa = cn.BeginTransaction()
-        da.SelectCommand.Transaction = transRemesa
-        da.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da)
         Using transRemesa
         For Each r As DataRow In ds.Tables("ACTUALIZO").Rows
             r("anulado") = 1
@@ -324,9 +316,7 @@ Partial Public Class econ_BusquedaCobros_v2
         Dim Rnum_vencimiento
         da2.InsertCommand = cb2.GetInsertCommand()
         da2.UpdateCommand = cb2.GetUpdateCommand()
-        transRemesa = cn.BeginTransaction()
-        da2.SelectCommand.Transaction = transRemesa
-        da2.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(da2)
         Using transRemesa
         For Each row As DataRow In ds2.Tables("ACTUALIZO").Rows
             row("anulado") = 1

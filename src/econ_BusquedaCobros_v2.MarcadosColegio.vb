@@ -31,9 +31,7 @@ Partial Public Class econ_BusquedaCobros_v2
 
         Dim cerrarConexion As Boolean = (cn.State <> ConnectionState.Open)
         If cerrarConexion Then cn.Open()
-        transRemesa = cn.BeginTransaction()
-        daOrdenesPago.SelectCommand.Transaction = transRemesa
-        daOrdenesPago.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(daOrdenesPago)
         Try
         nr = 0
         ' Each returned receipt whose copy is inserted is marked cancelled and no longer pending, so
@@ -81,9 +79,7 @@ Partial Public Class econ_BusquedaCobros_v2
         daOrdenesPago2.InsertCommand = cb2.GetInsertCommand
         daOrdenesPago2.UpdateCommand = cb2.GetUpdateCommand
 
-        transRemesa = cn.BeginTransaction()
-        daOrdenesPago2.SelectCommand.Transaction = transRemesa
-        daOrdenesPago2.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(daOrdenesPago2)
         Using transRemesa
         For Each r As DataRow In OrdenesPago2.Tables("ACTUALIZO").Rows
             r("anulado") = 1
@@ -143,9 +139,7 @@ Partial Public Class econ_BusquedaCobros_v2
         daOrdenesPago.UpdateCommand = cb.GetUpdateCommand
 
         nr = 0
-        transRemesa = cn.BeginTransaction()
-        daOrdenesPago.SelectCommand.Transaction = transRemesa
-        daOrdenesPago.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(daOrdenesPago)
         Using transRemesa
         For Each r As DataRow In OrdenesPago.Tables("ACTUALIZO").Rows
             r("anulado") = 1
@@ -175,9 +169,7 @@ Partial Public Class econ_BusquedaCobros_v2
         daOrdenesPago2.InsertCommand = cb2.GetInsertCommand
         daOrdenesPago2.UpdateCommand = cb2.GetUpdateCommand
 
-        transRemesa = cn.BeginTransaction()
-        daOrdenesPago2.SelectCommand.Transaction = transRemesa
-        daOrdenesPago2.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(daOrdenesPago2)
         Using transRemesa
         For Each r As DataRow In OrdenesPago2.Tables("ACTUALIZO").Rows
             r("anulado") = 1
@@ -234,9 +226,7 @@ Partial Public Class econ_BusquedaCobros_v2
         daOrdenesPago.UpdateCommand = cb.GetUpdateCommand
 
         nr = 0
-        transRemesa = cn.BeginTransaction()
-        daOrdenesPago.SelectCommand.Transaction = transRemesa
-        daOrdenesPago.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(daOrdenesPago)
         Using transRemesa
         For Each r As DataRow In OrdenesPago.Tables("ACTUALIZO").Rows
             r("anulado") = 1
@@ -266,9 +256,7 @@ Partial Public Class econ_BusquedaCobros_v2
         daOrdenesPago2.InsertCommand = cb2.GetInsertCommand
         daOrdenesPago2.UpdateCommand = cb2.GetUpdateCommand
 
-        transRemesa = cn.BeginTransaction()
-        daOrdenesPago2.SelectCommand.Transaction = transRemesa
-        daOrdenesPago2.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(daOrdenesPago2)
         Using transRemesa
         For Each r As DataRow In OrdenesPago2.Tables("ACTUALIZO").Rows
             r("anulado") = 1
@@ -298,6 +286,17 @@ Partial Public Class econ_BusquedaCobros_v2
         Else
             MsgBox("No existen recibos devueltos a pendientes de remesar.", MsgBoxStyle.Information, "Remesa")
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Starts transRemesa on the form's connection and puts the adapter's select and update in it,
+    ''' so the copies that EjecutarInsercionRemesa inserts and the update of their originals are
+    ''' committed or undone together.
+    ''' </summary>
+    Private Sub IniciarTransRemesa(ByVal adaptador As SqlClient.SqlDataAdapter)
+        transRemesa = cn.BeginTransaction()
+        adaptador.SelectCommand.Transaction = transRemesa
+        adaptador.UpdateCommand.Transaction = transRemesa
     End Sub
 
     ''' <summary>

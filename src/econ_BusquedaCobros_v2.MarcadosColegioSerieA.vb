@@ -19,9 +19,7 @@ Partial Public Class econ_BusquedaCobros_v2
         DataAdapter_SQLFRaz.UpdateCommand = cmdinsert1.GetUpdateCommand()
         Dim i As Integer = 0
         Dim row As DataRow
-        transRemesa = cn.BeginTransaction()
-        DataAdapter_SQLFRaz.SelectCommand.Transaction = transRemesa
-        DataAdapter_SQLFRaz.UpdateCommand.Transaction = transRemesa
+        IniciarTransRemesa(DataAdapter_SQLFRaz)
         Using transRemesa
         For Each row In ds.Tables("ACTUALIZO").Rows
 
