@@ -35,19 +35,6 @@ Public Class ColegiadosJobsTests
         End Using
     End Function
 
-    ' Answers the next window that opens over a window the test is answering (the harness's own
-    ' answers wait until that answer returns), with a timer of its own.
-    Private Shared Sub AvisoDentro(encima As Form, resultado As DialogResult)
-        Dim reloj As New Timer With {.Interval = 100}
-        AddHandler reloj.Tick, Sub()
-                                   Dim aviso = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f IsNot encima AndAlso f.Modal AndAlso f.Visible)
-                                   If aviso Is Nothing Then Return
-                                   reloj.Stop()
-                                   aviso.DialogResult = resultado
-                               End Sub
-        reloj.Start()
-    End Sub
-
     <Fact>
     Public Sub J05_Certificado_de_expedientes_en_Excel_y_PDF()
         Dim f = Ficha("PRUEBA UNO")
@@ -266,7 +253,8 @@ Public Class ColegiadosJobsTests
         Dim mensaje As String = Nothing
         p.Responder(Sub(v)
                         Dim vu = DirectCast(v, Global.syveZo.Colg_VentanillaUnica)
-                        AvisoDentro(vu, DialogResult.OK)
+                        ' The confirmation opens over this window; the harness answers it too.
+                        p.Responder(DialogResult.OK)
                         vu.cmdImportar.PerformClick()
                         vu.OvuArquitectoTecnico.Checked = True
                         vu.cmdGuardar.PerformClick()
