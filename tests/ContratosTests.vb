@@ -8,29 +8,6 @@ Public Class ContratosTests
         p.Preparar()
     End Sub
 
-    ' A modal window opened above another one (an InputBox above a search) is answered here with OK:
-    ' the shared answers go to the first modal window found, the one below. Once that window is closed
-    ' with none above it, no later window is answered.
-    Private Shared Sub AceptarEncima(debajo As Form)
-        Dim reloj As New Timer With {.Interval = 100}
-        AddHandler reloj.Tick, Sub()
-                                   If debajo.IsDisposed OrElse Not debajo.Visible Then
-                                       reloj.Stop()
-                                       reloj.Dispose()
-                                       Return
-                                   End If
-                                   For Each x As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If x IsNot debajo AndAlso x.Modal AndAlso x.Visible Then
-                                           reloj.Stop()
-                                           reloj.Dispose()
-                                           Programa.Aceptar(x)
-                                           Exit For
-                                       End If
-                                   Next
-                               End Sub
-        reloj.Start()
-    End Sub
-
     ' fondo "contratos" opens (or brings back) the contracts' search.
     Private Function Busqueda() As Global.syveZo.fbusquedacon
         Return p.Ui(Function()
@@ -74,7 +51,8 @@ Public Class ContratosTests
                         s.cbo_busqueda0.Text = "Nombre"
                         s.txt_busqueda0.Text = nombre
                         s.Button1.PerformClick()
-                        AceptarEncima(s)
+                        ' The InputBox above the search is answered from the same queue.
+                        p.Responder(AddressOf Programa.Aceptar)
                         Programa.DobleClic(s.datagrid_busqueda, 0)
                     End Sub)
         p.Ui(Sub() f.cmdAnadirColegiado.PerformClick())
@@ -614,7 +592,8 @@ Public Class ContratosTests
         Dim filas = -1
         p.Responder(Sub(b As Form)
                         Dim d = DirectCast(b, Global.syveZo.Dorteno)
-                        AceptarEncima(d)
+                        ' The window that "nuevo" opens above is answered from the same queue.
+                        p.Responder(AddressOf Programa.Aceptar)
                         Programa.Clic(d.cmdNuevo)
                         filas = d.GridDorteno.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow)
                         d.Close()
