@@ -73,13 +73,15 @@ Public Class galvaTorCloud
 
     ''' <summary>
     ''' Copies the pending contracts ticked in the list from cnExtranet into Contratos on cn with
-    ''' one multi-row INSERT, then marks them as exported. Returns False after showing the error.
+    ''' multi-row INSERTs of up to 500 rows in one transaction, then marks them as exported.
+    ''' Returns False after showing the error.
     ''' </summary>
     Private Function traspaso(ByVal idorigen) As Boolean
 
         Dim objcn As New SqlClient.SqlCommand
         Dim WSQL As New SqlClient.SqlCommand
         Dim Query As System.Data.DataTable = New System.Data.DataTable
+        Dim transaccion As SqlClient.SqlTransaction = Nothing
 
         Query = Nothing
         WSQL = Nothing
@@ -100,12 +102,16 @@ Public Class galvaTorCloud
 
             Dim SQLInsert As String = ""
 
-            SQLInsert = "INSERT INTO Contratos (CodExpediente, ClaseTrabajo, Provincia, NCONTRATO) VALUES "
+            Dim cabecera As String = "INSERT INTO Contratos (CodExpediente, ClaseTrabajo, Provincia, NCONTRATO) VALUES "
+            SQLInsert = cabecera
             ' dato is both the parameter-name suffix and the NCONTRATO value, from 38000 or from the
             ' number after the last contract when that is higher; for example, with contracts up to
             ' 38001 the third row uses @codexpediente38004 and NCONTRATO 38004.
             Dim primero As Long = Math.Max(38000, LanzarSQL_Long("Select Max(NCONTRATO) from CONTRATOS", "cn") + 1)
             Dim dato As Long = primero
+            ' The batches go in one transaction, so a failed one leaves none of the contracts copied.
+            transaccion = cn.BeginTransaction()
+            objcn.Transaction = transaccion
             ' Only the contracts ticked in the list are copied, and then marked as exported.
             Dim marcados As New List(Of String)
             For Each fila As DataGridViewRow In DataGridView1.Rows
@@ -115,9 +121,8 @@ Public Class galvaTorCloud
             Dim miFila As DataRow
             For Each miFila In Query.Rows
                 If Not marcados.Contains(CStr(miFila("ncontrato"))) Then Continue For
-                ' Only rows after the first get a leading comma. With no ticked pending rows the
-                ' statement ends at VALUES and fails.
-                If dato > primero Then SQLInsert = SQLInsert & ","
+                ' Only rows after the first of a batch get a leading comma.
+                If objcn.Parameters.Count > 0 Then SQLInsert = SQLInsert & ","
                 SQLInsert = SQLInsert & "(@codexpediente" & dato & ","
                 objcn.Parameters.AddWithValue("@codexpediente" & dato, miFila("codexpediente").ToString())
                 SQLInsert = SQLInsert & "@clasetrabajo" & dato & ","
@@ -127,12 +132,23 @@ Public Class galvaTorCloud
                 SQLInsert = SQLInsert & dato & ")"
                 copiados.Add(miFila("ncontrato"))
                 dato = dato + 1
+                ' A batch of 500 rows (1500 parameters) keeps within SQL Server's 1000 rows and
+                ' 2100 parameters for one statement.
+                If copiados.Count Mod 500 = 0 Then
+                    objcn.CommandText = SQLInsert
+                    objcn.ExecuteNonQuery()
+                    objcn.Parameters.Clear()
+                    SQLInsert = cabecera
+                End If
             Next
 
             SQLInsert = SQLInsert
-            objcn.CommandText = SQLInsert
-
-            objcn.ExecuteNonQuery()
+            ' With no ticked pending rows left there is nothing more to insert.
+            If objcn.Parameters.Count > 0 Then
+                objcn.CommandText = SQLInsert
+                objcn.ExecuteNonQuery()
+            End If
+            transaccion.Commit()
             ' Marked on the web, the copied contracts are no longer pending, so a later run leaves them out.
             For Each ncontrato As Object In copiados
                 WSQL = New SqlClient.SqlCommand("UPDATE CONTRATOS SET cestadoexportacion=1 WHERE ncontrato=@ncontrato", cnExtranet)
@@ -143,6 +159,7 @@ Public Class galvaTorCloud
 
         Catch ex As Exception
 
+            If transaccion IsNot Nothing AndAlso transaccion.Connection IsNot Nothing Then transaccion.Rollback()
             MsgBox(ex.Message)
 
             traspaso = False

@@ -254,6 +254,16 @@ Public Class AdministracionTests
     End Sub
 
     <Fact>
+    Public Sub J97_Importar_sin_ninguno_marcado_no_da_error()
+        PendientesEnLaWeb()
+        Dim avisos = p.Modales.Count
+        ' Nothing ticked: nothing is copied, and no message shows over the import window.
+        Importar()
+        Assert.False(p.Modales.Skip(avisos).Any(Function(m) m.StartsWith("MessageBoxForm")), Vistos(avisos))
+        Assert.Equal(0L, CLng(p.Valor("SELECT COUNT(*) FROM contratos WHERE codexpediente LIKE 'W-2026/05%'")))
+    End Sub
+
+    <Fact>
     Public Sub J98_Actualizar_todos_los_colegiados_en_galvaTorCloud()
         Dim avisos = p.Modales.Count
         Contestar(DialogResult.OK)
